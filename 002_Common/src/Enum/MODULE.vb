@@ -1,0 +1,3 @@
+Namespace [Enum]
+
+End Namespace

@@ -1,0 +1,34 @@
+Imports Microsoft.VisualBasic.FileSystem
+
+Friend Class GenericCFileAccessBase(Of ItemType As {Structure, IFixedArrayInterface})
+    Inherits GenericFileAccessBase(Of ItemType)
+
+    ''' <summary>
+    ''' Locks the VB file number before opening, and Close unlocks after closing.
+    ''' </summary>
+    Public Overloads Sub Open(ByRef FileName As String, ByRef Value As ItemType)
+        Lock(Number)
+        MyBase.Open(FileName, Value)
+    End Sub
+    Public Overloads Overrides Sub Close()
+        MyBase.Close()
+        Unlock(Number)
+    End Sub
+End Class
+
+Friend Class GenericCFileAccessFix(Of ItemType As {Structure, IFixedArrayInterface},
+                                      ItemType_IO As {Structure, IFixedArrayFileIO(Of ItemType)})
+    Inherits GenericFileAccessFix(Of ItemType, ItemType_IO)
+
+    ''' <summary>
+    ''' Here the file opens first, and Unlock runs before MyBase.Close while Number is still open.
+    ''' </summary>
+    Public Overloads Sub Open(ByRef FileName As String, ByRef Value As ItemType)
+        MyBase.Open(FileName, Value)
+        Lock(Number)
+    End Sub
+    Public Overloads Overrides Sub Close()
+        Unlock(Number)
+        MyBase.Close()
+    End Sub
+End Class

@@ -1,0 +1,3 @@
+Namespace SplitSize
+
+End Namespace

@@ -1,0 +1,59 @@
+Partial Friend Class AP_TBL
+    Inherits System.Windows.Forms.Form
+#Region "Windows フォーム デザイナで生成されたコード "
+
+    Public WithEvents _Htyp_5 As System.Windows.Forms.PictureBox
+    Public WithEvents _Htyp_6 As System.Windows.Forms.PictureBox
+    Public WithEvents _Htyp_7 As System.Windows.Forms.PictureBox
+    Public WithEvents _FM_cmd_1 As System.Windows.Forms.Button
+    Public WithEvents _FM_cmd_0 As System.Windows.Forms.Button
+    Public WithEvents VS1 As System.Windows.Forms.VScrollBar
+    Public WithEvents _D_COD_0 As CBButton
+    Public WithEvents _D_COD_1 As CBButton
+    Public WithEvents _D_COD_2 As CBButton
+    Public WithEvents _D_COD_3 As CBButton
+    Public WithEvents _D_COD_4 As CBButton
+    Public WithEvents _D_COD_5 As CBButton
+    Public WithEvents _D_COD_6 As CBButton
+    Public WithEvents _D_COD_7 As CBButton
+    Public WithEvents _D_COD_8 As CBButton
+    Public WithEvents _D_COD_9 As CBButton
+    Public WithEvents _FM_cmd_2 As System.Windows.Forms.Button
+    Public WithEvents _FM_cmd_3 As System.Windows.Forms.Button
+    Public WithEvents _FM_cmd_4 As System.Windows.Forms.Button
+    Public WithEvents _FM_cmd_5 As System.Windows.Forms.Button
+	Public WithEvents Label4 As System.Windows.Forms.Label
+	Public WithEvents _keijo_9 As System.Windows.Forms.PictureBox
+	Public WithEvents _SIZ_8 As System.Windows.Forms.Label
+	Public WithEvents _SIZ_7 As System.Windows.Forms.Label
+	Public WithEvents _SIZ_6 As System.Windows.Forms.Label
+	Public WithEvents _SIZ_5 As System.Windows.Forms.Label
+	Public WithEvents _SIZ_4 As System.Windows.Forms.Label
+	Public WithEvents _SIZ_3 As System.Windows.Forms.Label
+	Public WithEvents _SIZ_2 As System.Windows.Forms.Label
+	Public WithEvents _SIZ_1 As System.Windows.Forms.Label
+	Public WithEvents _SIZ_0 As System.Windows.Forms.Label
+	Public WithEvents _keijo_8 As System.Windows.Forms.PictureBox
+	Public WithEvents _keijo_7 As System.Windows.Forms.PictureBox
+	Public WithEvents _keijo_6 As System.Windows.Forms.PictureBox
+	Public WithEvents _keijo_5 As System.Windows.Forms.PictureBox
+	Public WithEvents _keijo_4 As System.Windows.Forms.PictureBox
+	Public WithEvents _keijo_3 As System.Windows.Forms.PictureBox
+	Public WithEvents _keijo_2 As System.Windows.Forms.PictureBox
+	Public WithEvents _keijo_1 As System.Windows.Forms.PictureBox
+	Public WithEvents _keijo_0 As System.Windows.Forms.PictureBox
+	Public WithEvents Label3 As System.Windows.Forms.Label
+	Public WithEvents Label2 As System.Windows.Forms.Label
+	Public WithEvents Label1 As System.Windows.Forms.Label
+	Public WithEvents LB3 As Microsoft.VisualBasic.Compatibility.VB6.LabelArray
+	Public WithEvents LB4 As Microsoft.VisualBasic.Compatibility.VB6.LabelArray
+	Public WithEvents Label5 As Microsoft.VisualBasic.Compatibility.VB6.LabelArray
+	Public WithEvents Label6 As Microsoft.VisualBasic.Compatibility.VB6.LabelArray
+	Public WithEvents Lb2 As Microsoft.VisualBasic.Compatibility.VB6.LabelArray
+	Public WithEvents SIZ As Microsoft.VisualBasic.Compatibility.VB6.LabelArray
+	Public WithEvents keijo As Microsoft.VisualBasic.Compatibility.VB6.PictureBoxArray
+	Public WithEvents typ2 As Microsoft.VisualBasic.Compatibility.VB6.PictureBoxArray
+	Public WithEvents typ As Microsoft.VisualBasic.Compatibility.VB6.PictureBoxArray
+	Public WithEvents Htyp As Microsoft.VisualBasic.Compatibility.VB6.PictureBoxArray
+#End Region
+End Class

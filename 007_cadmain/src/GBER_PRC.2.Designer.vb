@@ -1,0 +1,57 @@
+Partial Class GBER_PRC
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents Frame1 As System.Windows.Forms.GroupBox
+    Public WithEvents _CMD_L_S_1 As System.Windows.Forms.Button
+    Public WithEvents _CMD_L_S_0 As System.Windows.Forms.Button
+    Public WithEvents V1 As System.Windows.Forms.VScrollBar
+    Public WithEvents SOUNM As System.Windows.Forms.ComboBox
+    Public WithEvents CMD_END As System.Windows.Forms.Button
+    Public WithEvents _CMD_IN_0 As System.Windows.Forms.Button
+    Public WithEvents CMD_LAY_DEL As System.Windows.Forms.Button
+    Public WithEvents _CMD_IN_1 As System.Windows.Forms.Button
+    Public WithEvents _CMD_L_S_2 As System.Windows.Forms.Button
+    Public WithEvents cmdDefault As System.Windows.Forms.Button
+    Public WithEvents APName As System.Windows.Forms.Label
+    Public WithEvents _FIL_NM_9 As System.Windows.Forms.Label
+    Public WithEvents _FIL_NM_8 As System.Windows.Forms.Label
+    Public WithEvents _FIL_NM_7 As System.Windows.Forms.Label
+    Public WithEvents _FIL_NM_6 As System.Windows.Forms.Label
+    Public WithEvents _FIL_NM_5 As System.Windows.Forms.Label
+    Public WithEvents _FIL_NM_4 As System.Windows.Forms.Label
+    Public WithEvents _FIL_NM_3 As System.Windows.Forms.Label
+    Public WithEvents _FIL_NM_2 As System.Windows.Forms.Label
+    Public WithEvents _FIL_NM_1 As System.Windows.Forms.Label
+    Public WithEvents _FIL_NM_0 As System.Windows.Forms.Label
+    Public WithEvents _SNO_1 As System.Windows.Forms.Label
+    Public WithEvents _S_NM_9 As System.Windows.Forms.Label
+    Public WithEvents _S_NM_8 As System.Windows.Forms.Label
+    Public WithEvents _S_NM_7 As System.Windows.Forms.Label
+    Public WithEvents _S_NM_6 As System.Windows.Forms.Label
+    Public WithEvents _S_NM_5 As System.Windows.Forms.Label
+    Public WithEvents _S_NM_4 As System.Windows.Forms.Label
+    Public WithEvents _S_NM_3 As System.Windows.Forms.Label
+    Public WithEvents _S_NM_2 As System.Windows.Forms.Label
+    Public WithEvents _S_NM_1 As System.Windows.Forms.Label
+    Public WithEvents _SNO_9 As System.Windows.Forms.Label
+    Public WithEvents _SNO_8 As System.Windows.Forms.Label
+    Public WithEvents _SNO_7 As System.Windows.Forms.Label
+    Public WithEvents _SNO_6 As System.Windows.Forms.Label
+    Public WithEvents _SNO_5 As System.Windows.Forms.Label
+    Public WithEvents _SNO_4 As System.Windows.Forms.Label
+    Public WithEvents _SNO_3 As System.Windows.Forms.Label
+    Public WithEvents _SNO_2 As System.Windows.Forms.Label
+    Public WithEvents _S_NM_0 As System.Windows.Forms.Label
+    Public WithEvents _SNO_0 As System.Windows.Forms.Label
+    Public WithEvents Label2 As System.Windows.Forms.Label
+    Public WithEvents FIL_NM As Microsoft.VisualBasic.Compatibility.VB6.LabelArray
+    Public WithEvents LB3 As Microsoft.VisualBasic.Compatibility.VB6.LabelArray
+    Public WithEvents LB4 As Microsoft.VisualBasic.Compatibility.VB6.LabelArray
+    Public WithEvents Lb2 As Microsoft.VisualBasic.Compatibility.VB6.LabelArray
+    Public WithEvents SNO As Microsoft.VisualBasic.Compatibility.VB6.LabelArray
+    Public WithEvents S_NM As Microsoft.VisualBasic.Compatibility.VB6.LabelArray
+    Public WithEvents TX_IN As Microsoft.VisualBasic.Compatibility.VB6.TextBoxArray
+    Public WithEvents box As Microsoft.VisualBasic.Compatibility.VB6.ComboBoxArray
+    Public WithEvents p As Microsoft.VisualBasic.Compatibility.VB6.LabelArray
+    Public WithEvents typ2 As Microsoft.VisualBasic.Compatibility.VB6.PictureBoxArray
+End Class

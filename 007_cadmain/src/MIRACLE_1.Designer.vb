@@ -1,0 +1,51 @@
+Partial Class MIRACLE_1
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents _tbrButton_Button1_ButtonMenu2 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents _tbrButton_Button1_ButtonMenu3 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents _tbrButton_Button1_ButtonMenu4 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents _tbrButton_Button1_ButtonMenu5 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents _tbrButton_Button1_ButtonMenu6 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents _tbrButton_Button1_ButtonMenu7 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents _tbrButton_Button1_ButtonMenu8 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents _tbrButton_Button1_ButtonMenu9 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents _tbrButton_Button1_ButtonMenu10 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents Open As System.Windows.Forms.ToolStripSplitButton
+    Public WithEvents Print As System.Windows.Forms.ToolStripButton
+    Public WithEvents Save As System.Windows.Forms.ToolStripButton
+    Public WithEvents _tbrButton_Button4 As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents ZoomInRyou As System.Windows.Forms.ToolStripButton
+    Public WithEvents ZoomIn As System.Windows.Forms.ToolStripButton
+    Public WithEvents ZoomOut As System.Windows.Forms.ToolStripButton
+    Public WithEvents View As System.Windows.Forms.ToolStripButton
+    Public WithEvents ViewMode As System.Windows.Forms.ToolStripButton
+    Public WithEvents _3D As System.Windows.Forms.ToolStripButton
+    Public WithEvents Conduction As System.Windows.Forms.ToolStripButton
+    Public WithEvents _Property As System.Windows.Forms.ToolStripButton
+    Public WithEvents Net As System.Windows.Forms.ToolStripButton
+    Public WithEvents NetLST As System.Windows.Forms.ToolStripButton
+    Public WithEvents _tbrButton_Button16_ButtonMenu1 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents Rats As System.Windows.Forms.ToolStripButton
+    Public WithEvents PartNet As System.Windows.Forms.ToolStripButton
+    Public WithEvents VGDisp As System.Windows.Forms.ToolStripButton
+    Public WithEvents Parts As System.Windows.Forms.ToolStripButton
+    Public WithEvents Find As System.Windows.Forms.ToolStripButton
+    Public WithEvents FindParts As System.Windows.Forms.ToolStripButton
+    Public WithEvents _tbrButton_Button22 As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents Measure As System.Windows.Forms.ToolStripButton
+    Public WithEvents Aperture As System.Windows.Forms.ToolStripButton
+    Public WithEvents Edit As System.Windows.Forms.ToolStripButton
+    Public WithEvents _tbrButton_Button26 As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents SIMYU As System.Windows.Forms.ToolStripButton
+    Public WithEvents Plist As System.Windows.Forms.ToolStripButton
+    Public WithEvents F_COL As Microsoft.VisualBasic.Compatibility.VB6.LabelArray
+    Public WithEvents L_COL As Microsoft.VisualBasic.Compatibility.VB6.LabelArray
+    Public WithEvents PRI As Microsoft.VisualBasic.Compatibility.VB6.ToolStripMenuItemArray
+    Public WithEvents a As Microsoft.VisualBasic.Compatibility.VB6.ToolStripMenuItemArray
+    Public WithEvents a1 As Microsoft.VisualBasic.Compatibility.VB6.ToolStripMenuItemArray
+    Public WithEvents a2 As Microsoft.VisualBasic.Compatibility.VB6.ToolStripMenuItemArray
+    Public WithEvents a3 As Microsoft.VisualBasic.Compatibility.VB6.ToolStripMenuItemArray
+    Public WithEvents a5 As Microsoft.VisualBasic.Compatibility.VB6.ToolStripMenuItemArray
+    Public WithEvents a6 As Microsoft.VisualBasic.Compatibility.VB6.ToolStripMenuItemArray
+    Public WithEvents sou As Microsoft.VisualBasic.Compatibility.VB6.CheckBoxArray
+End Class
