@@ -1,0 +1,16 @@
+#!/usr/bin/env bash
+# Installs what the build and the programs need (Debian packages), builds every part into bin/,
+# and with "test" runs the tests under Xvfb.  Usage: bash build.sh [test]
+set -euo pipefail
+cd "$(dirname "$0")"
+need=()
+for p in mono-complete:mono xvfb:xvfb-run xauth:xauth p7zip-full:7z gcc:gcc make:make; do
+  command -v "${p#*:}" >/dev/null 2>&1 || need+=("${p%%:*}")
+done
+if [ ${#need[@]} -gt 0 ]; then
+  apt-get update -qq && DEBIAN_FRONTEND=noninteractive apt-get install -y -qq "${need[@]}" >/dev/null
+fi
+dotnet build PCBViewer.sln -nologo -v q
+if [ "${1:-}" = test ]; then
+  xvfb-run -a env MONO_IOMAP=all dotnet test Tests/Tests.vbproj -nologo --no-build -v q
+fi

@@ -1,0 +1,3 @@
+' Stand-in for Microsoft.VisualBasic.PowerPacks, which is not on this machine.
+Namespace Microsoft.VisualBasic.PowerPacks
+End Namespace
