@@ -10,6 +10,8 @@ done
 if [ ${#need[@]} -gt 0 ]; then
   apt-get update -qq && DEBIAN_FRONTEND=noninteractive apt-get install -y -qq "${need[@]}" >/dev/null
 fi
+# native stand-ins (stubs/native) for the engine, the protect-key driver and Windows DLLs
+if [ -f stubs/native/Makefile ]; then make -s -C stubs/native OUT="$PWD/bin"; fi
 dotnet build PCBViewer.sln -nologo -v q
 if [ "${1:-}" = test ]; then
   xvfb-run -a env MONO_IOMAP=all dotnet test Tests/Tests.vbproj -nologo --no-build -v q
