@@ -15,7 +15,7 @@ Public Class Clipper
     ''' </summary>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Public Function GetBounds() As Rect
+    Public Function GetBounds() As System.Windows.Rect
         Return ClipPath.Bounds
     End Function
     Public Sub New(ByVal Points As List(Of Pnt))

@@ -25,7 +25,7 @@ Public Class ClipperData
     ''' </summary>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Public Function GetBounds() As Rect
+    Public Function GetBounds() As System.Windows.Rect
         Return GP.GetBounds
     End Function
 

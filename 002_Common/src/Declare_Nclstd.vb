@@ -10,7 +10,7 @@ Imports System.Runtime.InteropServices
 ''' over as a reference to their first element, so a caller's array must never be empty and must
 ''' be at least as long as any count passed with it.
 ''' </summary>
-Module Declare_Nclstd
+Public Module Declare_Nclstd
 
 Declare Function COM_CORSORT Lib "Nclstd" (ByRef X As Single, ByRef Y As Single) As Integer
 ''' <summary>

@@ -27,7 +27,7 @@ Public Module ExttblMODULE
     ''' recomputing every later offset.
     ''' </summary>
     <StructLayout(LayoutKind.Explicit, Size:=436)> _
-Structure Exttbl
+Public Structure Exttbl
         Implements IFixedArrayInterface, IBinnaryIO
 
         ''' <summary>

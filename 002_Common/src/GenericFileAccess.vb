@@ -1,13 +1,4 @@
 Imports System.IO
-''' <summary>
-''' Converts one record between the stored layout (the implementing structure) and the in-memory
-''' type, so the two layouts can differ.
-''' </summary>
-Interface IFixedArrayFileIO(Of ItemType As {IFixedArrayInterface})
-	Sub Initialize()
-	Sub FromAccessData(ByRef Value As ItemType)
-	Sub ToAccessData(ByRef Value As ItemType)
-End Interface
 
 Public Module Declare_UTILITY
 	''' <summary>

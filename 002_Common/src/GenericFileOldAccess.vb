@@ -1,13 +1,4 @@
 Imports System.IO
-''' <summary>
-''' VerUpData turns an older stored record into the current type; VerDownData fills the older
-''' record from a current one.
-''' </summary>
-Public Interface IFixedOldArrayInterface(Of ItemType As {IFixedArrayInterface})
-	Sub Initialize()
-	Function VerUpData() As ItemType
-	Sub VerDownData(ByVal Value As ItemType)
-End Interface
 
 ''' <summary>
 ''' Reads files in an older record layout as current records, and writes current records back in

@@ -263,7 +263,7 @@ Public Module GeometryUtility
             vt = base
             vt.Lzok = 0
             For j As Integer = 0 To 7
-                vt.ary(j) = 0
+                vt.R(j) = 0
             Next
             vt.typ = 9
             vt.RID = 3

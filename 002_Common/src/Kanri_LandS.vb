@@ -4,7 +4,7 @@ Option Explicit On
 ''' Module holding the 128-byte LandS table record in two forms: an array-based one for program use
 ''' and a flat one built only from scalar fields.
 ''' </summary>
-Module Kanri_LandS_MODULE
+Public Module Kanri_LandS_MODULE
 	''' <summary>
 	''' Array form: Kubun (4 bytes), 100 Dcode bytes and 24 padding bytes, so 4 + 100 + 24 = 128
 	''' bytes. VBFixedArray takes the upper bound, so 99 means 100 elements.

@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On 
-Module Kanri_Line_MODULE
+Public Module Kanri_Line_MODULE
 	''' <summary>
 	''' Array form of the line table: Kubun, 20 Short codes, 20 Integer widths and 4 padding bytes,
 	''' so 4 + 40 + 80 + 4 = 128 bytes. Wid starts at offset 44, which is already on a 4-byte

@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On 
-Module Kanri_Master_MODULE
+Public Module Kanri_Master_MODULE
     ''' <summary>
     ''' Each size is an upper bound, as VBFixedArray expects. SizeConst adds 1 to get the element
     ''' count, so comment_Size 21 gives 22 bytes.

@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On 
-Module LADAT_MODULE
+Public Module LADAT_MODULE
     Const DAT_Size As Integer = 5
     ''' <summary>
     ''' Six Doubles held as scalar fields, so Initialize has nothing to allocate. DAT_Size 5 is the

@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On 
-Module LMove_MODULE
+Public Module LMove_MODULE
     ''' <summary>
     ''' Sizes are upper bounds. bf, af and SV have 5 elements each (0 to 4), and df, pt, rc and rf
     ''' have 2 (0 to 1).

@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On 
-Module LinArc2tag_MODULE
+Public Module LinArc2tag_MODULE
 	Const xy_Size As Integer = 4
 	''' <summary>
 	''' xy holds 5 Doubles: upper bound xy_Size = 4, SizeConst 5.

@@ -733,6 +733,15 @@ Public Module MathUtility
         Private Complete As Boolean             'Root完成
         Private AutoSearch As List(Of SemiAutoRoot)  'RootManage
 
+        Public Sub New(ByVal Lay As Integer, ByVal DC As Integer, ByVal SX As Double, ByVal SY As Double, ByVal EX As Double, ByVal EY As Double)
+            UseLayer = Lay
+            UseDCode = DC
+            StartPoint = New Pnt(SX, SY)
+            TargetPoint = New Pnt(EX, EY)
+            MidlePoint = New List(Of Pnt)
+            Complete = False
+            AutoSearch = New List(Of SemiAutoRoot)
+        End Sub
         Public Sub New(ByVal Lay As Integer, ByVal DC As Integer, ByVal SX As Double, ByVal SY As Double, ByVal EX As Double, ByVal EY As Double, _
                        ByVal PM As List(Of Pnt))
             Me.New(Lay, DC, SX, SY, EX, EY)
@@ -1190,6 +1199,21 @@ RootMag:
         Public Index As Integer         '線の何本目か
         Public Target As Integer        'TargetLine何番目のベクトルと交わっているか
         Public Point As Pnt             '交点情報
+        Public Sub New(ByVal I As Integer, ByVal T As Integer, ByVal PX As Double, ByVal PY As Double)
+            Index = I
+            Target = T
+            Point = New Pnt(PX, PY)
+        End Sub
+        Public ReadOnly Property X As Double
+            Get
+                Return Point.X
+            End Get
+        End Property
+        Public ReadOnly Property Y As Double
+            Get
+                Return Point.Y
+            End Get
+        End Property
     End Structure
 
 End Module

@@ -4,7 +4,7 @@ Option Explicit On
 Imports System
 Imports System.Drawing
 
-Module NETCOLOR_MODULE
+Public Module NETCOLOR_MODULE
 	
 	Private Const SIG_Size As Integer = 31
 	''' <summary>

@@ -3,7 +3,7 @@ Option Explicit On
 
 Imports System
 
-Module NETPAIR_MODULE
+Public Module NETPAIR_MODULE
     ''' <summary>
     ''' Byte counts of the fixed arrays are SIG 32, ref1 and ref2 16 each, and TAN1, TAN2 and SATR 8
     ''' each. VBFixedArray takes the upper bound, so SIG_Size - 1 = 31 gives indexes 0 to 31.

@@ -111,7 +111,7 @@ Public Module Structures_MODULE
         ''' draw_mode is stored as a Single. The conversion rounds a fractional value to the nearest
         ''' whole number, halves to even, before it becomes a Vb6DrawMode.
         ''' </summary>
-        Function GetDrawMode() As Vb6DrawMode
+        Function GetDrawMode() As Vb6DrawMode Implements IDspParam.GetDrawMode
             Return CType(draw_mode, Vb6DrawMode)
         End Function
     End Structure
@@ -201,7 +201,7 @@ Public Module Structures_MODULE
             Return ymin
         End Function
 
-        Function GetDrawMode() As Vb6DrawMode
+        Function GetDrawMode() As Vb6DrawMode Implements IDspParam.GetDrawMode
             Return CType(draw_mode, Vb6DrawMode)
         End Function
     End Structure

@@ -144,7 +144,7 @@ Public Class SurfaceManager
            ByVal y As SurfaceList) As Integer _
            Implements IComparer(Of SurfaceList).Compare
 
-            Dim ret As Rect = y.Data.GetBounds
+            Dim ret As System.Windows.Rect = y.Data.GetBounds
             Return ret.Right - x.Data.GetBounds.Right
         End Function
     End Class

@@ -1275,6 +1275,28 @@ Public Module USER_MODULE
             Next
         End Sub
 
+        Public Sub ToAccessData(ByRef fromData As USER) Implements IFixedArrayFileIO(Of USER).ToAccessData
+            Dim cIndex As Integer = 0
+            For iIndex As Integer = 0 To fromData.cd.GetLength(0) - 1
+                cd(iIndex) = fromData.cd(iIndex)
+            Next
+            For iIndex As Integer = 0 To fromData.st.GetLength(0) - 1
+                st(iIndex) = fromData.st(iIndex)
+            Next
+            For iIndex As Integer = 0 To fromData.NM.GetLength(0) - 1
+                NM(iIndex, fromData.NM(iIndex))
+            Next
+            For iUserIndex As Integer = 0 To fromData.s.GetLength(1) - 1
+                For iPasswordIndex As Integer = 0 To fromData.s.GetLength(0) - 1
+                    s(cIndex, fromData.s(iPasswordIndex, iUserIndex))
+                    cIndex += 1
+                Next
+            Next
+            For iIndex As Integer = 0 To fromData.N.GetLength(0) - 1
+                N(iIndex) = fromData.N(iIndex)
+            Next
+        End Sub
+
         Public Sub Initialize() Implements IFixedArrayFileIO(Of USER).Initialize
             ReDim cd(6)
             ReDim st(6)

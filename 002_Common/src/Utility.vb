@@ -8,6 +8,12 @@ Imports System.Drawing.Printing
 ''' </summary>
 Public Class Printer2008
 
+    '// VB6 Printer の Orientation, ColorMode の値
+    Public Const vbPRORPortrait As Short = 1
+    Public Const vbPRORLandscape As Short = 2
+    Public Const vbPRCMMonochrome As Short = 1
+    Public Const vbPRCMColor As Short = 2
+
     Private _Printer As New Printing.PrintDocument
     Private _PageEvent As System.Drawing.Printing.PrintPageEventArgs
     Private _PrintGraphics As System.Drawing.Graphics

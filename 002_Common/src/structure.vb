@@ -1,4 +1,4 @@
-Structure BORD_tougou : Implements IFixedArrayInterface
+Public Structure BORD_tougou : Implements IFixedArrayInterface
     <VBFixedString(18)> Dim id As String
     <VBFixedArray(5)> Dim Tflg() As Byte
     Dim Prtflg As Byte  '裏面より見た時に面付けされているパーツの表面の位置
@@ -15,7 +15,7 @@ Structure BORD_tougou : Implements IFixedArrayInterface
         ReDim DUMY(19)
     End Sub
 End Structure
-Structure BNKPARA : Implements ICloneable, IFixedArrayInterface
+Public Structure BNKPARA : Implements ICloneable, IFixedArrayInterface
     <VBFixedString(50)> Public part As String   '部品名
     <VBFixedString(13)> Public BK As String     '対象箇所
     <VBFixedString(7)> Public TAN As String     '単価
