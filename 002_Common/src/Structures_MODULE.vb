@@ -31,6 +31,27 @@ Public Module Structures_MODULE
         Yスケール
         繰り返し端子
         子基板
+        '// 選択データ (PData.TYP) での呼び名
+        LIN_ = 直線
+        TYPE_HOLE = フラッシュ
+        CIR_ = 円
+        CCC = 円
+        ARC_ = 円弧１
+        III = 円弧１
+        EAR_ = 円弧２
+        STR_ = 文字１
+        FFF = 文字１
+        SYM_ = 文字２
+        PTR_ = 輪郭円
+        DDD = 輪郭円
+        EPL_ = ランド
+        MMM = ランド
+        PPOS = パッド
+        PP_ = 配置部品
+        KKK = 配置部品
+        PPOSE = 繰り返しパッド
+        MATU = 95       ' TF_IX(278) の点
+        HANA = 96       ' TF_IX(279) の点
     End Enum
     ''' <summary>
     ''' Display parameters for one fixed view. GetDisp_sw always reports 1, and each Zoom getter
@@ -2744,6 +2765,12 @@ Public Module Structures_MODULE
     ''' Every value is explicit, so members can be added or removed without renumbering the others.
     ''' Placeholders hold 16, 32 and 48.
     ''' </summary>
+    ''' <summary>
+    ''' DC_TBL.typ (アパーチャ形状).
+    ''' </summary>
+    Public Enum COMMAND_TYPE As Short
+        Custom_symbol = 15      ' カスタムシンボル (R(0) = CAPMDTable の NameNo)
+    End Enum
     Public Enum KeyOption As Integer
         同時並行設計 = 1
         ダブルモニタ = 2
@@ -2804,6 +2831,21 @@ Public Module Structures_MODULE
         貸出ネット認証 = 57
         Schematicネット認証 = 58
         多言語化 = 59
+        Pusher = 押しのけ配線
+        TwoBackup = 自動バックアップ
+        Pattern3D = _3D表示
+        Cloud = 貸出ネット認証
+        PLATEING = 60
+        StackUp = 61
+        VW_Extend = 62
+        ArcSmooth = 63
+        '// 64 以上はキーのビットにない (CheckOption の分岐のみ)
+        Format_ODB = 64
+        Command_line_Select = 65
+        Command_line_Output = 66
+        Command_line_Insert = 67
+        Command_line_Delete = 68
+        COMMAND_Output = 69
     End Enum
     ''' <summary>
     ''' Win32 expects dwLength to hold the structure size before the call. That is 8 Int32 fields,
