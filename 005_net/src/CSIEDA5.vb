@@ -9,7 +9,7 @@ Public Class CSIEDA5
         'フォーマット名の設定（１行目）
         FormatName = "CSI EDA 5 Netlist5"
         'フォーマットデータの設定
-        FormatIndex = FormatNumber.CSIEDA5
+        FormatIndex = FormatList.CSIEDA5
     End Sub
 
     ''' <summary>

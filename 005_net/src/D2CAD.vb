@@ -8,7 +8,7 @@ Public Class D2CAD
         'フォーマット名の設定（１行目）
         FormatName = "D2CAD"
         'フォーマットデータの設定
-        FormatIndex = FormatNumber.D2CAD
+        FormatIndex = FormatList.D2CAD
     End Sub
 
     Public Overrides Function Convert() As Boolean

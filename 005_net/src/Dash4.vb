@@ -208,7 +208,7 @@ fmt4_err:
     Public Overrides Sub Initialize()
         Me.FormatName = UpgradeUtility.ResourcesGetString(2032)
 
-        Me.FormatIndex = enmCadnetFormat.DASH4
+        Me.FormatIndex = FormatList.DASH4
     End Sub
 
     Public Overrides Function PutDatas(ByVal data As List(Of PINLIST)) As Boolean

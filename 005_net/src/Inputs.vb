@@ -5,6 +5,20 @@ Imports Common
 ''' Loads the file by InputType and hands it out record by record through GetRecode.
 ''' </summary>
 Public Module Inputs
+    ''' <summary>
+    ''' InputType の値: FT_csv は Shift-JIS の行, FT_text はバイト列の行, FT_BIN は 1 文字ずつ.
+    ''' </summary>
+    Public Enum eFILETYPE_NUM As Byte
+        FT_csv = 0
+        FT_text = 1
+        FT_BIN = 2
+    End Enum
+    Public Enum INPUTFORMAT As Byte
+        ORGDAT = eFILETYPE_NUM.FT_csv
+    End Enum
+    Public Const INPUT_NETLIST As Byte = eFILETYPE_NUM.FT_csv
+    Public Const INPUT_CIRCIT As Byte = eFILETYPE_NUM.FT_text
+    Public Const INPUT_CADNES As Byte = eFILETYPE_NUM.FT_BIN
     Public InputType As Byte
     Private _Datas As System.Collections.ArrayList
     Private _DatasRecode As Integer

@@ -280,14 +280,14 @@ ERR_RTN:
         SyuF = 0
 
         Cmd1.Enabled = True
-        Cmd2.Item(4).Enabled = True
+        Cmd2(4).Enabled = True
         Cmd3.Enabled = True
         Cmd4.Enabled = True
-        Cmd5.Item(4).Enabled = True
-        Cmd5.Item(2).Enabled = True
-        Cmd6.Item(3).Enabled = True
-        Cmd7.Item(0).Enabled = True
-        Cmd7.Item(1).Enabled = True
+        Cmd5(4).Enabled = True
+        Cmd5(2).Enabled = True
+        Cmd6(3).Enabled = True
+        Cmd7(0).Enabled = True
+        Cmd7(1).Enabled = True
         Cmd8.Enabled = True
         Cmd9.Enabled = True
         Cmd10.Enabled = True
@@ -303,7 +303,7 @@ ERR_RTN:
         PinSwapList(2).Enabled = True
 
         ' Cmd2(4) is enabled above, then turned off again unless CadnesF is "1".
-        If CadnesF <> "1" Then Cmd2.Item(4).Enabled = False
+        If CadnesF <> "1" Then Cmd2(4).Enabled = False
 
     End Sub
 

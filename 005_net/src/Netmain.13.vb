@@ -169,7 +169,7 @@ Partial Friend Class Netmain
         Call SetCharset(Me)
         ' The command line holds the model number. Val turns text with no leading number into 0,
         ' which selects model 0.
-        bufs = Command()
+        bufs = VB.Command()
         FileLyoutModule.License.MODELNO = CShort(Val(bufs))
         flag = 1
         path = PUT_DIR & "Netinter.txt"

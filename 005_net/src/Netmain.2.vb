@@ -130,6 +130,14 @@ Partial Friend Class Netmain
 	Dim SyuBetu(128) As Short '   'åπèàóùÇÃç€ÇÃÉfÅ[É^éÌï ÇÃï€é
 	Dim SYUNAME(128) As String '  'ÉfÅ[É^éÌï ÇÃñºèÃï€é
 	Dim SYUCOL(128) As Integer '  'ÉfÅ[É^éÌï ÇÃFï€é
+	' SyuBetu の種別コード (STYP): 0 信号, 1 電源, 2 GND, 10 パターンwin, 40 除外
+	Private Enum SYUCODE As Short
+		Location = 0
+		Plocn = 1
+		Dcode = 2
+		Pwin = 10
+		Scrap = 40
+	End Enum
 	
 	''' <summary>
 	''' Otxt and Ntxt each hold 1000 entries, indexed 0 to 999.

@@ -3,6 +3,81 @@ Imports Common
 Partial Friend Class cadnes
     Inherits System.Windows.Forms.Form
 
+    ''' <summary>
+    ''' Opt1 の指標 (ConvertPortal の Formats と同じ番号).
+    ''' </summary>
+    Private Enum LIST
+        NOHIN3 = 0
+        TAKUMIPATTERN = 1
+        PADLOGIC = 2
+        CADPAT = 3
+        PSPICE = 4
+        CADDDB = 5
+        PFB = 6
+        Musashi_FPGA = 7
+        LOGICEDIFF = 8
+        LOGICA = 9
+        LOGICB = 10
+        LOGICIMAGE = 11
+        SNETLIST = 12
+        ENETLIST = 13
+        LINEFEED = 16
+        TEXTA = 17
+        TEXT6 = 18
+        TEXT5 = 20
+        TEXT8 = 23
+        TEXT1 = 24
+        EEDIT = 25
+        TEXT7 = 27
+        NOHIN = 28
+        TEXT13 = 29
+        TEXT12 = 30
+        PWRLOGIC = 35
+        NOHIN2 = 37
+        LOG_CADNET = 38
+        CADPATHSS90 = 39
+        LOG_CADNET2 = 42
+        LOG_CADNET3 = 43
+        LOG_CADNET4 = 45
+        PADSPCB = 46
+        ORCAD_SQL = 48
+        LOG_CADNET6 = 49
+        PADSPCB2 = 50
+        PADLOGIC_Version2 = 51
+        ALGaussCode = 52
+        PCADAsciiNetList = 53
+        Excen_List = 54
+        KiCad = 55
+        LOG_CADNET9 = 56
+        KiCad2 = 57
+        RDLOGIC = 58
+        LOG_CADNET11 = 59
+        STELLER_CAD = 60
+    End Enum
+    ' ボタン配列の指標: 0 実行, 1 キャンセル, 2 部品追加
+    Private Enum CMDBTN0
+        TEXT = 0
+    End Enum
+    Private Enum CMDBTN1
+        CANCEL = 1
+    End Enum
+    Private Enum CMDBTN2
+        ADDpartFLG = 2
+    End Enum
+    ''' <summary>
+    ''' オプション配列の指標 (Opt12: 0 中間, 1 送信, 2 エラー, 3 他ファイル; Opt4: 0 追加, 1 置替え).
+    ''' </summary>
+    Private Enum OPT
+        UpCross = 0
+        LeftCross = 1
+        FrCross = 2
+        CHGRefName = 3
+        CADDDB = 1
+        CHG = 1
+        DAT = 0
+        DCODE = 1
+    End Enum
+
     Private Sub Srt()
         'ソート（キーは　シグナル　名（アルファベット順））
         On Error GoTo ErrEND
@@ -152,8 +227,8 @@ ErrEND:
         On Error Resume Next
         Me.Text = ResourcesGetString(2944)
         F3D12.Text = ResourcesGetString(2573)
-        Cmd5(CMDBTN0.TEXT).Text = ResourcesGetString(4361)
-        Cmd5(CMDBTN1.CANCEL).Text = ResourcesGetString(1828)
+        d(CMDBTN0.TEXT).Text = ResourcesGetString(4361)
+        d(CMDBTN1.CANCEL).Text = ResourcesGetString(1828)
         Label11(1).Text = ResourcesGetString(1524)
         Label19(1).Text = ResourcesGetString(487)
         F3D4.Text = ResourcesGetString(4283)
