@@ -59,14 +59,14 @@ Public Class Execute
     End Sub
 
     ''' <summary>
-    ''' Name adds EXE_DIR and Ext, so "7z" becomes EXE_DIR + "7z.exe". Exe adds only EXE_DIR, and
-    ''' Normal uses the name as given.
+    ''' Name and paramEX add EXE_DIR and Ext, so "7z" becomes EXE_DIR + "7z.exe". Exe adds only
+    ''' EXE_DIR, and Normal and Full use the name as given.
     ''' </summary>
     Public Sub ProgramChange(ByVal FileName As String, ByVal Type As NameType, Optional ByVal Ext As String = ".exe")
         Select Case Type
-            Case NameType.Normal
+            Case NameType.Normal, NameType.Full
                 Exe.StartInfo.FileName = FileName
-            Case NameType.Name
+            Case NameType.Name, NameType.paramEX
                 Exe.StartInfo.FileName = EXE_DIR + FileName + Ext
             Case NameType.Exe
                 Exe.StartInfo.FileName = EXE_DIR + FileName
@@ -171,6 +171,10 @@ Public Class Execute
         Normal
         Name
         Exe
+        '// フルパス (Normal と同じ)
+        Full
+        '// 引数付きで起動する EXE_DIR のプログラム (Name と同じ)
+        paramEX
     End Enum
 
 End Class

@@ -31,7 +31,7 @@ Public Module RP0_TBL_MODULE
         ''' dt needs at least seven elements or an IndexOutOfRangeException is thrown. Any extra
         ''' elements are ignored.
         ''' </summary>
-        Public Sub New(ByVal dt() As Integer)
+        Public Sub New(ByVal ParamArray dt() As Integer)
             Initialize()
             For ii As Integer = 0 To p_Size
                 p(ii) = dt(ii)

@@ -192,6 +192,8 @@ Public Module UpgradeUtility
         FromUnicode = &H80
         ToUnicode = &H40
         '2005.01.20 MOD END
+        UpperCase = VbStrConv.Uppercase
+        Wide = VbStrConv.Wide
     End Enum
     ''' <summary>
     ''' 文字列テーブルから文字列リソース取り出し
