@@ -230,7 +230,7 @@ Partial Public Class CppFacade
             ' Per the parameter notes, fg is unused. The window comes back through lx, ly, hx and
             ' hy.
             DataSet.Instance.CommandManager.ExecuteCppSend()
-            Return Common.LayMinMax(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, lay, lx, ly, hx, hy, fg)
+            Return LayMinMax(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, lay, lx, ly, hx, hy, fg)
         End Function
 
         ''' <summary>
@@ -240,38 +240,38 @@ Partial Public Class CppFacade
         Public Sub CppDataMinMax()
             DataSet.Instance.CommandManager.ExecuteCppSend()
 
-            Call Common.DataMinMax(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            Call DataMinMax(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         End Sub
 
         Public Function CppAdjustRLine(ByVal FR1 As Integer, ByVal TO1 As Integer) As Integer
             DataSet.Instance.CommandManager.ExecuteCppSend()
 
             ' COM_AdjustRLine takes a single Nothing slot, followed by the FR1 to TO1 range.
-            Return Common.COM_AdjustRLine(Nothing, FR1, TO1)
+            Return COM_AdjustRLine(Nothing, FR1, TO1)
         End Function
 
         Public Function CppDrcClsPsg(ByVal NO As Integer, ByVal st() As Single, ByVal ed() As Single) As Integer
             DataSet.Instance.CommandManager.ExecuteCppSend()
 
-            Return Common.DRCCLS_PSG(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, NO, st, ed)
+            Return DRCCLS_PSG(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, NO, st, ed)
         End Function
 
         Public Function CppDrcUpdPsgRctb(ByVal cr As Integer, ByVal rt As RecTbl, ByVal tp As Integer) As Integer
             DataSet.Instance.CommandManager.ExecuteCppSend()
 
-            Return Common.DRCUPD_PSGRCTB(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, cr, rt, tp)
+            Return DRCUPD_PSGRCTB(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, cr, rt, tp)
         End Function
 
         Public Function CppDrcUpdPsgCntb(ByVal cc As Integer, ByVal cn As ConTbl, ByVal tp As Integer) As Integer
             DataSet.Instance.CommandManager.ExecuteCppSend()
 
-            Return Common.DRCUPD_PSGCNTB(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, cc, cn, tp)
+            Return DRCUPD_PSGCNTB(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, cc, cn, tp)
         End Function
 
         Public Function CppDrcPckPsg(ByVal rp As RecTbl, ByVal cp As Integer, ByVal ce As Integer) As Integer
             DataSet.Instance.CommandManager.ExecuteCppSend()
 
-            Return Common.DRCPCK_PSG(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, rp, cp, ce)
+            Return DRCPCK_PSG(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, rp, cp, ce)
         End Function
 
         Public Function CppNetRatPsgGet(ByVal id As Short, ByVal sid As Integer, ByVal eid As Integer, ByVal ncol As NColTbl, ByVal nNETC As Short, ByVal rbuf As RatsNest, ByVal fg As Short, ByVal tp As Short, ByVal vg As Short, ByVal rc As RecTbl, ByVal SG As String) As Integer
@@ -280,7 +280,7 @@ Partial Public Class CppFacade
             DataSet.Instance.CommandManager.Execute(Command.CommandKey.CppSendNets)
             DataSet.Instance.CommandManager.ExecuteCppSend()
 
-            Return Common.NETRAT_PSGGET(Nothing, id, sid, eid, ncol, nNETC, rbuf, fg, tp, vg, rc, SG, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            Return NETRAT_PSGGET(Nothing, id, sid, eid, ncol, nNETC, rbuf, fg, tp, vg, rc, SG, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         End Function
 
         Public Function CppNetRatPsgGet(ByVal wkNETS() As NETPARA, ByVal id As Short, ByVal sid As Integer, ByVal eid As Integer, ByVal ncol As NColTbl, ByVal nNETC As Short, ByVal rbuf As RatsNest, ByVal fg As Short, ByVal tp As Short, ByVal vg As Short, ByVal rc As RecTbl, ByVal SG As String, ByVal wkTFIndex() As TFIndex, ByVal wkTFDATA() As TFDATA, ByVal wkBFIndex() As BFIndex, ByVal wkBTFDATA() As TFDATA) As Integer
@@ -290,7 +290,7 @@ Partial Public Class CppFacade
             DataSet.Instance.CommandManager.Execute(Command.CommandKey.CppSendStack)
             DataSet.Instance.CommandManager.Execute(Command.CommandKey.CppSendLayer)
 
-            Return Common.NETRAT_PSGGET(wkNETS, id, sid, eid, ncol, nNETC, rbuf, fg, tp, vg, rc, SG, wkTFIndex, wkTFDATA, wkBFIndex, wkBTFDATA, Nothing, Nothing, Nothing)
+            Return NETRAT_PSGGET(wkNETS, id, sid, eid, ncol, nNETC, rbuf, fg, tp, vg, rc, SG, wkTFIndex, wkTFDATA, wkBFIndex, wkBTFDATA, Nothing, Nothing, Nothing)
         End Function
 
         Public Function CppNetRatPsgGet2(ByVal id As Short, ByVal sid As Integer, ByVal eid As Integer, ByVal ncol As NColTbl, ByVal nNETC As Short, ByVal rbuf As RatsNest, ByVal fg As Short, ByVal tp As Short, ByVal vg As Short, ByVal rc As RecTbl, ByVal rn As Integer, ByVal SG As String) As Integer
@@ -298,7 +298,7 @@ Partial Public Class CppFacade
             DataSet.Instance.CommandManager.ExecuteCppSend()
 
             ' Same as CppNetRatPsgGet, with an extra rn argument passed to NETRAT_PSGGET2.
-            Return Common.NETRAT_PSGGET2(Nothing, id, sid, eid, ncol, nNETC, rbuf, fg, tp, vg, rc, rn, SG, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            Return NETRAT_PSGGET2(Nothing, id, sid, eid, ncol, nNETC, rbuf, fg, tp, vg, rc, rn, SG, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         End Function
 
         Public Function CppNetUpdPsgCon(ByVal sr As Integer, ByVal er As Integer) As Integer
@@ -306,7 +306,7 @@ Partial Public Class CppFacade
             DataSet.Instance.CommandManager.ExecuteCppSend()
 
             ' Only the sr to er range is passed. The remaining slots get Nothing.
-            Return Common.NETUPD_PSGCON(Nothing, sr, er, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            Return NETUPD_PSGCON(Nothing, sr, er, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         End Function
 
         Public Function CppNetUpdPsgAll() As Integer
@@ -314,7 +314,7 @@ Partial Public Class CppFacade
             DataSet.Instance.CommandManager.ExecuteCppSend()
 
             ' The whole-net form takes no range.
-            Return Common.NETUPD_PSGALL(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            Return NETUPD_PSGALL(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         End Function
 #End Region
 

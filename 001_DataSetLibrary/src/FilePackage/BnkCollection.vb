@@ -12,17 +12,17 @@ Namespace FilePackage
         Friend _datas() As Common.BNKPARA
 
         Public Sub New()
-            Common.ReDim_UTILITY.DoReDim(Of Common.BNKPARA)(_datas)
+            Common.ReDim_UTILITY.DoReDim(Of Common.BNKPARA)(_datas, -1)
         End Sub
 
-        Public ReadOnly Property DataCount() As Integer Implements IOpenCollection(Of Common.BNKPARA).DataCount
+        Public ReadOnly Property DataCount() As Integer
             Get
                 Return _datas.Length
             End Get
         End Property
 
         Public Sub Clear() Implements IOpenCollection(Of Common.BNKPARA).Clear
-            Common.ReDim_UTILITY.DoReDim(Of Common.BNKPARA)(_datas)
+            Common.ReDim_UTILITY.DoReDim(Of Common.BNKPARA)(_datas, -1)
         End Sub
 
         Public Function Clone() As IOpenCollection(Of Common.BNKPARA) Implements IOpenCollection(Of Common.BNKPARA).Clone

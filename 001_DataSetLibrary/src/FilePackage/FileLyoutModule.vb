@@ -60,10 +60,10 @@ Public Module FileLyoutModule
 
     Public Property ACT_SOU_NAME(ByVal index As Integer) As String
         Get
-            Return DataSet.ActiveBaseFile.SourceInf(index)
+            Return DataSet.ActiveBaseFile.ACT_SOU_NAME(index)
         End Get
         Set(ByVal value As String)
-            DataSet.ActiveBaseFile.SourceInf(index) = value
+            DataSet.ActiveBaseFile.ACT_SOU_NAME(index) = value
         End Set
     End Property
 

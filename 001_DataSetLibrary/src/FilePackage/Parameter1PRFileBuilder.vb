@@ -140,12 +140,12 @@ Namespace FilePackage
 
                 ' Anazu(0) holds the highest link entry number. It is reset before reading.
                 If (KY = "ANAZU") Then
-                    .Anazu(0) = 0    '紐付け終了子
+                    .AnaR(0) = 0    '紐付け終了子
                 End If
 
                 '本体のデータを使用していない場合  97.08.29
                 If (BRD_PRT = 1) Or (B_FILE_NAME = "") Then
-                    .Anazu(0) = 0
+                    .AnaR(0) = 0
                 End If
                 F1PR_FP = Get1PRFileName()
                 If fn <> "" Then
@@ -214,7 +214,7 @@ L0:
                                 ' Field order: 1 number, 2 Anazu, 3 PartPoint, 4 TH_Flag, 5
                                 ' TH_From, 6 TH_To, 7 AnaR2, 8 AnaT. It must match A_PARA_PUT.
                                 .TH_Flag(GLSW) = Val(Chr(4))  '98.02.25
-                                .Anazu(GLSW) = Val(Chr(2))        '98.02.25
+                                .AnaR(GLSW) = Val(Chr(2))        '98.02.25
                                 .AnaR2(GLSW) = Val(Chr(7))        '98.02.25
                                 .AnaT(GLSW) = Val(Chr(8))         '98.02.25
                                 .PartPoint(GLSW) = Val(Chr(3))    '98.02.25
@@ -232,10 +232,10 @@ L0:
                                     .TH_To(GLSW) = myFile.Parent.PLayer.Count() - 1
                                 End If
 
-                                If GLSW > .Anazu(0) Then
-                                    .Anazu(0) = GLSW
+                                If GLSW > .AnaR(0) Then
+                                    .AnaR(0) = GLSW
                                 End If
-                                If (GLSW = 1) Then .Anazu(0) = 1 '(2005.12.2)
+                                If (GLSW = 1) Then .AnaR(0) = 1 '(2005.12.2)
 
                             Case "PSGRD"
                                 ' The P keywords use the same layout and fill the same arrays as
@@ -359,9 +359,9 @@ ErrPara_Get:
                             ffp.WriteLine(Join(Chr, ","))
                         Next dp
                     Case "ANAZU"
-                        For dp = 1 To CInt(.Anazu(0))
+                        For dp = 1 To CInt(.AnaR(0))
                             Chr(1) = dp                '98.02.04
-                            Chr(2) = GDS(.Anazu(dp))   '99.08.24
+                            Chr(2) = GDS(.AnaR(dp))   '99.08.24
                             Chr(3) = .PartPoint(dp)
                             Chr(4) = Trim(Str(.TH_Flag(dp)))
                             Chr(5) = .TH_From(dp)

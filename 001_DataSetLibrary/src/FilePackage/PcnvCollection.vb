@@ -134,7 +134,7 @@ Namespace FilePackage
         ''' Only the array size changes. DataCount in the control record is left as it was, so
         ''' callers must update it together with the size.
         ''' </summary>
-        Public Sub ReDimDatas(ByVal myPreserve As Boolean, ByVal size As Integer) Implements FilePackage.IOpenCollection(Of Common.PC_TBL).ReDimDatas
+        Public Sub ReDimDatas(ByVal myPreserve As Boolean, ByVal size As Integer)
             If (myPreserve) Then
                 ReDim Preserve Me._datas(size)
             Else

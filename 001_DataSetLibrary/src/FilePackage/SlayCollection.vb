@@ -200,7 +200,7 @@ Namespace FilePackage
                     Save(fname)
                 Else
                     Dim WKDATA() As Short = New Short() {}
-                    FileUtility.BinaryGet(Of Short)(fname, WKDATA)
+                    FileUtility.BinaryGet(fname, WKDATA)
                     ReDim Me._datas(0)
                     Dim WKMAX As Integer
                     Dim MAX As Integer
@@ -285,7 +285,7 @@ Namespace FilePackage
         End Function
 
         Public Function Load(ByRef filename As String) As Boolean Implements FilePackage.IOpenCollection(Of Short).Load
-            Return Load(filename, FilePackage.DataSet.ActiveBaseFile())
+            Return Load(filename, DataSet.ActiveBaseFile())
         End Function
 
         Public Function Save(ByRef filename As String) As Boolean Implements FilePackage.IOpenCollection(Of Short).Save
@@ -319,7 +319,7 @@ Namespace FilePackage
                 Return False
             End Try
         End Function
-		Public Sub ReDimDatas(ByVal myPreserve As Boolean, ByVal size As Integer) Implements FilePackage.IOpenCollection(Of Short).ReDimDatas
+		Public Sub ReDimDatas(ByVal myPreserve As Boolean, ByVal size As Integer)
 			Common.ReDim_UTILITY.DoReDim(myPreserve, _datas, size)
 		End Sub
 	End Class

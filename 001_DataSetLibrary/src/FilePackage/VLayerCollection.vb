@@ -103,7 +103,7 @@ Namespace FilePackage
                 Me._datas(i).Pname = Trim(Me._datas(i).Pname)
             Next
         End Sub
-        Public Sub ReDimDatas(ByVal myPreserve As Boolean, ByVal size As Integer) Implements FilePackage.IOpenCollection(Of Common.Visible_Lay).ReDimDatas
+        Public Sub ReDimDatas(ByVal myPreserve As Boolean, ByVal size As Integer)
             Common.ReDim_UTILITY.DoReDim(myPreserve, Me._datas, size)
             ' Unlike PcnvCollection.ReDimDatas, this also updates the header count, setting it to
             ' size - 1.

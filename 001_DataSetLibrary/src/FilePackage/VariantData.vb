@@ -141,7 +141,7 @@ Public Class CommandData
         Return _KeyCommand(Key)
     End Function
     Public Function CheckShortcut(ByVal KeyData As DataSetLibrary.FilePackage.KeyData) As Boolean
-        For Each Data In _KeyCommand.Values
+        For Each Data As KeyData In _KeyCommand.Values
             If Data = KeyData Then Return True
         Next
         Return False
