@@ -17,6 +17,10 @@ Public Module ControlUtility
         Right = 8
         DownAll = 12
         All = 15
+        '// ボタン並べ: S 下へ, M 右へ, L 右下 (先頭の位置, 全体の大きさ)
+        CommandButton_MarginS = Bottom
+        CommandButton_MarginM = Right
+        CommandButton_MarginL = DownAll
     End Enum
 
     ''' <summary>

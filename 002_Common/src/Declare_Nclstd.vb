@@ -303,7 +303,7 @@ Declare Sub PCKMAP_INI Lib "Nclstd" ()
 
 Private Declare Sub ConstRLine Lib "Nclstd" (ByRef INtbl As Integer, ByRef OTtbl As Integer)
 Private Declare Sub ConstRLine2 Lib "Nclstd" (ByRef INtbl As Integer, ByRef OTtbl As Integer)
-Declare Sub TransformData Lib "Nclstd" (ByRef wkTFDATA As TFDATA_MODULE.TFDATA, ByVal BX As Double, ByVal BY As Double, ByVal ang As Single, ByVal cosa As Double, ByVal sina As Double, ByVal sc As Single)
+Declare Sub TransformData Lib "Nclstd" (ByRef wkTFDATA As TFDATA_MODULE.TFDATA, ByVal BX As Double, ByVal BY As Double, ByVal ang As Single, ByVal cosa As Double, ByVal sina As Double, Optional ByVal sc As Single = 1.0F)
 Declare Sub TransformMir Lib "Nclstd" (ByRef wkTFDATA As TFDATA_MODULE.TFDATA, ByVal REC As Double, ByVal FID As Double, ByVal MIR As Double, ByVal BX As Double, ByVal BY As Double, ByVal SX As Double, ByVal SY As Double, ByVal EX As Double, ByVal EY As Double, ByVal SCL As Double)
 Declare Function SjtoJs Lib "Nclstd" (ByVal c As Integer) As Integer
 Declare Sub PUTFIELD_TFDT Lib "Nclstd" (ByRef TFDT As TFDATA_MODULE.TFDATA, ByRef WW1 As Structures_MODULE.PUB1)

@@ -194,6 +194,12 @@ Public Module UpgradeUtility
         '2005.01.20 MOD END
         UpperCase = VbStrConv.Uppercase
         Wide = VbStrConv.Wide
+        '// VB6 の定数名など
+        vbUnicode = ToUnicode
+        Unicode = ToUnicode
+        vbFromUnicode = FromUnicode
+        SJIS = FromUnicode
+        vbUpperCase = UpperCase
     End Enum
     ''' <summary>
     ''' 文字列テーブルから文字列リソース取り出し
