@@ -539,7 +539,7 @@ Partial Module CMouse_Module
                                 ' PData(0) is copied into PData(1), so the first element stays
                                 ' available after the next click.
                                 For I1 As Short = 0 To 4
-                                    PData(1).set_RLINEs(I1, PData(0).get_RLINEs(I1))
+                                    PData(1).RLINEs(I1) = PData(0).RLINEs(I1)
                                 Next
                                 PData(1).CODE = PData(0).CODE
                                 PData(1).TYP = PData(0).TYP
@@ -693,7 +693,7 @@ Partial Module CMouse_Module
 
                         ''''''subtypeライン配列のセット
                         BoadFileModule.TFDT = BoadFileModule.BTF_DT(CInt(PSR_Dist))
-                        If BoadFileModule.TFDT.get_R(7) = -1 Then  ''連結部品有りのとき,返りは-1
+                        If BoadFileModule.TFDT.R(7) = -1 Then  ''連結部品有りのとき,返りは-1
                             Exit Sub
                         Else
                             If DD_Data_MODULE.Simf Then Exit Sub
@@ -704,7 +704,7 @@ Partial Module CMouse_Module
                             ' " 7"), and Trim removes it. Otherwise up to 7 characters are
                             ' read, stopping at the first 0.
                             If WW1(0).c(0) = 0 Then
-                                Sub_name = Trim(Str(BoadFileModule.TFDT.get_R(7)))
+                                Sub_name = Trim(Str(BoadFileModule.TFDT.R(7)))
                             Else
                                 Sub_name = ""
                                 For II1 As Short = 0 To 6

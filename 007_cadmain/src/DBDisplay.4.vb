@@ -102,7 +102,7 @@ Partial Public Class DBDisplay
 		Dim KK, cc As Short
 		Dim k1, x As Single
 		Dim ci, ti As Integer
-		Dim mx, my As Single
+		Dim mx, my_ As Single
 		Dim P1 As PointF()
 		Dim stb As String
 		Dim mpend As Integer
@@ -221,7 +221,7 @@ HERE1:
 		sz.Width = CType(CType(work_dw, HasPanelGraphics).P1Graphics, Vb6Graphics).TextWidth(stb)
 		sz.Height = CType(CType(work_dw, HasPanelGraphics).P1Graphics, Vb6Graphics).TextHeight("1")
 		mx = TFDT.R(0) - sz.Width / 2
-		my = TFDT.R(1) - sz.Height / 2
+		my_ = TFDT.R(1) - sz.Height / 2
 		dp = DPinSiz * work_Module.DOT1_SIZE
 		wc = dp * 0.7
 		ws = dp * 0.2
@@ -231,20 +231,20 @@ HERE1:
 		' wide and the label starts 12.5 left of the pin.
 		w = ((wc + ws) * mpend) - ws
 		mx = TFDT.R(0) - (w / 2)
-		my = TFDT.R(1) - (-(dp / 2))
+		my_ = TFDT.R(1) - (-(dp / 2))
 		FontSize = DPinSiz
 		If FontSize < 10 Then FontSize = 10
 		If FontSize > 60 Then FontSize = 60
 		ft_mode = VB6.FontChangeSize(work_dw.P1.Font, FontSize)
 
 		Call SetHdc()
-		P1 = New PointF() {New PointF(mx, my)}
+		P1 = New PointF() {New PointF(mx, my_)}
 		CType(CType(work_dw, HasPanelGraphics).P1Graphics, Vb6Graphics).ToPixelsPoints(P1)
 		' The text colour is the RGB inverse of the pixel at the label's start, so the label
 		' contrasts with whatever lies under it. The DC must be held only around GetPixel.
 		colBeforePoint = ColorTranslator.FromOle(GetPixel(CInt(mainHdc()), P1(0).X, P1(0).Y) Xor &HFFFFFF)
 		Call ReleaseHdc()
-		DispString(MainGraphics.BufferGraphics(), mx, my, stb, colBeforePoint, ft_mode, False)
+		DispString(MainGraphics.BufferGraphics(), mx, my_, stb, colBeforePoint, ft_mode, False)
 
 		GoTo HERE
 		Exit Sub

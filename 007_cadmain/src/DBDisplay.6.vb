@@ -368,6 +368,23 @@ Partial Public Class DBDisplay
             Return dj.Graphics
         End Function
 
+        ''' <summary>
+        ''' The area that the next SetGraphics allocates.
+        ''' </summary>
+        Public Sub SetSize(ByVal Width As Integer, ByVal Height As Integer)
+            Size = New Rectangle(0, 0, Width, Height)
+        End Sub
+
+        ''' <summary>
+        ''' No buffer until the next SetGraphics.
+        ''' </summary>
+        Private Sub Reset()
+            dj = Nothing
+            Hdc = IntPtr.Zero
+            Flag = False
+            ImageGra = False
+        End Sub
+
     End Structure
 #End Region
 

@@ -697,7 +697,7 @@ Partial Public Class DBDisplay
 						' ST_TABL(0).SCD holds the entry count, so the search starts at 1.
 						For i = 1 To ST_TABL(0).SCD
 							If TyNo = ST_TABL(i).SCD Then
-								LType = ST_TABL(i).get_DC(7)	'SCD->DC_TBL
+								LType = ST_TABL(i).DC(7)	'SCD->DC_TBL
 								Exit For
 							End If
 						Next i
@@ -711,10 +711,10 @@ Partial Public Class DBDisplay
 							' show two sizes, for example R0 = 1.2 and R1 = 0.8 give "1.20x0.80".
 							' Other types show one size, for example 0.5 gives "0.50".
 							di = CType(DC_TBL(i).typ Mod 16, Short)
-							wdc = VB6.Format(DC_TBL(i).get_R(0), "####0.00")
+							wdc = VB6.Format(DC_TBL(i).R(0), "####0.00")
 							Select Case di
 								Case 1, 3
-									wdc += "x" + VB6.Format(DC_TBL(i).get_R(1), "####0.00")
+									wdc += "x" + VB6.Format(DC_TBL(i).R(1), "####0.00")
 								Case Else
 							End Select
 						End If

@@ -25,6 +25,7 @@ Partial Public Class DBDisplay
     End Enum
 
     Public Enum DispType As Integer
+        DispTrk = 0  ' DispErr: a track drawn as a path (any other type draws a circle)
         DispBox = 1
         DispLine
         DispLines
@@ -144,7 +145,7 @@ Partial Public Class DBDisplay
                         ' ST_TABL(0).SCD holds the entry count, and the entries start at index 1.
                         For i1 = 1 To ST_TABL(0).SCD
                             If rc1 = ST_TABL(i1).SCD Then
-                                dbc = ST_TABL(i1).get_DC(7)
+                                dbc = ST_TABL(i1).DC(7)
                                 Exit For
                             End If
                         Next
@@ -157,10 +158,10 @@ Partial Public Class DBDisplay
                             ' Only the low 4 bits of typ pick the mode. Modes 1 and 3 add a second
                             ' size, so R(0)=1.5 and R(1)=0.8 give "1.50x0.80".
                             mode = DC_TBL(i1).typ Mod 16
-                            st = VB6.Format(DC_TBL(i1).get_R(0), "####0.00")
+                            st = VB6.Format(DC_TBL(i1).R(0), "####0.00")
                             Select Case mode
                                 Case 1, 3
-                                    st &= "x" & VB6.Format(DC_TBL(i1).get_R(1), "####0.00")
+                                    st &= "x" & VB6.Format(DC_TBL(i1).R(1), "####0.00")
                             End Select
                         End If
                     End If

@@ -731,6 +731,11 @@ Module DD_Data_MODULE
     Public WCursor As Cursor
     '
     Public PayViewer As Short
+    ''' <summary>The PayViewer bits of the drill and Gerber viewers.</summary>
+    Public Enum ViewerFormKind As Short
+        Drill_Valid = &H1000
+        Gerber_Valid = &H2000
+    End Enum
     Public Ref_RP_No As Integer
     Public ReleaseVersion As Integer = 60
     '

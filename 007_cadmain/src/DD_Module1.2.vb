@@ -71,16 +71,16 @@ Partial Module DD_Module1
                                     ' An entry with IID 9 makes the loop jump: R(0) becomes the
                                     ' loop counter, so scanning resumes at R(0) + 1; e.g. 120
                                     ' continues at 121.
-                                    PC_SP1 = TF_DT(PC_SP1).get_R(0)
+                                    PC_SP1 = TF_DT(PC_SP1).R(0)
                                 Else
                                     Declare_Nclstd.GETFIELD_TFDT(TF_DT(PC_SP1), WW1(0))
                                     ' Entries whose field text starts with "#" get no mark.
                                     If Left(WW1(0).c_String, 1) = "#" Then Continue For
 
-                                    PMX = TF_DT(PC_SP1).get_R(0)   '中心
-                                    PMY0 = TF_DT(PC_SP1).get_R(1)
-                                    PC_KAKU = TF_DT(PC_SP1).get_R(2)
-                                    PC_SCALE = TF_DT(PC_SP1).get_R(7)  'パターン番号
+                                    PMX = TF_DT(PC_SP1).R(0)   '中心
+                                    PMY0 = TF_DT(PC_SP1).R(1)
+                                    PC_KAKU = TF_DT(PC_SP1).R(2)
+                                    PC_SCALE = TF_DT(PC_SP1).R(7)  'パターン番号
 
                                     ' Cyan stays when no table name matches.
                                     pc_col = RGB(0, 255, 255)   'デフォルト色

@@ -5,7 +5,6 @@ Imports VB = Microsoft.VisualBasic
 Imports Microsoft.VisualBasic.Compatibility
 Imports Common.CommonModule
 Imports Common.DeclareModule
-Imports DataSetLibrary.DataSet
 Imports DataSetLibrary
 Imports DataSetLibrary.FilePackage.FileLyoutModule
 Imports DataSetLibrary.FilePackage.BoadFileModule
@@ -563,6 +562,24 @@ ErrorHandler:
 ErrorHandler:
         Resume Next
 
+    End Function
+
+    ''' <summary>
+    ''' Shift+F5: back to the whole board, as the monitor's home key does.
+    ''' </summary>
+    Private Sub HomePos()
+        BAI = 0.5
+        Call ZOOM_out_prc()
+    End Sub
+
+    ''' <summary>
+    ''' The encoder of a MIME type ("image/jpeg"), or Nothing.
+    ''' </summary>
+    Private Function GetEncoderInfo(ByVal mimeType As String) As ImageCodecInfo
+        For Each enc As ImageCodecInfo In ImageCodecInfo.GetImageEncoders()
+            If enc.MimeType = mimeType Then Return enc
+        Next
+        Return Nothing
     End Function
 
 End Module

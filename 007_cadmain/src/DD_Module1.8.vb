@@ -7,6 +7,9 @@ Imports DataSetLibrary.FilePackage
 
 Partial Module DD_Module1
 
+    ' The queued redraw that shows the picked targets before they are registered for undo.
+    Private Const UNDO_COMMAND_KES_START As DataSetLibrary.Command.CommandKey = DataSetLibrary.Command.CommandKey.ReDraw
+
     '-----------------------------------------------------------------------
     '	コマンド名	： ＵＮＤＯ＝＞登録データ削除
     '

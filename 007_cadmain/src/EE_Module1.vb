@@ -6,7 +6,6 @@ Imports Common.FileUtility
 Imports Common.UpgradeUtility
 Imports Common.PathUtility
 Imports Common.Declare_Nclstd
-Imports DataSetLibrary.DataSet
 Imports DataSetLibrary.FilePackage
 Imports DataSetLibrary.FilePackage.FileLyoutModule
 Imports DataSetLibrary.FilePackage.BoadFileModule

@@ -49,7 +49,6 @@ Imports cad_main有償版.work_Module
 Imports cad_main有償版.ZOOM_Module
 
 Imports DataSetLibrary
-Imports DataSetLibrary.DataSet
 Imports DataSetLibrary.FilePackage.FileLyoutModule
 Imports DataSetLibrary.FilePackage.BoadFileModule
 Imports DataSetLibrary.FilePackage.SubFileLyoutModule

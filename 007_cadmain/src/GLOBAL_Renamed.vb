@@ -21,7 +21,6 @@ Imports Common.NETPARA_MODULE
 Imports Common.SigInf_MODULE
 Imports Common.Vb6Enum_MODULE
 Imports DataSetLibrary
-Imports DataSetLibrary.DataSet
 Imports DataSetLibrary.FilePackage
 Imports DataSetLibrary.FilePackage.FileLyoutModule
 Imports DataSetLibrary.FilePackage.BoadFileModule

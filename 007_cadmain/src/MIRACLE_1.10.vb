@@ -232,7 +232,7 @@ Partial Friend Class MIRACLE_1
         If BoadFileModule.TFDT_UPDATE_SW(0) > 0 And ((PayViewer And 64) = 64 Or (PayViewer And 4096) Or (PayViewer And 8192)) Then
             If MsgBox(UpgradeUtility.ResourcesGetString(3614), MsgBoxStyle.YesNo, UpgradeUtility.ResourcesGetString(3065)) = MsgBoxResult.Yes Then
                 x = 1
-                Call WRITE_TFDT(x, FileLyoutModule.B_FILE_NAME)
+                Call PCB_SAVE(x, FileLyoutModule.B_FILE_NAME)
             End If
         End If
 

@@ -94,7 +94,7 @@ Partial Friend Class MIRACLE_1
 					CAD_FILE_NAME = vbLf & vbCr & vbLf & vbCr
 					MsgRtn = MSGBOXF(ResourcesGetString(2139), MsgBoxStyle.YesNo Or MsgBoxStyle.Exclamation, ResourcesGetString(3065))
 					If MsgRtn = MsgBoxResult.Yes Then
-						Call WRITE_TFDT(0, " ")
+						Call PCB_SAVE(0, " ")
 					End If
 					TFDT_UPDATE_SW(0) = 0
 				End If

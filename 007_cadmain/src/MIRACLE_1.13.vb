@@ -130,7 +130,7 @@ Partial Friend Class MIRACLE_1
         End If
 
         For s_no = 0 To SOU_NO_MAX
-            If get_SOU_NO_TOU(s_no) = ACT_SOU_NO Then
+            If SOU_NO_TOU(s_no) = ACT_SOU_NO Then
                 ' Slot index is relative to the top row. The active layer is highlighted only if
                 ' it is scrolled into view, and the search stops at the first match either way.
                 Dim idx = s_no - TOP_SOU_NO

@@ -452,7 +452,7 @@ Partial Class MIRACLE_1
         End If
         '=================================================
 
-        If SearchEqual(DSigCol, {3, 7}) Then
+        If SearchEqual(CInt(DSigCol), {3, 7}) Then
 
             ' A redraw happens only when SearchEqual finds DSigCol among 3 and 7.
             work_dw.RP_SourceReDraw = True
@@ -596,7 +596,7 @@ Partial Class MIRACLE_1
                     iy = MsgBox(ResourcesGetString(9901), MsgBoxStyle.Exclamation Or MsgBoxStyle.OkCancel, ResourcesGetString(2862))
                     If iy = 6 Then
                         Call CF_TFDT_SET(0, iy)
-                        Call WRITE_TFDT(0, " ")
+                        Call PCB_SAVE(0, " ")
                     End If
 
                 End If

@@ -77,6 +77,38 @@ Partial Class MIRACLE_1
         ' This is called only after every tab and item has been registered.
         MainMenuTab.PCBMainMenuViwe()
 	End Sub
+
+    ''' <summary>
+    ''' The ribbon's Input, Output and Print items drop down the entries that their handlers
+    ''' route by text. An entry whose classic menu item is hidden (the paid inputs in the viewer)
+    ''' stays out; Nothing means the entry has no classic item.
+    ''' </summary>
+    Private Sub InputMenuSet()
+        RibbonMenuShow(AddressOf InputMenu_Click, "ガーバー", a1(60), "ODB++", Nothing, "マウント", a1(67), "DXF", a1(70), "NC", a1(40),
+                       "ネット", Nothing, "デザインファイル", a1(50), "PWS", a1(30), "BDデータ", a1(35), "ALG", a1(54))
+    End Sub
+
+    Private Sub OutputMenuSet()
+        RibbonMenuShow(AddressOf OutputMenu_Click, "ODB++", Nothing, "マウント", a1(68), "DXF", a1(71))
+    End Sub
+
+    Private Sub PrintMenuSet()
+        RibbonMenuShow(AddressOf PrintMenu_Click, "全体画面イメージ印刷", PRI(0), "連続印刷", PRI(2))
+    End Sub
+
+    ''' <summary>
+    ''' Items holds pairs of entry text and classic menu item. The list opens below the selected
+    ''' ribbon button.
+    ''' </summary>
+    Private Sub RibbonMenuShow(ByVal Handler As EventHandler, ByVal ParamArray Items() As Object)
+        Dim CS As New ContextMenuStrip
+        For i As Integer = 0 To Items.Length - 1 Step 2
+            If Items(i + 1) Is Nothing OrElse CType(Items(i + 1), ToolStripItem).Available Then
+                CS.Items.Add(CStr(Items(i)), Nothing, Handler)
+            End If
+        Next
+        CS.Show(MainMenuTab, New Point(MainMenuTab.SelectMenuPoint.X, MainMenuTab.Height))
+    End Sub
     Private Sub MainMenuTAB_MenuChenge(ByVal index As Integer) Handles MainMenuTab.MenuChenge
         ' The choice is dispatched by SelectMenuName, not by index. Each Rbn_ name must match the
         ' name given in MainMenuSet exactly, and a name with no Case here does nothing.

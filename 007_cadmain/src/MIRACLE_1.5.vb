@@ -35,7 +35,7 @@ Partial Friend Class MIRACLE_1
 					If r = 2 Then Exit Sub
 					If r = 6 Then
 						CF_TFDT_SET(0, m)
-						WRITE_TFDT(0, " ")
+						PCB_SAVE(0, " ")
 					End If
 					
 				End If
@@ -468,7 +468,7 @@ Partial Friend Class MIRACLE_1
                 If G_IN_EXEC Then
                     FileLyoutModule.B_FILE_NAME = GetPlainFileName(FileLyoutModule.B_FILE_NAME) & "_BGR.PCB"
                 End If
-                Call WRITE_TFDT(0, " ")
+                Call PCB_SAVE(0, " ")
 
                 Cursor.Current = System.Windows.Forms.Cursors.Default
                 Call SetTitle(FileLyoutModule.B_FILE_NAME)
@@ -485,7 +485,7 @@ Partial Friend Class MIRACLE_1
                 If FileLyoutModule.B_FILE_NAME = "" Then Exit Sub
                 MENU_code = 2
                 Call MENU_NAME_DISP()
-                Call WRITE_TFDT(1, FileLyoutModule.B_FILE_NAME)
+                Call PCB_SAVE(1, FileLyoutModule.B_FILE_NAME)
                 Cursor.Current = System.Windows.Forms.Cursors.Default
 
                 MENU_code = 999
@@ -500,7 +500,7 @@ Partial Friend Class MIRACLE_1
                     ((PayViewer And 64) = 64 Or _
                     (PayViewer And ViewerFormKind.Gerber_Valid) Or _
                     (PayViewer And ViewerFormKind.Drill_Valid)) Then
-                    If MsgBox(ResourcesGetString(3614), vbYesNo, ResourcesGetString(3065)) = MsgBoxResult.Yes Then Call WRITE_TFDT(1, FileLyoutModule.B_FILE_NAME)
+                    If MsgBox(ResourcesGetString(3614), vbYesNo, ResourcesGetString(3065)) = MsgBoxResult.Yes Then Call PCB_SAVE(1, FileLyoutModule.B_FILE_NAME)
                 End If
                 Call MENU_NAME_DISP()
                 Call UNLOAD_MINI_FORM(99)

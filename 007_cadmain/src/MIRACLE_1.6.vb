@@ -207,7 +207,7 @@ Partial Friend Class MIRACLE_1
                 ' Element 0 holds the count, so entries 1 to cd are scanned; with a count of 0 the
                 ' loop does not run and the no-net message is shown.
                 For i = 1 To BoadFileModule.DC_TBL(0).cd
-                    If BoadFileModule.DC_TBL(i).get_R(0) > 0 Then
+                    If BoadFileModule.DC_TBL(i).R(0) > 0 Then
                         net_stu = 1                     'ネット有
                         Exit For
                     End If

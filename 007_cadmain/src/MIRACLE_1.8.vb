@@ -89,11 +89,11 @@ Partial Friend Class MIRACLE_1
         Dim sw_pos As Short
         Dim dumWide As Short
 		For sw = 1 To SOU_NO_MAX
-			sw_pos = get_SOU_NO_TOU(sw)
+			sw_pos = SOU_NO_TOU(sw)
 			' The active layer is skipped, so it stays shown while every other layer is hidden.
 			If sw_pos <> ACT_SOU_NO Then
                 ActiveBoardFile.Tfix.SetKASI(sw_pos, 1)
-                set_SOU_DISP_NO(sw, 0)
+                SOU_DISP_NO(sw) = 0
 				' Buttons exist only for rows TOP_SOU_NO to TOP_SOU_NO + yoko_sw_maxno; with
 				' TOP_SOU_NO 5, layer 7 is row 2, and layers off screen change state but not
 				' controls.
@@ -123,13 +123,13 @@ Partial Friend Class MIRACLE_1
         Dim sw_pos As Short
         Dim dumWide As Short
 		For sw = 1 To SOU_NO_MAX
-			sw_pos = get_SOU_NO_TOU(sw)
+			sw_pos = SOU_NO_TOU(sw)
             ActiveBoardFile.Tfix.SetKASI(sw_pos, 0)
-            set_SOU_DISP_NO(sw, 1)
+            SOU_DISP_NO(sw) = 1
 			dumWide = sw - TOP_SOU_NO
 			If dumWide >= 0 And dumWide <= yoko_sw_maxno Then
-				L_COL(dumWide).BackColor = System.Drawing.ColorTranslator.FromOle(get_SOU_L_COL(sw))
-				F_COL(dumWide).BackColor = System.Drawing.ColorTranslator.FromOle(get_SOU_F_COL(sw))
+				L_COL(dumWide).BackColor = System.Drawing.ColorTranslator.FromOle(SOU_L_COL(sw))
+				F_COL(dumWide).BackColor = System.Drawing.ColorTranslator.FromOle(SOU_F_COL(sw))
 			End If
 		Next sw
 		If DispAllways Then REDRAW_WIN()

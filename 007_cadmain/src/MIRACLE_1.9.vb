@@ -486,6 +486,7 @@ Partial Friend Class MIRACLE_1
             End If
         End If
 
+        MainMenuSet()
         RENUEWAL2019_MenuDell()
         OpenFileTab.Visible = False
         pWk_dw.Visible = False

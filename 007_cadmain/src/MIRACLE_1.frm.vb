@@ -307,7 +307,7 @@ err_Renamed:
 
         Viewer_Datas.CmdLine = ""
 
-        style = Command()
+        style = VB.Command()
         If style = "" Then Exit Sub
         ' Quotes are removed by dropping the first and last characters, which assumes the whole
         ' argument is quoted.

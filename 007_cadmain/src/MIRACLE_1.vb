@@ -66,6 +66,10 @@ Partial Friend Class MIRACLE_1
 	Private Const MENU_PCSW As Integer = 34
 	Private Const MENU_HOLEV As Integer = 35
 
+	' GRDframe の位置: メニューバーの下端と、ツールバー非表示時のフォーム右端からの空き
+	Private Const APPS_MENU_POS As Integer = 24
+	Private Const APPS_MENU_SIZE As Integer = 45
+
 	'追加 2009/12/15
 
 	Public IsInitializing As Boolean

@@ -184,7 +184,7 @@ DC_A:
 
         ' RT is left unchanged when no position matches.
         For i = 1 To FileLyoutModule.SOU_NO_MAX
-            If FileLyoutModule.get_SOU_NO_TOU(i) = lay Then
+            If FileLyoutModule.SOU_NO_TOU(i) = lay Then
                 RT = i
                 Exit Sub
             End If

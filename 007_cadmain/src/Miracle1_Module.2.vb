@@ -552,7 +552,7 @@ title110:
             col = 16777215
         Else
             work_dw.P1DrawMode = Vb6DrawMode.vbCopyPen
-            col = FileLyoutModule.get_SOU_L_COL(ACTNO_DPOS)
+            col = FileLyoutModule.SOU_L_COL(ACTNO_DPOS)
         End If
 
         If mode = 3 Then col = 16777215

@@ -36,8 +36,6 @@ Imports Common.Declare_Nclstd
 Imports Common.PP_MEIN_MODULE
 Imports Common.PP_TPinTbl_MODULE
 Partial Module Miracle1_Module
-    Private NePPX()() As System.Drawing.PointF
-    Private NeZPX()() As System.Drawing.PointF
     Public Sub ZOOM_Proc(ByVal NewBai As Single, Optional ByVal MOUSE As Boolean = False)
         Dim ZoomMode As Short
 

@@ -419,9 +419,9 @@ Partial Public Class DBDisplay
         '2011y5y24 «„›…ê›Ωwíu
         If FilePackage.SubFileLyoutModule.Config.SysVal.SUCTION Then
             If Suction_XY.Flg Then
-                DrawTarget(MainGraphics.BufferGraphics, Suction_XY.CX, Suction_XY.CY)
+                DrawTarget(MainGraphics.BufferGraphics, Suction_XY.CX, Suction_XY.CY, Color.Red)
                 If ZOOMSW Then
-                    DrawTarget(SubGraphics.BufferGraphics, Suction_XY.CX, Suction_XY.CY, , True)
+                    DrawTarget(SubGraphics.BufferGraphics, Suction_XY.CX, Suction_XY.CY, Color.Red, True)
                 End If
             End If
         End If

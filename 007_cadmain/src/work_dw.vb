@@ -1,7 +1,6 @@
 Imports DataSetLibrary
 Imports System.Drawing.Drawing2D
 Imports DataSetLibrary.FilePackage
-Imports DataSetLibrary.DataSet
 Imports DataSetLibrary.FilePackage.MiracleConfig.Section
 Imports DataSetLibrary.FilePackage.FileLyoutModule
 Imports DataSetLibrary.FilePackage.BoadFileModule
@@ -16,6 +15,10 @@ Partial Friend Class work_dw
 
     'ｽｸﾛｰﾙﾊﾞｰﾌﾗｸﾞ
     Dim SCRLMove As Boolean = False
+
+    ' メニューなし／操作待ち (MSG_DISP 999 のガイド)
+    Private Const M_NON As Integer = 0
+    Private Const M_999 As Integer = 999
 
     Protected WakuMove As Boolean = False
 
@@ -413,7 +416,7 @@ Partial Friend Class work_dw
         ' size 0.3, twip_to_sX 0.01 and p_twip 15 give 2, so the outlined form with wx(16) is
         ' used. When CROSC_Flg is set, a single line is always drawn.
         If size / twip_to_sX / p_twip < 2.0! Or CROSC_Flg = True Then
-            Disp.AfterDraw.AddLine("DLWD", x0, y0, x1, y1, Lcol)
+            Disp.AfterDraw.AddLine("DLWD", x0, y0, x1, y1, Lcol, 1)
         Else
             Disp.AfterDraw.AddLines("DLWD", x0, y0, x1, y1, Lcol, wx(16))
         End If
@@ -711,7 +714,7 @@ P1_LOAD_ERR:
         If ActiveFile IsNot Nothing AndAlso Not ActiveBoardFile.Name = "" Then
 
 
-            CScroll_Module.MouseDown(Me, eventArgs)
+            CScroll_Module.MouseDown(Me, eventArgs, False)
         End If
 
     End Sub
