@@ -699,7 +699,7 @@ Partial Module CMouse_Module
                             If DD_Data_MODULE.Simf Then Exit Sub
 
                             GETFIELD_TFDT(BoadFileModule.TFDT, WW1(0))
-                            ' When the first character code is 0, the number in get_R(7) is
+                            ' When the first character code is 0, the number in R(7) is
                             ' used. Str puts a leading space before a positive number (7 gives
                             ' " 7"), and Trim removes it. Otherwise up to 7 characters are
                             ' read, stopping at the first 0.

@@ -200,7 +200,7 @@ Friend Class COL_PAL
 
         '   層名称の選択 & カラー設定
         For i = 1 To SOU_NO_MAX
-            S1 = get_ACT_SOU_NAME(i)
+            S1 = ACT_SOU_NAME(i)
 
             MID_BACK = InStr(1, S1, ":")
             a_name_make(i) = Mid(S1, MID_BACK + 1, Len(S1) - MID_BACK)
@@ -321,7 +321,7 @@ Jeship2goon:
                 SOU.Text = SOU.Text & " " & CStr(NUN)
                 Me.NO_IN.Visible = False
                 For i = 1 To SOU_NO_MAX
-                    S1 = get_ACT_SOU_NAME(i)
+                    S1 = ACT_SOU_NAME(i)
 
                     MID_BACK = InStr(1, S1, ":")
                     S1 = Mid(S1, MID_BACK + 1, Len(S1) - MID_BACK)
@@ -487,7 +487,7 @@ L86E:
                 CC = GS_NO(KK)
                 SNO(I0).Text = Str(CC)
 
-                S1 = get_ACT_SOU_NAME(KK)
+                S1 = ACT_SOU_NAME(KK)
                 LL = InStr(1, S1, ":")
                 If LL > 0 Then
                     S1 = Mid(S1, LL + 1, Len(S1) - LL)

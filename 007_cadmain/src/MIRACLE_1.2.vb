@@ -27,9 +27,9 @@ Partial Friend Class MIRACLE_1
     ''' <summary>
     ''' The upper bound is 1, so this holds two labels, 0 and 1. Both stay Nothing until assigned.
     ''' </summary>
-    Dim Memory(1) As System.Windows.Forms.Label
-    Dim DC_SET As New System.Windows.Forms.Button
-    Dim keijo As New System.Windows.Forms.PictureBox
+    Friend Memory(1) As System.Windows.Forms.Label
+    Friend DC_SET As New System.Windows.Forms.Button
+    Friend keijo As New System.Windows.Forms.PictureBox
     ''' <summary>
     ''' The upper bound is 3, so this holds four strings, 0 to 3. Each is Nothing until set.
     ''' </summary>

@@ -129,10 +129,10 @@ Partial Friend Class X_BUHIN_SRC
             sw = 0
             B_HYOURI_SW = 0
         End If
-        bx1 = BF_IX(RT).get_x1(sw)
-        by1 = BF_IX(RT).get_y1(sw)
-        bx2 = BF_IX(RT).get_x2(sw)
-        by2 = BF_IX(RT).get_y2(sw)
+        bx1 = BF_IX(RT).x1(sw)
+        by1 = BF_IX(RT).y1(sw)
+        bx2 = BF_IX(RT).x2(sw)
+        by2 = BF_IX(RT).y2(sw)
         ' The part box is grown to 1.3 times its size about its centre. For example, x 0..100 and
         ' y 0..50 give x -15..115 and y -7.5..57.5.
         tby2 = (by2 - by1) * 1.3
@@ -339,8 +339,8 @@ Partial Friend Class X_BUHIN_SRC
                 ' Parts are sorted by size: under 16 wide and lower than cTop falls through to the
                 ' 36 list, at least twice as wide as high goes to the 16 list, anything else to
                 ' the 24 list. For example, width 40 and height 10 gives the 16 list.
-                KI_TX = BF_IX(NO).get_x2(alp) - BF_IX(NO).get_x1(alp)
-                ss = BF_IX(NO).get_y2(alp) - BF_IX(NO).get_y1(alp)
+                KI_TX = BF_IX(NO).x2(alp) - BF_IX(NO).x1(alp)
+                ss = BF_IX(NO).y2(alp) - BF_IX(NO).y1(alp)
                 If KI_TX < 16 And ss < cTop Then
                 ElseIf ss * 2 <= KI_TX Then
                     PTN16(0).TBL_No = PTN16(0).TBL_No + 1

@@ -217,7 +217,7 @@ Partial Public Class formDRC2
         RP_TBL(0).p(2) = DO_EN(1)
         Call CDISP_BLOCK(0, 1.0#, 0.0#, 0.0#, 0)
 
-        Call set_TFDT_UPDATE_SW(Surface, 1)
+        TFDT_UPDATE_SW(Surface) = 1
 
     End Sub
 

@@ -546,7 +546,7 @@ Partial Friend Class frmPTN_Gap
 		Call DISP_TF_DT_CALL(3, 0)
 		REDRAW_LOCK_SW = 0
 		Call UNDO_Reset()
-		set_TFDT_UPDATE_SW(Surface, CShort(1))
+		TFDT_UPDATE_SW(Surface) = CShort(1)
 
 		AutoPara.RootHLay(0) = ol
 		AutoPara.RootVLay(0) = or_

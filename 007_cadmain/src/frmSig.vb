@@ -139,7 +139,7 @@ Friend Class frmSig
         If NET_SIG = "" Then
             NET_SIG_C = 0
             ReDimNetSig2(0, False)
-            set_NET_SIG2(0, "")
+            NET_SIG2(0) = ""
         End If
 
     End Sub
@@ -481,18 +481,18 @@ KeyPress_Exit:
         If NET_DSP <> 3 Then
             NET_SIG_C = 0
             ReDimNetSig2(0, False)
-            set_NET_SIG2(0, "")
+            NET_SIG2(0) = ""
         End If
         NET_SIG = txtSig.Text
         '同じネット名が含まれているかチェック
         For I = 0 To NET_SIG_C - 1
-            If (get_NET_SIG2(I) = NET_SIG) Then Exit For
+            If (NET_SIG2(I) = NET_SIG) Then Exit For
         Next
 
         '新ネット名設定
         If I >= NET_SIG_C Then
             ReDimNetSig2(I, True)
-            set_NET_SIG2(I, NET_SIG)
+            NET_SIG2(I) = NET_SIG
             NET_SIG_C = I + 1
         End If
 

@@ -468,7 +468,7 @@ Friend Class frmSigCol
             acc.PutAllData(cc, PcolTbl)
             Call DISP_TF_DT_CALL(1, 0)
 
-            Call set_TFDT_UPDATE_SW(0, 1)
+            TFDT_UPDATE_SW(0) = 1
             Call REDRAW_WIN()
 
             Exit Sub
@@ -1418,7 +1418,7 @@ debug333:
         If RocFlg <> 0 Then
             Call DisPcol_TBL()
             Call REDRAW_WIN()
-            Call set_TFDT_UPDATE_SW(0, 1)
+            TFDT_UPDATE_SW(0) = 1
         Else
             Call MsgBox(ResourcesGetString(2836), MsgBoxStyle.OkOnly, ResourcesGetString(1562))
         End If
