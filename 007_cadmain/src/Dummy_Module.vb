@@ -139,4 +139,7 @@ Friend Module Dummy_Module
     Public Sub Set_SOU_DISP_NO(ByRef SNO As Short)
         Exit Sub
     End Sub
+
+    Public Sub SELECT_BRCH()
+    End Sub
 End Module

@@ -454,7 +454,7 @@ Partial Friend Class HOLE_OTHR
             ' Option 0 thickens the XJ lines and sets wx(4) to 0. The other option thickens the YJ
             ' lines and sets it to 1.
             If Index = 0 Then
-                JIKU(0).ForeColor = System.Drawing.ColorTranslator.FromOle(vbRed)
+                JIKU(0).ForeColor = System.Drawing.ColorTranslator.FromOle(Vb6Enum_MODULE.Vb6Color.vbRed)
                 JIKU(1).ForeColor = System.Drawing.Color.Black
                 For i = 0 To 2
                     XJ(i).BorderWidth = 2
@@ -465,7 +465,7 @@ Partial Friend Class HOLE_OTHR
                 wx(4) = 0
             Else
                 JIKU(0).ForeColor = System.Drawing.Color.Black
-                JIKU(1).ForeColor = System.Drawing.ColorTranslator.FromOle(vbRed)
+                JIKU(1).ForeColor = System.Drawing.ColorTranslator.FromOle(Vb6Enum_MODULE.Vb6Color.vbRed)
                 For i = 0 To 2
                     XJ(i).BorderWidth = 1
                 Next i

@@ -128,6 +128,13 @@ Partial Friend Class HOLE_OTHR
 			End If
 		End If
 	End Function
+
+	''' <summary>
+	''' The base shape of an aperture type: the size variants 16 + n and 32 + n give n.
+	''' </summary>
+	Private Function getPrtSts(ByVal typ As Short) As Short
+		Return typ And &HF
+	End Function
 	
 	
 	Private Sub TFDTSet(ByRef PP As Single)

@@ -120,25 +120,25 @@ Friend Class NET_VWIE
         On Error Resume Next
 
         '// form text//3918 "同電位表示＆端子情報 モニタ"
-        [Text] = ResourcesGetString(US_STRINGRESOURCE, 3918) '"同電位表示＆端子情報 モニタ"
+        [Text] = Common.UpgradeUtility.ResourcesGetString(3918) '"同電位表示＆端子情報 モニタ"
 
-        Check1.Text = ResourcesGetString(US_STRINGRESOURCE, 5105) '"点滅"  
+        Check1.Text = Common.UpgradeUtility.ResourcesGetString(5105) '"点滅"  
 
         ' Label4 indices do not follow screen order: index 2 is the leftmost heading.
         Label4.SetIndex(_Label4_3, CShort(3))
-        Label4(3).Text = ResourcesGetString(US_STRINGRESOURCE, 4603) '"座標  Y"
+        Label4(3).Text = Common.UpgradeUtility.ResourcesGetString(4603) '"座標  Y"
         Label4.SetIndex(_Label4_1, CShort(1))
-        Label4(1).Text = ResourcesGetString(US_STRINGRESOURCE, 4604) '"座標 X"
+        Label4(1).Text = Common.UpgradeUtility.ResourcesGetString(4604) '"座標 X"
         Label4.SetIndex(_Label4_4, CShort(4))
-        Label4(4).Text = ResourcesGetString(US_STRINGRESOURCE, 5442) '"端子番号"
+        Label4(4).Text = Common.UpgradeUtility.ResourcesGetString(5442) '"端子番号"
         Label4.SetIndex(_Label4_0, CShort(0))
-        Label4(0).Text = ResourcesGetString(US_STRINGRESOURCE, 6286) '"部品参照名"
+        Label4(0).Text = Common.UpgradeUtility.ResourcesGetString(6286) '"部品参照名"
         Label4.SetIndex(_Label4_2, CShort(2))
-        Label4(2).Text = ResourcesGetString(US_STRINGRESOURCE, 3076) '"信 号 名"
+        Label4(2).Text = Common.UpgradeUtility.ResourcesGetString(3076) '"信 号 名"
         Label4.SetIndex(_Label4_5, CShort(5))
-        Label4(5).Text = ResourcesGetString(US_STRINGRESOURCE, 5751) '"表示方法"
+        Label4(5).Text = Common.UpgradeUtility.ResourcesGetString(5751) '"表示方法"
 
-        Label1.Text = ResourcesGetString(US_STRINGRESOURCE, 6449) '  "配線長 (mm)"
+        Label1.Text = Common.UpgradeUtility.ResourcesGetString(6449) '  "配線長 (mm)"
 
     End Sub
 

@@ -458,7 +458,7 @@ Partial Friend Class STC_TBL
         If mini_win_ON(10) <> DD_Data_MODULE.ShowStatus.Show Then
             C_BUF = fr
             Array.Resize(R_BUF, num_buf + 1)
-            DataSetLibrary.DataSet.ActiveBoardFile().Apt.Add(fr, DataSetLibrary.FilePackage.ShapeType.Round, R_BUF)
+            DataSetLibrary.DataSet.ActiveBoardFile().Apt.Add(fr, DataSetLibrary.FilePackage.ShapeType.Circle, R_BUF)
             ' Slot 0's cd is the entry count (DIN_Enter loops 1 To DC_TBL(0).cd), so it is
             ' refreshed after Add.
             DataSetLibrary.DataSet.ActiveBoardFile().Apt.Setcd(0, DataSetLibrary.FilePackage.BoadFileModule.DC_TBL_MAX())

@@ -4,7 +4,6 @@ Imports VB = Microsoft.VisualBasic
 Imports Common
 Imports Common.UpgradeUtility
 Imports DataSetLibrary.FilePackage
-Imports DataSetLibrary.DataSet
 Partial Friend Class STC_TBL
 	Inherits System.Windows.Forms.Form
 	

@@ -4,7 +4,6 @@ Option Explicit On
 Imports Microsoft.VisualBasic.PowerPacks
 Imports Common
 Imports Microsoft.VisualBasic.Compatibility
-Imports DataSetLibrary.DataSet
 Imports DataSetLibrary.FilePackage.FileLyoutModule
 Imports DataSetLibrary.FilePackage.BaseFileModule
 Imports DataSetLibrary.FilePackage.BfixModule

@@ -56,7 +56,7 @@ Partial Friend Class X_BUHIN_SRC
         For i = 0 To RP_TBL.GetLength(0) - 1
             RP_TBL(i).toRecTbl(wkRecTbl(i))
         Next
-        work_dw.Disp.DisplayBlock(IntPtr.Zero, ptr, wkDsp, wkRecTbl)
+        work_dw.Disp.DisplayBlock(IntPtr.Zero, ptr, wkDsp, wkRecTbl, 0, 0, 1)
         bcol = -1 : Disp_Color_Call(bcol)
     End Sub
     ' 使用部品選定

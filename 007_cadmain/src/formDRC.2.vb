@@ -10,7 +10,6 @@ Partial Public Class formDRC
     Inherits System.Windows.Forms.Form
 
 #Region "宣言"
-    Const nercol As Integer = &H8000
 
 #End Region
 

@@ -6,7 +6,6 @@ Imports DataSetLibrary.FilePackage.BoadFileModule
 Partial Public Class formDRC
     Inherits System.Windows.Forms.Form
 
-    Const nercol As Integer = &H8000  ' green
 
     '----- フォームスケール用
     ' ａｄｄ　０４／０４／０５

@@ -89,7 +89,7 @@ CONTINUE_NEXT1:
             End If
             Dim Sd() As Single = {0.1}
             ReDim Preserve Sd(5)
-            Call DS.ActiveBoardFile().Apt.Add(DCCD, ShapeType.Typ0, Sd)
+            Call DS.ActiveBoardFile().Apt.Add(DCCD, ShapeType.Circle, Sd)
             ix = DCCD
         End If
         TFDT.DCD = ix

@@ -22,49 +22,8 @@ Imports System.Collections.Generic
 Partial Public Class formDRC2
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' prno(1) and prno(3) are the DRCP and DRC3 item counts; UpdFlg(n) is raised when stored
-    ''' results of group n change.
-    ''' </summary>
-    Dim prno() As Short
-    Dim UpdFlg() As Boolean
-    ''' <summary>
-    ''' Set to -1 for each error layer that received errors.
-    ''' </summary>
-    Dim elayBgn() As Integer
-
 #Const PH420 = True
 
-    Private Const ErrBuf As Integer = 1000000
-    ''' <summary>
-    ''' Each entry is 0 or 1, toggled by cmdResult, and chooses which stored column is shown and
-    ''' written.
-    ''' </summary>
-    Private rsltyp() As Short
-    ''' <summary>
-    ''' Upper index of the TF_IX entries scanned.
-    ''' </summary>
-    Private Const errcol As Integer = 255
-    Private ListData As ListData
-    ''' <summary>
-    ''' Error rectangles keyed by check id and index; cleared at the start of each run.
-    ''' </summary>
-    Dim ErrPos As Dictionary(Of String, XY00)
-
-    Private _area1() As VecTbl
-    Private _sig1() As RecTbl
-    Private _gap1(,) As Single
-    Private _dcd1(,) As Short
-    ''' <summary>
-    ''' Index 0 to 3 of the current DRC3 layer entry, read by DispMsg.
-    ''' </summary>
-    Private Lay3 As Byte
-
-    Friend WithEvents pgs_total As System.Windows.Forms.ProgressBar
-    Public WithEvents _lblPrompt_0 As System.Windows.Forms.Label
-    Friend WithEvents lbl_total As System.Windows.Forms.Label
-    Friend WithEvents bgWorker As System.ComponentModel.BackgroundWorker
-    Public WithEvents cmdResult As System.Windows.Forms.Button
 
     Private Function ExecINH(ByRef id As Short, ByVal NO As Short, ByRef stk As Short(), ByRef tp As Short, ByRef F As Integer, ByVal ly As Short) As Integer
         Dim Lmt As Single

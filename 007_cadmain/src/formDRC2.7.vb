@@ -13,7 +13,6 @@ Imports DataSetLibrary.FilePackage
 Partial Public Class formDRC2
     Inherits System.Windows.Forms.Form
 
-    Const nercol As Integer = 32768
 
     Dim ah() As Common.DRCPARA3
     Dim ak() As Common.DRCPARA

@@ -1402,7 +1402,7 @@ ExefuncDRC_Error:
             aptBuf = New Single() {0.1}
             ' ReDim Preserve pads the buffer to six values: 0.1 followed by five zeros.
             ReDim Preserve aptBuf(5)
-            DataSetLibrary.DataSet.ActiveBoardFile().Apt.Add(AptCode, DataSetLibrary.FilePackage.ShapeType.Line, aptBuf)
+            DataSetLibrary.DataSet.ActiveBoardFile().Apt.Add(AptCode, DataSetLibrary.FilePackage.ShapeType.Circle, aptBuf)
             TFDT.DCD = AptCode                                   '2001/12/20 追加
         End If
         DataSetLibrary.DataSet.ActiveBoardFile().TFDT_SOU_set(ELay)

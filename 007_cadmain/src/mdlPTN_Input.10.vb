@@ -106,7 +106,7 @@ Partial Module mdlPTN_Input
                     Else
                         Ntc = "?"
                     End If
-                    s = VB.CStr(j)
+                    s = CStr(j)
                     ' Pads so "P", the number and the area fill 24 characters, for example "P3"
                     ' plus 15 spaces plus "12.5000".
                     Call SetText("P" & s & Space(23 - VB.Len(s) - VB.Len(Sig)) & Sig _

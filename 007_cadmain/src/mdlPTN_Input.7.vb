@@ -17,6 +17,8 @@ Partial Module mdlPTN_Input
 
     '===== 1995.11.29 追加/////////////////////////
     Private Const GETA As Single = 0.1!
+    ' TF_IX の最終インデックス (TfixCollection.DataCount)
+    Private Const MAXTFI As Integer = 299
     '===== End ==================================
 
 #Region "ラインのカット"

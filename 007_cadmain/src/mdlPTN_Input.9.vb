@@ -13,28 +13,24 @@ Partial Module mdlPTN_Input
 		Dim w As String
 		'UPGRADE_WARNING: On Error GoTo 0 で未解決の例外処理の前にコードが移動されました。
 		On Error Resume Next
-		With DataSetLibrary.FilePackage.FileLyoutModule
-			w = .get_ACT_SOU_NAME(.TOP_SOU_NO + ix)
+			w = DataSetLibrary.FilePackage.FileLyoutModule.ACT_SOU_NAME(DataSetLibrary.FilePackage.FileLyoutModule.TOP_SOU_NO + ix)
 			' The name is split at its first colon into two lines, e.g. "3:abc" becomes "3", CR
 			' LF, "abc".
 			Dim kk As Short = InStr(1, w, ":")
 			Dim s1 As String = Left(w, kk - 1)
 			Dim s2 As String = Right(w, Len(w) - kk)
 			GetLayerNameBI = s1 & Chr(13) & Chr(10) & s2
-		End With
 	End Function
 	Public Function GetLayerNoBI(ByVal ix As Short) As Short
 		Dim k As Short
 		Dim w As String
 		'UPGRADE_WARNING: On Error GoTo 0 で未解決の例外処理の前にコードが移動されました。
 		On Error Resume Next
-		With DataSetLibrary.FilePackage.FileLyoutModule
-			w = .get_ACT_SOU_NAME(.TOP_SOU_NO + ix)
+			w = DataSetLibrary.FilePackage.FileLyoutModule.ACT_SOU_NAME(DataSetLibrary.FilePackage.FileLyoutModule.TOP_SOU_NO + ix)
 			k = InStr(1, w, ":")
 			w = Left(w, k - 1)
 			' Val reads the leading number, e.g. "12:abc" gives 12.
 			GetLayerNoBI = Val(w)
-		End With
 	End Function
 	Public Function GetLayerNoBT(ByRef bt As String) As Short
 		Dim k As Short
@@ -69,14 +65,12 @@ Partial Module mdlPTN_Input
 				If fmove = True Then
 					DataSetLibrary.DataSet.Instance().CppFacade.CppNetMoveAll()
 					ReDim_UTILITY.DoReDim(S_NETS, 1, False)
-					With DataSetLibrary.FilePackage.BoadFileModule
 						' After the move step, every entry of NETS is read back from the net
 						' table.
-						For iNET = 0 To .NETS(0).X
+						For iNET = 0 To DataSetLibrary.FilePackage.BoadFileModule.NETS(0).X
 							GetNetTable(iNET, S_NETS)
-							.SetNETS(iNET, S_NETS(0))
+							DataSetLibrary.FilePackage.BoadFileModule.SetNETS(iNET, S_NETS(0))
 						Next iNET
-					End With
 					DispData(crctb, rctb, 5, xmvpr - xmove, ymvpr - ymove, False, True, True, 0, -1, -1)
 					fmove = False
 				Else
@@ -153,55 +147,51 @@ L0:
 	End Sub
 	Public Sub SetVGPinCmd()
 		Dim Disp As Short
-		With DataSetLibrary.FilePackage.FileLyoutModule
-			Select Case .NET_VGDSP
+			Select Case DataSetLibrary.FilePackage.FileLyoutModule.NET_VGDSP
 				Case 0
 					' DispVGPin receives the previous value of NET_VGDSP. Values other than 0 or 1
 					' do nothing.
-					.NET_VGDSP = 1
+					DataSetLibrary.FilePackage.FileLyoutModule.NET_VGDSP = 1
 					Disp = 0
 					DispVGPin(Disp)
 				Case 1
-					.NET_VGDSP = 0
+					DataSetLibrary.FilePackage.FileLyoutModule.NET_VGDSP = 0
 					Disp = 1
 					DispVGPin(Disp)
 			End Select
-		End With
 	End Sub
 	Public Sub SetPNetCmd()
-		With DataSetLibrary.FilePackage.FileLyoutModule
 			' Coming from another menu forces the button to 0 first, so this toggle always turns
 			' the display on.
-			If .MENU_code <> 179 Then NET_PBTN = 0
+			If DataSetLibrary.FilePackage.FileLyoutModule.MENU_code <> 179 Then NET_PBTN = 0
 			NET_PBTN = NET_PBTN Xor 1
 			If NET_PBTN = 1 Then
-				.NET_DSP = 0
+				DataSetLibrary.FilePackage.FileLyoutModule.NET_DSP = 0
 				Call DispNet(1)
 				crats = 0
-				.NET_SIG = ""
-				.NET_SIG_C = 0
-				.ReDimNetSig2(0, False)
-				.set_NET_SIG2(0, "")
+				DataSetLibrary.FilePackage.FileLyoutModule.NET_SIG = ""
+				DataSetLibrary.FilePackage.FileLyoutModule.NET_SIG_C = 0
+				DataSetLibrary.FilePackage.FileLyoutModule.ReDimNetSig2(0, False)
+				DataSetLibrary.FilePackage.FileLyoutModule.NET_SIG2(0) = ""
 				PTN_SubCmd = 51
-				Pre_MENU_code = .MENU_code
-				.MENU_code = 179
+				Pre_MENU_code = DataSetLibrary.FilePackage.FileLyoutModule.MENU_code
+				DataSetLibrary.FilePackage.FileLyoutModule.MENU_code = 179
 				Pre_MESS_code = BMSG_NO
 			Else
-				.MENU_code = Pre_MENU_code
+				DataSetLibrary.FilePackage.FileLyoutModule.MENU_code = Pre_MENU_code
 				Call MENU_NAME_DISP()
 				Call MSG_DISP(Pre_MESS_code)
 			End If
-			If .MENU_code = 179 Then
-				svMenu = .MENU_code
+			If DataSetLibrary.FilePackage.FileLyoutModule.MENU_code = 179 Then
+				svMenu = DataSetLibrary.FilePackage.FileLyoutModule.MENU_code
 				' MENU_code is 59 only while the name is shown, then goes back to 179.
-				.MENU_code = 59
+				DataSetLibrary.FilePackage.FileLyoutModule.MENU_code = 59
 				Call MENU_NAME_DISP()
-				.MENU_code = svMenu
+				DataSetLibrary.FilePackage.FileLyoutModule.MENU_code = svMenu
 				Call MSG_DISP(172)
 				Call SetMousePointer(WCursor)
 				Call SetNetDisp()
 			End If
-		End With
 	End Sub
 	Public Function GetBranch(ByVal X As Double, ByVal Y As Double, ByRef rc() As RP0_TBL, ByVal ct As Integer, ByVal SN As String) As Single
 		Dim min(1), len(1) As Single
@@ -341,8 +331,8 @@ L0:
 			End If
 			With DataSetLibrary.DataSet.ActiveBoardFile().Nets
 				For s = sid To eid
-					sig = DataSetLibrary.FilePackage.BoadFileModule.NETS(s).ref_String
-					com = DataSetLibrary.FilePackage.BoadFileModule.NETS(s).TAN_String
+					sig = DataSetLibrary.FilePackage.DataSetLibrary.FilePackage.BoadFileModule.NETS(s).ref_String
+					com = DataSetLibrary.FilePackage.DataSetLibrary.FilePackage.BoadFileModule.NETS(s).TAN_String
 					' A row updates only the first net in its signal's range whose ref and TAN
 					' strings both match.
 					If sig <> RefText Or com <> ComText Then
@@ -379,13 +369,13 @@ L0:
 			cCnt(0) = 0
 			cCnt(1) = 0
 			For i = sid To eid
-				If DataSetLibrary.FilePackage.BoadFileModule.NETS(i).clr <> 255 Then
+				If DataSetLibrary.FilePackage.DataSetLibrary.FilePackage.BoadFileModule.NETS(i).clr <> 255 Then
 					cCnt(0) = cCnt(0) + 1
-					cVal(0) = DataSetLibrary.FilePackage.BoadFileModule.NETS(i).clr
+					cVal(0) = DataSetLibrary.FilePackage.DataSetLibrary.FilePackage.BoadFileModule.NETS(i).clr
 				End If
-				If DataSetLibrary.FilePackage.BoadFileModule.NETS(i).UseVia <> 0 Then
+				If DataSetLibrary.FilePackage.DataSetLibrary.FilePackage.BoadFileModule.NETS(i).UseVia <> 0 Then
 					cCnt(1) = cCnt(1) + 1
-					cVal(1) = DataSetLibrary.FilePackage.BoadFileModule.NETS(i).UseVia
+					cVal(1) = DataSetLibrary.FilePackage.DataSetLibrary.FilePackage.BoadFileModule.NETS(i).UseVia
 				End If
 			Next i
 			For cc = 0 To 1

@@ -247,7 +247,7 @@ Partial Module mdlPTN_Input
                     DispDragSquare(work_dw, X, Y)
                     If DispReEquLine() = False Then
                         Beep()
-                        MSGBOXF(UpgradeUtility.ResourcesGetString(ViewerRes.MdlPtn_InputBas_Message.RES_MSG_4), 0, UpgradeUtility.ResourcesGetString(ViewerRes.MdlPtn_InputBas_Message.RES_MSGBUTTON_4))
+                        MSGBOXF(UpgradeUtility.ResourcesGetString(5469), 0, UpgradeUtility.ResourcesGetString(5467))
                     End If
                     DeleteDragSquare(work_dw)
                     equdrg = -1
@@ -706,6 +706,10 @@ ErrorHandler:
     Private equlay As Short
     Private equdrg As Short
     Private equbdr As Pnt
+    ' PTN_SubCmd of the equal-spacing (平行) lines, whose drag PTN_MouseUp ends
+    Private Enum eQueryState As Short
+        eObjEqu = 13
+    End Enum
     '
     Private prpflg As Short
     Private prpsig As Short
@@ -725,7 +729,6 @@ ErrorHandler:
     Private Const MAPCOLOR As Single = 15
     Private Const CURCOLOR As Single = 14
     Private Const PERCOLOR As Single = 6
-    Private Const GETA As Single = 0.1
     Private fmove As Boolean
     Private xmove As Integer
     Private ymove As Integer
