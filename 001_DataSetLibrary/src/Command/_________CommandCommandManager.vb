@@ -191,8 +191,8 @@ Friend Class CppSendNetc
     End Sub
 
     Public Overrides Sub Execute()
-        ' Nothing is sent when the first Netc row has col 0.
-        If DataSet.ActiveBoardFile().Netc._datas(0).col = 0 Then Return
+        ' Nothing is sent while Netc is empty or its first row has col 0.
+        If DataSet.ActiveBoardFile().Netc.Count = 0 OrElse DataSet.ActiveBoardFile().Netc._datas(0).col = 0 Then Return
         MyClass._cppFacade.CppSetFileDataBaseNetc(DataSet.ActiveBoardFile().Netc._datas)
     End Sub
 End Class

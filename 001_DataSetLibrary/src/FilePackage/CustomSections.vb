@@ -727,6 +727,18 @@ Namespace FilePackage
                 End Set
             End Property
             ''' <summary>
+            ''' Me("名前") の読み書き。既定プロパティ RECENT(Index) があると Me("名前") はそちらへ行くため、
+            ''' 文字列の添字はここから ConfigurationElement.Item(名前) へ渡す
+            ''' </summary>
+            Default Protected Property RECENT(ByVal propertyName As String) As Object
+                Get
+                    Return MyBase.Item(propertyName)
+                End Get
+                Set(ByVal value As Object)
+                    MyBase.Item(propertyName) = value
+                End Set
+            End Property
+            ''' <summary>
             ''' Each slot defaults to "", so an empty slot returns "" rather than Nothing.
             ''' </summary>
             <StringValidator(InvalidCharacters:="", MinLength:=1, MaxLength:=256)> _

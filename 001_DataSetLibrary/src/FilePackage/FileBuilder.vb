@@ -93,7 +93,7 @@ E100:
             If myFile.Pcnv.Load(myFile.Name) Then
 
                 '(Pcnv.Load()で、５０行目がないと５１行目を読み込み、Pcnv0.PNo=50としてしまう暫定対策処理）
-                If myFile.Pcnv._datas(0).PNo > 1 And myFile.Pcnv._datas(1).PNo = 0 Then
+                If myFile.Pcnv._datas(0).PNo > 1 AndAlso myFile.Pcnv._datas(1).PNo = 0 Then
                     Dim i As Integer
                     For i = 2 To myFile.Pcnv._datas(0).PNo
                         myFile.Pcnv._datas(i - 1) = myFile.Pcnv._datas(i)
