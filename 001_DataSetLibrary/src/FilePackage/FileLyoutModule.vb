@@ -1805,6 +1805,20 @@ Public Module FileLyoutModule
         End Set
     End Property
 
+    ''' <summary>
+    ''' 現在の画面番号 (45 の時ラベルの文字を小さくする)
+    ''' </summary>
+    Public FORMNO As Short
+
+    ''' <summary>
+    ''' 層変換テーブル Pcnv の最後の添字 (管理レコードの件数)
+    ''' </summary>
+    Public ReadOnly Property MaxPc() As Short
+        Get
+            Return CShort(DataSet.ActiveBaseFile.Pcnv.DataCount)
+        End Get
+    End Property
+
     Public Property MENU_code() As Short
         Get
             Return DataSet.Instance.MENU_code

@@ -81,6 +81,13 @@ Namespace FilePackage
         FileTfix = 3
     End Enum
 
+    ''' <summary>
+    ''' LayerListData.Type で探すリストの種類。ここで作るリストには無い値
+    ''' </summary>
+    Public Enum LDL_Type
+        LDL_MOUNTER = 9
+    End Enum
+
     Public Module FilePackageConst
         ''' <summary>
         ''' R(0) に続きのレコード番号を持つレコードの IID

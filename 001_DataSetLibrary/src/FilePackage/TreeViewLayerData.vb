@@ -3,6 +3,28 @@ Imports Common.RP0_TBL_MODULE
 Namespace FilePackage
 <Serializable()> _
 Public Class LayerListData
+    ''' <summary>
+    ''' Type の値: 派生クラスごとに New が入れる
+    ''' </summary>
+    Public Const TYPE_LAYER As Integer = 0      'LayerData
+    Public Const TYPE_HOLE As Integer = 1       'HoleData
+    Public Const TYPE_LDLCD As Integer = 2      'LDLConnectData
+    Public Const TYPE_MCD As Integer = 4        'CheckData
+    Public Const TYPE_BAND As Integer = 5       'RefData
+    Public Const TYPE_SURF As Integer = 6       'SurfData
+    ''' <summary>
+    ''' Type の値 (画面側の呼び名)。レイヤーは CheckData の検査種別 (層の検査) にも使う
+    ''' </summary>
+    Public Enum LayerType
+        レイヤー = 0
+        LINEDATAS = 0       'LayerData
+        LDL_CONNECT = 2     'LDLConnectData
+        COPY = 3            'ItemData
+        CHECK_DRC = 4       'CheckData
+        SURF_DRC = 6        'SurfData
+        LDL_UNION = 7
+        BAKA = 8
+    End Enum
     Public Type As Integer
     Public State As Boolean
     Public Name As String
