@@ -103,7 +103,12 @@ Partial Friend Class S_CLIP
         ' The parent process is found through the Creating Process Id counter for this process's
         ' name.
         procName2 = New System.Diagnostics.PerformanceCounter("Process", "Creating Process Id", System.Diagnostics.Process.GetCurrentProcess.ProcessName)
-        myProcess2 = System.Diagnostics.Process.GetProcessById(CInt(procName2.RawValue))
+        ' Mono keeps no such counter and reads 0: this process's own window then stands in.
+        If procName2.RawValue = 0 Then
+            myProcess2 = System.Diagnostics.Process.GetCurrentProcess()
+        Else
+            myProcess2 = System.Diagnostics.Process.GetProcessById(CInt(procName2.RawValue))
+        End If
         Dim rt As New RECT
         GetClientRect(myProcess2.MainWindowHandle, rt)
         ' A client rect always starts at 0,0, so its right and bottom give the size. An 800 by 600
