@@ -127,7 +127,7 @@ Public Structure CHRD
     ''' This gives byte-level access to _D. Valid indexes are 0 to 64; others throw
     ''' IndexOutOfRangeException, and _D must be initialized first.
     ''' </summary>
-    <System.Runtime.CompilerServices.IndexerName("D")> Public Property Item(ByVal index As Integer) As Byte
+    Public Property D(ByVal index As Integer) As Byte
         Get
             Return _D(index)
         End Get

@@ -199,17 +199,17 @@ End Structure
 ''' the field before it, and each count sits right after its array. Resizing an array means
 ''' moving every later offset and Size together.
 ''' </summary>
-<StructLayout(LayoutKind.Explicit, Pack:=1, Size:=164)> _
+<StructLayout(LayoutKind.Sequential, Pack:=1, Size:=164)> _
 Public Structure CirclesData
-    <FieldOffset(0)> Public x As Double
-    <FieldOffset(8)> Public y As Double
-    <FieldOffset(16)> Public cr As Single
-    <FieldOffset(20)> Public N As Integer
-    <FieldOffset(24)> Public col As Integer
-    <FieldOffset(28)> <MarshalAs(UnmanagedType.ByValArray, SizeConst:=64)> <VBFixedArray(63)> Public ch() As Byte
-    <FieldOffset(92)> Public ct As Integer 'C-MOJI SUU
-    <FieldOffset(96)> <MarshalAs(UnmanagedType.ByValArray, SizeConst:=64)> <VBFixedArray(63)> Public siz() As Byte
-    <FieldOffset(160)> Public sct As Integer 'C-MOJI SUU
+    Public x As Double
+    Public y As Double
+    Public cr As Single
+    Public N As Integer
+    Public col As Integer
+    <MarshalAs(UnmanagedType.ByValArray, SizeConst:=64)> <VBFixedArray(63)> Public ch() As Byte
+    Public ct As Integer 'C-MOJI SUU
+    <MarshalAs(UnmanagedType.ByValArray, SizeConst:=64)> <VBFixedArray(63)> Public siz() As Byte
+    Public sct As Integer 'C-MOJI SUU
 
     ''' <summary>
     ''' Both arrays are replaced with fresh zeroed 64-byte buffers, so no bytes from an earlier,
@@ -251,18 +251,18 @@ End Structure
 ''' Same rules as CirclesData, with two corner points in place of a center and radius. The last
 ''' field ends at offset 176, matching Size.
 ''' </summary>
-<StructLayout(LayoutKind.Explicit, Pack:=1, Size:=176)> _
+<StructLayout(LayoutKind.Sequential, Pack:=1, Size:=176)> _
 Public Structure RectsData
-    <FieldOffset(0)> Public x1 As Double
-    <FieldOffset(8)> Public y1 As Double
-    <FieldOffset(16)> Public x2 As Double
-    <FieldOffset(24)> Public y2 As Double
-    <FieldOffset(32)> Public N As Integer
-    <FieldOffset(36)> Public col As Integer
-    <FieldOffset(40)> <MarshalAs(UnmanagedType.ByValArray, SizeConst:=64)> <VBFixedArray(63)> Public ch() As Byte
-    <FieldOffset(104)> Public ct As Integer 'C-MOJI SUU
-    <FieldOffset(108)> <MarshalAs(UnmanagedType.ByValArray, SizeConst:=64)> <VBFixedArray(63)> Public siz() As Byte
-    <FieldOffset(172)> Public sct As Integer 'C-MOJI SUU
+    Public x1 As Double
+    Public y1 As Double
+    Public x2 As Double
+    Public y2 As Double
+    Public N As Integer
+    Public col As Integer
+    <MarshalAs(UnmanagedType.ByValArray, SizeConst:=64)> <VBFixedArray(63)> Public ch() As Byte
+    Public ct As Integer 'C-MOJI SUU
+    <MarshalAs(UnmanagedType.ByValArray, SizeConst:=64)> <VBFixedArray(63)> Public siz() As Byte
+    Public sct As Integer 'C-MOJI SUU
 
     Public Sub SetString(ByVal str As String, ByVal _siz As String)
         Me.ch = New Byte(63) {}

@@ -11,11 +11,11 @@ Public Module NETCOLOR_MODULE
 	''' Size 35 is col's 4 bytes at offset 0 plus the 31 characters of SIG starting at offset 4, so
 	''' SIG_Size and this Size value have to change together.
 	''' </summary>
-	<System.Runtime.InteropServices.StructLayout(System.Runtime.InteropServices.LayoutKind.Explicit, Size:=35)> Public Structure NETCOLOR
+	<System.Runtime.InteropServices.StructLayout(System.Runtime.InteropServices.LayoutKind.Sequential, Pack:=1, Size:=35)> Public Structure NETCOLOR
 		Implements IPrimitiveData
 		
-		<System.Runtime.InteropServices.FieldOffset(0)> Public col As Integer
-		<System.Runtime.InteropServices.FieldOffset(4)> <VBFixedString(SIG_Size)> Public SIG As String
+		Public col As Integer
+		<System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.ByValTStr, SizeConst:=SIG_Size)> <VBFixedString(SIG_Size)> Public SIG As String
 
         Public Sub Initialize() Implements IFixedArrayInterface.Initialize
 			col = 0

@@ -6,25 +6,19 @@ Public Module NETZOKU_Module
     Private Const p_Size As Integer = 4
 
     ''' <summary>
-    ''' Explicit layout, 28 bytes: four single bytes at offsets 0 to 3, the 7 SATR bytes at 4 to 10,
+    ''' 28 bytes: four single bytes at offsets 0 to 3, the 7 SATR bytes at 4 to 10,
     ''' byte 11 unused, and 4 singles at 12 to 27 (12 + 4 × 4 = 28).
     ''' </summary>
-    <StructLayout(LayoutKind.Explicit, Size:=28)> _
+    <StructLayout(LayoutKind.Sequential, Size:=28)> _
     Public Structure NETZOKU
         Implements IPrimitiveData
 
-        <FieldOffset(0)> _
         Dim flg As Byte
-        <FieldOffset(1)> _
         Dim IID As Byte
-        <FieldOffset(2)> _
         Dim ZTYP As Byte
-        <FieldOffset(3)> _
         Dim DMY As Byte
-        <FieldOffset(4)> _
         <MarshalAs(UnmanagedType.ByValArray, SizeConst:=SATR_Size)> _
         Dim SATR() As Byte
-        <FieldOffset(12)> _
         <MarshalAs(UnmanagedType.ByValArray, SizeConst:=p_Size)> _
         Dim p() As Single
         Public Sub Initialize() Implements IFixedArrayInterface.Initialize
