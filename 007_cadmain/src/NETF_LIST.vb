@@ -433,7 +433,7 @@ ERR_CMD_Click:
                                                     ListViewItemComparer.ComparerMode.String,
                                                     ListViewItemComparer.ComparerMode.Integer,
                                                     ListViewItemComparer.ComparerMode.Integer,
-                                                    ListViewItemComparer.ComparerMode.Double
+                                                    ListViewItemComparer.ComparerMode.Doudle
                                                  })
 
         LV1.ListViewItemSorter = listViewItemSorter

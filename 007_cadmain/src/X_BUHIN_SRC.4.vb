@@ -616,7 +616,7 @@ HIK2:
         ' One compare mode per list column, in column order. Columns 4 and 5 sort as dates,
         ' columns 1 and 7 as integers.
         listViewItemSorter.ColumnModes(New ListViewItemComparer.ComparerMode() {ListViewItemComparer.ComparerMode.String, ListViewItemComparer.ComparerMode.Integer, ListViewItemComparer.ComparerMode.String, _
-                                                                                ListViewItemComparer.ComparerMode.String, ListViewItemComparer.ComparerMode.DateMonthYear, ListViewItemComparer.ComparerMode.DateMonthYear, ListViewItemComparer.ComparerMode.String, _
+                                                                                ListViewItemComparer.ComparerMode.String, ListViewItemComparer.ComparerMode.DateTime, ListViewItemComparer.ComparerMode.DateTime, ListViewItemComparer.ComparerMode.String, _
                                                                                ListViewItemComparer.ComparerMode.Integer, ListViewItemComparer.ComparerMode.String})
 
         LV1.ListViewItemSorter = listViewItemSorter

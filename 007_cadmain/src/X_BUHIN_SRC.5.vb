@@ -315,7 +315,7 @@ ERR_SUB:
             Case ""
                 fnm = MASTER_F_PASS
                 m = InStrRev(fnm, "\")
-                fnm = Left(fnm, m) & "SYUBETU.SYS"
+                fnm = Microsoft.VisualBasic.Left(fnm, m) & "SYUBETU.SYS"
             Case Else
                 fnm = Common.FileUtility.ChangeExtention(fnm, "SYU")
         End Select
@@ -344,7 +344,7 @@ ERR_SUB:
                     ' The number prefix is stripped only when the colon is neither the first nor
                     ' the last character. Example: " 7:QFP" becomes "QFP", but "QFP:" is kept.
                     If m > 1 Then
-                        If m < Len(t) Then SYU_TBL(p) = Right(t, Len(t) - m)
+                        If m < Len(t) Then SYU_TBL(p) = Microsoft.VisualBasic.Right(t, Len(t) - m)
                     End If
                 End If
             Next

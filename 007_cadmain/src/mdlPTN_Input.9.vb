@@ -331,8 +331,8 @@ L0:
 			End If
 			With DataSetLibrary.DataSet.ActiveBoardFile().Nets
 				For s = sid To eid
-					sig = DataSetLibrary.FilePackage.DataSetLibrary.FilePackage.BoadFileModule.NETS(s).ref_String
-					com = DataSetLibrary.FilePackage.DataSetLibrary.FilePackage.BoadFileModule.NETS(s).TAN_String
+					sig = DataSetLibrary.FilePackage.BoadFileModule.NETS(s).ref_String
+					com = DataSetLibrary.FilePackage.BoadFileModule.NETS(s).TAN_String
 					' A row updates only the first net in its signal's range whose ref and TAN
 					' strings both match.
 					If sig <> RefText Or com <> ComText Then
@@ -369,13 +369,13 @@ L0:
 			cCnt(0) = 0
 			cCnt(1) = 0
 			For i = sid To eid
-				If DataSetLibrary.FilePackage.DataSetLibrary.FilePackage.BoadFileModule.NETS(i).clr <> 255 Then
+				If DataSetLibrary.FilePackage.BoadFileModule.NETS(i).clr <> 255 Then
 					cCnt(0) = cCnt(0) + 1
-					cVal(0) = DataSetLibrary.FilePackage.DataSetLibrary.FilePackage.BoadFileModule.NETS(i).clr
+					cVal(0) = DataSetLibrary.FilePackage.BoadFileModule.NETS(i).clr
 				End If
-				If DataSetLibrary.FilePackage.DataSetLibrary.FilePackage.BoadFileModule.NETS(i).UseVia <> 0 Then
+				If DataSetLibrary.FilePackage.BoadFileModule.NETS(i).UseVia <> 0 Then
 					cCnt(1) = cCnt(1) + 1
-					cVal(1) = DataSetLibrary.FilePackage.DataSetLibrary.FilePackage.BoadFileModule.NETS(i).UseVia
+					cVal(1) = DataSetLibrary.FilePackage.BoadFileModule.NETS(i).UseVia
 				End If
 			Next i
 			For cc = 0 To 1
