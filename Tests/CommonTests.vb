@@ -17,3 +17,150 @@ Public Class FileIOSplitTests
         IO.File.Delete(path)
     End Sub
 End Class
+
+''' <summary>
+''' Unit conversions the drawing panels rest on (Vb6Graphics turns scale units into millimetres
+''' through UnitUtility).
+''' </summary>
+Public Class UnitUtilityTests
+    <Fact>
+    Public Sub ConvertsInchesMilsAndTwipsToMillimetres()
+        Assert.Equal(25.4, UnitUtility.ToMillimeters(1, Vb6Enum_MODULE.Vb6ScaleMode.VbInches), 6)
+        Assert.Equal(25.4, UnitUtility.ToMillimeters(1000, Vb6Enum_MODULE.Vb6ScaleMode.VbMill), 6)
+        Assert.Equal(25.4, UnitUtility.ToMillimeters(1440, Vb6Enum_MODULE.Vb6ScaleMode.VbTwips), 2)
+        Assert.Equal(7.5, UnitUtility.ToMillimeters(7.5, Vb6Enum_MODULE.Vb6ScaleMode.VbMillimeters))
+        Assert.Equal(57, UnitUtility.ToTwip(1, Vb6Enum_MODULE.Vb6ScaleMode.VbMillimeters))
+        Assert.Equal(1440, UnitUtility.ToTwip(1000, Vb6Enum_MODULE.Vb6ScaleMode.VbMill))
+    End Sub
+
+    <Fact>
+    Public Sub RejectsScaleModesWithoutALength()
+        Assert.Throws(Of Exception)(Function() UnitUtility.ToMillimeters(1, Vb6Enum_MODULE.Vb6ScaleMode.VbPixels))
+        Assert.Throws(Of Exception)(Function() UnitUtility.ToTwip(1, Vb6Enum_MODULE.Vb6ScaleMode.VbUser))
+    End Sub
+End Class
+
+''' <summary>
+''' The user scale a board view sets with Scale(X_MIN, Y_MAX, X_MAX, Y_MIN): board coordinates,
+''' Y up, onto the panel's pixels.
+''' </summary>
+Public Class Vb6GraphicsScaleTests
+    <Fact>
+    Public Sub UserScaleMapsBoardCoordinatesOntoPixels()
+        Using bmp As New Bitmap(400, 200), g As Graphics = Graphics.FromImage(bmp)
+            Dim vg As New Vb6Graphics
+            vg.Width = 400 : vg.Height = 200 : vg.MyGraphics = g
+            vg.Scale(0, 50, 100, 0, Vb6Enum_MODULE.Vb6ScaleMode.VbUser)
+            Assert.Equal(Vb6Enum_MODULE.Vb6ScaleMode.VbUser, vg.ScaleMode)
+            Dim pts() As PointF = {New PointF(0, 50), New PointF(50, 25), New PointF(100, 0)}
+            vg.ToPixelsPoints(pts)
+            ' Within a pixel: the scale is widened by 1/Width (1/Height) against rounding.
+            Assert.Equal(0.0, pts(0).X, 1.0) : Assert.Equal(0.0, pts(0).Y, 1.0)
+            Assert.Equal(200.0, pts(1).X, 1.0) : Assert.Equal(100.0, pts(1).Y, 1.0)
+            Assert.Equal(400.0, pts(2).X, 1.5) : Assert.Equal(200.0, pts(2).Y, 1.5)
+            Assert.Equal(40.0, vg.ToPixelsRadius(10), 0.5)
+            ' A range of exactly the panel size is plain pixels.
+            vg.Scale(0, 0, 400, 200, Vb6Enum_MODULE.Vb6ScaleMode.VbUser)
+            Assert.Equal(Vb6Enum_MODULE.Vb6ScaleMode.VbPixels, vg.ScaleMode)
+        End Using
+    End Sub
+End Class
+
+''' <summary>
+''' Fixed-length record files of the board (layer table TFIndex, 64 bytes a record) and a file kept
+''' in a stored layout that differs from the in-memory one (USER through USER_IO).
+''' </summary>
+Public Class RecordFileTests
+    Private Shared Function TempFile(ByVal ext As String) As String
+        Return IO.Path.Combine(IO.Path.GetTempPath(), "common_" & Guid.NewGuid().ToString("N") & "." & ext)
+    End Function
+
+    <Fact>
+    Public Sub LayerTableRoundTripsAndLosesKasiOfRecords271To274()
+        Dim path = TempFile("PDT")
+        Dim datas(299) As TFIndex
+        For i = 0 To 299
+            datas(i).Initialize()
+            datas(i).LNO = CShort(i) : datas(i).KASI = 1 : datas(i).KGX = i * 0.5
+        Next
+        FileUtility.BinaryPut(path, datas)
+        Try
+            Assert.Equal(300L * 64, New IO.FileInfo(path).Length)
+            Dim back() As TFIndex = Nothing
+            Dim fa As New FileAccessor
+            fa.GetAllData(path, back)
+            Assert.Equal(300, back.Length)
+            Assert.Equal(CShort(123), back(123).LNO)
+            Assert.Equal(61.5, back(123).KGX)
+            Assert.Equal(CByte(101), back(5).IID)
+            Assert.Equal(CByte(1), back(269).KASI)
+            Assert.Equal(CByte(0), back(270).KASI)
+            Assert.Equal(CByte(0), back(273).KASI)
+            Assert.Equal(CByte(1), back(274).KASI)
+        Finally
+            IO.File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub MissingRecordFileGivesOneInitializedRecord()
+        Dim back() As TFIndex = Nothing
+        FileUtility.BinaryGet(TempFile("PDT"), back)
+        Assert.Single(back)
+        Assert.Equal(CByte(101), back(0).IID)
+    End Sub
+
+    <Fact>
+    Public Sub StoredLayoutKeepsNamesAndPasswordsOfEveryUser()
+        Dim path = TempFile("USR")
+        Dim users(1) As USER_MODULE.USER
+        For u = 0 To 1
+            users(u).Initialize()
+            users(u).cd(6) = CShort(u + 1)
+            users(u).NM(3) = "OPERATOR" & u
+            users(u).s(32, 6) = "PW-last" & u
+            users(u).s(1, 0) = "PW-first" & u
+        Next
+        FileUtility.BinaryPutIO(Of USER_MODULE.USER, USER_MODULE.USER_IO)(path, users)
+        Try
+            Dim back() As USER_MODULE.USER = Nothing
+            FileUtility.BinaryGetIO(Of USER_MODULE.USER, USER_MODULE.USER_IO)(path, back)
+            Assert.Equal(2, back.Length)
+            Assert.Equal(CShort(2), back(1).cd(6))
+            Assert.Equal("OPERATOR1", back(1).NM(3).Trim())
+            Assert.Equal("PW-last1", back(1).s(32, 6).Trim())
+            Assert.Equal("PW-first0", back(0).s(1, 0).Trim())
+            Assert.Equal("", back(0).s(0, 1).Trim())
+        Finally
+            IO.File.Delete(path)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The net colour and net attribute records load and keep the byte layout the engine reads.
+    ''' </summary>
+    <Fact>
+    Public Sub NetRecordsKeepTheirEngineLayout()
+        Assert.Equal(35, Runtime.InteropServices.Marshal.SizeOf(GetType(NETCOLOR_MODULE.NETCOLOR)))
+        Assert.Equal(4, Runtime.InteropServices.Marshal.OffsetOf(GetType(NETCOLOR_MODULE.NETCOLOR), "SIG").ToInt32())
+        Assert.Equal(28, Runtime.InteropServices.Marshal.SizeOf(GetType(NETZOKU_Module.NETZOKU)))
+        Assert.Equal(12, Runtime.InteropServices.Marshal.OffsetOf(GetType(NETZOKU_Module.NETZOKU), "p").ToInt32())
+        Assert.Equal(164, Runtime.InteropServices.Marshal.SizeOf(GetType(CirclesData)))
+        Assert.Equal(108, Runtime.InteropServices.Marshal.OffsetOf(GetType(RectsData), "siz").ToInt32())
+    End Sub
+End Class
+
+''' <summary>
+''' Name fields stored as fixed byte runs in the records: Shift-JIS, cut at the first NUL.
+''' </summary>
+Public Class FixedNameFieldTests
+    <Fact>
+    Public Sub NameBytesAreShiftJisUpToTheFirstNul()
+        Dim b() As Byte = {&H95, &H94, &H95, &H69, 0, &H41}
+        Assert.Equal("部品", StringUtility.GetStr(b))
+        Dim p As P_TBL_MODULE.P_TBL
+        p.NM_String = "TOP"
+        Assert.Equal("TOP", p.NM_String)
+        Assert.Equal(CByte(0), p.NM(3))
+    End Sub
+End Class
