@@ -141,22 +141,21 @@ Namespace Microsoft.Office.Interop.Excel
             End Set
         End Property
 
-        ' the sheet's name, then one line a row with tabs between the columns
+        ' the sheet's name, then one line a row from row 1 with tabs between the columns
         Friend Sub Write(ByVal w As TextWriter)
             w.WriteLine("[" & Name & "]")
-            Dim row As Integer = 0, col As Integer = 1
+            Dim row As Integer = 1, col As Integer = 1
             For Each kv As KeyValuePair(Of Long, Object) In _cells
                 Dim r As Integer = CInt(kv.Key >> 16), c As Integer = CInt(kv.Key And &HFFFF)
-                If r <> row Then
-                    If row <> 0 Then w.WriteLine()
-                    row = r : col = 1
-                End If
+                While row < r
+                    w.WriteLine() : row += 1 : col = 1
+                End While
                 While col < c
                     w.Write(vbTab) : col += 1
                 End While
                 w.Write(Convert.ToString(kv.Value))
             Next
-            If row <> 0 Then w.WriteLine()
+            If _cells.Count > 0 Then w.WriteLine()
         End Sub
     End Class
 
