@@ -29,6 +29,7 @@ Public Class D2CAD
         Pinbuf.Clear()
 
         pinnum = 0
+        ConvertData = 0
         ConvertErr = 0
         Dim STRING_inf As String
 

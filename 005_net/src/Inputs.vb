@@ -78,9 +78,10 @@ Public Module Inputs
     End Function
 
     ''' <summary>
-    ''' e is only ever set to 1, at end of data, and never cleared. Callers start it at 0.
+    ''' e is 1 at the end of data and 0 for each record handed out.
     ''' </summary>
     Public Function GetRecode(ByRef e As Short) As String
+        e = 0
         Select Case InputType
             Case eFILETYPE_NUM.FT_text
                 Dim i As Byte
@@ -100,10 +101,10 @@ Public Module Inputs
                         _BufsPoint = _BufsPoint + 1
                     End If
                     Select Case code
-                        ' CR and LF each end a record, so CRLF files give an empty record after
-                        ' every line. A pending lead byte is dropped here.
+                        ' CR, LF and CRLF each end a record. A pending lead byte is dropped here.
                         Case 10, 13
                             '改行
+                            If code = 13 AndAlso _BufsPoint < _Bufs.Length AndAlso _Bufs(_BufsPoint) = 10 Then _BufsPoint += 1
                             Return str
                         ' A byte over 128 is held in i and joined with the next one. For example,
                         ' 200 then 150 gives ChrW(150 + 200 * 256) = ChrW(51350).

@@ -863,7 +863,7 @@ outpart_TF:
         '20100820
         Button2.Visible = False
         Opt1(12).Visible = False
-        Line12(0).Visible = False
+        _Line12_0.Visible = False
 
         ' Normal exit, so execution does not fall into the handler.
         Exit Sub

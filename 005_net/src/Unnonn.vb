@@ -242,7 +242,7 @@ Public Class unnon3
 
         '  Clear data on both fields.
         s = 1
-        NetDef.Dcnt = 0
+        ConvertData = 0
         ConvertErr = 0
         j = 0
 
@@ -310,7 +310,7 @@ Line1:
 
             p = snt & " " & snx
             ConvertOut.WriteLine(p)
-            NetDef.Dcnt = NetDef.Dcnt + 1
+            ConvertData = ConvertData + 1
 
             buf = bu(i)
             ff = VB.InStr(buf, "_")
@@ -330,7 +330,7 @@ Line1:
             p = snt & " " & snx
             ConvertOut.WriteLine(p)
 
-            NetDef.Dcnt = NetDef.Dcnt + 1
+            ConvertData = ConvertData + 1
             i = i + 1
         Loop Until i > 16
 
