@@ -1796,7 +1796,7 @@ Get_Buhin_ERR:
 
                 ' Under MENU_code 115 the names are written into the board data instead of a .SIM
                 ' file.
-                If MENU_code = 115 Then
+                If FileLyoutModule.MENU_code = 115 Then
                     Pname_Change()
                     DISP_TF_DT_CALL(1, 0)
                     Close()
@@ -1818,7 +1818,7 @@ Get_Buhin_ERR:
                 PrintLine(1, "*END*")
                 FileClose(1)
 
-                If MENU_code = 65 Then 'ＭＫＭ SimCheck用
+                If FileLyoutModule.MENU_code = 65 Then 'ＭＫＭ SimCheck用
                     Simf = 1
                     ' Entry 0 carries the count here as text from Str, which adds a leading space
                     ' to a positive number: Bcont 42 gives " 42".
@@ -2304,7 +2304,7 @@ ERR_Renamed:
         LV4.Items.Clear()
         LV4.Sorting = 0
 
-        If MENU_code = 65 Then 'ＭＫＭ SimCheck用
+        If FileLyoutModule.MENU_code = 65 Then 'ＭＫＭ SimCheck用
             F4.Text = ResourcesGetString(83)
             ToolTip1.SetToolTip(Cmd6(2), ResourcesGetString(8609))
             Simf = 0
@@ -2317,7 +2317,7 @@ ERR_Renamed:
             End If
         End If
 
-        If MENU_code = 115 Then
+        If FileLyoutModule.MENU_code = 115 Then
             Cmd6(2).Text = ResourcesGetString(4360)
         Else
             Cmd6(2).Text = ResourcesGetString(5884)
@@ -2406,7 +2406,7 @@ Loop_6_End:
         Me.Size = New System.Drawing.Size(F4.Width + 8, F4.Height + 27)
         Opt3(99).Checked = True
 
-        If MENU_code = 65 Then
+        If FileLyoutModule.MENU_code = 65 Then
             If SimPin(0) <> "" Then
                 LbFile3.Text = SimPin(0)
                 Cmd6_MAIN(Cmd6(1))
@@ -2457,7 +2457,7 @@ ERR_Renamed:
                 ITEMX2.SubItems.Insert(3, New ListViewItem.ListViewSubItem(Nothing, PKAIRO_T(i).ref2))
             End If
         Next i
-        LV4.ListViewItemSorter = New ListViewItemComparer(3)
+        LV4.ListViewItemSorter = New UpgradeUtility.ListViewItemComparer(3)
         'リストビューの並べ替えを指定
         LV4.Sorting = System.Windows.Forms.SortOrder.Ascending '昇順
         'ソートの実行
@@ -2581,7 +2581,7 @@ ERR_Renamed:
 
     ''' <summary>
     ''' Gives each named reference its own part index entry that carries the schematic name. It then
-    ''' updates the .MNT parts table and saves through WRITE_TFDT. It runs only from Cmd6 case 2
+    ''' updates the .MNT parts table and saves through PCB_SAVE. It runs only from Cmd6 case 2
     ''' under MENU_code 115.
     ''' </summary>
     Private Sub Pname_Change()
@@ -2753,7 +2753,7 @@ Next_EP:
         Else
             Call MAKE_PartS_COL(0)   '再リファレンスの為の部品表作成
         End If
-        Call WRITE_TFDT(1, B_FILE_NAME)
+        Call PCB_SAVE(1, B_FILE_NAME)
         Exit Sub
 JERR:
         If Erl() = 53 Then

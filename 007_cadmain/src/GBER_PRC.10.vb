@@ -301,11 +301,11 @@ Partial Friend Class GBER_PRC
                                     RinMax = RinMax + 200
                                     ReDimRinTbl1(True, RinMax, 6)
                                 End If
-                                set_RinTbl1(RinLen, 0, 0)
-                                set_RinTbl1(RinLen, 1, MLINE(YY).x1 * 100000)
-                                set_RinTbl1(RinLen, 2, MLINE(YY).y1 * 100000)
-                                set_RinTbl1(RinLen, 3, MLINE(YY + 1).x1 * 100000)
-                                set_RinTbl1(RinLen, 4, MLINE(YY + 1).y1 * 100000)
+                                RinTbl1(RinLen, 0) = 0
+                                RinTbl1(RinLen, 1) = MLINE(YY).x1 * 100000
+                                RinTbl1(RinLen, 2) = MLINE(YY).y1 * 100000
+                                RinTbl1(RinLen, 3) = MLINE(YY + 1).x1 * 100000
+                                RinTbl1(RinLen, 4) = MLINE(YY + 1).y1 * 100000
                                 RinLen = RinLen + 1
                             Next
                             BB = 0
@@ -403,11 +403,11 @@ Partial Friend Class GBER_PRC
                                 ReDimRinTbl1(True, 6, RinMax)
                             End If
 
-                            set_RinTbl1(RinLen, 0, 0)
-                            set_RinTbl1(RinLen, 1, MLINE(i_s).x1 * 100000)
-                            set_RinTbl1(RinLen, 2, MLINE(i_s).y1 * 100000)
-                            set_RinTbl1(RinLen, 3, MLINE(i_s + 1).x1 * 100000)
-                            set_RinTbl1(RinLen, 4, MLINE(i_s + 1).y1 * 100000)
+                            RinTbl1(RinLen, 0) = 0
+                            RinTbl1(RinLen, 1) = MLINE(i_s).x1 * 100000
+                            RinTbl1(RinLen, 2) = MLINE(i_s).y1 * 100000
+                            RinTbl1(RinLen, 3) = MLINE(i_s + 1).x1 * 100000
+                            RinTbl1(RinLen, 4) = MLINE(i_s + 1).y1 * 100000
                             RinLen = RinLen + 1
 
                         Next '線群
@@ -591,10 +591,10 @@ Partial Friend Class GBER_PRC
                         Else
                             THE3 = Math.Abs(THE(2) - THE(0))
                         End If
-                        set_RinTbl1(RinLen, 0, 1)
-                        set_RinTbl1(RinLen, 1, x0 * 100000)
-                        set_RinTbl1(RinLen, 2, y0 * 100000)
-                        set_RinTbl1(RinLen, 3, R * 100000)
+                        RinTbl1(RinLen, 0) = 1
+                        RinTbl1(RinLen, 1) = x0 * 100000
+                        RinTbl1(RinLen, 2) = y0 * 100000
+                        RinTbl1(RinLen, 3) = R * 100000
                         ' For GSW 2 this undoes the earlier swap, so columns 4 and 5 hold the
                         ' angles at the start and end of travel, and column 6 carries the
                         ' direction (1 for GSW 2, 0 otherwise).
@@ -602,20 +602,20 @@ Partial Friend Class GBER_PRC
                             THE0 = THE(0)
                             THE(0) = THE(2)
                             THE(2) = THE0
-                            set_RinTbl1(RinLen, 6, 1)
+                            RinTbl1(RinLen, 6) = 1
                         Else
-                            set_RinTbl1(RinLen, 6, 0)
+                            RinTbl1(RinLen, 6) = 0
                         End If
                         ' Radians times 180/π times 100 gives hundredths of a degree, so π/2
                         ' becomes 9000.
-                        set_RinTbl1(RinLen, 4, THE(0) * 180 / Math.PI * 100) '終始角度
-                        set_RinTbl1(RinLen, 5, THE(2) * 180 / Math.PI * 100) '終始角度
+                        RinTbl1(RinLen, 4) = THE(0) * 180 / Math.PI * 100 '終始角度
+                        RinTbl1(RinLen, 5) = THE(2) * 180 / Math.PI * 100 '終始角度
 
                         ' Angles are in hundredths of a degree. When the start exceeds the end,
                         ' 36000 is taken off the start so that start < end. Example: start 27000
                         ' and end 9000 become -9000 to 9000.
-                        If get_RinTbl1(RinLen, 4) > get_RinTbl1(RinLen, 5) Then
-                            set_RinTbl1(RinLen, 4, get_RinTbl1(RinLen, 4) - 36000) '終始角度
+                        If RinTbl1(RinLen, 4) > RinTbl1(RinLen, 5) Then
+                            RinTbl1(RinLen, 4) = RinTbl1(RinLen, 4) - 36000 '終始角度
                         End If
                         'ネスト用CNC線群の本数
                         RinLen = RinLen + 1

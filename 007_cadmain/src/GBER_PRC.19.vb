@@ -11,7 +11,7 @@ Partial Friend Class GBER_PRC
 	Private _RinTbl0() As Integer
 	
 	''' <summary>
-	''' Builds a closed outline for element p in CDATA. Each row holds a line (0: x1,y1,x2,y2), an
+	''' Builds a closed outline for element p in RinTbl0. Each row holds a line (0: x1,y1,x2,y2), an
 	''' arc (1: centre x,y, radius, start angle, end angle) or the end mark -1. Coordinates are
 	''' scaled by 100000 and angles use 3600000 for a full turn. The built-in shapes return the row
 	''' index of their last -1 mark. The result is -1 when the element is rejected and -2 when its
@@ -96,31 +96,31 @@ Partial Friend Class GBER_PRC
 							nx = BoadFileModule.TF_DT(p).R(2) * 100000
 							ny = BoadFileModule.TF_DT(p).R(3) * 100000
 							Call PSCwdlin(fx, fy, nx, ny, rr * 100000, 0, 0, fp)
-							CDATA(0, 0) = 1
-							CDATA(0, 1) = fp(0, 0)
-							CDATA(0, 2) = fp(0, 1)
-							CDATA(0, 3) = fp(0, 4)
+							RinTbl0(0, 0) = 1
+							RinTbl0(0, 1) = fp(0, 0)
+							RinTbl0(0, 2) = fp(0, 1)
+							RinTbl0(0, 3) = fp(0, 4)
 							' Angles come back in hundredths of a degree (36000 is a full turn).
 							' Multiplying by 100 gives the 3600000 scale.
-							CDATA(0, 4) = fp(0, 2) * 100
-							CDATA(0, 5) = fp(0, 3) * 100
-							CDATA(1, 0) = 0
-							CDATA(1, 1) = fp(1, 0)
-							CDATA(1, 2) = fp(1, 1)
-							CDATA(1, 3) = fp(1, 2)
-							CDATA(1, 4) = fp(1, 3)
-							CDATA(2, 0) = 1
-							CDATA(2, 1) = fp(2, 0)
-							CDATA(2, 2) = fp(2, 1)
-							CDATA(2, 3) = fp(2, 4)
-							CDATA(2, 4) = fp(2, 2) * 100
-							CDATA(2, 5) = fp(2, 3) * 100
-							CDATA(3, 0) = 0
-							CDATA(3, 1) = fp(3, 0)
-							CDATA(3, 2) = fp(3, 1)
-							CDATA(3, 3) = fp(3, 2)
-							CDATA(3, 4) = fp(3, 3)
-							CDATA(4, 0) = -1
+							RinTbl0(0, 4) = fp(0, 2) * 100
+							RinTbl0(0, 5) = fp(0, 3) * 100
+							RinTbl0(1, 0) = 0
+							RinTbl0(1, 1) = fp(1, 0)
+							RinTbl0(1, 2) = fp(1, 1)
+							RinTbl0(1, 3) = fp(1, 2)
+							RinTbl0(1, 4) = fp(1, 3)
+							RinTbl0(2, 0) = 1
+							RinTbl0(2, 1) = fp(2, 0)
+							RinTbl0(2, 2) = fp(2, 1)
+							RinTbl0(2, 3) = fp(2, 4)
+							RinTbl0(2, 4) = fp(2, 2) * 100
+							RinTbl0(2, 5) = fp(2, 3) * 100
+							RinTbl0(3, 0) = 0
+							RinTbl0(3, 1) = fp(3, 0)
+							RinTbl0(3, 2) = fp(3, 1)
+							RinTbl0(3, 3) = fp(3, 2)
+							RinTbl0(3, 4) = fp(3, 3)
+							RinTbl0(4, 0) = -1
 							Return 4
 						Else
 							Dim ll As VecTblN
@@ -137,44 +137,44 @@ Partial Friend Class GBER_PRC
 							nx = ll.x2 * 100000
 							ny = ll.y2 * 100000
 							Call PSCwdlin(fx, fy, nx, ny, rr * 100000, 0, 0, fp)
-							CDATA(0, 0) = 0
-							CDATA(0, 1) = fp(3, 2)
-							CDATA(0, 2) = fp(3, 3)
-							CDATA(0, 3) = fp(1, 0)
-							CDATA(0, 4) = fp(1, 1)
-							CDATA(1, 0) = 0
-							CDATA(1, 1) = fp(1, 0)
-							CDATA(1, 2) = fp(1, 1)
-							CDATA(1, 3) = fp(1, 2)
-							CDATA(1, 4) = fp(1, 3)
-							CDATA(2, 0) = 0
-							CDATA(2, 1) = fp(1, 2)
-							CDATA(2, 2) = fp(1, 3)
-							CDATA(2, 3) = fp(3, 0)
-							CDATA(2, 4) = fp(3, 1)
-							CDATA(3, 0) = 0
-							CDATA(3, 1) = fp(3, 0)
-							CDATA(3, 2) = fp(3, 1)
-							CDATA(3, 3) = fp(3, 2)
-							CDATA(3, 4) = fp(3, 3)
-							CDATA(4, 0) = -1
+							RinTbl0(0, 0) = 0
+							RinTbl0(0, 1) = fp(3, 2)
+							RinTbl0(0, 2) = fp(3, 3)
+							RinTbl0(0, 3) = fp(1, 0)
+							RinTbl0(0, 4) = fp(1, 1)
+							RinTbl0(1, 0) = 0
+							RinTbl0(1, 1) = fp(1, 0)
+							RinTbl0(1, 2) = fp(1, 1)
+							RinTbl0(1, 3) = fp(1, 2)
+							RinTbl0(1, 4) = fp(1, 3)
+							RinTbl0(2, 0) = 0
+							RinTbl0(2, 1) = fp(1, 2)
+							RinTbl0(2, 2) = fp(1, 3)
+							RinTbl0(2, 3) = fp(3, 0)
+							RinTbl0(2, 4) = fp(3, 1)
+							RinTbl0(3, 0) = 0
+							RinTbl0(3, 1) = fp(3, 0)
+							RinTbl0(3, 2) = fp(3, 1)
+							RinTbl0(3, 3) = fp(3, 2)
+							RinTbl0(3, 4) = fp(3, 3)
+							RinTbl0(4, 0) = -1
 							Return 4
 						End If
 					Case 2
 						Select Case BoadFileModule.DC_TBL(i).typ Mod 16
 							Case 0
-								CDATA(0, 0) = 1
-								CDATA(0, 1) = BoadFileModule.TF_DT(p).R(0) * 100000
-								CDATA(0, 2) = BoadFileModule.TF_DT(p).R(1) * 100000
+								RinTbl0(0, 0) = 1
+								RinTbl0(0, 1) = BoadFileModule.TF_DT(p).R(0) * 100000
+								RinTbl0(0, 2) = BoadFileModule.TF_DT(p).R(1) * 100000
 								If flg = 1 Then
 									rr = BoadFileModule.DC_TBL(i).R(0) - RinW
 								Else
 									rr = BoadFileModule.DC_TBL(i).R(0) + RinW
 								End If
-								CDATA(0, 3) = rr * 100000 / 2
-								CDATA(0, 4) = 0
-								CDATA(0, 5) = 3600000
-								CDATA(1, 0) = -1
+								RinTbl0(0, 3) = rr * 100000 / 2
+								RinTbl0(0, 4) = 0
+								RinTbl0(0, 5) = 3600000
+								RinTbl0(1, 0) = -1
 								Return 1
 							Case 1
 								
@@ -184,13 +184,13 @@ Partial Friend Class GBER_PRC
 								ny = m * 100000
 								Call PSCwdkld(fx, fy, nx, ny, 0, 0, fp)
 								For i = 0 To 3
-									CDATA(i, 0) = 0
-									CDATA(i, 1) = fp(i, 0)
-									CDATA(i, 2) = fp(i, 1)
-									CDATA(i, 3) = fp(i, 2)
-									CDATA(i, 4) = fp(i, 3)
+									RinTbl0(i, 0) = 0
+									RinTbl0(i, 1) = fp(i, 0)
+									RinTbl0(i, 2) = fp(i, 1)
+									RinTbl0(i, 3) = fp(i, 2)
+									RinTbl0(i, 4) = fp(i, 3)
 								Next 
-								CDATA(4, 0) = -1
+								RinTbl0(4, 0) = -1
 								Return 4
 							Case 3
 								fx = BoadFileModule.TF_DT(p).R(0) * 100000
@@ -211,62 +211,62 @@ Partial Friend Class GBER_PRC
 									' The rows alternate: the even rows are the end arcs and the
 									' odd rows are the side lines.
 									If i Mod 2 = 1 Then
-										CDATA(i, 0) = 0
-										CDATA(i, 1) = fp(i, 0)
-										CDATA(i, 2) = fp(i, 1)
-										CDATA(i, 3) = fp(i, 2)
-										CDATA(i, 4) = fp(i, 3)
+										RinTbl0(i, 0) = 0
+										RinTbl0(i, 1) = fp(i, 0)
+										RinTbl0(i, 2) = fp(i, 1)
+										RinTbl0(i, 3) = fp(i, 2)
+										RinTbl0(i, 4) = fp(i, 3)
 									Else
-										CDATA(i, 0) = 1
-										CDATA(i, 1) = fp(i, 0)
-										CDATA(i, 2) = fp(i, 1)
-										CDATA(i, 3) = fp(i, 4)
-										CDATA(i, 4) = fp(i, 2)
-										CDATA(i, 5) = fp(i, 3)
+										RinTbl0(i, 0) = 1
+										RinTbl0(i, 1) = fp(i, 0)
+										RinTbl0(i, 2) = fp(i, 1)
+										RinTbl0(i, 3) = fp(i, 4)
+										RinTbl0(i, 4) = fp(i, 2)
+										RinTbl0(i, 5) = fp(i, 3)
 										' Angles are kept within 0 to 36000 before they are
 										' scaled.
-										If CDATA(i, 4) < 0 Then CDATA(i, 4) = CDATA(i, 4) + 36000
-										If CDATA(i, 4) > 36000 Then CDATA(i, 4) = CDATA(i, 4) - 36000
-										If CDATA(i, 5) < 0 Then CDATA(i, 5) = CDATA(i, 5) + 36000
-										If CDATA(i, 5) > 36000 Then CDATA(i, 5) = CDATA(i, 5) - 36000
-										CDATA(i, 4) = CDATA(i, 4) * 100
-										CDATA(i, 5) = CDATA(i, 5) * 100
+										If RinTbl0(i, 4) < 0 Then RinTbl0(i, 4) = RinTbl0(i, 4) + 36000
+										If RinTbl0(i, 4) > 36000 Then RinTbl0(i, 4) = RinTbl0(i, 4) - 36000
+										If RinTbl0(i, 5) < 0 Then RinTbl0(i, 5) = RinTbl0(i, 5) + 36000
+										If RinTbl0(i, 5) > 36000 Then RinTbl0(i, 5) = RinTbl0(i, 5) - 36000
+										RinTbl0(i, 4) = RinTbl0(i, 4) * 100
+										RinTbl0(i, 5) = RinTbl0(i, 5) * 100
 									End If
 								Next 
-								CDATA(4, 0) = -1
+								RinTbl0(4, 0) = -1
 								If PSCdirct(_RinTbl0) = 1 Then
 									Dim tmp(6) As Integer
 									
-									cd = CDATA(0, 4)
-									CDATA(0, 4) = CDATA(0, 5)
-									CDATA(0, 5) = cd
-									cd = CDATA(2, 4)
-									CDATA(2, 4) = CDATA(2, 5)
-									CDATA(2, 5) = cd
+									cd = RinTbl0(0, 4)
+									RinTbl0(0, 4) = RinTbl0(0, 5)
+									RinTbl0(0, 5) = cd
+									cd = RinTbl0(2, 4)
+									RinTbl0(2, 4) = RinTbl0(2, 5)
+									RinTbl0(2, 5) = cd
 									
 									For i = 0 To 6
-										tmp(i) = CDATA(1, i)
+										tmp(i) = RinTbl0(1, i)
 									Next 
 									For i = 0 To 6
-										CDATA(1, i) = CDATA(3, i)
+										RinTbl0(1, i) = RinTbl0(3, i)
 									Next 
 									For i = 0 To 6
-										CDATA(3, i) = tmp(i)
+										RinTbl0(3, i) = tmp(i)
 									Next 
 									
-									cd = CDATA(1, 1)
-									CDATA(1, 1) = CDATA(1, 3)
-									CDATA(1, 3) = cd
-									cd = CDATA(1, 2)
-									CDATA(1, 2) = CDATA(1, 4)
-									CDATA(1, 4) = cd
+									cd = RinTbl0(1, 1)
+									RinTbl0(1, 1) = RinTbl0(1, 3)
+									RinTbl0(1, 3) = cd
+									cd = RinTbl0(1, 2)
+									RinTbl0(1, 2) = RinTbl0(1, 4)
+									RinTbl0(1, 4) = cd
 									
-									cd = CDATA(3, 1)
-									CDATA(3, 1) = CDATA(3, 3)
-									CDATA(3, 3) = cd
-									cd = CDATA(3, 2)
-									CDATA(3, 2) = CDATA(3, 4)
-									CDATA(3, 4) = cd
+									cd = RinTbl0(3, 1)
+									RinTbl0(3, 1) = RinTbl0(3, 3)
+									RinTbl0(3, 3) = cd
+									cd = RinTbl0(3, 2)
+									RinTbl0(3, 2) = RinTbl0(3, 4)
+									RinTbl0(3, 4) = cd
 								End If
 								Return 4
 							Case 4
@@ -286,27 +286,27 @@ Partial Friend Class GBER_PRC
 								Call PSCwdcld(fx, fy, nx, ny, 0, cd, fp)
 								For i = 0 To 3
 									If i Mod 2 = 1 Then
-										CDATA(i, 0) = 0
-										CDATA(i, 1) = fp(i, 0)
-										CDATA(i, 2) = fp(i, 1)
-										CDATA(i, 3) = fp(i, 2)
-										CDATA(i, 4) = fp(i, 3)
+										RinTbl0(i, 0) = 0
+										RinTbl0(i, 1) = fp(i, 0)
+										RinTbl0(i, 2) = fp(i, 1)
+										RinTbl0(i, 3) = fp(i, 2)
+										RinTbl0(i, 4) = fp(i, 3)
 									Else
-										CDATA(i, 0) = 1
-										CDATA(i, 1) = fp(i, 0)
-										CDATA(i, 2) = fp(i, 1)
-										CDATA(i, 3) = fp(i, 4)
-										CDATA(i, 4) = fp(i, 2)
-										CDATA(i, 5) = fp(i, 3)
-										If CDATA(i, 4) > 36000 Then CDATA(i, 4) = CDATA(i, 4) - 36000
-										If CDATA(i, 4) < 0 Then CDATA(i, 4) = CDATA(i, 4) + 36000
-										If CDATA(i, 5) > 36000 Then CDATA(i, 5) = CDATA(i, 5) - 36000
-										If CDATA(i, 5) < 0 Then CDATA(i, 5) = CDATA(i, 5) + 36000
-										CDATA(i, 4) = CDATA(i, 4) * 100
-										CDATA(i, 5) = CDATA(i, 5) * 100
+										RinTbl0(i, 0) = 1
+										RinTbl0(i, 1) = fp(i, 0)
+										RinTbl0(i, 2) = fp(i, 1)
+										RinTbl0(i, 3) = fp(i, 4)
+										RinTbl0(i, 4) = fp(i, 2)
+										RinTbl0(i, 5) = fp(i, 3)
+										If RinTbl0(i, 4) > 36000 Then RinTbl0(i, 4) = RinTbl0(i, 4) - 36000
+										If RinTbl0(i, 4) < 0 Then RinTbl0(i, 4) = RinTbl0(i, 4) + 36000
+										If RinTbl0(i, 5) > 36000 Then RinTbl0(i, 5) = RinTbl0(i, 5) - 36000
+										If RinTbl0(i, 5) < 0 Then RinTbl0(i, 5) = RinTbl0(i, 5) + 36000
+										RinTbl0(i, 4) = RinTbl0(i, 4) * 100
+										RinTbl0(i, 5) = RinTbl0(i, 5) * 100
 									End If
 								Next 
-								CDATA(4, 0) = -1
+								RinTbl0(4, 0) = -1
 								Return 4
 							Case 8
 								fx = BoadFileModule.TF_DT(p).R(0) * 100000
@@ -315,26 +315,26 @@ Partial Friend Class GBER_PRC
 								' adds 360/m degrees, so m=6 gives 60°.
 								nx = rr / 2 * 100000
 								For i = 0 To m - 1
-									CDATA(i, 0) = 0
+									RinTbl0(i, 0) = 0
 									If i = 0 Then
-										CDATA(i, 1) = fx + Cos(a * PI / 180) * nx
-										CDATA(i, 2) = fy + Sin(a * PI / 180) * nx
+										RinTbl0(i, 1) = fx + Cos(a * PI / 180) * nx
+										RinTbl0(i, 2) = fy + Sin(a * PI / 180) * nx
 									Else
-										CDATA(i, 1) = CDATA(i - 1, 3)
-										CDATA(i, 2) = CDATA(i - 1, 4)
+										RinTbl0(i, 1) = RinTbl0(i - 1, 3)
+										RinTbl0(i, 2) = RinTbl0(i - 1, 4)
 									End If
 									a = a + 360 / m
 									If i <> m - 1 Then
-										CDATA(i, 3) = fx + Cos(a * PI / 180) * nx
-										CDATA(i, 4) = fy + Sin(a * PI / 180) * nx
+										RinTbl0(i, 3) = fx + Cos(a * PI / 180) * nx
+										RinTbl0(i, 4) = fy + Sin(a * PI / 180) * nx
 									Else
 										' The last edge ends exactly at the first vertex, so
 										' rounding cannot leave a gap.
-										CDATA(i, 3) = CDATA(0, 1)
-										CDATA(i, 4) = CDATA(0, 2)
+										RinTbl0(i, 3) = RinTbl0(0, 1)
+										RinTbl0(i, 4) = RinTbl0(0, 2)
 									End If
 								Next 
-								CDATA(m, 0) = -1
+								RinTbl0(m, 0) = -1
 								Return m
 							Case 15
 								''LIB
@@ -343,26 +343,26 @@ Partial Friend Class GBER_PRC
 								' One extra row is added for the -1 end mark.
 								ReDimRinTbl0(False, cc + 1, 6)
 								Call COM_GetCapdt(_RinTbl0(0))
-								CDATA(cc, 0) = -1
+								RinTbl0(cc, 0) = -1
 								Return cc
 						End Select
 					Case 3
-						CDATA(0, 0) = 1
-						CDATA(0, 1) = BoadFileModule.TF_DT(p).R(0) * 100000
-						CDATA(0, 2) = BoadFileModule.TF_DT(p).R(1) * 100000
+						RinTbl0(0, 0) = 1
+						RinTbl0(0, 1) = BoadFileModule.TF_DT(p).R(0) * 100000
+						RinTbl0(0, 2) = BoadFileModule.TF_DT(p).R(1) * 100000
 						' A ring is two separate closed circles, each ended by -1. Their radii are
 						' R(2) plus and minus rr/2.
-						CDATA(0, 3) = (BoadFileModule.TF_DT(p).R(2) + rr / 2) * 100000
-						CDATA(0, 4) = 0
-						CDATA(0, 5) = 3600000
-						CDATA(1, 0) = -1
-						CDATA(2, 0) = 1
-						CDATA(2, 1) = BoadFileModule.TF_DT(p).R(0) * 100000
-						CDATA(2, 2) = BoadFileModule.TF_DT(p).R(1) * 100000
-						CDATA(2, 3) = (BoadFileModule.TF_DT(p).R(2) - rr / 2) * 100000
-						CDATA(2, 4) = 0
-						CDATA(2, 5) = 3600000
-						CDATA(3, 0) = -1
+						RinTbl0(0, 3) = (BoadFileModule.TF_DT(p).R(2) + rr / 2) * 100000
+						RinTbl0(0, 4) = 0
+						RinTbl0(0, 5) = 3600000
+						RinTbl0(1, 0) = -1
+						RinTbl0(2, 0) = 1
+						RinTbl0(2, 1) = BoadFileModule.TF_DT(p).R(0) * 100000
+						RinTbl0(2, 2) = BoadFileModule.TF_DT(p).R(1) * 100000
+						RinTbl0(2, 3) = (BoadFileModule.TF_DT(p).R(2) - rr / 2) * 100000
+						RinTbl0(2, 4) = 0
+						RinTbl0(2, 5) = 3600000
+						RinTbl0(3, 0) = -1
 						Return 3
 				End Select
 			Else
@@ -407,35 +407,35 @@ looop:
 						nx = BoadFileModule.TF_DT(p).R(3) * 18000 / PI
 						ny = BoadFileModule.TF_DT(p).R(4) * 18000 / PI
 						Call PSCwdarc(fx, fy, nx, ny, BoadFileModule.TF_DT(p).R(2) * 100000, rr * 100000, 0, fp)
-						CDATA(0, 0) = 1
-						CDATA(0, 1) = fp(0, 0)
-						CDATA(0, 2) = fp(0, 1)
-						CDATA(0, 3) = fp(0, 4)
+						RinTbl0(0, 0) = 1
+						RinTbl0(0, 1) = fp(0, 0)
+						RinTbl0(0, 2) = fp(0, 1)
+						RinTbl0(0, 3) = fp(0, 4)
 						' The first arc takes its angles in the opposite order from the other
 						' three. A -1 follows it, so it forms its own sequence, ahead of rows 2 to
 						' 4.
-						CDATA(0, 4) = fp(0, 3) * 100
-						CDATA(0, 5) = fp(0, 2) * 100
-						CDATA(1, 0) = -1
-						CDATA(2, 0) = 1
-						CDATA(2, 1) = fp(1, 0)
-						CDATA(2, 2) = fp(1, 1)
-						CDATA(2, 3) = fp(1, 4)
-						CDATA(2, 4) = fp(1, 2) * 100
-						CDATA(2, 5) = fp(1, 3) * 100
-						CDATA(3, 0) = 1
-						CDATA(3, 1) = fp(2, 0)
-						CDATA(3, 2) = fp(2, 1)
-						CDATA(3, 3) = fp(2, 4)
-						CDATA(3, 4) = fp(2, 2) * 100
-						CDATA(3, 5) = fp(2, 3) * 100
-						CDATA(4, 0) = 1
-						CDATA(4, 1) = fp(3, 0)
-						CDATA(4, 2) = fp(3, 1)
-						CDATA(4, 3) = fp(3, 4)
-						CDATA(4, 4) = fp(3, 2) * 100
-						CDATA(4, 5) = fp(3, 3) * 100
-						CDATA(5, 0) = -1
+						RinTbl0(0, 4) = fp(0, 3) * 100
+						RinTbl0(0, 5) = fp(0, 2) * 100
+						RinTbl0(1, 0) = -1
+						RinTbl0(2, 0) = 1
+						RinTbl0(2, 1) = fp(1, 0)
+						RinTbl0(2, 2) = fp(1, 1)
+						RinTbl0(2, 3) = fp(1, 4)
+						RinTbl0(2, 4) = fp(1, 2) * 100
+						RinTbl0(2, 5) = fp(1, 3) * 100
+						RinTbl0(3, 0) = 1
+						RinTbl0(3, 1) = fp(2, 0)
+						RinTbl0(3, 2) = fp(2, 1)
+						RinTbl0(3, 3) = fp(2, 4)
+						RinTbl0(3, 4) = fp(2, 2) * 100
+						RinTbl0(3, 5) = fp(2, 3) * 100
+						RinTbl0(4, 0) = 1
+						RinTbl0(4, 1) = fp(3, 0)
+						RinTbl0(4, 2) = fp(3, 1)
+						RinTbl0(4, 3) = fp(3, 4)
+						RinTbl0(4, 4) = fp(3, 2) * 100
+						RinTbl0(4, 5) = fp(3, 3) * 100
+						RinTbl0(5, 0) = -1
 						Return 5
 				End Select
 				

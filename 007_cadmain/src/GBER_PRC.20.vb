@@ -87,19 +87,19 @@ Partial Friend Class GBER_PRC
                     ' Column 0 marks each row's kind. Rows marked 1 take five values, rows marked
                     ' 0 take four, and -1 ends the list after the four rows counted in the return
                     ' value.
-                    Me(0, 0) = 1
-                    Me(0, 1) = rar(0, 0) : Me(0, 2) = rar(0, 1) : Me(0, 3) = rar(0, 4)            '補正終点
-                    Me(0, 4) = rar(0, 2) : Me(0, 5) = rar(0, 3)                                         '元の終点
-                    Me(1, 0) = 0
-                    Me(1, 1) = rar(1, 0) : Me(1, 2) = rar(1, 1)
-                    Me(1, 3) = rar(1, 2) : Me(1, 4) = rar(1, 3)
-                    Me(2, 0) = 1
-                    Me(2, 1) = rar(2, 0) : Me(2, 2) = rar(2, 1) : Me(2, 3) = rar(2, 4)
-                    Me(2, 4) = rar(2, 2) : Me(2, 5) = rar(2, 3)
-                    Me(3, 0) = 0
-                    Me(3, 1) = rar(3, 0) : Me(3, 2) = rar(3, 1)
-                    Me(3, 3) = rar(3, 2) : Me(3, 4) = rar(3, 3)
-                    Me(4, 0) = -1
+                    RinTbl0(0, 0) = 1
+                    RinTbl0(0, 1) = rar(0, 0) : RinTbl0(0, 2) = rar(0, 1) : RinTbl0(0, 3) = rar(0, 4)            '補正終点
+                    RinTbl0(0, 4) = rar(0, 2) : RinTbl0(0, 5) = rar(0, 3)                                         '元の終点
+                    RinTbl0(1, 0) = 0
+                    RinTbl0(1, 1) = rar(1, 0) : RinTbl0(1, 2) = rar(1, 1)
+                    RinTbl0(1, 3) = rar(1, 2) : RinTbl0(1, 4) = rar(1, 3)
+                    RinTbl0(2, 0) = 1
+                    RinTbl0(2, 1) = rar(2, 0) : RinTbl0(2, 2) = rar(2, 1) : RinTbl0(2, 3) = rar(2, 4)
+                    RinTbl0(2, 4) = rar(2, 2) : RinTbl0(2, 5) = rar(2, 3)
+                    RinTbl0(3, 0) = 0
+                    RinTbl0(3, 1) = rar(3, 0) : RinTbl0(3, 2) = rar(3, 1)
+                    RinTbl0(3, 3) = rar(3, 2) : RinTbl0(3, 4) = rar(3, 3)
+                    RinTbl0(4, 0) = -1
                     RinMake2 = 4
                 Else
                     AC.x1 = RinTbl1(1, p) : AC.y1 = RinTbl1(2, p)
@@ -112,17 +112,17 @@ Partial Friend Class GBER_PRC
                     Call Common.Declare_Nclstd.PSCwdlin(lx1, ly1, lx2, ly2, tpx * 100000, 0, 0, rar)        'S002001 2008.12.08
                     ' Each side starts where the previous one ends, and side 3 ends where side 0
                     ' starts, so the four rows form a closed loop.
-                    Me(0, 0) = 0
-                    Me(0, 1) = rar(3, 2) : Me(0, 2) = rar(3, 3) : Me(0, 3) = rar(1, 0) : Me(0, 4) = rar(1, 1)
-                    Me(1, 0) = 0
-                    Me(1, 1) = rar(1, 0) : Me(1, 2) = rar(1, 1)
-                    Me(1, 3) = rar(1, 2) : Me(1, 4) = rar(1, 3)
-                    Me(2, 0) = 0
-                    Me(2, 1) = rar(1, 2) : Me(2, 2) = rar(1, 3) : Me(2, 3) = rar(3, 0) : Me(2, 4) = rar(3, 1)
-                    Me(3, 0) = 0
-                    Me(3, 1) = rar(3, 0) : Me(3, 2) = rar(3, 1)
-                    Me(3, 3) = rar(3, 2) : Me(3, 4) = rar(3, 3)
-                    Me(4, 0) = -1
+                    RinTbl0(0, 0) = 0
+                    RinTbl0(0, 1) = rar(3, 2) : RinTbl0(0, 2) = rar(3, 3) : RinTbl0(0, 3) = rar(1, 0) : RinTbl0(0, 4) = rar(1, 1)
+                    RinTbl0(1, 0) = 0
+                    RinTbl0(1, 1) = rar(1, 0) : RinTbl0(1, 2) = rar(1, 1)
+                    RinTbl0(1, 3) = rar(1, 2) : RinTbl0(1, 4) = rar(1, 3)
+                    RinTbl0(2, 0) = 0
+                    RinTbl0(2, 1) = rar(1, 2) : RinTbl0(2, 2) = rar(1, 3) : RinTbl0(2, 3) = rar(3, 0) : RinTbl0(2, 4) = rar(3, 1)
+                    RinTbl0(3, 0) = 0
+                    RinTbl0(3, 1) = rar(3, 0) : RinTbl0(3, 2) = rar(3, 1)
+                    RinTbl0(3, 3) = rar(3, 2) : RinTbl0(3, 4) = rar(3, 3)
+                    RinTbl0(4, 0) = -1
                     RinMake2 = 4
                 End If
             Case 1
@@ -132,19 +132,19 @@ Partial Friend Class GBER_PRC
                 lx5 = RinTbl1(4, p) * 18000 / 3.141592653589793 : ly5 = RinTbl1(5, p) * 18000 / 3.141592653589793
                 Call Common.Declare_Nclstd.PSCwdarc(lx1, ly1, lx5, ly5, RinTbl1(3, p), tpx * 100000, 0, rar)        'S002001 2008.12.08
                 ' All four rows of an arc outline are five-value rows.
-                Me(0, 0) = 1
-                Me(0, 1) = rar(0, 0) : Me(0, 2) = rar(0, 1) : Me(0, 3) = rar(0, 4)
-                Me(0, 4) = rar(0, 2) : Me(0, 5) = rar(0, 3)
-                Me(1, 0) = 1
-                Me(1, 1) = rar(1, 0) : Me(1, 2) = rar(1, 1) : Me(1, 3) = rar(1, 4)
-                Me(1, 4) = rar(1, 2) : Me(1, 5) = rar(1, 3)
-                Me(2, 0) = 1
-                Me(2, 1) = rar(2, 0) : Me(2, 2) = rar(2, 1) : Me(2, 3) = rar(2, 4)
-                Me(2, 4) = rar(2, 2) : Me(2, 5) = rar(2, 3)
-                Me(3, 0) = 1
-                Me(3, 1) = rar(3, 0) : Me(3, 2) = rar(3, 1) : Me(3, 3) = rar(3, 4)
-                Me(3, 4) = rar(3, 2) : Me(3, 5) = rar(3, 3)
-                Me(4, 0) = -1
+                RinTbl0(0, 0) = 1
+                RinTbl0(0, 1) = rar(0, 0) : RinTbl0(0, 2) = rar(0, 1) : RinTbl0(0, 3) = rar(0, 4)
+                RinTbl0(0, 4) = rar(0, 2) : RinTbl0(0, 5) = rar(0, 3)
+                RinTbl0(1, 0) = 1
+                RinTbl0(1, 1) = rar(1, 0) : RinTbl0(1, 2) = rar(1, 1) : RinTbl0(1, 3) = rar(1, 4)
+                RinTbl0(1, 4) = rar(1, 2) : RinTbl0(1, 5) = rar(1, 3)
+                RinTbl0(2, 0) = 1
+                RinTbl0(2, 1) = rar(2, 0) : RinTbl0(2, 2) = rar(2, 1) : RinTbl0(2, 3) = rar(2, 4)
+                RinTbl0(2, 4) = rar(2, 2) : RinTbl0(2, 5) = rar(2, 3)
+                RinTbl0(3, 0) = 1
+                RinTbl0(3, 1) = rar(3, 0) : RinTbl0(3, 2) = rar(3, 1) : RinTbl0(3, 3) = rar(3, 4)
+                RinTbl0(3, 4) = rar(3, 2) : RinTbl0(3, 5) = rar(3, 3)
+                RinTbl0(4, 0) = -1
                 RinMake2 = 4
             Case Else
                 ' -2 marks a segment kind in RinTbl1(0, p) other than 0 or 1.
@@ -217,10 +217,10 @@ Partial Friend Class GBER_PRC
                     ' Cmd(0,0) holds the entry count. A pad is added only when the table is empty
                     ' or PdW differs from the last entry, so consecutive equal pads give one
                     ' entry.
-                    If PD_Tbl.Cmd(0, 0) = 0 Then
+                    If PD_Tbl.IO(0, 0) = 0 Then
                         n = 1
                     Else
-                        If PdW <> PD_Tbl.Cmd(1, PD_Tbl.Cmd(0, 0)) Then n = 1
+                        If PdW <> PD_Tbl.IO(1, PD_Tbl.IO(0, 0)) Then n = 1
                     End If
                     If n = 1 Then										'前回の看板と違う時
                         ' PdKind keeps bit 0 for a start pad and bit 1 for any other LPDC. For
@@ -256,7 +256,7 @@ NEXT_RAR:
         If rx <= 1 And ry <= 1 Then Exit Sub
         If dx = 0 And dy = 0 Then Exit Sub
         ' Cmd(0,0) is the entry count; with no pads registered there is nothing to repeat.
-        If PD_Tbl2.Cmd(0, 0) = 0 Then Exit Sub
+        If PD_Tbl2.IO(0, 0) = 0 Then Exit Sub
         ep1 = DataSetLibrary.FilePackage.BoadFileModule.TF_IX(DataSetLibrary.FilePackage.FileLyoutModule.ACT_SOU_NO).EP
         cnt1 = DataSetLibrary.FilePackage.BoadFileModule.TF_IX(DataSetLibrary.FilePackage.FileLyoutModule.ACT_SOU_NO).CNT
         For mx = 1 To rx
@@ -265,12 +265,12 @@ NEXT_RAR:
                 If mx = 1 And my = 1 Then GoTo NEXT_RAR
                 py = dy * (my - 1)
 
-                For m = 1 To PD_Tbl2.Cmd(0, 0)
+                For m = 1 To PD_Tbl2.IO(0, 0)
                     ' Only start pads flagged as double-line seed a chain, and Cmd(1,m) is the
                     ' chain's first entry.
-                    If PD_Tbl2.Cmd(0, m) <> 1 Then GoTo NEXT_SR1    '始点でない
-                    If PD_Tbl2.Cmd(2, m) <> 1 Then GoTo NEXT_SR1    '２重線データでない
-                    EP_Nxt = PD_Tbl2.Cmd(1, m)
+                    If PD_Tbl2.IO(0, m) <> 1 Then GoTo NEXT_SR1    '始点でない
+                    If PD_Tbl2.IO(2, m) <> 1 Then GoTo NEXT_SR1    '２重線データでない
+                    EP_Nxt = PD_Tbl2.IO(1, m)
 
                     Do
                         DataSetLibrary.FilePackage.BoadFileModule.TFDT = DataSetLibrary.FilePackage.BoadFileModule.TF_DT(EP_Nxt)

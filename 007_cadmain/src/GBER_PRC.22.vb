@@ -304,7 +304,7 @@ Partial Friend Class GBER_PRC
 
                             ElseIf TFDT.RID = 2 Then
                                 ' A typ 4 chain is converted by RinMake in mode 1. The rows of the
-                                ' first ConstRLine2 call are written reversed, then rinnto0 is
+                                ' first ConstRLine2 call are written reversed, then RinTbl0 is
                                 ' shifted and the rows of a second call are written forward, all
                                 ' as one chain in WK_SOU_NO.
                                 If TFDT.typ = 4 Then
@@ -398,11 +398,11 @@ Partial Friend Class GBER_PRC
 
                                     ReDimRinTbl2(False, (i1 + 1) * 6, 6)
                                     j = 0
-                                    Do Until rinnto0(j, 0) < 0
+                                    Do Until RinTbl0(j, 0) < 0
                                         j = j + 1
                                     Loop
 
-                                    ' Skips the rows of rinnto0 up to and including its first
+                                    ' Skips the rows of RinTbl0 up to and including its first
                                     ' negative marker, and moves the rest to the top up to and
                                     ' including the next marker. For rows a, b, -1, c, d, -1 the
                                     ' table starts c, d, -1 afterwards.
@@ -410,9 +410,9 @@ Partial Friend Class GBER_PRC
                                     i5 = 0
                                     Do
                                         For k = 0 To 6
-                                            rinnto0(i5, k) = rinnto0(j, k)
+                                            RinTbl0(i5, k) = RinTbl0(j, k)
                                         Next k
-                                        If rinnto0(j, 0) < 0 Then
+                                        If RinTbl0(j, 0) < 0 Then
                                             Exit Do
                                         End If
                                         j = j + 1
@@ -504,7 +504,7 @@ Partial Friend Class GBER_PRC
                                     'ROGIC別に処理
                                     If i1 = 3 Then
                                         ' i1 = 3 gives exactly two records: a RID 2 head from
-                                        ' rinnto0 row 0 and a RID 4 tail from row 2, both with
+                                        ' RinTbl0 row 0 and a RID 4 tail from row 2, both with
                                         ' L(0) = 1, told apart by L(1). This test must stay ahead
                                         ' of the i1 > 1 case.
                                         wk_EP = TF_IX(WK_SOU_NO).EP '座標情報をセーブ
@@ -518,9 +518,9 @@ Partial Friend Class GBER_PRC
 
                                         WW1(0).L(0) = 1
                                         WW1(0).L(1) = 0
-                                        WW1(0).R(0) = rinnto0(0, 1) / 100000
-                                        WW1(0).R(1) = rinnto0(0, 2) / 100000
-                                        WW1(0).R(2) = rinnto0(0, 3) / 100000
+                                        WW1(0).R(0) = RinTbl0(0, 1) / 100000
+                                        WW1(0).R(1) = RinTbl0(0, 2) / 100000
+                                        WW1(0).R(2) = RinTbl0(0, 3) / 100000
 
                                         PUTFIELD_TFDT(TFDT, WW1(0))
 
@@ -535,9 +535,9 @@ Partial Friend Class GBER_PRC
 
                                         WW1(0).L(0) = 1
                                         WW1(0).L(1) = 1
-                                        WW1(0).R(0) = rinnto0(2, 1) / 100000
-                                        WW1(0).R(1) = rinnto0(2, 2) / 100000
-                                        WW1(0).R(2) = rinnto0(2, 3) / 100000
+                                        WW1(0).R(0) = RinTbl0(2, 1) / 100000
+                                        WW1(0).R(1) = RinTbl0(2, 2) / 100000
+                                        WW1(0).R(2) = RinTbl0(2, 3) / 100000
 
                                         PUTFIELD_TFDT(TFDT, WW1(0))
 
@@ -641,7 +641,7 @@ Partial Friend Class GBER_PRC
                                     Else
 
                                         ' An i1 of 0 or 1 gives one typ 10 record with RID 1,
-                                        ' complete on its own, built from rinnto0 row 0.
+                                        ' complete on its own, built from RinTbl0 row 0.
                                         wk_EP = TF_IX(WK_SOU_NO).EP '座標情報をセーブ
                                         wk_CNT = TF_IX(WK_SOU_NO).CNT
                                         TFDT.flg = 1
@@ -650,9 +650,9 @@ Partial Friend Class GBER_PRC
                                         TFDT.RID = 1
                                         TFDT.L = WK_SOU_NO
                                         TFDT.POJ = 1
-                                        TFDT.R(0) = rinnto0(0, 1) / 100000
-                                        TFDT.R(1) = rinnto0(0, 2) / 100000
-                                        TFDT.R(2) = rinnto0(0, 3) / 100000
+                                        TFDT.R(0) = RinTbl0(0, 1) / 100000
+                                        TFDT.R(1) = RinTbl0(0, 2) / 100000
+                                        TFDT.R(2) = RinTbl0(0, 3) / 100000
                                         TFDT.DCD = RinDC
 
                                         didx = wk_EP
@@ -735,9 +735,9 @@ Partial Friend Class GBER_PRC
 
                                 WW1(0).L(0) = 1
                                 WW1(0).L(1) = 0
-                                WW1(0).R(0) = rinnto0(0, 1) / 100000
-                                WW1(0).R(1) = rinnto0(0, 2) / 100000
-                                WW1(0).R(2) = rinnto0(0, 3) / 100000
+                                WW1(0).R(0) = RinTbl0(0, 1) / 100000
+                                WW1(0).R(1) = RinTbl0(0, 2) / 100000
+                                WW1(0).R(2) = RinTbl0(0, 3) / 100000
 
                                 PUTFIELD_TFDT(TFDT, WW1(0))
 
@@ -752,9 +752,9 @@ Partial Friend Class GBER_PRC
 
                                 WW1(0).L(0) = 1
                                 WW1(0).L(1) = 1
-                                WW1(0).R(0) = rinnto0(2, 1) / 100000
-                                WW1(0).R(1) = rinnto0(2, 2) / 100000
-                                WW1(0).R(2) = rinnto0(2, 3) / 100000
+                                WW1(0).R(0) = RinTbl0(2, 1) / 100000
+                                WW1(0).R(1) = RinTbl0(2, 2) / 100000
+                                WW1(0).R(2) = RinTbl0(2, 3) / 100000
 
                                 PUTFIELD_TFDT(TFDT, WW1(0))
 
@@ -784,7 +784,7 @@ Partial Friend Class GBER_PRC
 
                             ElseIf i1 > 1 Then '通常処理
 
-                                ' rinnto1 gets the row count of each contour in rinnto0, with its
+                                ' rinnto1 gets the row count of each contour in RinTbl0, with its
                                 ' -1 row included, and ii gets the number of contours. Only column
                                 ' 0 is tested; other columns jump straight to jj3s. For rows a, b,
                                 ' -1, c, d, e, -1 it holds 3 and 4, with ii = 2.
@@ -795,7 +795,7 @@ Partial Friend Class GBER_PRC
                                     For M = 0 To 6
                                         If M <> 0 Then GoTo jj3s
                                         j = j + 1
-                                        If rinnto0(k, M) = -1 Then
+                                        If RinTbl0(k, M) = -1 Then
                                             rinnto1(ii) = j
                                             ii = ii + 1
                                             j = 0
@@ -817,7 +817,7 @@ jj3s:
                                     ' moves to where the next contour starts.
                                     For M = 0 To rinnto1(k) - 1
                                         For k5 = 0 To 6
-                                            RinTbl1(M, k5) = rinnto0(M + cnt1, k5)
+                                            RinTbl1(M, k5) = RinTbl0(M + cnt1, k5)
                                         Next k5
                                     Next M
                                     cnt1 = cnt1 + rinnto1(k)
@@ -908,9 +908,9 @@ jj3s:
                                 TFDT.RID = 1
                                 TFDT.L = WK_SOU_NO
                                 TFDT.POJ = 2
-                                TFDT.R(0) = rinnto0(0, 1) / 100000
-                                TFDT.R(1) = rinnto0(0, 2) / 100000
-                                TFDT.R(2) = rinnto0(0, 3) / 100000
+                                TFDT.R(0) = RinTbl0(0, 1) / 100000
+                                TFDT.R(1) = RinTbl0(0, 2) / 100000
+                                TFDT.R(2) = RinTbl0(0, 3) / 100000
                                 TFDT.DCD = RinDC
 
                                 didx = wk_EP
@@ -1009,7 +1009,7 @@ jj3s:
 
                             ReDimRinTbl2(False, (i1 + 1) * 6, 6)
                             j = 0
-                            Do Until rinnto0(j, 0) < 0
+                            Do Until RinTbl0(j, 0) < 0
                                 j = j + 1
                             Loop
 
@@ -1017,9 +1017,9 @@ jj3s:
                             i5 = 0
                             Do
                                 For k = 0 To 6
-                                    rinnto0(i5, k) = rinnto0(j, k)
+                                    RinTbl0(i5, k) = RinTbl0(j, k)
                                 Next k
-                                If rinnto0(j, 0) < 0 Then
+                                If RinTbl0(j, 0) < 0 Then
                                     Exit Do
                                 End If
                                 j = j + 1
@@ -1421,9 +1421,9 @@ jj3s:
                                     TFDT.RID = 1
                                     TFDT.L = WK_SOU_NO
                                     TFDT.POJ = 1
-                                    TFDT.R(0) = rinnto0(0, 1) / 100000
-                                    TFDT.R(1) = rinnto0(0, 2) / 100000
-                                    TFDT.R(2) = rinnto0(0, 3) / 100000
+                                    TFDT.R(0) = RinTbl0(0, 1) / 100000
+                                    TFDT.R(1) = RinTbl0(0, 2) / 100000
+                                    TFDT.R(2) = RinTbl0(0, 3) / 100000
 
                                     didx = wk_EP
                                     TFDT_set(wk_EP, wk_CNT, 0)
@@ -1524,7 +1524,7 @@ jj3s:
 
                                     ReDimRinTbl2(False, (i1 + 1) * 6, 6)
                                     j = 0
-                                    Do Until rinnto0(j, 0) < 0
+                                    Do Until RinTbl0(j, 0) < 0
                                         j = j + 1
                                     Loop
 
@@ -1532,9 +1532,9 @@ jj3s:
                                     i5 = 0
                                     Do
                                         For k = 0 To 6
-                                            rinnto0(i5, k) = rinnto0(j, k)
+                                            RinTbl0(i5, k) = RinTbl0(j, k)
                                         Next k
-                                        If rinnto0(j, 0) < 0 Then
+                                        If RinTbl0(j, 0) < 0 Then
                                             Exit Do
                                         End If
                                         j = j + 1
@@ -1662,9 +1662,9 @@ jj3s:
                                         TFDT.L = WK_SOU_NO
                                         TFDT.POJ = 2
                                         TFDT.DCD = RinDC
-                                        TFDT.R(0) = rinnto0(0, 1) / 100000
-                                        TFDT.R(1) = rinnto0(0, 2) / 100000
-                                        TFDT.R(2) = rinnto0(0, 3) / 100000
+                                        TFDT.R(0) = RinTbl0(0, 1) / 100000
+                                        TFDT.R(1) = RinTbl0(0, 2) / 100000
+                                        TFDT.R(2) = RinTbl0(0, 3) / 100000
 
                                         didx = wk_EP
                                         TFDT_set(wk_EP, wk_CNT, 0)

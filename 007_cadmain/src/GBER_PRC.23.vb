@@ -416,7 +416,7 @@ Partial Class GBER_PRC
                             End If
                             'ディクテーションは（Ｒ１）に記憶
                             For L = 0 To 6
-                                RinTbl2(RinN, L) = Rinis(kk, L)
+                                RinTbl2(RinN, L) = RinTbl0(kk, L)
                             Next
                             RinN += 1
                         Next
@@ -468,13 +468,13 @@ Partial Class GBER_PRC
                         Declare_Nclstd.GETFIELD_TFDT(TFDT, WW1(0))
                         WW1(0).L(0) = 0
                         WW1(0).L(0) = 0
-                        WW1(0).R(0) = Rinis(jj, 1) / 100000
-                        WW1(0).R(1) = Rinis(jj, 2) / 100000
-                        WW1(0).R(2) = Rinis(jj, 3) / 100000
-                        WW1(0).R(3) = Rinis(jj, 4) / 100000
-                        If Rinis(jj, 5) > 0 Then
+                        WW1(0).R(0) = RinTbl0(jj, 1) / 100000
+                        WW1(0).R(1) = RinTbl0(jj, 2) / 100000
+                        WW1(0).R(2) = RinTbl0(jj, 3) / 100000
+                        WW1(0).R(3) = RinTbl0(jj, 4) / 100000
+                        If RinTbl0(jj, 5) > 0 Then
                             WW1(0).L(2) = 1
-                            WW1(0).R(4) = Rinis(jj, 5) / 100000
+                            WW1(0).R(4) = RinTbl0(jj, 5) / 100000
                         End If
                         Declare_Nclstd.PUTFIELD_TFDT(TFDT, WW1(0))
                         TFDT_set(PNT_CNT, cnt, 0)
@@ -514,7 +514,7 @@ Partial Class GBER_PRC
                             End If
                             'ディクテーションは（Ｒ１）に記憶
                             For L = 0 To 6
-                                RinTbl2(RinN, L) = Rinis(kk, L)
+                                RinTbl2(RinN, L) = RinTbl0(kk, L)
                             Next
                             RinN += 1
                         Next
@@ -561,14 +561,14 @@ Partial Class GBER_PRC
 
                         WW1(0).L(0) = 0
                         WW1(0).L(0) = 0
-                        WW1(0).R(0) = Rinis(jj, 1) / 100000
-                        WW1(0).R(1) = Rinis(jj, 2) / 100000
-                        WW1(0).R(2) = Rinis(jj, 3) / 100000
-                        WW1(0).R(3) = Rinis(jj, 4) / 100000
+                        WW1(0).R(0) = RinTbl0(jj, 1) / 100000
+                        WW1(0).R(1) = RinTbl0(jj, 2) / 100000
+                        WW1(0).R(2) = RinTbl0(jj, 3) / 100000
+                        WW1(0).R(3) = RinTbl0(jj, 4) / 100000
 
-                        If Rinis(jj, 5) > 0 Then
+                        If RinTbl0(jj, 5) > 0 Then
                             WW1(0).L(2) = 1
-                            WW1(0).R(4) = Rinis(jj, 5) / 100000
+                            WW1(0).R(4) = RinTbl0(jj, 5) / 100000
                         End If
 
                         Declare_Nclstd.PUTFIELD_TFDT(TFDT, WW1(0))
@@ -619,7 +619,7 @@ Partial Class GBER_PRC
                     iptr = Declare_Nclstd.PGetRLine2(CInt(RinN), vecTbl, _RinTbl0)
                     ' The converted base outline is terminated with -1 so the row reader stops
                     ' there.
-                    Rinis(iptr, 0) = -1
+                    RinTbl0(iptr, 0) = -1
 
                     For kk = 1 To CInt(recTbl(0, 0))                            '## 'B'06.06.12
                         '----　図形のチェック　　----------------------------------------

@@ -127,9 +127,9 @@ Partial Friend Class GBER_PRC
 
         PdW = TpGet(BoadFileModule.EP_Save) '幅を取得
         Dim sw As Integer = 0
-        If PD_Tbl.Item(0, 0) = 0 Then
+        If PD_Tbl.IO(0, 0) = 0 Then
             sw = 1
-        ElseIf PdW <> PD_Tbl.Item(1, CInt(PD_Tbl.Item(0, 0))) Then
+        ElseIf PdW <> PD_Tbl.IO(1, CInt(PD_Tbl.IO(0, 0))) Then
             sw = 1
         End If
 

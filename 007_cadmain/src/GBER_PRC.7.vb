@@ -170,7 +170,7 @@ skip25:
                 ' offset left at most one row. These exits return True without reaching RET_, so
                 ' the tables keep their contents.
                 For g = 0 To RinMax
-                    If Me(g, 0) = -1 Then
+                    If RinTbl0(g, 0) = -1 Then
                         RinN = g - 1
                         Exit For
                     End If
@@ -192,7 +192,7 @@ skip25:
                 ReDimRinTbl0(False, RinMax, 6)
                 For g = 0 To RinMax
                     For i12 = 0 To 6
-                        Me(g, i12) = RinTbl2(g, i12)
+                        RinTbl0(g, i12) = RinTbl2(g, i12)
                     Next i12
                     If RinTbl2(g, 0) = -1 Then
                         ar = g - 1
@@ -205,31 +205,31 @@ skip25:
                 ' last row is shorter than the width, the row before it is made straight.
                 If nnix < StRinW Then
                     RinTbl2(ar - 1, 5) = 0
-                    Me(ar - 1, 5) = 0
+                    RinTbl0(ar - 1, 5) = 0
                 End If
 
                 RinLen = 0
                 For g = 0 To RinMax
-                    If Me(g, 0) = -1 Then
+                    If RinTbl0(g, 0) = -1 Then
                         RinTbl2(RinLen, 0) = -1
                         Exit For
                     End If
                     For i12 = 0 To 6
-                        RinTbl2(RinLen, i12) = Me(g, i12)
+                        RinTbl2(RinLen, i12) = RinTbl0(g, i12)
                     Next i12
                     RinLen = RinLen + 1
-                    If g < ar And Me(g, 5) <> 0 Then
+                    If g < ar And RinTbl0(g, 5) <> 0 Then
                         ' Arcs whose radius equals half the width, within 1 unit, are corner arcs.
                         ' A run of three of them with chords and gaps under 0.08 is dropped, and
                         ' row g + 3 starts at row g's end. g + 2 plus Next resumes at g + 3, and g
                         ' < ar - 2 keeps g + 3 inside the table.
-                        If System.Math.Abs(Me(g, 5) - StRinW * 50000) < 1 And g < ar - 2 Then
+                        If System.Math.Abs(RinTbl0(g, 5) - StRinW * 50000) < 1 And g < ar - 2 Then
                             nnix = Sqrt(RinTbl2(g + 1, 3) - RinTbl2(g + 1, 1), RinTbl2(g + 1, 4) - RinTbl2(g + 1, 2)) / 100000!
-                            If nnix < 0.08 And System.Math.Abs(Me(g + 1, 5) - StRinW * 50000) < 1 Then
+                            If nnix < 0.08 And System.Math.Abs(RinTbl0(g + 1, 5) - StRinW * 50000) < 1 Then
                                 nnix = Sqrt(RinTbl2(g + 1, 3) - RinTbl2(g + 2, 1), RinTbl2(g + 1, 4) - RinTbl2(g + 2, 2)) / 100000!
-                                If nnix < 0.08 And System.Math.Abs(Me(g + 2, 5) - StRinW * 50000) < 1 Then
-                                    Me(g + 3, 1) = Me(g, 3)
-                                    Me(g + 3, 2) = Me(g, 4)
+                                If nnix < 0.08 And System.Math.Abs(RinTbl0(g + 2, 5) - StRinW * 50000) < 1 Then
+                                    RinTbl0(g + 3, 1) = RinTbl0(g, 3)
+                                    RinTbl0(g + 3, 2) = RinTbl0(g, 4)
                                     g = g + 2
                                     GoTo Next_g2
                                 End If
@@ -245,8 +245,8 @@ skip25:
                                 If RinLen > 1 Then
                                     If RinTbl2(RinLen - 2, 5) = 0 Then
                                         RinLen = RinLen - 1
-                                        RinTbl2(RinLen - 1, 3) = Me(g, 3)
-                                        RinTbl2(RinLen - 1, 4) = Me(g, 4)
+                                        RinTbl2(RinLen - 1, 3) = RinTbl0(g, 3)
+                                        RinTbl2(RinLen - 1, 4) = RinTbl0(g, 4)
                                     End If
                                 End If
                             End If
@@ -255,8 +255,8 @@ skip25:
                                 If RinLen > 1 Then
                                     If RinTbl2(RinLen - 2, 5) = 0 Then
                                         RinLen = RinLen - 1
-                                        RinTbl2(RinLen - 1, 3) = Me(g, 3)
-                                        RinTbl2(RinLen - 1, 4) = Me(g, 4)
+                                        RinTbl2(RinLen - 1, 3) = RinTbl0(g, 3)
+                                        RinTbl2(RinLen - 1, 4) = RinTbl0(g, 4)
                                     End If
                                 End If
                             End If
@@ -266,7 +266,7 @@ Next_g2:
                 Next g
                 For g = 0 To RinMax
                     For i12 = 0 To 6
-                        Me(g, i12) = RinTbl2(g, i12)
+                        RinTbl0(g, i12) = RinTbl2(g, i12)
                     Next i12
                     If RinTbl2(g, 0) = -1 Then
                         ar = g - 1
@@ -275,33 +275,33 @@ Next_g2:
                 Next g
                 RinLen = 0
                 For g = 0 To RinMax
-                    If Me(g, 0) = -1 Then
+                    If RinTbl0(g, 0) = -1 Then
                         RinTbl2(RinLen, 0) = -1
                         Exit For
                     End If
                     For i12 = 0 To 6
-                        RinTbl2(RinLen, i12) = Me(g, i12)
+                        RinTbl2(RinLen, i12) = RinTbl0(g, i12)
                     Next i12
 
                     RinLen = RinLen + 1
-                    If g < ar And Me(g, 5) <> 0 Then
+                    If g < ar And RinTbl0(g, 5) <> 0 Then
                         ' Three consecutive arcs with radius up to half the width and chords under
                         ' 0.08 become one straight row from row g's end to row g + 3's end. Row g
                         ' also turns straight. g + 3 plus Next resumes at g + 4.
-                        If Me(g, 5) <= StRinW * 50000 And g < ar - 2 Then
-                            nnix = Sqrt(Me(g + 1, 3) - Me(g + 1, 1), Me(g + 1, 4) - Me(g + 1, 2)) / 100000!
-                            If nnix < 0.08 And Me(g + 1, 5) > 0 And Me(g + 1, 5) <= StRinW * 50000 Then
-                                nnix = Sqrt(Me(g + 2, 3) - Me(g + 2, 1), Me(g + 2, 4) - Me(g + 2, 2)) / 100000!
-                                If nnix < 0.08 And Me(g + 2, 5) > 0 And Me(g + 2, 5) <= StRinW * 50000 Then
+                        If RinTbl0(g, 5) <= StRinW * 50000 And g < ar - 2 Then
+                            nnix = Sqrt(RinTbl0(g + 1, 3) - RinTbl0(g + 1, 1), RinTbl0(g + 1, 4) - RinTbl0(g + 1, 2)) / 100000!
+                            If nnix < 0.08 And RinTbl0(g + 1, 5) > 0 And RinTbl0(g + 1, 5) <= StRinW * 50000 Then
+                                nnix = Sqrt(RinTbl0(g + 2, 3) - RinTbl0(g + 2, 1), RinTbl0(g + 2, 4) - RinTbl0(g + 2, 2)) / 100000!
+                                If nnix < 0.08 And RinTbl0(g + 2, 5) > 0 And RinTbl0(g + 2, 5) <= StRinW * 50000 Then
                                     For i12 = 0 To 6
-                                        RinTbl2(RinLen, i12) = Me(g + 3, i12)
+                                        RinTbl2(RinLen, i12) = RinTbl0(g + 3, i12)
                                     Next i12
                                     RinTbl2(RinLen, 5) = 0
                                     RinTbl2(RinLen - 1, 5) = 0
 
                                     RinLen = RinLen + 1
-                                    RinTbl2(RinLen - 1, 1) = Me(g, 3)
-                                    RinTbl2(RinLen - 1, 2) = Me(g, 4)
+                                    RinTbl2(RinLen - 1, 1) = RinTbl0(g, 3)
+                                    RinTbl2(RinLen - 1, 2) = RinTbl0(g, 4)
                                     g = g + 3
                                 End If
                             End If
@@ -376,7 +376,7 @@ Next_g2:
                         WW1(0).R(4) = 0
                     Else
                         WW1(0).L(2) = 1
-                        WW1(0).R(4) = Me(g, 5) / 100000
+                        WW1(0).R(4) = RinTbl0(g, 5) / 100000
                     End If
                     PUTFIELD_TFDT(TFDT, WW1(0))
                     TFDT_set(EP, CNT, 0)

@@ -14,6 +14,26 @@ Partial Friend Class GBER_PRC
 	'別作画ビューソート
 	Private ADD_DISP As Boolean
 	
+	Public PROCESS_CMP As Boolean
+	Public PROCESS_ERR As Boolean
+	Private INS_SW As Short     '補正装置・挿入装置
+	Private PROCESS_SW As Short
+	Private Gin_ERR As Integer
+	Private WKFlg As Short
+	Private LAY_DEL As String
+	Private BK_INDEX As Short          '(終点出力の白地判断用)
+	Private first_sw As Short
+	Private back_text As String
+	Private MacroAddCnt As Integer  '5行目以降累積
+	Private BK_code As Short
+	Private Capcnt As Short
+	Private GBData As String 'MakeGBDATA()で作成する文字列
+	Private bm, bn, bo As Integer 'GBEdit()の分割位置
+	Private Const MacroPre As String = "PELRANO_MACRO_"
+	Private RinW_FLG As Boolean
+	Private Kix As Integer
+	Private CEX_MAX As Short
+	
 	'データテーブル
 	'――（ ファイルテーブル ）――
 	

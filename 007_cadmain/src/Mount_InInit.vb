@@ -349,7 +349,7 @@ ERR_STP:
                 F2.Visible = True
 
             Case 1 'EXIT
-                JOURNAL_PUT(Common.UpgradeUtility.ResourcesGetString(2513))
+                JOURNAL_PUT(Common.UpgradeUtility.ResourcesGetString(2513), -1, -1)
                 MENU_code = 999
                 MSG_DISP(MENU_code)
                 MENU_NAME_DISP()

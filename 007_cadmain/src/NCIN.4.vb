@@ -71,7 +71,7 @@ LABEL_getrec:
 		Label12.Text = UpgradeUtility.ResourcesGetString(7705)
 		Label4.Text = UpgradeUtility.ResourcesGetString(7706)
 		Cmd0.Text = UpgradeUtility.ResourcesGetString(7707)
-		Label20(1).Text = Left(Trim(UpgradeUtility.ResourcesGetString(77)), 4)
+		Label20(1).Text = VB.Left(Trim(UpgradeUtility.ResourcesGetString(77)), 4)
 		F1.Text = UpgradeUtility.ResourcesGetString(344)
 		F2.Text = UpgradeUtility.ResourcesGetString(2064)
 		L5.Text = UpgradeUtility.ResourcesGetString(2059)
@@ -440,4 +440,13 @@ Cmd1_Err:
 		MsgBox(ErrorToString(), MsgBoxStyle.OkOnly + MsgBoxStyle.Information, UpgradeUtility.ResourcesGetString(1562))
 		Resume Next
 	End Sub
+
+	'ファイルが開けなかったエラー(名前不正・無し・使用中・アクセス不可・パス無し)
+	Private Function FileOpenError() As Boolean
+		Select Case Err.Number
+			Case 52, 53, 55, 70, 75, 76
+				Return True
+		End Select
+		Return False
+	End Function
 End Class

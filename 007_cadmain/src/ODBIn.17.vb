@@ -146,13 +146,13 @@ Partial Public Class ODBIn
                 ' Straight segments shorter than 0.0001 in both axes are dropped, so the offset
                 ' never sees zero-length edges.
                 If (System.Math.Abs(RinTbl(2, PL) - RinTbl(2, i)) > 0.0001 Or System.Math.Abs(RinTbl(3, PL) - RinTbl(3, i)) > 0.0001) Then
-                    set_RinTbl1(RinLen, 0, 0)
+                    RinTbl1(RinLen, 0) = 0
                     ' Coordinates are scaled by DLN before offsetting. Example: 1.5 becomes
                     ' 150000. They are divided back by DLN when written.
-                    set_RinTbl1(RinLen, 1, RinTbl(2, PL) * DLN)
-                    set_RinTbl1(RinLen, 2, RinTbl(3, PL) * DLN)
-                    set_RinTbl1(RinLen, 3, RinTbl(2, i) * DLN)
-                    set_RinTbl1(RinLen, 4, RinTbl(3, i) * DLN)
+                    RinTbl1(RinLen, 1) = RinTbl(2, PL) * DLN
+                    RinTbl1(RinLen, 2) = RinTbl(3, PL) * DLN
+                    RinTbl1(RinLen, 3) = RinTbl(2, i) * DLN
+                    RinTbl1(RinLen, 4) = RinTbl(3, i) * DLN
                     RinLen = RinLen + 1
                 End If
             ElseIf (RinTbl(1, PL) > 0 And RinTbl(1, i) = 0) Then
@@ -161,31 +161,31 @@ Partial Public Class ODBIn
                 old_X = System.Math.Sqrt((RinTbl(2, PL) - RinTbl(2, i)) * (RinTbl(2, PL) - RinTbl(2, i)) + (RinTbl(3, PL) - RinTbl(3, i)) * (RinTbl(3, PL) - RinTbl(3, i))) * DLN
                 Angle0 = PSCangle(RinTbl(2, PL), RinTbl(3, PL), RinTbl(2, s), RinTbl(3, s))
                 buf = PSCangle(RinTbl(2, PL), RinTbl(3, PL), RinTbl(2, i), RinTbl(3, i))
-                set_RinTbl1(RinLen, 0, 1)
-                set_RinTbl1(RinLen, 1, RinTbl(2, PL) * DLN)
-                set_RinTbl1(RinLen, 2, RinTbl(3, PL) * DLN)
-                set_RinTbl1(RinLen, 3, old_X)
+                RinTbl1(RinLen, 0) = 1
+                RinTbl1(RinLen, 1) = RinTbl(2, PL) * DLN
+                RinTbl1(RinLen, 2) = RinTbl(3, PL) * DLN
+                RinTbl1(RinLen, 3) = old_X
                 ' Angles are stored in hundredths of a degree. Example: pi/2 radians gives 9000.
-                set_RinTbl1(RinLen, 4, Angle0 / System.Math.PI * 18000)
-                set_RinTbl1(RinLen, 5, buf / System.Math.PI * 18000)
+                RinTbl1(RinLen, 4) = Angle0 / System.Math.PI * 18000
+                RinTbl1(RinLen, 5) = buf / System.Math.PI * 18000
                 If (RinTbl(1, PL) = 1) Then
-                    set_RinTbl1(RinLen, 6, 0)
+                    RinTbl1(RinLen, 6) = 0
                 Else
-                    set_RinTbl1(RinLen, 6, 1)
+                    RinTbl1(RinLen, 6) = 1
                 End If
                 RinLen = RinLen + 1
             End If
         Next i
         If (RinLen > 0) Then
             ' Column 0 of -1 terminates the table for PSCplygof and the read loops.
-            set_RinTbl1(RinLen, 0, -1)
+            RinTbl1(RinLen, 0) = -1
             RinMax = RinLen + 1
             ReDimRinTbl0(False, RinMax, 7)
             MAXP = RinW * DLN
             If LL > 0 Then MAXP = -MAXP
             Call PSCplygof(MAXP, _RinTbl1, _RinTbl0)
             For i = 0 To RinMax
-                If Me(i, 0) = -1 Then
+                If RinTbl0(i, 0) = -1 Then
                     RinLen = i - 1
                     Exit For
                 End If
@@ -200,7 +200,7 @@ Partial Public Class ODBIn
             Angle0 = 0 : Angle1 = old_Y
 
             For i = 0 To RinMax
-                If get_RinTbl1(i, 0) = -1 Then Exit For
+                If RinTbl1(i, 0) = -1 Then Exit For
                 TFDT.Initialize()
                 TFDT.flg = 1
                 TFDT.DCD = RinCode
@@ -226,7 +226,7 @@ Partial Public Class ODBIn
                     If EP = EPS Then
                         TFDT.RID = 2 '始点
                     Else
-                        If get_RinTbl1(i + 1, 0) = -1 Then
+                        If RinTbl1(i + 1, 0) = -1 Then
                             TFDT.RID = 4 '終点
                         Else
                             TFDT.RID = 3 '通過点
@@ -236,14 +236,14 @@ Partial Public Class ODBIn
 
                 TFDT.typ = 9
                 If i = 0 Then
-                    old_X = get_RinTbl1(i, 1)
-                    old_Y = get_RinTbl1(i, 2)
+                    old_X = RinTbl1(i, 1)
+                    old_Y = RinTbl1(i, 2)
                 End If
                 WW1(0).Initialize()
                 GETFIELD_TFDT(TFDT, WW1(0))
                 WW1(0).L(0) = 0 '点移動
-                WW1(0).R(0) = get_RinTbl1(i, 1) / DLN
-                WW1(0).R(1) = get_RinTbl1(i, 2) / DLN
+                WW1(0).R(0) = RinTbl1(i, 1) / DLN
+                WW1(0).R(1) = RinTbl1(i, 2) / DLN
                 ' Each record after the first starts at the end point just written, so consecutive
                 ' records chain without a gap.
                 If i <> 0 Then
@@ -252,34 +252,34 @@ Partial Public Class ODBIn
                         WW1(0).R(1) = sy
                     End If
                 End If
-                WW1(0).R(2) = get_RinTbl1(i, 3) / DLN
-                WW1(0).R(3) = get_RinTbl1(i, 4) / DLN
-                If get_RinTbl1(i, 5) = 0 Then
+                WW1(0).R(2) = RinTbl1(i, 3) / DLN
+                WW1(0).R(3) = RinTbl1(i, 4) / DLN
+                If RinTbl1(i, 5) = 0 Then
                     WW1(0).L(2) = 0 '直線
                     WW1(0).R(4) = 0
                 Else
                     WW1(0).L(2) = 1 '円弧
-                    WW1(0).R(4) = get_RinTbl1(i, 5) / DLN
+                    WW1(0).R(4) = RinTbl1(i, 5) / DLN
                 End If
                 WW1(0).L(1) = eo '閾値
                 PUTFIELD_TFDT(TFDT, WW1(0))
                 sx = TFDT.R2 : sy = TFDT.R3
-                If TFDT.RID = 4 Or get_RinTbl1(i + 1, 0) = -1 Then
+                If TFDT.RID = 4 Or RinTbl1(i + 1, 0) = -1 Then
                     If WW1(0).L(2) = 1 Then
                         ' An arc ending within 0.01 scaled units of the first start point already
                         ' closes the contour.
-                        If System.Math.Abs(get_RinTbl1(i, 3) - old_X) < 0.01 And System.Math.Abs(get_RinTbl1(i, 4) - old_Y) < 0.01 Then GoTo SHR1
+                        If System.Math.Abs(RinTbl1(i, 3) - old_X) < 0.01 And System.Math.Abs(RinTbl1(i, 4) - old_Y) < 0.01 Then GoTo SHR1
                     End If
-                    If WW1(0).L(2) = 1 Or get_RinTbl1(i, 3) <> old_X Or get_RinTbl1(i, 4) <> old_Y Then
+                    If WW1(0).L(2) = 1 Or RinTbl1(i, 3) <> old_X Or RinTbl1(i, 4) <> old_Y Then
                         ' A gap over 10 scaled units (0.0001 drawing units), or any arc end, keeps
                         ' the last record as a pass-through point. A separate closing line follows
                         ' below.
-                        If WW1(0).L(2) = 1 Or System.Math.Abs(get_RinTbl1(i, 3) - old_X) > 10 Or System.Math.Abs(get_RinTbl1(i, 4) - old_Y) > 10 Then
+                        If WW1(0).L(2) = 1 Or System.Math.Abs(RinTbl1(i, 3) - old_X) > 10 Or System.Math.Abs(RinTbl1(i, 4) - old_Y) > 10 Then
                             rc = TFDT.RID
                             TFDT.RID = 3
                         Else
-                            set_RinTbl1(i, 3, old_X)
-                            set_RinTbl1(i, 4, old_Y)
+                            RinTbl1(i, 3) = old_X
+                            RinTbl1(i, 4) = old_Y
                         End If
                     End If
                 End If
@@ -316,8 +316,8 @@ SHR1:
                         WW1(0).Initialize()
                         GETFIELD_TFDT(TFDT, WW1(0))
                         WW1(0).L(0) = 0 '点移動
-                        WW1(0).R(0) = get_RinTbl1(i, 3) / DLN
-                        WW1(0).R(1) = get_RinTbl1(i, 4) / DLN
+                        WW1(0).R(0) = RinTbl1(i, 3) / DLN
+                        WW1(0).R(1) = RinTbl1(i, 4) / DLN
                         WW1(0).R(2) = old_X / DLN
                         WW1(0).R(3) = old_Y / DLN
                         WW1(0).L(2) = 0 '直線

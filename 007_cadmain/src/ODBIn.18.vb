@@ -15,11 +15,6 @@ Partial Public Class ODBIn
     '-------------------------------------------------------------------
     ' Define 
     '-------------------------------------------------------------------
-    ''' <summary>
-    ''' 2π/3, or 120 degrees, is the widest arc written as one piece. Wider arcs are stepped by this
-    ''' amount.
-    ''' </summary>
-    Private Const SANG As Double = 2.0943951023931953
     '-------------------------------------------------------------------
     ' Function Name : PkgOutlineSPut
     ' 機  能: パッケージ <- パッケージ外形線

@@ -1,6 +1,8 @@
 Partial Public Class ODBIn
     Inherits System.Windows.Forms.Form
 
+    Private eq As Short     'サーフェース中(S～SE)
+
     'フィーチャーレコード変換
     Private Function FeatureCnv( _
             ByVal Lno As Integer, _

@@ -264,7 +264,7 @@ Partial Friend Class ONE_P
             If License.PROTECT_K_SW <> 0 Then
                 ' Writes TFDT, then removes the LDL and LLL files that share the board's base
                 ' name.
-                Call WRITE_TFDT(1, B_FILE_NAME)
+                Call PCB_SAVE(1, B_FILE_NAME)
                 OK_node = ChangeExtention(B_FILE_NAME, "LDL")
                 Call FileDelete(OK_node)
                 OK_node = ChangeExtention(B_FILE_NAME, "LLL")
@@ -318,7 +318,7 @@ Partial Friend Class ONE_P
             GlobalMemoryStatus(lpBuffer0)
             '-----
             If (PayViewer And &H40) <> 0 Then
-                Call WRITE_TFDT(1, B_FILE_NAME)
+                Call PCB_SAVE(1, B_FILE_NAME)
                 '2007/12/19 
                 If My.Forms.MIRACLE_1.BH_T.Checked = False Then My.Forms.MIRACLE_1.BH_T.Checked = True
                 If My.Forms.MIRACLE_1.BH_B.Checked = False Then My.Forms.MIRACLE_1.BH_B.Checked = True

@@ -6,7 +6,7 @@ Imports Common
 Imports Common.PathUtility
 Imports Common.FileUtility
 Imports Common.UpgradeUtility
-Imports DataSetLibrary.DataSet
+Imports DataSetLibrary.FilePackage.FileLyoutModule
 Imports DataSetLibrary.FilePackage
 
 Partial Friend Class ONE_P

@@ -284,7 +284,7 @@ Partial Friend Class ONE_P
 						
 					End If
 					
-					CROSS_CUR_MOVE(CROSS_CH, DATA1, DATA2)
+					CROSS_CUR_MOVE(Vb6Enum_MODULE.CursorType.Cross, DATA1, DATA2)
 					
 				End If
 			End If

@@ -57,18 +57,6 @@ Partial Friend Class frmDXF
     Private DxfMCheck As Byte
 
     ''' <summary>
-    ''' SunSet is a value type, so changing a copy taken out of SunList leaves the array unchanged;
-    ''' write through SunList(i) instead.
-    ''' </summary>
-    Private Structure SunSet
-        Public Yno As Long
-        Public X1 As Single
-        Public Y1 As Single
-        Public X2 As Single
-        Public Y2 As Single
-        Public Deg As Single
-    End Structure
-    ''' <summary>
     ''' Arrays declared without bounds, here and below, are Nothing until ReDim sizes them, and
     ''' reading one before that throws.
     ''' </summary>
