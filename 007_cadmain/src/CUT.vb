@@ -179,7 +179,7 @@ Friend Class CUT
         SetCharset(Me)
         ' Lines up the right edge with MIRACLE_1's right edge, inset by 3 p_twip.
         Me.Left = CInt(MIRACLE_1.Left + MIRACLE_1.Width - Me.Width - 3 * p_twip)
-        CUT.Top = System.Windows.Forms.Screen.PrimaryScreen.Bounds.Width * 2
+        Me.Top = System.Windows.Forms.Screen.PrimaryScreen.Bounds.Width * 2
 
         IM(0).Top = 0
         IM(0).Left = 0

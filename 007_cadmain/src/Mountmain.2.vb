@@ -200,8 +200,7 @@ pend:
 		Dim Pnt As Short
 		Dim Bufa As Single
 
-        ' This layout writes to the path from the open dialog, not the save dialog.
-        rtn = CD1Open.FileName
+        rtn = CD1Save.FileName
         FileOpen(1, rtn, OpenMode.Output)
 
         ' A header line from resource 670 comes before the part rows.
@@ -348,8 +347,7 @@ pend:
 		Dim len1, Pnt As Short
 		Dim bufa, Bptn As Single
 
-        ' This layout also takes its output path from the open dialog.
-        rtn = CD1Open.FileName
+        rtn = CD1Save.FileName
         FileOpen(1, rtn, OpenMode.Output)
         For Pnt = 0 To Parts2
             'PN

@@ -15,7 +15,6 @@ Partial Friend Class Mountmain
     ' *******************************
     '        実装参照         (8 \mount\mountmain.frm)
     ' *******************************
-    Const PAI2 As Double = 6.283185307179586 '2π
     ''' <summary>
     ''' Comb sort of Dplay(0..Parts2) by the key chosen with Srtf; it also marks the active header
     ''' red. It is not stable, so rows equal on every key may end in any order.

@@ -550,9 +550,9 @@ ERR_Renamed:
             Call FileUtility.FileDelete(NewFile)
             Select Case List1.Text
                 Case UpgradeUtility.ResourcesGetString(4990) ' タッチホール
-                    Call MountTouhou()
+                    Call MountPrinoZo()
                 Case UpgradeUtility.ResourcesGetString(4396) ' 当て駒
-                    Call MountTalrodexOki()
+                    Call MountAlnerex()
                 Case UpgradeUtility.ResourcesGetString(4397) ' ダミー１
                     If PartsLenck(20) Then Return
                     Call MountDumy1()

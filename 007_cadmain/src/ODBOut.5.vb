@@ -59,7 +59,7 @@ Partial Public Class ODBOut
         RList.Clear()
 
         ' i is the side. 0 reads the records indexed by TF_IX(270) and 1 those of TF_IX(271), and
-        ' the same i picks get_SP(i)/get_EP(i) of each pad group.
+        ' the same i picks SP(i)/EP(i) of each pad group.
         For i = 0 To 1
             TF_Limit1 = TF_IX(270 + i)
             ttmp = TF_Limit1.SP
@@ -70,14 +70,14 @@ Partial Public Class ODBOut
                     ' A flagged record with IID 9 holds the next index to read in R(0). The jump
                     ' to NEXT_TF skips the + 1 below.
                     If TFDT.IID = 9 Then
-                        ttmp = TFDT.get_R(0)
+                        ttmp = TFDT.R(0)
                         GoTo NEXT_TF
                     ElseIf TFDT.IID = 11 Or TFDT.IID = 12 Then
-                        tmp1 = TFDT.get_R(7)  'ｸﾞﾙｰﾌﾟﾃﾞｰﾀの位置
+                        tmp1 = TFDT.R(7)  'ｸﾞﾙｰﾌﾟﾃﾞｰﾀの位置
                         TF_Limit2 = BF_IX(tmp1)
-                        tmp2 = TF_Limit2.get_SP(i)
-                        ' Pads are read from get_SP(i) up to, but not including, get_EP(i).
-                        Do While tmp2 < TF_Limit2.get_EP(i)
+                        tmp2 = TF_Limit2.SP(i)
+                        ' Pads are read from SP(i) up to, but not including, EP(i).
+                        Do While tmp2 < TF_Limit2.EP(i)
                             BTFDT = BTF_DT(tmp2)
                             If BTFDT.typ = 14 Or BTFDT.typ = 2 Or BTFDT.typ = 13 Then
                                 FootPrint = ""
@@ -212,26 +212,26 @@ NEXT_TF:
                                                 RList.Remove(bunridx)
 
                                                 TFDT = TF_DT(rctb(pntbuf).bsr)
-                                                rootbtf = TFDT.get_R(0)
-                                                rooty = TFDT.get_R(1)
+                                                rootbtf = TFDT.R(0)
+                                                rooty = TFDT.R(1)
                                                 Dim myrot As Double
                                                 ' R(2) is the component rotation in radians, as
                                                 ' Math.Cos and Math.Sin take it.
-                                                myrot = TFDT.get_R(2)
+                                                myrot = TFDT.R(2)
 
                                                 BTFDT = BTF_DT(rctb(pntbuf).psr)
                                                 Dim bRoot As Double
                                                 Dim mybrot As Double
-                                                bRoot = BTFDT.get_R(0)
-                                                mybrot = BTFDT.get_R(1)
+                                                bRoot = BTFDT.R(0)
+                                                mybrot = BTFDT.R(1)
 
                                                 Dim ttmp2 As Double
                                                 Dim ttmp3 As Double
                                                 ' Pad offset plus component origin: offset (2, 0) on
                                                 ' origin (10, 5) gives (12, 5) before RotateAbsPoint
                                                 ' is applied with the component rotation.
-                                                ttmp2 = BTFDT.get_R(0) + rootbtf
-                                                ttmp3 = BTFDT.get_R(1) + rooty
+                                                ttmp2 = BTFDT.R(0) + rootbtf
+                                                ttmp3 = BTFDT.R(1) + rooty
                                                 Dim Rcos As Double
                                                 Dim Rsin As Double
                                                 Rcos = Math.Cos(myrot)
@@ -356,13 +356,13 @@ NEXT_TF:
                                                                                     bunidnt = 1
                                                                                 End If
 
-                                                                                TF_Limit2 = BF_IX(TFDT.get_R(7))
-                                                                                tmp1 = TF_Limit2.get_SP(bunidnt)
+                                                                                TF_Limit2 = BF_IX(TFDT.R(7))
+                                                                                tmp1 = TF_Limit2.SP(bunidnt)
 
-                                                                                TF_Limit2 = BF_IX(TFDT.get_R(7))
-                                                                                tmp2 = TF_Limit2.get_EP(bunidnt)
+                                                                                TF_Limit2 = BF_IX(TFDT.R(7))
+                                                                                tmp2 = TF_Limit2.EP(bunidnt)
 
-                                                                                ' This search runs through get_EP(bunidnt) inclusive
+                                                                                ' This search runs through EP(bunidnt) inclusive
                                                                                 ' and skips the pad itself.
                                                                                 For ttmp = tmp1 To tmp2
                                                                                     If ttmp <> rctb(pntbuf).psr Then
@@ -371,8 +371,8 @@ NEXT_TF:
                                                                                             ' 0.001 of this pad's R(0)/R(1) on both axes, counts
                                                                                             ' as part of this pin when its layer attribute fits
                                                                                             ' the side.
-                                                                                            If Math.Abs(BTF_DT(ttmp).get_R(0) - (bRoot)) < 0.001 And _
-                                                                                               Math.Abs(BTF_DT(ttmp).get_R(1) - (mybrot)) < 0.001 Then
+                                                                                            If Math.Abs(BTF_DT(ttmp).R(0) - (bRoot)) < 0.001 And _
+                                                                                               Math.Abs(BTF_DT(ttmp).R(1) - (mybrot)) < 0.001 Then
 
                                                                                                 layerid = 0
                                                                                                 ' layerid stays 0 when no Pcnv row has this layer,
@@ -748,13 +748,13 @@ PIN_SET:
                 ' TFBase keeps the component index because ttmp is reused as the loop variable of
                 ' the layer search below.
                 TFBase = ttmp
-                rootbtf = TFDT.get_R(0)
-                rooty = TFDT.get_R(1)
+                rootbtf = TFDT.R(0)
+                rooty = TFDT.R(1)
                 Dim myrot As Double
-                myrot = TFDT.get_R(2)
+                myrot = TFDT.R(2)
                 ' R(7) is the position of the component's pad group in BF_IX, as in the first
                 ' pass.
-                rootx = TFDT.get_R(7)
+                rootx = TFDT.R(7)
 
                 bunridx = StrSep(RList(i), "/", 2)
                 TFPad = CSng(bunridx)
@@ -837,10 +837,10 @@ PIN_SET:
                                         Dim ttmp2 As Double
                                         Dim ttmp3 As Double
 
-                                        root2bn = BTFDT.get_R(0)
-                                        root2bl = BTFDT.get_R(1)
-                                        ttmp2 = BTFDT.get_R(0) + rootbtf
-                                        ttmp3 = BTFDT.get_R(1) + rooty
+                                        root2bn = BTFDT.R(0)
+                                        root2bl = BTFDT.R(1)
+                                        ttmp2 = BTFDT.R(0) + rootbtf
+                                        ttmp3 = BTFDT.R(1) + rooty
                                         Dim Rcos As Double
                                         Dim Rsin As Double
                                         Rcos = Math.Cos(myrot)
@@ -857,10 +857,10 @@ PIN_SET:
                                             bunidnt = 1
                                         End If
                                         TF_Limit2 = BF_IX(rootx)
-                                        tmp1 = TF_Limit2.get_SP(bunidnt)
+                                        tmp1 = TF_Limit2.SP(bunidnt)
 
                                         TF_Limit2 = BF_IX(rootx)
-                                        tmp2 = TF_Limit2.get_EP(bunidnt)
+                                        tmp2 = TF_Limit2.EP(bunidnt)
 
                                         For ttmp = tmp1 To tmp2
                                             If ttmp <> TFPad Then
@@ -868,8 +868,8 @@ PIN_SET:
                                                     ' Candidates are compared with ttmp2/ttmp3, the
                                                     ' position after RotateAbsPoint, within 0.001 on
                                                     ' both axes.
-                                                    If Math.Abs(BTF_DT(ttmp).get_R(0) - (ttmp2)) < 0.001 And _
-                                                       Math.Abs(BTF_DT(ttmp).get_R(1) - (ttmp3)) < 0.001 Then
+                                                    If Math.Abs(BTF_DT(ttmp).R(0) - (ttmp2)) < 0.001 And _
+                                                       Math.Abs(BTF_DT(ttmp).R(1) - (ttmp3)) < 0.001 Then
 
                                                         layerid = 0
                                                         For tmp3 = 1 To Pcnv(0).PNo

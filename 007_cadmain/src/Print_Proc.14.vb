@@ -371,6 +371,8 @@ Partial Public Class Print_Proc
         LayerCombo.Visible = False
     End Sub
 
+    Private fw As String = ""
+
     Private Sub LayerCombo_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles LayerCombo.KeyPress
         Dim st As Short
         Dim sp As Short

@@ -118,11 +118,11 @@ Partial Public Class Print_Proc
                 PF_IX(CInt(i)).KASI = 0
             Next
             PB_IX(0).flg = 1
-            PB_IX(0).set_SP(0, 2)
-            PB_IX(0).set_EP(0, 0)
+            PB_IX(0).SP(0) = 2
+            PB_IX(0).EP(0) = 0
             PB_IX(1).flg = 1
-            PB_IX(1).set_SP(0, 1)
-            PB_IX(1).set_EP(0, 1)
+            PB_IX(1).SP(0) = 1
+            PB_IX(1).EP(0) = 1
             Exit Sub
         End If
         myPanel.Clear(System.Drawing.Color.White)
@@ -144,14 +144,14 @@ Partial Public Class Print_Proc
         file.Open(FILE_NM)
         ' If the pattern has no data, the panel stays cleared to white.
         If BFIX.flg = 1 Then
-            For i = BFIX.get_SP(0) + 1 To BFIX.get_EP(0) Step 1
+            For i = BFIX.SP(0) + 1 To BFIX.EP(0) Step 1
                 file.GetData(bfdt, CInt(i))
                 DeCryptBuf2(Len(bfdt), bfdt, 0)
                 If bfdt.flg = 1 Then
                     If bfdt.IID = 9 Then
-                        ' An IID 9 record moves the loop counter to get_R(0), so reading resumes
+                        ' An IID 9 record moves the loop counter to R(0), so reading resumes
                         ' after that position.
-                        i = bfdt.get_R(0)
+                        i = bfdt.R(0)
 
                     Else
                         ' PB_DT is filled from index 1 and grows in steps of 100.
@@ -174,10 +174,10 @@ Partial Public Class Print_Proc
         PF_IX(1).EP = CHR_CNT
         file.Close()
 
-        sPOS(0) = BFIX.get_x1(0) / 0.7
-        sPOS(1) = BFIX.get_y1(0) / 0.7
-        sPOS(2) = BFIX.get_x2(0) / 0.7
-        sPOS(3) = BFIX.get_y2(0) / 0.7
+        sPOS(0) = BFIX.x1(0) / 0.7
+        sPOS(1) = BFIX.y1(0) / 0.7
+        sPOS(2) = BFIX.x2(0) / 0.7
+        sPOS(3) = BFIX.y2(0) / 0.7
 
         Dim X As Double = sPOS(2) - sPOS(0)
         Dim Y As Double = sPOS(3) - sPOS(1)

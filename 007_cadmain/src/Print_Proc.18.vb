@@ -74,27 +74,27 @@ Partial Class Print_Proc
                  FR_TO(0) = HoleSetTbl(i1).ft(0) And FR_TO(1) = HoleSetTbl(i1).ft(1) Then
                     bp = CInt(DCD_to_BP(i1) - 1)
                     '型マーク
-                    If S_BF_IX(bp).flg > 0 And Chr(S_BF_IX(bp).get_B_NM(0)) = "@" Then
-                        THR = S_BF_IX(bp).get_y2(0) - S_BF_IX(bp).get_y1(0)
+                    If S_BF_IX(bp).flg > 0 And Chr(S_BF_IX(bp).B_NM(0)) = "@" Then
+                        THR = S_BF_IX(bp).y2(0) - S_BF_IX(bp).y1(0)
                         If THR > MaxR Then MaxR = THR
-                        THR = S_BF_IX(bp).get_x2(0) - S_BF_IX(bp).get_x1(0)
+                        THR = S_BF_IX(bp).x2(0) - S_BF_IX(bp).x1(0)
                         If THR > MaxR Then MaxR = THR
                     End If
                 End If
             Next i1
         End If
 
-        For i1 = 1 To CInt(S_BF_IX(0).get_SP(0) - 1)
+        For i1 = 1 To CInt(S_BF_IX(0).SP(0) - 1)
             '型マーク
             If S_BF_IX(i1).flg > 0 Then
 
                 If Kind = 0 Then
-                    If Chr(S_BF_IX(i1).get_B_NM(0)) <> "@" Then Continue For
+                    If Chr(S_BF_IX(i1).B_NM(0)) <> "@" Then Continue For
                 Else
                     Dim LH As Single
                     Dim LWD As Single
-                    LH = S_BF_IX(i1).get_y2(0) - S_BF_IX(i1).get_y1(0)
-                    LWD = S_BF_IX(i1).get_x2(0) - S_BF_IX(i1).get_x1(0)
+                    LH = S_BF_IX(i1).y2(0) - S_BF_IX(i1).y1(0)
+                    LWD = S_BF_IX(i1).x2(0) - S_BF_IX(i1).x1(0)
                     If LH > LWD Then MaxR = LH Else MaxR = LWD
                 End If
 
@@ -104,45 +104,45 @@ Partial Class Print_Proc
                 ' mark of 12 give 0.5. For Kind 1, MaxR is each shape's own larger side, so each
                 ' shape fills MarkLeng by itself.
                 MTHR2 = MarkLeng / MaxR
-                i2 = CInt(S_BF_IX(i1).get_SP(0))
-                While (i2 < S_BF_IX(i1).get_EP(0))
+                i2 = CInt(S_BF_IX(i1).SP(0))
+                While (i2 < S_BF_IX(i1).EP(0))
                     If S_BTF_DT(i2).flg = 1 Then
                         BTFDT = S_BTF_DT(i2)
 
                         ' An IID 9 entry is a jump. R(0) holds the absolute index to continue
                         ' from, and Continue While skips the i2 + 1 step.
                         If BTFDT.IID = 9 Then
-                            i2 = CInt(BTFDT.get_R(0))
+                            i2 = CInt(BTFDT.R(0))
                             Continue While
                         Else
                             ' The number of R fields scaled depends on typ. Types not listed keep
                             ' their values.
                             Select Case BTFDT.typ
                                 Case 1, 5, 9
-                                    BTFDT.set_R(0, BTFDT.get_R(0) * MTHR2)
-                                    BTFDT.set_R(1, BTFDT.get_R(1) * MTHR2)
-                                    BTFDT.set_R(2, BTFDT.get_R(2) * MTHR2)
-                                    BTFDT.set_R(3, BTFDT.get_R(3) * MTHR2)
+                                    BTFDT.R(0) = BTFDT.R(0) * MTHR2
+                                    BTFDT.R(1) = BTFDT.R(1) * MTHR2
+                                    BTFDT.R(2) = BTFDT.R(2) * MTHR2
+                                    BTFDT.R(3) = BTFDT.R(3) * MTHR2
                                     If BTFDT.typ <> 5 Then
                                         ' Types 1 and 9 also scale R(6) when the unpacked L(1) is
                                         ' 1. The record is unpacked into WW1(0) and packed back so
                                         ' that change is kept.
                                         Declare_Nclstd.GETFIELD_TFDT(BTFDT, WW1(0))
                                         If WW1(0).L(1) = 1 Then
-                                            BTFDT.set_R(6, BTFDT.get_R(6) * MTHR2) 'default KIND = 1の場合に設定する項目
+                                            BTFDT.R(6) = BTFDT.R(6) * MTHR2 'default KIND = 1の場合に設定する項目
                                         End If
                                         Declare_Nclstd.PUTFIELD_TFDT(BTFDT, WW1(0))
                                     End If
                                 Case 2, 13
-                                    BTFDT.set_R(0, BTFDT.get_R(0) * MTHR2)
-                                    BTFDT.set_R(1, BTFDT.get_R(1) * MTHR2)
+                                    BTFDT.R(0) = BTFDT.R(0) * MTHR2
+                                    BTFDT.R(1) = BTFDT.R(1) * MTHR2
                                 Case 3, 4
-                                    BTFDT.set_R(0, BTFDT.get_R(0) * MTHR2)
-                                    BTFDT.set_R(1, BTFDT.get_R(1) * MTHR2)
-                                    BTFDT.set_R(2, BTFDT.get_R(2) * MTHR2)
+                                    BTFDT.R(0) = BTFDT.R(0) * MTHR2
+                                    BTFDT.R(1) = BTFDT.R(1) * MTHR2
+                                    BTFDT.R(2) = BTFDT.R(2) * MTHR2
                                 Case 6
-                                    BTFDT.set_R(0, BTFDT.get_R(0) * MTHR2)
-                                    BTFDT.set_R(1, BTFDT.get_R(1) * MTHR2)
+                                    BTFDT.R(0) = BTFDT.R(0) * MTHR2
+                                    BTFDT.R(1) = BTFDT.R(1) * MTHR2
                             End Select
 
                             S_BTF_DT(i2) = BTFDT

@@ -361,6 +361,48 @@ ERR1:
     End Sub
 
     '-----------------------------------------------------------------------
+    '   SOUNM_SelectedIndexChanged(eventSender,eventArgs)
+    '   ﾚｲﾔｻｰﾁ名の選択：SLayerListの行SLLNOと図面TNOのレイヤ(WS_NO/WS_NM/WS_ZOK)に入れる
+    '-----------------------------------------------------------------------
+    Private Sub SOUNM_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles SOUNM.SelectedIndexChanged
+        Dim i As Integer
+        If SOUNM.SelectedIndex < 0 Or SLLNO < 0 Or SLLNO >= SLayerList.Items.Count Then Exit Sub
+        If SOUNM.SelectedItem.ToString = ResourcesGetString(4523) Then '-- 削除 --
+            '最後の空行は残す
+            If SLLNO < SLayerList.Items.Count - 1 Then
+                SLayerList.Items(SLLNO).Remove()
+                For i = SLLNO + 1 To 39
+                    WS_NO(i, TNO) = WS_NO(i + 1, TNO)
+                    WS_NM(i, TNO) = WS_NM(i + 1, TNO)
+                    WS_ZOK(i, TNO) = WS_ZOK(i + 1, TNO)
+                Next i
+                WS_NO(40, TNO) = 0
+                WS_NM(40, TNO) = CStr(0)
+                WS_ZOK(40, TNO) = 0
+            End If
+        Else
+            If SLLNO >= 40 Then
+                Beep()
+                MsgBox(ResourcesGetString(4570))
+                SOUNM.Visible = False
+                Exit Sub
+            End If
+            SLayerList.Items(SLLNO).Text = CStr(LayerTotalList.ElementAt(SOUNM.SelectedIndex).Key)
+            SLayerList.Items(SLLNO).SubItems(1).Text = LayerTotalList.ElementAt(SOUNM.SelectedIndex).Value
+            WS_NO(SLLNO + 1, TNO) = LayerTotalList.ElementAt(SOUNM.SelectedIndex).Key
+            WS_NM(SLLNO + 1, TNO) = LayerTotalList.ElementAt(SOUNM.SelectedIndex).Value
+            WS_ZOK(SLLNO + 1, TNO) = DataSetLibrary.DataSet.Instance.Atr.GetLayerZnoFromName(WS_NM(SLLNO + 1, TNO))
+            '空行を選んだ時は次の空行を足す
+            If SLLNO = SLayerList.Items.Count - 1 Then
+                SLayerList.Items.Add("").SubItems.Add("")
+            End If
+        End If
+        WSCnt(TNO) = SLayerList.Items.Count - 1
+        UpFlg = True
+        SOUNM.Visible = False
+    End Sub
+
+    '-----------------------------------------------------------------------
     '   PMark_Fname_MouseDown(eventSender,eventArgs)
     '   部品実装データFile入力
     '-----------------------------------------------------------------------

@@ -5,10 +5,6 @@ Imports DataSetLibrary
 Partial Public Class Print_Proc
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' Font size used for all legend text.
-    ''' </summary>
-    Const CommentFSize As Single = 10.0#
 
 	'PRINT プログラム
 

@@ -3,7 +3,6 @@
 Imports Common
 Imports Common.ControlUtility
 Imports Common.UpgradeUtility
-Imports DataSetLibrary.DataSet
 Imports DataSetLibrary.FilePackage
 Imports DataSetLibrary.FilePackage.BoadFileModule
 Imports DataSetLibrary.FilePackage.FileLyoutModule

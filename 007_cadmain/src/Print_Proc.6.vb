@@ -3,7 +3,6 @@ Imports Common.UpgradeUtility
 Imports DataSetLibrary.FilePackage
 Partial Public Class Print_Proc
 	Inherits System.Windows.Forms.Form
-	Private Const CommentFSize As Single = 10 'コメント・寸法機能の場合の文字の高さ（チェック前）
 
 #Region "図番リストのおまけ"
 	Private Sub ZumenList_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ZumenList.MouseDown

@@ -6,7 +6,6 @@ Partial Public Class Print_Proc
     Inherits System.Windows.Forms.Form
 
 #Region "クラス定数宣言"
-    Const CommentFSize As Single = 10
 #End Region
 #Region "汎用クラスメンバ変数"
 #End Region

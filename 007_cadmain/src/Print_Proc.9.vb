@@ -33,8 +33,6 @@ Partial Public Class Print_Proc
     Inherits System.Windows.Forms.Form
 
 #Region "印刷用 Private変数"
-    'UPGRADE_NOTE: 固定長文字列のサイズは元の固定長を維持する必要があります。 個々の固定長文字列のサイズを調整してください。
-    <VBFixedString(32)> Private WS_LAYER() As String
     '---------------------------------------------------------------------------------
     '   アナログ図面印刷
     Private Sub Anazu()

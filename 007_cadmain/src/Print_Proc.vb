@@ -94,12 +94,6 @@ Partial Public Class Print_Proc    '修正2007/10/01
 
     '--- ３０項追加 2002/08/24 ---
 
-    ''' <summary>
-    ''' VBFixedString only guides the VB file functions such as FilePut and FileGet; in memory an
-    ''' element is neither padded nor cut to 32 characters, so code reading these strings must not
-    ''' assume that length.
-    ''' </summary>
-    <VBFixedString(32)> Private WS_LAYER() As String
 
     Private AS_TF_DT() As Common.TFDATA_MODULE.TFDATA
     Private MTYP() As Short                              'MTYPE

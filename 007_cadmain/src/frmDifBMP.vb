@@ -14,6 +14,8 @@ Friend Class frmDifBMP
 	
 	'２つの基板のBMPを比較する
 	Private stfix(255) As TFIndex
+	'BoardTypeの基板読込（LAY_Znoの層属性を使う）
+	Private Const BoardMaster As Short = 0
 	
 	'選択されている比較対象の層を記録
 	Private Sub cmbLay_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmbLay.SelectedIndexChanged

@@ -61,7 +61,7 @@ Public Class frm_3D
         Call ModeSet(5, _chk_silk.Checked)
         Call ModeSet(6, _chk_ref.Checked)
         Call ModeSet(7, _chk_depth.Checked)
-        Call Display()
+        Call Nscgl_declare.Display()
     End Sub
 
     Private Sub Set_LandColor()
@@ -144,7 +144,7 @@ Public Class frm_3D
         Call ViewRotate(-45, 0)
         ' Zoom follows the longer side, so a 100 by 60 board gives 10.
         Call SetZoom(Math.Max(SizeXY.x2 - SizeXY.x1, SizeXY.y2 - SizeXY.y1) / 10)
-        Call Display()
+        Call Nscgl_declare.Display()
 
         IsInitialize = False
     End Sub
@@ -1005,7 +1005,7 @@ Public Class frm_3D
         If Me.DesignMode Then Exit Sub
         If IsInitialize Then Exit Sub
 
-        Call Display()
+        Call Nscgl_declare.Display()
     End Sub
     Private Sub frm_3D_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Panel1.MouseDown
         ' Only the first pressed button counts. Releasing any button clears it.
@@ -1025,11 +1025,11 @@ Public Class frm_3D
         Select Case Me.DownButton
             Case Windows.Forms.MouseButtons.Left
                 ViewRotate(-diff.Y, -diff.X)
-                Call Display()
+                Call Nscgl_declare.Display()
             Case Windows.Forms.MouseButtons.Middle
                 ' Screen Y grows downward, hence the sign flip.
                 ViewMove(-diff.X, diff.Y)
-                Call Display()
+                Call Nscgl_declare.Display()
         End Select
 
         p = e.Location
@@ -1057,7 +1057,7 @@ Public Class frm_3D
         Call ViewReset()
         Call ViewMove(-(SizeXY.x1 + (SizeXY.x2 - SizeXY.x1) / 2), -(SizeXY.y1 + (SizeXY.y2 - SizeXY.y1) / 2))
         Call SetZoom(Math.Max(SizeXY.x2 - SizeXY.x1, SizeXY.y2 - SizeXY.y1) / 10)
-        Call Display()
+        Call Nscgl_declare.Display()
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _btn_back.Click
@@ -1065,7 +1065,7 @@ Public Class frm_3D
         Call ViewMove(-(SizeXY.x1 + (SizeXY.x2 - SizeXY.x1) / 2), -(SizeXY.y1 + (SizeXY.y2 - SizeXY.y1) / 2))
         Call ViewRotate(0, 180)
         Call SetZoom(Math.Max(SizeXY.x2 - SizeXY.x1, SizeXY.y2 - SizeXY.y1) / 10)
-        Call Display()
+        Call Nscgl_declare.Display()
     End Sub
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _btn_side.Click
@@ -1073,7 +1073,7 @@ Public Class frm_3D
         Call ViewMove(-(SizeXY.x1 + (SizeXY.x2 - SizeXY.x1) / 2), -(SizeXY.y1 + (SizeXY.y2 - SizeXY.y1) / 2))
         Call ViewRotate(-90, 0)
         Call SetZoom(Math.Max(SizeXY.x2 - SizeXY.x1, SizeXY.y2 - SizeXY.y1) / 10)
-        Call Display()
+        Call Nscgl_declare.Display()
     End Sub
 
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _btn_diagonal.Click
@@ -1081,7 +1081,7 @@ Public Class frm_3D
         Call ViewMove(-(SizeXY.x1 + (SizeXY.x2 - SizeXY.x1) / 2), -(SizeXY.y1 + (SizeXY.y2 - SizeXY.y1) / 2))
         Call ViewRotate(-45, 0)
         Call SetZoom(Math.Max(SizeXY.x2 - SizeXY.x1, SizeXY.y2 - SizeXY.y1) / 10)
-        Call Display()
+        Call Nscgl_declare.Display()
     End Sub
 
     Private Sub _btn_idf_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _btn_idf.Click
@@ -1101,7 +1101,7 @@ Public Class frm_3D
             Dim str As String = CStr(CheckedListBox1.Items(i))
             NamesAdd(str)
         Next
-        Call Display()
+        Call Nscgl_declare.Display()
     End Sub
     
     Private Sub _btn_part_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _btn_part.Click
