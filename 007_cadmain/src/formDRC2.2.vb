@@ -5,9 +5,6 @@ Imports DataSetLibrary.FilePackage
 Partial Public Class formDRC2
     Inherits System.Windows.Forms.Form
 
-    Public WithEvents _lblPrompt_0 As System.Windows.Forms.Label
-    Public WithEvents cmdResult As System.Windows.Forms.Button
-
     ''' <summary>
     ''' Appends without clearing, so repeated calls duplicate entries. DRC3GroupTyp positions line
     ''' up with check indices.

@@ -34,6 +34,8 @@ Partial Public Class formDRC2
     Friend WithEvents ListRErr As System.Windows.Forms.ListBox
     Friend WithEvents lblTitle As System.Windows.Forms.Label
     Friend WithEvents OpenHelp As System.Windows.Forms.Panel
+    Public WithEvents _lblPrompt_0 As System.Windows.Forms.Label
+    Public WithEvents cmdResult As System.Windows.Forms.Button
 
     Dim IsInitializing As Boolean
     '2005/12/06
