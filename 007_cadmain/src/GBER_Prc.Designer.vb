@@ -26,7 +26,7 @@ Partial Class GBER_PRC
     'Windows フォーム デザイナで必要です。
     Private components As System.ComponentModel.IContainer
 
-    Dim S_DT(100) As SouData
+    Public S_DT(100) As SouData
     Dim S_SW(100) As Short
     Dim D_SW(100) As Short
     Dim CC(256) As Short
