@@ -497,6 +497,8 @@ Public Const LOGPIXELSY As Short = 90   '如果设备能够在实际应用时变
 
 Public Const HORZSIZE As Short = 4           ' 水平方向的物理图形大小
 Public Const VERTSIZE As Short = 6           ' 垂直方向的物理图形大小
+Public Const HORZRES As Short = 8
+Public Const VERTRES As Short = 10
 
 
 Public Const RASTERCAPS As Short = 38        ' 获取设备区域信息（返回一个逐位组合值）

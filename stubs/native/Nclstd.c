@@ -4,7 +4,8 @@
    and leaves the tables it is handed as they are; the COM_VCMP*Crypt* calls leave files and
    buffers unencrypted. The exception is the board record files: the TF and NET record calls
    below really read and write the records, byte for byte as 002_Common lays out TFDATA and
-   NETPARA, back to back with no header (the record count follows from the file's length). */
+   NETPARA, back to back with no header (the record count follows from the file's length), and
+   the DXF and HPGL file writers (DXF_*, hp_*), which are plain text output. */
 #include <stdio.h>
 #include <sys/stat.h>
 #include "unixpath.h"
@@ -104,9 +105,9 @@ ZERO(DRCCHK_FREEP) ZERO(DRCCHK_LINE) ZERO(DRCCHK_TEMP) ZERO(DRCCHK_TPSET) ZERO(D
 ZERO(DRCDSP_LINES) ZERO(DRCDSP_TEMP) ZERO(DRCMAP_ALL) ZERO(DRCMAP_CAPSET) ZERO(DRCMAP_DATA)
 ZERO(DRCPCK_ALL) ZERO(DRCPCK_ALLPIN) ZERO(DRCPCK_GET) ZERO(DRCPCK_LAY) ZERO(DRCPCK_PIN3)
 ZERO(DRCPCK_VER) ZERO(DRCPSH_EXEC) ZERO(DRCSAR_LINE) ZERO(DRCSPC_DCD) ZERO(DRCSPC_DCK)
-ZERO(DRCSPC_EQU) ZERO(DRCSPC_JOIN) ZERO(DRCSRF_CHK) ZERO(DXF_init) ZERO(DXF_layer)
-ZERO(DXF_LayerNameSet) ZERO(DXF_line) ZERO(DXF_out) ZERO(GetNetTable) ZERO(hp_init) ZERO(hp_line)
-ZERO(hp_out) ZERO(hp_sel) ZERO(hp_size) ZERO(hp_text) ZERO(LayMinMax) ZERO(NETEXT_SIG)
+ZERO(DRCSPC_EQU) ZERO(DRCSPC_JOIN) ZERO(DRCSRF_CHK)
+ ZERO(GetNetTable)
+ ZERO(LayMinMax) ZERO(NETEXT_SIG)
 ZERO(NETMOV_ALL) ZERO(NETPCK_ALL) ZERO(NETPCK_GET) ZERO(NETRAT_GET) ZERO(NETSET_INI2)
 ZERO(NETSET_IST) ZERO(NETSET_IST2) ZERO(NETUPD_ALL) ZERO(NETUPD_CON) ZERO(NETVG_GET2)
 ZERO(PGetRLine2) ZERO(PICK_Branch) ZERO(PICK_DATA) ZERO(PICK_DSP) ZERO(PICK_INI) ZERO(PICK_PCK)
@@ -120,3 +121,123 @@ ZERO_DOUBLE(COM_MinPtoL) ZERO_DOUBLE(COM_MinPtoR) ZERO_DOUBLE(COM_MinRtoR) ZERO_
 ZERO_DOUBLE(PSCangll)
 
 ZERO_SINGLE(PICK_REC) ZERO_SINGLE(PICK_REC3)
+
+/* DXF writer: one file open at a time; each call answers < 0 when no file is open. */
+static FILE *dxf;
+static char dxf_names[64][256];
+static short dxf_numbers[64];
+static int dxf_count;
+static char dxf_layer_name[256] = "0";
+static double dxf_height = 1;
+
+int DXF_init(const char *fname, double minx, double miny, double maxx, double maxy,
+             const short *LayerNo, const void *Pcnv, const char *LayerName)
+{
+    char path[4096];
+    int i;
+    const char *p = LayerName ? LayerName : "";
+    (void)Pcnv;
+    unix_path(fname, path, sizeof path);
+    if (dxf != NULL) fclose(dxf);
+    if ((dxf = fopen(path, "w")) == NULL) return -1;
+    /* the layer names are comma-separated; without names, the numbers name the layers */
+    for (dxf_count = 0; *p && dxf_count < 64; dxf_count++) {
+        size_t n = strcspn(p, ",");
+        snprintf(dxf_names[dxf_count], sizeof dxf_names[0], "%.*s", (int)(n < 255 ? n : 255), p);
+        p += n + (p[n] == ',');
+    }
+    for (i = 0; LayerNo != NULL && i < LayerNo[0] && i < 64; i++) {
+        dxf_numbers[i] = LayerNo[i + 1];
+        if (i >= dxf_count) snprintf(dxf_names[dxf_count++], sizeof dxf_names[0], "%d", LayerNo[i + 1]);
+    }
+    fprintf(dxf, "0\nSECTION\n2\nHEADER\n9\n$EXTMIN\n10\n%f\n20\n%f\n9\n$EXTMAX\n10\n%f\n20\n%f\n0\nENDSEC\n",
+            minx, miny, maxx, maxy);
+    fprintf(dxf, "0\nSECTION\n2\nTABLES\n0\nTABLE\n2\nLAYER\n70\n%d\n", dxf_count ? dxf_count : 1);
+    for (i = 0; i < (dxf_count ? dxf_count : 1); i++)
+        fprintf(dxf, "0\nLAYER\n2\n%s\n70\n0\n62\n7\n6\nCONTINUOUS\n", dxf_count ? dxf_names[i] : "0");
+    fprintf(dxf, "0\nENDTAB\n0\nENDSEC\n0\nSECTION\n2\nENTITIES\n");
+    strcpy(dxf_layer_name, dxf_count ? dxf_names[0] : "0");
+    return 0;
+}
+
+int DXF_LayerNameSet(const char *name)
+{
+    if (dxf == NULL) return -1;
+    snprintf(dxf_layer_name, sizeof dxf_layer_name, "%s", name && *name ? name : "0");
+    return 0;
+}
+
+int DXF_layer(short lno)
+{
+    int i;
+    if (dxf == NULL) return -1;
+    for (i = 0; i < dxf_count; i++)
+        if (dxf_numbers[i] == lno) return DXF_LayerNameSet(dxf_names[i]);
+    snprintf(dxf_layer_name, sizeof dxf_layer_name, "%d", lno);
+    return 0;
+}
+
+int DXF_line(double sx, double sy, double ex, double ey)
+{
+    if (dxf == NULL) return -1;
+    fprintf(dxf, "0\nLINE\n8\n%s\n10\n%f\n20\n%f\n11\n%f\n21\n%f\n", dxf_layer_name, sx, sy, ex, ey);
+    return 0;
+}
+
+void DXF_size(float width, float height) { (void)width; dxf_height = height; }
+
+int DXF_text(const char *text, double x, double y)
+{
+    if (dxf == NULL) return -1;
+    fprintf(dxf, "0\nTEXT\n8\n%s\n10\n%f\n20\n%f\n40\n%f\n1\n%s\n", dxf_layer_name, x, y, dxf_height, text ? text : "");
+    return 0;
+}
+
+int DXF_out(void)
+{
+    if (dxf == NULL) return -1;
+    fprintf(dxf, "0\nENDSEC\n0\nEOF\n");
+    fclose(dxf);
+    dxf = NULL;
+    return 0;
+}
+
+/* HPGL writer: millimetres in, 40 plotter units a millimetre out. */
+static FILE *hp;
+#define HPU(v) ((long)((v) * 40 + ((v) < 0 ? -0.5 : 0.5)))
+
+int hp_init(const char *fname)
+{
+    char path[4096];
+    unix_path(fname, path, sizeof path);
+    if (hp != NULL) fclose(hp);
+    if ((hp = fopen(path, "w")) == NULL) return -1;
+    fprintf(hp, "IN;\n");
+    return 0;
+}
+
+int hp_sel(int pen) { if (hp == NULL) return -1; fprintf(hp, "SP%d;\n", pen); return 0; }
+int hp_size(float width, float height) { if (hp == NULL) return -1; fprintf(hp, "SI%g,%g;\n", width, height); return 0; }
+
+int hp_line(double sx, double sy, double ex, double ey)
+{
+    if (hp == NULL) return -1;
+    fprintf(hp, "PU%ld,%ld;PD%ld,%ld;\n", HPU(sx), HPU(sy), HPU(ex), HPU(ey));
+    return 0;
+}
+
+int hp_text(const char *text, double x, double y)
+{
+    if (hp == NULL) return -1;
+    fprintf(hp, "PU%ld,%ld;LB%s\003\n", HPU(x), HPU(y), text ? text : "");
+    return 0;
+}
+
+int hp_out(void)
+{
+    if (hp == NULL) return -1;
+    fprintf(hp, "PU;SP0;\n");
+    fclose(hp);
+    hp = NULL;
+    return 0;
+}
