@@ -325,8 +325,6 @@ KeyEnd:
         End If
 
         wk_p = VB.Trim(Txt3.Text)
-        ' The folder and the list file name are stored in upper case.
-        wk_p = UCase(wk_p)
         NetDef.CSYS.path = wk_p
 
         ToolTip1.SetToolTip(Txt3, VB.Trim(NetDef.CSYS.path))
@@ -339,7 +337,7 @@ KeyEnd:
             Txt4.Focus()
             Exit Sub
         End If
-        NetDef.CSYS.Listnm = UCase(wk_f)
+        NetDef.CSYS.Listnm = wk_f
 
         ' Every save clears the top/bottom setting.
         NetDef.CSYS.Frsp = 0 'ﾄｯﾌﾟ／ボトム指定の解除

@@ -454,7 +454,7 @@ L0:
             End If
         End If
 
-        FileDelete(PUT_DIR & "Netinter.txt")
+        FileDelete(PUT_DIR & "netinter.txt")
         End
     End Sub
 

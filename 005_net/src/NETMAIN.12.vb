@@ -162,7 +162,7 @@ tm_next:
 		Exit Function
 
 ' Any error ends the whole application after showing the message. A save is offered only when Hflg
-' is nonzero, and Netinter.txt is deleted first.
+' is nonzero, and netinter.txt is deleted first.
 Er_Renamed: 
 		MsgBox("TANset " & Err.Number & ": " & ErrorToString, MsgBoxStyle.OkOnly, UpgradeUtility.ResourcesGetString(1562))
 		If NetDef.Hflg <> 0 Then
@@ -170,7 +170,7 @@ Er_Renamed:
 				NetDef.DiskSave()
 			End If
 		End If
-		FileUtility.FileDelete(PathUtility.PUT_DIR & "Netinter.txt")
+		FileUtility.FileDelete(PathUtility.PUT_DIR & "netinter.txt")
 		End
 	End Function
 	
@@ -448,7 +448,7 @@ Er_Renamed:
 				NetDef.DiskSave()
 			End If
 		End If
-		FileUtility.FileDelete(PathUtility.PUT_DIR & "Netinter.txt")
+		FileUtility.FileDelete(PathUtility.PUT_DIR & "netinter.txt")
 		End
 	End Sub
 	

@@ -176,7 +176,7 @@ L_200:
                 If CD1.FileName = "" Then
                     Exit Sub
                 End If
-                Ghs = UCase(CD1.FileName)
+                Ghs = CD1.FileName
 
                 ParaPut(Ghs)
                 Exit Sub

@@ -172,7 +172,7 @@ Loop31:
         REFset = False
         Exit Function
 ' Any runtime error ends the whole program with End. A save is offered first only when Hflg is
-' nonzero, and Netinter.txt is deleted.
+' nonzero, and netinter.txt is deleted.
 L11:
         MsgBox("REFset " & Err.Number & ": " & ErrorToString(), 0, UpgradeUtility.ResourcesGetString(1562))
         If NetDef.Hflg <> 0 Then
@@ -180,7 +180,7 @@ L11:
                 Call NetDef.DiskSave()
             End If
         End If
-        FileUtility.FileDelete(PathUtility.PUT_DIR & "Netinter.txt") '[06 6/29]
+        FileUtility.FileDelete(PathUtility.PUT_DIR & "netinter.txt") '[06 6/29]
         End
     End Function
 
@@ -229,7 +229,7 @@ L9:
                 Call NetDef.DiskSave()
             End If
         End If
-        FileUtility.FileDelete(PathUtility.PUT_DIR & "Netinter.txt") '[06 6/29]
+        FileUtility.FileDelete(PathUtility.PUT_DIR & "netinter.txt") '[06 6/29]
         End
     End Sub
     ''' <summary>
@@ -291,7 +291,7 @@ L9:
                 Call NetDef.DiskSave()
             End If
         End If
-        FileUtility.FileDelete(PathUtility.PUT_DIR & "Netinter.txt") '[06 6/29]
+        FileUtility.FileDelete(PathUtility.PUT_DIR & "netinter.txt") '[06 6/29]
         End
     End Sub
 
@@ -363,7 +363,7 @@ L10:
                 Call NetDef.DiskSave()
             End If
         End If
-        FileUtility.FileDelete(PathUtility.PUT_DIR & "Netinter.txt") '[06 6/29]
+        FileUtility.FileDelete(PathUtility.PUT_DIR & "netinter.txt") '[06 6/29]
         End
     End Function
 
@@ -383,7 +383,7 @@ L9:
                 Call NetDef.DiskSave()
             End If
         End If
-        FileUtility.FileDelete(PathUtility.PUT_DIR & "Netinter.txt") '[06 6/29]
+        FileUtility.FileDelete(PathUtility.PUT_DIR & "netinter.txt") '[06 6/29]
         End
     End Sub
 

@@ -169,7 +169,7 @@ PGT_ERR0903:
             M = MsgBox(ResourcesGetString(2116), MsgBoxStyle.YesNo, ResourcesGetString(5359))
             If M = MsgBoxResult.Yes Then Call DiskSave()
         End If
-        FileDelete(PUT_DIR & "Netinter.txt")
+        FileDelete(PUT_DIR & "netinter.txt")
         End
     End Function
 
@@ -421,7 +421,7 @@ PGT_ERR0904:
             M = MsgBox(ResourcesGetString(2116), MsgBoxStyle.YesNo, ResourcesGetString(5359))
             If M = MsgBoxResult.Yes Then Call DiskSave()
         End If
-        FileDelete(PUT_DIR & "Netinter.txt")
+        FileDelete(PUT_DIR & "netinter.txt")
         End
     End Sub
 
@@ -532,7 +532,7 @@ PGT_ERR0902:
             M = MsgBox(ResourcesGetString(2116), MsgBoxStyle.YesNo, ResourcesGetString(5359))
             If M = MsgBoxResult.Yes Then Call DiskSave()
         End If
-        FileDelete(PUT_DIR & "Netinter.txt")
+        FileDelete(PUT_DIR & "netinter.txt")
         ' Unlike the other handlers, this one continues instead of ending the program.
         Resume Next
 

@@ -172,9 +172,9 @@ Partial Friend Class Netmain
         bufs = VB.Command()
         FileLyoutModule.License.MODELNO = CShort(Val(bufs))
         flag = 1
-        path = PUT_DIR & "Netinter.txt"
+        path = PUT_DIR & "netinter.txt"
         YNo = 1
-        ' Without Netinter.txt there is nothing to open, so the program shows a message and ends.
+        ' Without netinter.txt there is nothing to open, so the program shows a message and ends.
         If Not GetFileExists(path) Then
             MsgBox(ResourcesGetString(1541), , ResourcesGetString(6517))
             FileDelete(bufs)
@@ -270,7 +270,7 @@ Partial Friend Class Netmain
             Cmd2(1).Enabled = False
         End If
 
-        DPath = VB.Left(bufs, fsize - 1)
+        DPath = VB.Left(B_FILE_NAME, fsize - 1)
         PCB_DIR = DPath
 
         s3 = StrConv(s3, ConvCode.UpperCase)
@@ -278,10 +278,10 @@ Partial Friend Class Netmain
         s3 = VB.Left(s3, fsize - 1)
         PCname2 = s3
         YNo = Len(s3)
-        ' Scans back to the last backslash so PCname keeps only the file name. "D:\W\BRD" gives
-        ' "BRD". With no backslash, i ends at 0 and the whole string is kept.
+        ' Scans back to the last folder separator so PCname keeps only the file name. "D:\W\BRD"
+        ' gives "BRD". With no separator, i ends at 0 and the whole string is kept.
         For i = YNo To 1 Step -1
-            If Mid(s3, i, 1) = "\" Then
+            If Mid(s3, i, 1) = "\" Or Mid(s3, i, 1) = IO.Path.DirectorySeparatorChar Then
                 Exit For
             End If
         Next
@@ -508,7 +508,7 @@ Partial Friend Class Netmain
         Bufend = GetFileSize(path, -1)
         If Bufend < 1 Then
             MsgBox(ResourcesGetString(4199) & path & "#", , ResourcesGetString(1562))  'File is none
-            FileDelete(PUT_DIR & "Netinter.txt")
+            FileDelete(PUT_DIR & "netinter.txt")
             End
         End If
         DataSet.ActiveBaseFile.Tfix.Load(path)

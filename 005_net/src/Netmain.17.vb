@@ -590,9 +590,9 @@ Key_Down_Error:
             End If
         End If
 
-        ' Netinter.txt is deleted and End terminates the application, so an error here never
+        ' netinter.txt is deleted and End terminates the application, so an error here never
         ' returns to the form.
-        FileUtility.FileDelete(PathUtility.PUT_DIR & "Netinter.txt")
+        FileUtility.FileDelete(PathUtility.PUT_DIR & "netinter.txt")
 
         End
 

@@ -243,7 +243,7 @@ L9:
         End Select
         Exit Sub
 ' Any runtime error here ends the whole program. After the message, the user is asked about saving
-' only when Hflg is nonzero. Then Netinter.txt in PUT_DIR is removed and End stops the process.
+' only when Hflg is nonzero. Then netinter.txt in PUT_DIR is removed and End stops the process.
 L10:
         MsgBox(ResourcesGetString(4987) & Err.Number & ": " & ErrorToString(), MsgBoxStyle.OkOnly, ResourcesGetString(1562)) ' "に問題が生じました：関数Cmd11_Click()"
         If Hflg <> 0 Then
@@ -252,7 +252,7 @@ L10:
                 DiskSave()
             End If
         End If
-        FileDelete(PUT_DIR & "Netinter.txt")
+        FileDelete(PUT_DIR & "netinter.txt")
         End
     End Sub
 

@@ -250,7 +250,7 @@ Partial Friend Class Netmain
         Common.FileUtility.FileDelete(Ref)
         Call Common.FileUtility.ReportWriter(Ref, mess)
         '外形座標による追加中間データの消去
-        Call Common.FileUtility.FileDelete(Common.PathUtility.PUT_DIR & "Netinter.txt")
+        Call Common.FileUtility.FileDelete(Common.PathUtility.PUT_DIR & "netinter.txt")
 
         '情報ファイルｾｰﾌﾞ
         Ref = String.Concat(Common.PathUtility.SYS_DIR, "NetPara.prm")

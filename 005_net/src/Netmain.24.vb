@@ -74,7 +74,7 @@ Partial Friend Class Netmain
         F14.Enabled = True
         Exit Sub
 
-' On any runtime error the user may save pending changes, the Netinter.txt work file is deleted,
+' On any runtime error the user may save pending changes, the netinter.txt work file is deleted,
 ' and End stops the whole application.
 Err_169:
         Call MsgBox(ResourcesGetString(2841) & CStr(Err.Number) & ": " & ErrorToString(), , ResourcesGetString(1562))
@@ -82,7 +82,7 @@ Err_169:
             If MsgBox(ResourcesGetString(2116), MsgBoxStyle.YesNo, ResourcesGetString(5359)) = MsgBoxResult.Yes Then Call DiskSave()
         End If
 
-        FileDelete(PUT_DIR & "Netinter.txt")
+        FileDelete(PUT_DIR & "netinter.txt")
         End
 
     End Sub
@@ -419,7 +419,7 @@ Err_167:
             If MsgBox(ResourcesGetString(2116), MsgBoxStyle.YesNo, ResourcesGetString(5359)) = MsgBoxResult.Yes Then Call DiskSave()
         End If
 
-        FileDelete(PUT_DIR & "Netinter.txt")
+        FileDelete(PUT_DIR & "netinter.txt")
         End
 
     End Sub

@@ -773,7 +773,7 @@ Num_err:
 				Call DiskSave()
 			End If
 		End If
-		Call FileDelete(PUT_DIR & "Netinter.txt")
+		Call FileDelete(PUT_DIR & "netinter.txt")
 
 		End
 	End Function

@@ -146,7 +146,7 @@ L10:
                 DiskSave()
             End If
         End If
-        FileUtility.FileDelete(PUT_DIR & "Netinter.txt")
+        FileUtility.FileDelete(PUT_DIR & "netinter.txt")
         End
     End Function
 	''' <summary>
@@ -287,7 +287,7 @@ L13:
                 DiskSave()
             End If
         End If
-        FileUtility.FileDelete(PUT_DIR & "Netinter.txt")
+        FileUtility.FileDelete(PUT_DIR & "netinter.txt")
         End
     End Function
 	''' <summary>

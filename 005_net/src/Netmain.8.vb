@@ -108,7 +108,7 @@ EEEE:
         If Hflg Then
             If MsgBox(Common.UpgradeUtility.ResourcesGetString(2116), MsgBoxStyle.YesNo, Common.UpgradeUtility.ResourcesGetString(5359)) = MsgBoxResult.Yes Then Call DiskSave()
         End If
-        Common.FileUtility.FileDelete(Common.PathUtility.PUT_DIR & "Netinter.txt")
+        Common.FileUtility.FileDelete(Common.PathUtility.PUT_DIR & "netinter.txt")
 		End
 		
 	End Function
@@ -255,7 +255,7 @@ EEEE:
         If Hflg Then
             If MsgBox(Common.UpgradeUtility.ResourcesGetString(2116), MsgBoxStyle.YesNo, Common.UpgradeUtility.ResourcesGetString(5359)) = MsgBoxResult.Yes Then Call DiskSave()
         End If
-        Common.FileUtility.FileDelete(Common.PathUtility.PUT_DIR & "Netinter.txt")
+        Common.FileUtility.FileDelete(Common.PathUtility.PUT_DIR & "netinter.txt")
 		End
 		
 	End Function
@@ -474,7 +474,7 @@ EEEE:
         If Hflg Then
             If MsgBox(Common.UpgradeUtility.ResourcesGetString(2116), MsgBoxStyle.YesNo, Common.UpgradeUtility.ResourcesGetString(5359)) = MsgBoxResult.Yes Then Call DiskSave()
         End If
-        Common.FileUtility.FileDelete(Common.PathUtility.PUT_DIR & "Netinter.txt")
+        Common.FileUtility.FileDelete(Common.PathUtility.PUT_DIR & "netinter.txt")
         End
 	End Sub
 	
@@ -666,7 +666,7 @@ EEEE:
             If MsgBox(Common.UpgradeUtility.ResourcesGetString(2116), MsgBoxStyle.YesNo, Common.UpgradeUtility.ResourcesGetString(5359)) = MsgBoxResult.Yes Then Call DiskSave()
         End If
         Resume Next
-        Common.FileUtility.FileDelete(Common.PathUtility.PUT_DIR & "Netinter.txt")
+        Common.FileUtility.FileDelete(Common.PathUtility.PUT_DIR & "netinter.txt")
         End
     End Sub
 End Class

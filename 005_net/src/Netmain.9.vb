@@ -64,7 +64,7 @@ Partial Friend Class Netmain
         f.ShowReadOnly = False
         f.ShowDialog()
         If f.FileName = "" Then Exit Sub
-        pnm = UCase(f.FileName)
+        pnm = f.FileName
         pnm = Trim(pnm)
         For i = 0 To 9
             Txt7(i).Text = ""
@@ -415,7 +415,7 @@ L11:
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
         Exit Sub
 ' Any failure here ends the whole program: after the message the user may save when Hflg is set,
-' Netinter.txt is deleted and End terminates the process.
+' netinter.txt is deleted and End terminates the process.
 L9:
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
         MsgBox("PlaySort " & Err.Number & ": " & ErrorToString(), MsgBoxStyle.OkOnly, UpgradeUtility.ResourcesGetString(1562))
@@ -424,7 +424,7 @@ L9:
                 DiskSave()
             End If
         End If
-        FileUtility.FileDelete(PathUtility.PUT_DIR + "Netinter.txt") ''2017/02/24
+        FileUtility.FileDelete(PathUtility.PUT_DIR + "netinter.txt") ''2017/02/24
         End
     End Sub
 

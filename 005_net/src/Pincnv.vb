@@ -585,12 +585,10 @@ SHORI_CONTINUE:
             Me.Close()
             Exit Sub
         End If
-        ' Infile is kept in upper case.
-        Infile = UCase(openFile.FileName)
+        Infile = openFile.FileName
 
 OPT_SHORI:
 
-        Infile = UCase((Infile))
 
         ' ファイルの存在チェック
         NN = Common.FileUtility.GetFileSize(Infile, -1)

@@ -49,7 +49,7 @@ Partial Friend Class cadnes
 
             If ofd.FileName = "" Then Exit Sub
 
-            s = UCase(ofd.FileName)
+            s = ofd.FileName
 
         End If
 
@@ -359,7 +359,6 @@ ErrorLine:
 
 		End If
 		
-		sFnm = UCase(sFnm)
 		
 		' A file whose reported size is below 1 is not listed, and the menu is unlocked.
 		If GetFileSize(sFnm, -1) < 1 Then
@@ -515,12 +514,8 @@ ErrLine1:
 
         End If
 
-        ' Both names are uppercased so the comparison below ignores case; the output may not be
-        ' the input file itself.
-        Fnm = UCase(Fnm)
-        Outnm = UCase(Outnm)
-
-        If Fnm = Outnm Then
+        ' The comparison ignores case; the output may not be the input file itself.
+        If UCase(Fnm) = UCase(Outnm) Then
             MsgBox(ResourcesGetString(3895), MsgBoxStyle.OkOnly, ResourcesGetString(1588))
             Exit Sub
         End If
@@ -693,7 +688,7 @@ ErrLine1:
             Exit Sub
         End If
 
-        LISTNAME = UCase(ifd.FileName)
+        LISTNAME = ifd.FileName
         Label16.Text = ResourcesGetString(4306) + LISTNAME
 
     End Sub

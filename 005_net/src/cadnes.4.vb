@@ -338,7 +338,7 @@ OpenError1: '例外が発生したとき
             If ofd.FileName = "" Then
                 Exit Sub
             End If
-            Fnm = UCase(ofd.FileName)
+            Fnm = ofd.FileName
         End If
 
         Fnm = Trim(Fnm)

@@ -302,11 +302,9 @@ dataerr:
 				Call MenuUnlock()
 				Exit Sub
 			End If
-			' Both names are upper-cased so the comparison ignores case. The dialog repeats until
-			' the output differs from the input.
-			InputName = UCase(InputName)
-			OutputName = UCase(OutputName)
-			If (InputName = OutputName) Then
+			' The comparison ignores case. The dialog repeats until the output differs from the
+			' input.
+			If (UCase(InputName) = UCase(OutputName)) Then
 				MsgBox(UpgradeUtility.ResourcesGetString(3232), MsgBoxStyle.OkOnly, UpgradeUtility.ResourcesGetString(1562))
 			Else
 				Exit Do

@@ -95,7 +95,7 @@ Friend Class sousin
         End If
         Tmp2 = DirS & extend & ".CNV"
         
-        Outnm = UCase(Tmp2)
+        Outnm = Tmp2
 		
 		' Stops the conversion from writing over its own input.
 		If Fnm = Outnm Then
@@ -907,7 +907,7 @@ Err_Renamed:
                     Exit Sub
                 End If
 
-                INFNAME = UCase(Tmp2)
+                INFNAME = Tmp2
             Else
                 INFNAME = Trim(Tmp)
             End If
@@ -963,9 +963,7 @@ next_cmd9_3:
                 Exit Sub
             End If
 
-            Outnm = UCase(Outnm)
-
-            If Fnm = Outnm Then
+            If UCase(Fnm) = UCase(Outnm) Then
                 MsgBox(UpgradeUtility.ResourcesGetString(3231), MsgBoxStyle.OkOnly, UpgradeUtility.ResourcesGetString(1562))
             Else
                 GoTo next_cmd9_4

@@ -239,8 +239,6 @@ LoadCmdHandler:
             End If
         Loop
 
-		Fnm = UCase(Fnm)
-		Outnm = UCase(Outnm)
 		
         L2.Text = ResourcesGetString(3243) & Fnm
         L3.Text = ResourcesGetString(3630) & Outnm
