@@ -156,6 +156,26 @@ Public Class NetTests
     End Sub
 
     ''' <summary>
+    ''' EasyNetIn's steps after its file dialog: the detected format converted, checked into the
+    ''' ".CNV2" file and read back as net records from index 1.
+    ''' </summary>
+    <Fact>
+    Public Sub EasyNetInStepsLoadTheNetRecords()
+        Dim fine = Path.Combine(Path.GetTempPath(), "net_easy.CNV")
+        NetDef.INFNAME = DataFile(0)
+        NetDef.Sig_Len(0) = 31 : NetDef.Sig_Len(1) = 15 : NetDef.Sig_Len(2) = 7
+        NetDef.CSYS.Initialize()
+        Dim format = ConvertPortal.FormatCheck(NetDef.INFNAME)
+        ConvertPortal.ConvertFile(format, fine)
+        Dim errors As Integer
+        ConvertPortal.ConvertCheck(fine, errors)
+        Dim nets = ConvertPortal.GetNetData(fine & "2")
+        Assert.Equal(0, errors)
+        Assert.Equal({"S0001 IC1 7", "S0001 R2 2", "VCC U6 4", "VCC R1 2", "VCC R2 1"},
+                     nets.Skip(1).Select(Function(n) n.Sig & " " & n.Ref & " " & n.Tan).ToArray())
+    End Sub
+
+    ''' <summary>
     ''' sousin turns the intermediate file into the send file (.CNV) and its check list (.LST), as
     ''' tyukan starts it (Autoflg 1); a signal name longer than Sig_Len(0) gets an S_ER_ name.
     ''' </summary>
