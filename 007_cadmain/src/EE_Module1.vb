@@ -728,6 +728,7 @@ Module EE_Module1
         ' cannot match a real layer pair.
         HoleSetTbl(0).DCD = 0
         For k = 1 To DC_TBL_MAX()    '20080918
+            HoleSetTbl(k).Initialize()
             HoleSetTbl(k).CNT = 0
 
             For p = 0 To 1
@@ -1036,8 +1037,9 @@ Internal_Error:
         ' The board is registered twice, with a last argument of 0 and then 1. The new tab is
         ' inserted at position 0, and its Name holds the full path.
         Instance().FileManager.Load(New BoardFile(st), Owner, lpt, 0)
-        MIRACLE_1.OpenFileTab.TabPages.Insert(0, New TabPage(FileUtility.GetFileName(st)))
-        MIRACLE_1.OpenFileTab.TabPages(0).Name = st
+        ' The tab carries the board's path before it is inserted: inserting can select it, and the
+        ' selection looks the board up by that name.
+        MIRACLE_1.OpenFileTab.TabPages.Insert(0, New TabPage(FileUtility.GetFileName(st)) With {.Name = st})
 
         Instance().FileManager.Load(New BoardFile(st), Owner, lpt, 1)
 

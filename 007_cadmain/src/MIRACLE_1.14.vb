@@ -685,6 +685,7 @@ Partial Class MIRACLE_1
             Case "ガーバー"
 
             Case "ODB++"
+                ODBOut.ShowDialog(Me)
 
             Case "マウント"
                 Me.a1_Click(a1(68), New System.EventArgs)

@@ -1,6 +1,7 @@
 ''' <summary>
 ''' Numbers of the UI strings (ResourcesGetString) that frmLayerName names: StringN is string N;
-''' MSG_SaveUpdate is the save-changes question the main window asks on exit (3614).
+''' MSG_SaveUpdate is the save-changes question the main window asks on exit (3614); the ODB++ output
+''' dialog's captions (ODBOut) take free numbers from 30001, as the string table is absent.
 ''' </summary>
 Friend Enum ResID
     String2842 = 2842
@@ -25,4 +26,52 @@ Friend Enum ResID
     String7590 = 7590
     String7597 = 7597
     MSG_SaveUpdate = 3614
+    ODB_head = 30001
+    ODBP_Poject = 30002
+    ODBP_ProdutName = 30003
+    ODBP_StepName = 30004
+    ODBP_SourceVersion = 30005
+    ODBP_Unit = 30006
+    ODBP_Inch = 30007
+    ODBP_millimeter = 30008
+    ODBP_SpaceCoordinate = 30009
+    ODBP_output_path = 30010
+    btnRef = 30011
+    btnBSet = 30012
+    btnNCSET = 30013
+    ODBP_ComponentSet = 30014
+    ODBP_AttributeNamePlan = 30015
+    ODBP_SurfaceAD = 30016
+    ODBP_BothSideAD = 30017
+    ODBP_BackAD = 30018
+    ODBP_AttributeNameStep = 30019
+    ODBP_Current = 30020
+    ODBP_AllStep = 30021
+    ODBP_LayerSet = 30022
+    ODBP_layer = 30023
+    ODBP_PosiNega = 30024
+    ODBP_POSITIVE = 30025
+    ODBP_NEGATIVE = 30026
+    ODBP_Att = 30027
+    ODBP_AttSource = 30028
+    ODBP_Source = 30029
+    ODBP_DrillLayerset = 30030
+    ODBP_DrillNo = 30031
+    ODBP_Dlstep = 30032
+    ODBP_LayerSetupData = 30033
+    ODBP_netlist = 30034
+    ODBProfile = 30035
+    B_profil = 30036
+    B_rt = 30037
+    ODBP_Write_file = 30038
+    btnAdd = 30039
+    btnDlt = 30040
+    btnChange = 30041
+    btnFileRead = 30042
+    btnFileWrite = 30043
+    btnInit_2 = 30044
+    btnOK = 30045
+    btnCANCEL = 30046
+    btnCancel_2 = 30047
+    btnDataOutPut = 30048
 End Enum
