@@ -99,12 +99,13 @@ Partial Friend Class MIRACLE_1
         DRAW_HABA = 1
         DRAW_HABA1 = 1
         MASTER_F_PASS = SYS_DIR + "master.cix"
-        ' Scan back to the last backslash so MASTER_D_PASS keeps the folder with its trailing "\".
-        ' For example, "C:\sys\master.cix" gives "C:\sys\". With no backslash, tb_h ends at 0 and
+        ' Scan back to the last separator ("\", or the platform's, which SYS_DIR is built with) so
+        ' MASTER_D_PASS keeps the folder with its trailing separator.
+        ' For example, "C:\sys\master.cix" gives "C:\sys\". With no separator, tb_h ends at 0 and
         ' the folder is empty.
         tb_h = Len(MASTER_F_PASS)
         Do While tb_h >= 1
-            If Mid(MASTER_F_PASS, tb_h, 1) = "\" Then Exit Do
+            If Mid(MASTER_F_PASS, tb_h, 1) = "\" Or Mid(MASTER_F_PASS, tb_h, 1) = IO.Path.DirectorySeparatorChar Then Exit Do
             tb_h = tb_h - 1
         Loop
         MASTER_D_PASS = Mid(MASTER_F_PASS, 1, tb_h)
