@@ -164,3 +164,23 @@ Public Class FixedNameFieldTests
         Assert.Equal(CByte(0), p.NM(3))
     End Sub
 End Class
+
+''' <summary>
+''' What the viewer's windows and dialogs take from Common while the string table is absent.
+''' </summary>
+Public Class ViewerSupportTests
+    <Fact>
+    Public Sub FilterOfAMissingStringIsOneTheFileDialogTakes()
+        Using dialog As New OpenFileDialog
+            dialog.Filter = UpgradeUtility.ResourcesGetFilter(3370)
+            Assert.EndsWith("|*.*", dialog.Filter)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DrawingWindowHasAGraphicsCursor()
+        Using form As New HasTfdataGraphics
+            Assert.NotNull(form.GCursor)
+        End Using
+    End Sub
+End Class

@@ -51,6 +51,19 @@ Public Class DataSetLibraryTests
     End Sub
 
     <Fact>
+    Public Sub ClearedBoardCountsNoRecordsAndTakesNewOnes()
+        Dim name = NewBoardName()
+        Dim files = DataSet.Instance().FileManager
+        Dim board As New BoardFile(name)
+        files.Add(board, 0, 0)
+        board.ClearBoard(False)
+        Assert.Equal(0, board.Netc.DataCount)
+        board.Netc.Add(New NETCOLOR_MODULE.NETCOLOR With {.col = 5})
+        Assert.Equal(1, board.Netc.DataCount)
+        files.Remove(board)
+    End Sub
+
+    <Fact>
     Public Sub SystemParametersLoadDefaultsWhenMissingAndTheSavedValuesWhenPresent()
         PathUtility.DirectorySetting()
         Dim fn = PathUtility.SYS_DIR & "SYSTEM.PAR"

@@ -552,6 +552,11 @@ Public Class HasTfdataGraphics
     Inherits HasPanelGraphics
     Implements ITfdataGraphics
 
+    ' The cursor members below draw through a PanelGraphicsHasCursor.
+    Public Sub New()
+        MyBase.New(New PanelGraphicsHasCursor)
+    End Sub
+
 
 
 #Region "min,max"
@@ -725,7 +730,6 @@ Public Class HasTfdataGraphics
 
     Public ReadOnly Property GCursor() As CursorOnGraphics
         Get
-            ' Throws InvalidCastException unless P1Graphics is a PanelGraphicsHasCursor.
             Return (CType(P1Graphics, PanelGraphicsHasCursor).GCursor)
         End Get
     End Property

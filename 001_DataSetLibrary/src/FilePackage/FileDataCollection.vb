@@ -11,6 +11,11 @@ Namespace FilePackage
 
         Public MustOverride Property DataCount() As Integer
 
+        ' Record 0 holds the count, so a cleared table keeps an empty record 0.
+        Public Overrides Sub Clear()
+            Common.ReDim_UTILITY.DoReDim(_datas, 0)
+        End Sub
+
         Public Overrides Sub Add(ByVal data As ItemType)
             'データの配列数は文書に書かれてるカウント数と同じでなければならない
             If Me.Count - 1 <= Me.DataCount Then
