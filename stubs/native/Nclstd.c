@@ -5,7 +5,9 @@
    buffers unencrypted. The exception is the board record files: the TF and NET record calls
    below really read and write the records, byte for byte as 002_Common lays out TFDATA and
    NETPARA, back to back with no header (the record count follows from the file's length), and
-   the DXF and HPGL file writers (DXF_*, hp_*), which are plain text output. */
+   the DXF and HPGL file writers (DXF_*, hp_*), which are plain text output. The board type that
+   COM_VCMPSetCrypt records for a board is kept in a file beside it (<board>.TYP), where
+   COM_VCMPGetCrypt reads it back. */
 #include <stdio.h>
 #include <sys/stat.h>
 #include "unixpath.h"
@@ -97,7 +99,7 @@ ZERO(COM_Capct) ZERO(COM_CheckImply) ZERO(COM_CheckImply3) ZERO(COM_CHKREG_C) ZE
 ZERO(COM_Figin) ZERO(COM_GETCASIZE) ZERO(COM_GetFolder) ZERO(COM_GetPolygonBuf2)
 ZERO(COM_GetPolygonBufCnt2) ZERO(COM_LINECV) ZERO(COM_LineOffset) ZERO(COM_LineToRin)
 ZERO(COM_PATCONNECT) ZERO(COM_PATCUT) ZERO(COM_PATREC) ZERO(COM_STKSORT) ZERO(COM_TPRREC2)
-ZERO(COM_VCMPDeCryptOne) ZERO(COM_VCMPEnCryptOne) ZERO(COM_VCMPGetCrypt) ZERO(COM_VCMPSetCrypt)
+ZERO(COM_VCMPDeCryptOne) ZERO(COM_VCMPEnCryptOne)
 ZERO(DATACV_CHKVER) ZERO(DATACV_SETVER) ZERO(DATACV_VER) ZERO(DATACV_VERDOWN) ZERO(DISP_AP)
 ZERO(DISP_BMPDIF) ZERO(DISP_CAPSET) ZERO(DISP_CIRCLE) ZERO(DISP_COMPCOLOR) ZERO(DISP_LINE)
 ZERO(DISP_RECT) ZERO(DRCCAL_DSP) ZERO(DRCCAL_PAT) ZERO(DRCCHK_BATCH) ZERO(DRCCHK_BCHSP)
@@ -240,4 +242,39 @@ int hp_out(void)
     fclose(hp);
     hp = NULL;
     return 0;
+}
+
+/* Board type: recorded for the board that pnm names (its folder and base name, whatever the
+   extension) in <board>.TYP; 0 where none is recorded. */
+static void type_path(const char *pnm, char *path, size_t size)
+{
+    char *dot, *slash;
+    unix_path(pnm, path, size - 4);
+    dot = strrchr(path, '.');
+    slash = strrchr(path, '/');
+    if (dot != NULL && (slash == NULL || dot > slash)) *dot = '\0';
+    strcat(path, ".TYP");
+}
+
+int COM_VCMPSetCrypt(const char *pnm, int tp)
+{
+    char path[4096];
+    FILE *fp;
+    type_path(pnm, path, sizeof path);
+    if ((fp = fopen(path, "w")) == NULL) return -1;
+    fprintf(fp, "%d\n", tp);
+    fclose(fp);
+    return 0;
+}
+
+int COM_VCMPGetCrypt(const char *pnm)
+{
+    char path[4096];
+    FILE *fp;
+    int tp = 0;
+    type_path(pnm, path, sizeof path);
+    if ((fp = fopen(path, "r")) == NULL) return 0;
+    if (fscanf(fp, "%d", &tp) != 1) tp = 0;
+    fclose(fp);
+    return tp;
 }
