@@ -27,6 +27,7 @@ Namespace Microsoft.VisualBasic.PowerPacks
 
         Public Sub New()
             _shapes = New ShapeCollection(Me)
+            Visible = False
         End Sub
 
         Public ReadOnly Property Shapes() As ShapeCollection
