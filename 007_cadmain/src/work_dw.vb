@@ -525,6 +525,19 @@ Partial Friend Class work_dw
 
     End Sub
 
+    ''' <summary>
+    ''' Mono leaves an MDI child's window inside the MDI client when the form is given another parent
+    ''' (SetGraphicsPanel puts it on the open board's tab), where the tab hides it: there the window is
+    ''' made again in the new parent, and the drawing surface taken from it.
+    ''' </summary>
+    Protected Overrides Sub OnParentChanged(ByVal e As System.EventArgs)
+        MyBase.OnParentChanged(e)
+        If Type.GetType("Mono.Runtime") IsNot Nothing AndAlso IsHandleCreated AndAlso IsMdiChild AndAlso Not TypeOf Parent Is MdiClient Then
+            RecreateHandle()
+            P1Graphics.CreateGraphics(P1)
+        End If
+    End Sub
+
     Protected Overrides Sub DirectionKey(ByVal keyData As System.Windows.Forms.Keys)
         Dim KeyCode As Short = keyData
         Dim Shift As Short = 0
