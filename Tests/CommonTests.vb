@@ -178,6 +178,14 @@ Public Class ViewerSupportTests
     End Sub
 
     <Fact>
+    Public Sub ShellExecuteTakesNoParametersAsTheHelpMenuPassesThem()
+        Dim script = IO.Path.Combine(IO.Path.GetTempPath(), "open_" & Guid.NewGuid().ToString("N") & ".sh")
+        IO.File.WriteAllText(script, "#!/bin/sh" & vbLf)
+        Process.Start("chmod", "+x " & script).WaitForExit()
+        Assert.True(Declare_System.ShellExecute(0, "open", script, Nothing, Nothing, 1) > 32)
+    End Sub
+
+    <Fact>
     Public Sub DrawingWindowHasAGraphicsCursor()
         Using form As New HasTfdataGraphics
             Assert.NotNull(form.GCursor)
