@@ -77,6 +77,7 @@ Partial Friend Class ONE_P
             End If
             If MENU_code = 208 Then
                 Call UNLOAD_MINI_FORM(1)
+                MENU_code = 208 ' UNLOAD_MINI_FORM resets it; the steps below test it
                 '20061130
                 If BRD_Mrr <> 0 Then
                     ' Mirrors the even grid columns 2, 4 and 6 about BRD_CTR. For example,
@@ -178,6 +179,14 @@ Partial Friend Class ONE_P
         If MENU_code = 0 Or MENU_code = 34 Or MENU_code = 208 Then
             '90/09/01
             Call CreateDirectory(F_PASS & VB.Trim(zh(10).Text))
+        End If
+        ' A new board starts from the master tables that SetInitialFile put in TEMP.*.
+        If MENU_code = 0 Or MENU_code = 208 Then
+            With DataSet.ActiveBoardFile()
+                OK_node = PathUtility.TEMP_DIR & "TEMP.PCB"
+                Call .Apt.Load(OK_node) : Call .Stack.Load(OK_node)
+                Call .PLayer.Load(OK_node) : Call .Pcnv.Load(OK_node)
+            End With
         End If
         Call SYS_PARA_SET(0)
         Me.Visible = False

@@ -131,7 +131,8 @@ T_UNMATCH_0:
         End If
         zh(12).Text = " 300" '  97.11.5
 
-        If PL_TBL(0).PNo = 0 Then
+        ' PNo holds the layer count plus one, so an empty layer table has 1.
+        If PL_TBL(0).PNo <= 1 Then
             If MENU_code = 208 Then '  99.7.22
                 zh(10).Text = NBD_Name
                 zh(11).Text = NBD_PNo
