@@ -58,6 +58,7 @@ Public Class DataSetLibraryTests
         files.Add(board, 0, 0)
         board.ClearBoard(False)
         Assert.Equal(0, board.Netc.DataCount)
+        Assert.Equal(99, CInt(board.Tfix.GetAt(0).EP))
         board.Netc.Add(New NETCOLOR_MODULE.NETCOLOR With {.col = 5})
         Assert.Equal(1, board.Netc.DataCount)
         files.Remove(board)

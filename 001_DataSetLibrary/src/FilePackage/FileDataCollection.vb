@@ -11,9 +11,10 @@ Namespace FilePackage
 
         Public MustOverride Property DataCount() As Integer
 
-        ' Record 0 holds the count, so a cleared table keeps an empty record 0.
+        ' Record 0 holds the count, so a cleared table keeps an empty control record 0.
         Public Overrides Sub Clear()
             Common.ReDim_UTILITY.DoReDim(_datas, 0)
+            _datas(0).InitializeControlData()
         End Sub
 
         Public Overrides Sub Add(ByVal data As ItemType)

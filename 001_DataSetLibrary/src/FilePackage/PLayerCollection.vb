@@ -75,6 +75,7 @@ Public Class PLayerCollection
         Try
             Dim wkFlnm As String = FileUtility.ChangeExtention(filename, "PLY")
             ReDim_UTILITY.DoReDim(myDatas, 0, False)
+            myDatas(0).InitializeControlData()
             ' A missing file is not an error; the table is still resized to 65 with version 7.
             If FileUtility.GetFileExists(wkFlnm) Then FileUtility.BinaryGet(wkFlnm, myDatas)
             ReDim_UTILITY.DoReDim(True, myDatas, 65)
