@@ -11,7 +11,7 @@ Imports cad_main有償版
 ''' </summary>
 Public Class CadMainTests
 
-    Private Shared ReadOnly Property Main() As MIRACLE_1
+    Friend Shared ReadOnly Property Main() As MIRACLE_1
         Get
             Return cad_main有償版.My.MyProject.Forms.MIRACLE_1
         End Get
@@ -24,7 +24,7 @@ Public Class CadMainTests
     End Property
 
     ''' <summary>A board 100 x 80 with a line on layers 1 and 2, written part by part.</summary>
-    Private Shared Function NewBoard() As String
+    Friend Shared Function NewBoard() As String
         Dim dir = IO.Path.Combine(IO.Path.GetTempPath(), "view_" & Guid.NewGuid().ToString("N"))
         IO.Directory.CreateDirectory(dir)
         Dim name = IO.Path.Combine(dir, "VIEW.PCB")
@@ -67,7 +67,7 @@ Public Class CadMainTests
     ''' The main window started as My.Application starts it, and a board loaded as ONE_P loads the
     ''' one the open job names.
     ''' </summary>
-    Private Shared Sub OpenBoard()
+    Friend Shared Sub OpenBoard()
         Main.Show()
         Application.DoEvents()
         FileLyoutModule.MENU_code = 1
@@ -81,7 +81,7 @@ Public Class CadMainTests
     End Sub
 
     ''' <summary>Raises a control's event as Windows Forms does (its protected On... method).</summary>
-    Private Shared Sub Raise(ByVal c As Control, ByVal name As String, ByVal e As EventArgs)
+    Friend Shared Sub Raise(ByVal c As Control, ByVal name As String, ByVal e As EventArgs)
         c.GetType().GetMethod(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public,
                               Nothing, New Type() {e.GetType()}, Nothing).Invoke(c, New Object() {e})
         Application.DoEvents()
@@ -161,6 +161,26 @@ Public Class CadMainTests
         Assert.Equal(1, CInt(BoadFileModule.TF_IX(tou).KASI))
         Raise(Main.L_COL(0), "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 2, 2, 0))
         Assert.Equal(0, CInt(BoadFileModule.TF_IX(tou).KASI))
+    End Sub
+
+    <Fact>
+    Public Sub LayerListDrawsItsRows()
+        OpenBoard()
+        Dim list = Main.LayerList
+        ' A layer row as the inputs add one (Gerber input: GBER_PRC.frm.vb).
+        Dim tou = FileLyoutModule.SOU_NO_TOU(FileLyoutModule.TOP_SOU_NO)
+        DD_Data_MODULE.LayerDatas.Add(New LayerData("TOP", tou, Color.Red))
+        list.Items.Add(New ListViewItem(New String() {CStr(list.Items.Count), CStr(0), "Color"}))
+        Using bmp As New Bitmap(200, 20), g = Graphics.FromImage(bmp)
+            For column As Integer = 0 To 1
+                Dim item = list.Items(0)
+                While item.SubItems.Count <= column
+                    item.SubItems.Add("")
+                End While
+                Raise(list, "OnDrawSubItem", New DrawListViewSubItemEventArgs(g, New Rectangle(0, 0, 200, 20), item,
+                      item.SubItems(column), 0, column, list.Columns(column), ListViewItemStates.Default))
+            Next
+        End Using
     End Sub
 
     <Fact>

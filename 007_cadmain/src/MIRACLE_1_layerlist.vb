@@ -64,23 +64,17 @@ Partial Friend Class MIRACLE_1
             Case 0
                 If Data.Type = LayerListData.LayerType.LDL_CONNECT Then
                     If CType(Data, LDLConnectData).State Then
-                        Dim SV As VisualStyles.VisualStyleRenderer = _
-                                    New VisualStyles.VisualStyleRenderer(VisualStyles.VisualStyleElement.ExplorerBar.NormalGroupCollapse.Normal)
                         ' State True means expanded, so the collapse glyph is drawn. The glyph
                         ' square's side is the row height.
-                        SV.DrawBackground(e.Graphics, New Rectangle(X, Y, L, L))
+                        DrawStyleElement(e.Graphics, VisualStyles.VisualStyleElement.ExplorerBar.NormalGroupCollapse.Normal, New Rectangle(X, Y, L, L))
                     Else
-                        Dim SV As VisualStyles.VisualStyleRenderer = _
-                                    New VisualStyles.VisualStyleRenderer(VisualStyles.VisualStyleElement.ExplorerBar.NormalGroupExpand.Normal)
-                        SV.DrawBackground(e.Graphics, New Rectangle(X, Y, L, L))
+                        DrawStyleElement(e.Graphics, VisualStyles.VisualStyleElement.ExplorerBar.NormalGroupExpand.Normal, New Rectangle(X, Y, L, L))
                     End If
                 ElseIf Data.Type = LayerListData.LayerType.COPY Then
                     ' COPY rows are pushed right by one glyph width before their arrow. With a 20
                     ' px row, the text starts at 40 instead of 20.
                     X += L
-                    Dim SV As VisualStyles.VisualStyleRenderer = _
-                        New VisualStyles.VisualStyleRenderer(VisualStyles.VisualStyleElement.StartPanel.MoreProgramsArrow.Normal)
-                    SV.DrawBackground(e.Graphics, New Rectangle(X, Y, L, L))
+                    DrawStyleElement(e.Graphics, VisualStyles.VisualStyleElement.StartPanel.MoreProgramsArrow.Normal, New Rectangle(X, Y, L, L))
                 End If
                 X += L
                 Dim Sf As New StringFormat
@@ -98,13 +92,9 @@ Partial Friend Class MIRACLE_1
                         Data.View = IIf(TF_IX(CType(Data, LayerData).LayerNo).KASI = 0, True, False)
                 End Select
                 If Data.View Then
-                    Dim SV As VisualStyles.VisualStyleRenderer = _
-                                            New VisualStyles.VisualStyleRenderer(VisualStyles.VisualStyleElement.Button.CheckBox.CheckedNormal)
-                    SV.DrawBackground(e.Graphics, New Rectangle(X, Y, e.Bounds.Width, L))
+                    DrawStyleElement(e.Graphics, VisualStyles.VisualStyleElement.Button.CheckBox.CheckedNormal, New Rectangle(X, Y, e.Bounds.Width, L))
                 Else
-                    Dim SV As VisualStyles.VisualStyleRenderer = _
-                                            New VisualStyles.VisualStyleRenderer(VisualStyles.VisualStyleElement.Button.CheckBox.UncheckedNormal)
-                    SV.DrawBackground(e.Graphics, New Rectangle(X, Y, e.Bounds.Width, L))
+                    DrawStyleElement(e.Graphics, VisualStyles.VisualStyleElement.Button.CheckBox.UncheckedNormal, New Rectangle(X, Y, e.Bounds.Width, L))
                 End If
             Case 2
                 Dim Rect As Rectangle
@@ -426,4 +416,17 @@ Partial Friend Class MIRACLE_1
         End If
         LL_to_LayerMode()
     End Sub
+    ' Visual styles are off under Mono: the glyphs are then drawn in the plain control style.
+    Private Sub DrawStyleElement(ByVal g As Graphics, ByVal element As VisualStyles.VisualStyleElement, ByVal rect As Rectangle)
+        If VisualStyles.VisualStyleRenderer.IsSupported AndAlso VisualStyles.VisualStyleRenderer.IsElementDefined(element) Then
+            Call New VisualStyles.VisualStyleRenderer(element).DrawBackground(g, rect)
+        ElseIf element.ClassName = VisualStyles.VisualStyleElement.Button.CheckBox.CheckedNormal.ClassName Then
+            ControlPaint.DrawCheckBox(g, New Rectangle(rect.X, rect.Y, rect.Height, rect.Height), _
+                IIf(element.State = VisualStyles.VisualStyleElement.Button.CheckBox.CheckedNormal.State, ButtonState.Checked, ButtonState.Normal))
+        Else
+            ControlPaint.DrawScrollButton(g, rect, IIf(element.ClassName = VisualStyles.VisualStyleElement.StartPanel.MoreProgramsArrow.Normal.ClassName, _
+                ScrollButton.Right, IIf(element.Part = VisualStyles.VisualStyleElement.ExplorerBar.NormalGroupCollapse.Normal.Part, ScrollButton.Up, ScrollButton.Down)), ButtonState.Flat)
+        End If
+    End Sub
+
 End Class
