@@ -69,6 +69,33 @@ Module Child_Module
         Return ACLD.Value
     End Function
 
+    ''' <summary>
+    ''' Places child board Index (CLD_ADD's value) at (X, Y), turned by Angle: the record on layer
+    ''' 274 (IID 13, typ 23, R7 the child's number) that drawing and printing place it by.
+    ''' </summary>
+    Public Sub TFDT_CBOARD_set(ByVal X As Double, ByVal Y As Double, ByVal Angle As Double, ByVal Side As Double, ByVal Index As Integer)
+        Dim SP_WW As Single
+        Dim SCNT As Short
+
+        DataSet.ActiveBoardFile.TFDT_SOU_set(274)
+        SP_WW = BoadFileModule.TF_IX(274).EP
+        SCNT = BoadFileModule.TF_IX(274).CNT
+        BoadFileModule.TFDT.Initialize()
+        With BoadFileModule.TFDT
+            .flg = 1
+            .IID = 13
+            .typ = 23
+            .L = 274
+            .R(0) = X
+            .R(1) = Y
+            .R(2) = Angle
+            .R(3) = Side
+            .R(7) = Index
+        End With
+        BoadFileModule.TFDT_set(SP_WW, SCNT, 0)
+        DataSet.ActiveBoardFile.Tfix.SetEP_CNT(274, SP_WW, SCNT, 0)
+    End Sub
+
     Public Function CLD_CHECK_PARENT(ByVal FileName As String) As Boolean
         Dim ID As New P_ID
         With New FileAccessor

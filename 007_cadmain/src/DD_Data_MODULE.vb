@@ -806,6 +806,10 @@ Module DD_Data_MODULE
         Hide = 0
         Show = 1
     End Enum
+    ''' <summary>mini_win_ON's numbers by window: 13 the overview window (mini).</summary>
+    Public Enum miniWindow
+        PTN_SIZE = 13
+    End Enum
     Public Structure WndStatus
         Friend _Status As ShowStatus
         Friend _Object As Form

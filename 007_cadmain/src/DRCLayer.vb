@@ -573,7 +573,7 @@ Partial Public Class DRCLayer
         ' the scrolling panel's Top.
         ListData.ListErr.Top = CType(OpenList.Parent, UserControl).Top + OpenList.Top + OpenList.Size.Height + CType(OpenList.Parent.Parent, Panel).Top
         ListData.ListErr.Left = OpenList.Location.X
-        CType(_Base, TabPage).Controls.Add(ListData.ListErr)
+        CType(_Base, Panel).Controls.Add(ListData.ListErr)
         OpenUC = CType(OpenList.Parent, UserControl)
         For j As Integer = 0 To SOU_NO_MAX - 1
             ListData.ListErr.SetSelected(j, False)
@@ -616,7 +616,7 @@ Partial Public Class DRCLayer
         ' The list's right edge is aligned with the label's right edge. For example, with a list
         ' 169 wide and a label 60 wide, Left = X - 109.
         ListData.ListErr.Left = CType(sender, Label).Location.X - (ListData.ListErr.Width - CType(sender, Label).Width)
-        CType(_Base, TabPage).Controls.Add(ListData.ListErr)
+        CType(_Base, Panel).Controls.Add(ListData.ListErr)
         OpenUC = CType(CType(sender, Label).Parent, UserControl)
         For j As Integer = 0 To SOU_NO_MAX - 1
             ListData.ListErr.SetSelected(j, False)
@@ -668,7 +668,7 @@ Partial Public Class DRCLayer
         ListData.ListLLay.Size = New Size(169, 90)
         ListData.ListLLay.Top = CType(OpenList.Parent, UserControl).Top + OpenList.Top + OpenList.Size.Height + CType(OpenList.Parent.Parent, Panel).Top
         ListData.ListLLay.Left = OpenList.Location.X
-        CType(_Base, TabPage).Controls.Add(ListData.ListLLay)
+        CType(_Base, Panel).Controls.Add(ListData.ListLLay)
         OpenUC = CType(OpenList.Parent, UserControl)
         For j As Integer = 0 To SOU_NO_MAX - 1
             ListData.ListLLay.SetSelected(j, False)
@@ -730,7 +730,7 @@ Partial Public Class DRCLayer
         ListData.ListPLay.Top = CType(OpenList.Parent, UserControl).Top + OpenList.Top + OpenList.Size.Height + CType(OpenList.Parent.Parent, Panel).Top
         If ListData.ListPLay.Top < 0 Then ListData.ListPLay.Top = 0
         ListData.ListPLay.Left = OpenList.Location.X
-        CType(_Base, TabPage).Controls.Add(ListData.ListPLay)
+        CType(_Base, Panel).Controls.Add(ListData.ListPLay)
         OpenUC = CType(OpenList.Parent, UserControl)
         ListData.ListPLay.BringToFront()
         ListData.ListPLay.Focus()
@@ -751,7 +751,7 @@ Partial Public Class DRCLayer
         ListData.ListStack.Size = New Size(OpenList.Size.Width, OpenList.Size.Height * (ListData.ListStack.Items.Count - 1))
         ListData.ListStack.Top = CType(OpenList.Parent, UserControl).Top + OpenList.Top + OpenList.Size.Height + CType(OpenList.Parent.Parent, Panel).Top
         ListData.ListStack.Left = OpenList.Location.X
-        CType(_Base, TabPage).Controls.Add(ListData.ListStack)
+        CType(_Base, Panel).Controls.Add(ListData.ListStack)
         OpenUC = CType(OpenList.Parent, UserControl)
         ListData.ListStack.BringToFront()
         ListData.ListStack.Focus()

@@ -35,6 +35,17 @@ Friend Module Dummy_Module
     Public Sub JOURNAL_PUT(ByRef MENU As String, ByRef m As Single, ByRef N As Single)
     End Sub
 
+    ''' <summary>
+    ''' A journal entry given as a record: the command's name (PNAME) and its count (Data).
+    ''' </summary>
+    Public Class CNTRLDT
+        Public PNAME As String
+        Public Data As Single
+    End Class
+
+    Public Sub JOURNAL_PUT(ByRef jcntrl As CNTRLDT)
+    End Sub
+
     Public Sub CDblClick(ByRef Button As Short)
     End Sub
 

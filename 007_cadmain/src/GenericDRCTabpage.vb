@@ -49,7 +49,7 @@ Public Class GenericDRCTabpage
         _DRCList.ListDataInit()
     End Sub
 
-    Public Sub New(ByRef myDRCList As DRCList, ByRef base As TabPage)
+    Public Sub New(ByRef myDRCList As DRCList, ByVal base As TabPage)
 
         Call Me.New()
         _DRCList = myDRCList

@@ -75,3 +75,17 @@ Friend Enum ResID
     btnCancel_2 = 30047
     btnDataOutPut = 30048
 End Enum
+
+''' <summary>
+''' Numbers of the DRC windows' strings, as the rows of the DRC tabs read them elsewhere by number;
+''' the special checks' names (m_str_special + check index) take free numbers.
+''' </summary>
+Friend Enum ResourcesName
+    paragName = 2262
+    m_str_RULE_NONE = 4981
+    m_str_not_exec = 4974
+    m_str_normal = 6868
+    m_str_rule = 5985
+    m_str_no_use = 5106
+    m_str_special = 30101
+End Enum

@@ -726,9 +726,9 @@ Exec3End:
 
         GlobalMemoryStatus(lpBuffer0)
 
-        MIRACLE_1.Memory.Item(0).Text = lpBuffer0.dwMemoryLoad & " %"
+        MIRACLE_1.Memory(0).Text = lpBuffer0.dwMemoryLoad & " %"
         ' Decimal units: 2,147,352,576 bytes gives 2147352, then 2147.352 MB.
-        MIRACLE_1.Memory.Item(1).Text = Int(lpBuffer0.dwAvailVirtual / 1000) / 1000 & " MB"
+        MIRACLE_1.Memory(1).Text = Int(lpBuffer0.dwAvailVirtual / 1000) / 1000 & " MB"
 
     End Sub
 

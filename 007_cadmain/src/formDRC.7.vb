@@ -201,7 +201,16 @@ Partial Public Class formDRC
     ''' selected tab. When several match, the last one wins. When none matches, the first control is
     ''' cast and an InvalidCastException is thrown.
     ''' </summary>
-    Default Private ReadOnly Property GetGDRCTab(ByVal index As Integer) As GenericDRCTabpage
+    ''' <summary>
+    ''' Item() is the selected tab's page, as the command buttons read it.
+    ''' </summary>
+    Friend ReadOnly Property Item(Optional ByVal index As Integer = -1) As GenericDRCTabpage
+        Get
+            Return Me(index)
+        End Get
+    End Property
+
+    Default Friend ReadOnly Property GetGDRCTab(ByVal index As Integer) As GenericDRCTabpage
         Get
             If index = -1 Then
                 index = Me.TabControl1.SelectedIndex
@@ -233,7 +242,7 @@ Partial Public Class formDRC
         End Set
     End Property
 
-    Private ReadOnly Property GetGDRCVScroll(ByVal index As Integer) As VScrollBar
+    Private ReadOnly Property GetGDRCVScroll(Optional ByVal index As Integer = -1) As VScrollBar
         Get
             If index = -1 Then
                 index = Me.TabControl1.SelectedIndex
@@ -254,6 +263,16 @@ Partial Public Class formDRC
     ''' Counts of records per kind, at indexes 1 to 3. Index 0 is not read in this file.
     ''' </summary>
     Private prno(3) As Short
+    ''' <summary>
+    ''' The rules kept by SetInit(0) while the file is written, put back by SetInit(1).
+    ''' </summary>
+    Private cnf_p() As DRCPARA, cnf_p2() As DRCPARA2, cnf_p3() As DRCPARA3
+    ''' <summary>
+    ''' The flag (flg) of a rule that is run, as the rules are saved.
+    ''' </summary>
+    Private Enum CONTROL_PARA_EXE As Byte
+        FirstPass = 1
+    End Enum
 
     Private UpdFlg(3) As Boolean
     Private elayBgn(255) As Integer

@@ -68,7 +68,7 @@ Partial Public Class formDRC
 
         ' The extra 30 pixels leave room for the scroll bar. The tab control grows to the widest
         ' of the three pages.
-        Width = Me(drc1).Width + 30
+        Width = Me(gDrcType.drc1).Width + 30
         If TabControl1.Width < Width Then
             TabControl1.Width = Width
         End If
@@ -86,16 +86,16 @@ Partial Public Class formDRC
         With vs1
             .AutoSize = True
             .LargeChange = 10
-            If Me(drc2).Height < TabControl1.Height Then
+            If Me(gDrcType.drc2).Height < TabControl1.Height Then
                 .Enabled = False
                 .Visible = False
             Else
-                .Maximum = ((Me(drc2)._Count * ROW_HEIGHT) - TabControl1.Height) \ ROW_HEIGHT + .LargeChange - 1
+                .Maximum = ((Me(gDrcType.drc2)._Count * ROW_HEIGHT) - TabControl1.Height) \ ROW_HEIGHT + .LargeChange - 1
             End If
         End With
-        AddHandler Me.GetGDRCVScroll(drc2).Scroll, AddressOf VScrollBar_Scroll
-        AddHandler Me.GetGDRCVScroll(drc2).ValueChanged, AddressOf VScrollBar_Scroll
-        Width = Me(drc2).Width + 30
+        AddHandler Me.GetGDRCVScroll(gDrcType.drc2).Scroll, AddressOf VScrollBar_Scroll
+        AddHandler Me.GetGDRCVScroll(gDrcType.drc2).ValueChanged, AddressOf VScrollBar_Scroll
+        Width = Me(gDrcType.drc2).Width + 30
         If TabControl1.Width < Width Then
             TabControl1.Width = Width
         End If
@@ -153,9 +153,9 @@ Partial Public Class formDRC
         DispMsg(16)
         ' When BF_IX(0).SP(0) is 1, items 3, 4 and 15 of the special-rule tab are locked.
         If CInt(BF_IX(0).SP(0)) = 1 Then
-            Me(drc3).LOCK(3)
-            Me(drc3).LOCK(4)
-            Me(drc3).LOCK(15)
+            Me(gDrcType.drc3).LOCK(3)
+            Me(gDrcType.drc3).LOCK(4)
+            Me(gDrcType.drc3).LOCK(15)
         End If
 
     End Sub

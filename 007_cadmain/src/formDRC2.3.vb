@@ -242,6 +242,15 @@ Partial Public Class formDRC2
 
     End Sub
 
+    ' What elaySet and elaySel read in a record: IID 9 links on to the record R(0) (the layer's
+    ' records go on there), and flg 1 marks a record in use.
+    Private Enum TBL_HEAD
+        HEAD_U = 9
+    End Enum
+    Private Enum sdATTR
+        ATR_SELED = 1
+    End Enum
+
     ''' <summary>
     ''' -1 marks a table with no recorded range. elayBgn needs errcol+1 entries.
     ''' </summary>

@@ -10,6 +10,10 @@ Imports Common
 Partial Public Class formDRC2
     Inherits System.Windows.Forms.Form
 
+    ' The gap and D-code tables of a rule (DRCPARA.gap/DCD): DRCMAX rows of MAXLYR.
+    Private Const DRCMAX As Integer = 36
+    Private Const MAXLYR As Integer = 11
+
     '統合DRC  mDRC_ALL.basより移植()
     Private Function ExecDRC(ByRef id As Short, ByRef F As Integer, ByRef sc() As Common.Structures_MODULE.PRecTbl, Optional ByRef dbg As Short = 0) As Integer
         Dim Area() As Common.VecTbl_MODULE.VecTbl = {} 'CLP領域 

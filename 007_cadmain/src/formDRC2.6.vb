@@ -539,7 +539,7 @@ GUIDRAW:
         End If
         Exec_ChangeEnabled(True)
         ExecNow = False
-        Me.work_dw.Enabled = True
+        work_dw.Enabled = True
         work_dw.RP_SourceReDraw = True
         work_dw.RefreshPicture(1, True)
     End Sub
@@ -631,7 +631,7 @@ GUIDRAW:
                     MSG = ""
                 Else
                     MSG = ResourcesGetString(2271)
-                    If Me.Item(-1) Is Nothing Then
+                    If GetGDRCTab Is Nothing Then
                         MSG = ResourcesGetString(2267)
                     End If
                 End If

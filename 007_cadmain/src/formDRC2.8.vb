@@ -88,9 +88,9 @@ Partial Public Class formDRC2
             ' Quit comes before the releases, and the sheet and book are released before the
             ' application, so no COM reference is left holding the Excel process open.
             xls.Quit()
-            Marshal.ReleaseComObject(xlssheet)
-            Marshal.ReleaseComObject(xlsbooks)
-            Marshal.ReleaseComObject(xls)
+            If Marshal.IsComObject(xlssheet) Then Marshal.ReleaseComObject(xlssheet)
+            If Marshal.IsComObject(xlsbooks) Then Marshal.ReleaseComObject(xlsbooks)
+            If Marshal.IsComObject(xls) Then Marshal.ReleaseComObject(xls)
         End Try
 
     End Sub

@@ -335,9 +335,9 @@ L_UnCompress_ERROR:
 
 		OpenFileDlg.Title = ResourcesGetString(11411) & "(" & no + 1 & ")"
 		If BOARD_TYPE <> 1 Then
-			OpenFileDlg.Filter = ResourcesGetString(11412)
+			OpenFileDlg.Filter = ResourcesGetFilter(11412)
 		Else
-			OpenFileDlg.Filter = ResourcesGetString(11417)
+			OpenFileDlg.Filter = ResourcesGetFilter(11417)
 		End If
 
 		If OpenFileDlg.ShowDialog() = System.Windows.Forms.DialogResult.OK Then

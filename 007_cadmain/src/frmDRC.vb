@@ -423,7 +423,7 @@ Partial Friend Class frmDRC
         Dim Idnx As Short
 
         ' Menu 101 uses prompt 0; every other menu uses prompt 1.
-        If MENU_code = 101 Then
+        If FileLyoutModule.MENU_code = 101 Then
             Idnx = 0
         Else
             Idnx = 1
@@ -1769,7 +1769,7 @@ TFDT_BDRCERR_set_Error:                     '***
         ReDim sc(0)
         sc(0).clr = 0
 
-        Select Case MENU_code
+        Select Case FileLyoutModule.MENU_code
             Case 101
                 Exit Sub
             Case 107
@@ -2052,7 +2052,7 @@ CmdPGet_Err:
         mxno = 10
         Me.Height = 1000
 
-        Select Case MENU_code
+        Select Case FileLyoutModule.MENU_code
             Case 101
             Case 107
 
@@ -2321,7 +2321,7 @@ display_err:
     Private Sub frmDRC_FormClosed(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         Dim i As Short
 
-        Select Case MENU_code
+        Select Case FileLyoutModule.MENU_code
             Case 101
             Case 107
                 ' Control values are written back to the global tables on every close, not only
@@ -2341,7 +2341,7 @@ display_err:
         End Select
 
         MENU_LOCK_OFF()
-        MENU_code = 999               'メニューコードの初期化
+        FileLyoutModule.MENU_code = 999               'メニューコードの初期化
 
         Call MENU_NAME_DISP()
         Call MSG_DISP(999)

@@ -104,7 +104,7 @@ Partial Friend Class frmPTN_Gap
             If FileLyoutModule.MENU_code = 58 Then
                 menutp = 0
             Else
-                If frmDRC.Visible Then
+                If formDRC.Visible Then
                     menutp = 1
                 Else
                     menutp = 2
@@ -133,7 +133,7 @@ Partial Friend Class frmPTN_Gap
         End Select
 
         Me.lblLayNo.Text = lay
-        ' menutp 0 is standalone use, 1 is opened from frmDRC and 2 is opened from formDRC2. In
+        ' menutp 0 is standalone use, 1 is opened from formDRC and 2 is opened from formDRC2. In
         ' the last two cases the layer comes from the chosen rule parameter.
         If menutp = 0 Then
             If i = 1 Then
@@ -341,8 +341,8 @@ Skip40:
 			Me.Left = MIRACLE_1.Left + System.Windows.Forms.Screen.PrimaryScreen.Bounds.Width / 2 - Me.Width / 2
 		Else
 			If menutp = 1 Then
-				Me.Top = frmDRC.Top + formDRC.TabControl1.Top + formDRC.TabControl1.Height - Me.Height
-				Me.Left = frmDRC.Left + formDRC.TabControl1.Left
+				Me.Top = formDRC.Top + formDRC.TabControl1.Top + formDRC.TabControl1.Height - Me.Height
+				Me.Left = formDRC.Left + formDRC.TabControl1.Left
 			Else
 				Me.Top = formDRC2.Top + formDRC2.Pnl_CheckList.Top + formDRC2.Pnl_CheckList.Height - Me.Height
 				Me.Left = formDRC2.Left + formDRC2.Pnl_CheckList.Left
@@ -369,7 +369,7 @@ Skip40:
 	End Sub
 
     ''' <summary>
-    ''' Repeats the design-rule branch of Load for a new parameter taken from frmDRC.
+    ''' Repeats the design-rule branch of Load for a new parameter taken from the design-rule window that opened it.
     ''' </summary>
     Public Sub ReLoadList()
 
@@ -377,7 +377,7 @@ Skip40:
         Dim dtl As String
         Dim i, j, k, w As Integer
 
-        prmid = frmDRC.GetGapPrmID
+        prmid = If(menutp = 1, formDRC.GetGapPrmID, formDRC2.GetGapPrmID)
         curlay = DRCP(prmid).ply
 
         ReDim_UTILITY.DoReDim(tgap, 0, False)

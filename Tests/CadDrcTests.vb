@@ -1,0 +1,224 @@
+Imports Xunit
+Imports Common
+Imports DataSetLibrary
+Imports DataSetLibrary.FilePackage
+Imports cad_main有償版
+
+''' <summary>
+''' 007_cadmain: the design-rule check windows, the clearance (gap) window, the board comparison and
+''' the signal option page, opened from the main window with a board loaded (CadMainTests). The
+''' check engine is the Nclstd stand-in, which finds no errors.
+''' </summary>
+Public Class CadDrcTests
+
+    Private Shared ReadOnly Property Forms() As cad_main有償版.My.MyProject.MyForms
+        Get
+            Return cad_main有償版.My.MyProject.Forms
+        End Get
+    End Property
+
+    ''' <summary>A step of CadMainTests (private there): NewBoard, OpenBoard.</summary>
+    Private Shared Function Core(ByVal name As String) As Object
+        Return GetType(CadMainTests).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Static).Invoke(Nothing, Nothing)
+    End Function
+
+    Private Shared Sub Raise(ByVal c As Control, ByVal name As String, ByVal e As EventArgs)
+        c.GetType().GetMethod(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public,
+                              Nothing, New Type() {e.GetType()}, Nothing).Invoke(c, New Object() {e})
+        Application.DoEvents()
+    End Sub
+
+    Private Shared OpenPath As String = ""
+    Private Shared Answer As String = "Yes"
+    ''' <summary>Answers the message boxes a job shows (OK, or Answer) and its file dialog (OpenPath).</summary>
+    Private Shared Function Answering() As Timer
+        Dim tm As New Timer With {.Interval = 300}
+        AddHandler tm.Tick, Sub()
+                                For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
+                                    If f.GetType().Name.Contains("MessageBox") Then
+                                        Dim ok = f.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = "OK" OrElse b.Text.Replace("&", "") = Answer)
+                                        If ok IsNot Nothing Then ok.PerformClick() Else f.Close()
+                                    ElseIf f.GetType().Name = "DialogForm" AndAlso OpenPath <> "" Then
+                                        f.Controls.OfType(Of ComboBox).Last(Function(c) c.GetType() Is GetType(ComboBox)).Text = OpenPath
+                                        OpenPath = ""
+                                        f.Controls.OfType(Of Button).First(Function(b) b.Text = "Open").PerformClick()
+                                    End If
+                                Next
+                            End Sub
+        tm.Start()
+        Return tm
+    End Function
+
+    Private Shared Sub WaitFor(ByVal done As Func(Of Boolean))
+        Dim limit = Date.Now.AddSeconds(20)
+        Do Until done() OrElse Date.Now > limit
+            Application.DoEvents()
+            Threading.Thread.Sleep(50)
+        Loop
+    End Sub
+
+    ''' <summary>The test board with two planes and an empty signal table, as the checks read them.</summary>
+    Private Shared Sub OpenBoard()
+        Core("OpenBoard")
+        With DataSet.ActiveBoardFile
+            .PLayer.SetPNo(0, 3)
+            .PLayer.SetPNo(1, 1) : .PLayer.SetP_ZOK(1, 1)
+            .PLayer.SetPNo(2, 2) : .PLayer.SetP_ZOK(2, 1)
+            .Signal.Clear()
+            .Signal.Add(New SigInf With {.sid = 7})
+        End With
+    End Sub
+
+    ''' <summary>Clicks a ribbon item as the mouse does (its MenuButton's MouseUp).</summary>
+    Private Shared Sub Ribbon(ByVal name As String)
+        Dim b As Control = Forms.MIRACLE_1.MainMenuTab.Controls.Find(name, True)(0)
+        Raise(b.Controls(0), "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0))
+    End Sub
+
+    ''' <summary>
+    ''' The rule rows of a DRC tab (row 0 is the header); each rule's error layer is chosen as the
+    ''' user does: a click on its label, then on layer 2 in the list that opens.
+    ''' </summary>
+    Private Shared Function SetErrorLayers(ByVal page As Control, ByVal label As Integer, ByVal rules As Integer) As Control
+        Dim rows As Control = page.Controls.OfType(Of GenericDRCTabpage).First().Controls(0)
+        For r As Integer = 1 To rules
+            Raise(rows.Controls(r).Controls(label), "OnClick", EventArgs.Empty)
+            Dim lst = page.Controls.OfType(Of ListBox).First()
+            lst.SelectedIndex = 1
+            Raise(lst, "OnClick", EventArgs.Empty)
+            Assert.Equal(" 2", rows.Controls(r).Controls(label).Text)
+        Next
+        Return rows
+    End Function
+
+    <Fact>
+    Public Sub DesignRuleCheckRunsFromTheRibbon()
+        Dim tm = Answering()
+        OpenBoard()
+        Ribbon("Rbn_DesignRuleCheck")
+        Dim f = Forms.formDRC2
+        Assert.True(f.Visible)
+        ' a rule a plane, then the special checks
+        Assert.Equal(2, FILE_LYOUT.DRCP.Length)
+        Assert.Equal(ListData.spno + 1, FILE_LYOUT.DRC3.Length)
+        SetErrorLayers(f.Pnl_CheckList, 4, 2)
+        Assert.Equal(2S, FILE_LYOUT.DRCP(1).ERR_Renamed)
+        f.cmdExec.PerformClick()
+        WaitFor(Function() FILE_LYOUT.DRCP(1).exe(0) <> -1)
+        Assert.Equal(0S, FILE_LYOUT.DRCP(0).exe(0))
+        Assert.Equal(0S, FILE_LYOUT.DRCP(1).exe(0))
+        f.Close()
+        WaitFor(Function() Not f.Visible)
+        tm.Stop()
+    End Sub
+
+    <Fact>
+    Public Sub DrcReportWritesItsSheets()
+        Dim tm = Answering()
+        OpenBoard()
+        Ribbon("Rbn_DesignRuleCheck")
+        Dim f = Forms.formDRC2
+        Dim dir = IO.Path.Combine(IO.Path.GetTempPath(), "drcrep_" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(dir)
+        Dim cwd = Environment.CurrentDirectory
+        Environment.CurrentDirectory = dir
+        Try
+            f.Report.PerformClick()
+        Finally
+            Environment.CurrentDirectory = cwd
+        End Try
+        Dim text = IO.File.ReadAllText(IO.Path.Combine(dir, "Book1"))
+        ' the overview sheet, renamed and written over by the detail headers
+        Assert.Contains("[詳細]", text)
+        Assert.Contains("チェック項目" & vbTab & "内容", text)
+        Assert.Contains("設計者", text)
+        f.Close()
+        WaitFor(Function() Not f.Visible)
+        tm.Stop()
+    End Sub
+
+    <Fact>
+    Public Sub PaidDesignRuleCheckRunsBehindTheKey()
+        Dim tm = Answering()
+        OpenBoard()
+        ' the protect-key check leaves the unpaid viewer's DRC item hidden; its handler is tried
+        Assert.False(Forms.MIRACLE_1.a5(11).Available)
+        Forms.MIRACLE_1.a5_Click(Forms.MIRACLE_1.a5(11), EventArgs.Empty)
+        Dim f = Forms.formDRC
+        Assert.True(f.Visible)
+        Assert.Equal(3, f.TabControl1.TabPages.Count)
+        SetErrorLayers(f.TabControl1.TabPages(0), 9, 2)
+        f.cmdExec.PerformClick()
+        WaitFor(Function() FILE_LYOUT.DRCP(1).exe(0) <> -1)
+        Assert.Equal(0S, FILE_LYOUT.DRCP(0).exe(0))
+        Assert.Equal(0S, FILE_LYOUT.DRCP(1).exe(0))
+        f.Close()
+        WaitFor(Function() Not f.Visible)
+        tm.Stop()
+    End Sub
+
+    <Fact>
+    Public Sub GapWindowOpensForTheRuleClicked()
+        Dim tm = Answering()
+        OpenBoard()
+        Forms.MIRACLE_1.a5_Click(Forms.MIRACLE_1.a5(11), EventArgs.Empty)
+        Dim f = Forms.formDRC
+        Dim rows As Control = f.TabControl1.TabPages(0).Controls.OfType(Of GenericDRCTabpage).First().Controls(0)
+        ' the clearance of the second rule
+        Raise(rows.Controls(2).Controls(6), "OnClick", EventArgs.Empty)
+        Dim g = Forms.frmPTN_Gap
+        Assert.True(g.Visible)
+        Assert.Equal(1, f.GetGapPrmID())
+        g.Close()
+        ' not saving the rules, which have no error layer yet
+        Answer = "No"
+        f.Close()
+        WaitFor(Function() Not f.Visible)
+        Answer = "Yes"
+        tm.Stop()
+    End Sub
+
+    <Fact>
+    Public Sub BoardComparisonPlacesBothBoards()
+        Dim tm = Answering()
+        Dim second = CStr(Core("NewBoard"))
+        OpenBoard()
+        Dim first = FileLyoutModule.B_FILE_NAME
+        OpenPath = second
+        Ribbon("Rbn_Comparison")
+        Dim f = Forms.frmCmp
+        Assert.True(f.Visible)
+        ' the two boards are children of a dummy board, placed by layer 274's records
+        Assert.Equal("DUMMY.PCB", IO.Path.GetFileName(FileLyoutModule.B_FILE_NAME.Replace("\", "/")))
+        Assert.Equal(2, DataSet.ActiveBoardFile.CLD.DataCount)
+        Dim placed As New List(Of Integer)
+        For i = CInt(BoadFileModule.TF_IX(274).SP) To CInt(BoadFileModule.TF_IX(274).EP) - 1
+            Dim r = BoadFileModule.TF_DT(i)
+            If r.flg = 1 AndAlso r.IID = 13 AndAlso r.typ = 23 Then placed.Add(CInt(r.R(7)))
+        Next
+        Assert.Equal({0, 1}, placed)
+        Assert.Equal(3, Forms.MIRACLE_1.OpenFileTab.TabCount)
+        f.Close()
+        WaitFor(Function() Not f.Visible)
+        Assert.Equal(first, FileLyoutModule.B_FILE_NAME)
+        tm.Stop()
+    End Sub
+
+    <Fact>
+    Public Sub SignalOptionPageSetsTheSignalDisplay()
+        Dim tm = Answering()
+        OpenBoard()
+        FileLyoutModule.DSigCol = 0
+        Ribbon("Rbn_Setting")
+        Dim f = Forms.frmOptions
+        f.TreeView1.SelectedNode = f.TreeView1.Nodes.Find("Signal", True)(0)
+        Dim page = f.SplitContainer1.Panel2.Controls(0)
+        Assert.IsType(Of Signal)(page)
+        ' colour by signal, with blinking
+        page.Controls.OfType(Of RadioButton)().Last().Checked = True
+        page.Controls.OfType(Of CheckBox)().Last().Checked = True
+        f.Button3.PerformClick()
+        Assert.Equal(5S, FileLyoutModule.DSigCol)
+        tm.Stop()
+    End Sub
+End Class
