@@ -42,16 +42,20 @@ Public Class CadMainTests
         Next
         board.Tfix.SetMINMAX(0, 0, 100, 80)
         board.Apt.Add(10S, ShapeType.Circle, New Single() {0.2F, 0, 0, 0, 0})
+        ' layers 1 and 2: the top and bottom copper (attributes 2 and 12) of physical layers 1 and 2
         For layer As Short = 1 To 2
+            board.PLayer.Add(New P_TBL_MODULE.P_TBL With {.PNo = CByte(layer), .P_ZOK = 1})
             Dim pc As New PC_TBL
-            pc.PNo = layer : pc.LNO = layer : pc.L_ZOK = layer
+            pc.PNo = layer : pc.LNO = layer : pc.L_ZOK = If(layer = 1, 2S, 12S)
             pc.L_COL = If(layer = 1, &HFF, &HFF00) : pc.F_COL = pc.L_COL
             board.Pcnv.Add(pc)
         Next
+        ' the layer count and one, as the program keeps it
+        board.PLayer.DataCount = 3
         For layer As Short = 1 To 2
             Dim rec As New TFDATA_MODULE.TFDATA
             rec.Initialize()
-            rec.flg = 1 : rec.typ = 1 : rec.L = layer : rec.DCD = 10
+            rec.flg = 1 : rec.typ = 1 : rec.L = layer : rec.DCD = 10 : rec.RID = 1
             rec.R(0) = 10 : rec.R(1) = 10 * layer : rec.R(2) = 90 : rec.R(3) = 10 * layer
             Dim sp As Integer = CInt(board.Tfix.GetAt(layer).SP)
             board.Tfdt.SetAt(sp, rec)

@@ -1,0 +1,160 @@
+Imports System.IO
+Imports Xunit
+Imports DataSetLibrary
+Imports DataSetLibrary.FilePackage
+Imports cad_main有償版
+
+''' <summary>
+''' 007_cadmain's output jobs as the main window runs them on a loaded board (CadMainTests.OpenBoard):
+''' whole-screen image print and continuous print to the printer (the virtual PDF printer, whose
+''' pages land in ~/PDF), DXF output, the 3D view, the mini window, and the outputs the protect key
+''' keeps out of the viewer. Dialogs are answered as a user answers them.
+''' </summary>
+Public Class CadOutputTests
+    Private Shared SaveAs As String = ""
+    Private Shared WithEvents Answerer As New Timer With {.Interval = 200, .Enabled = True}
+
+    Private Shared ReadOnly Property Proc() As Print_Proc
+        Get
+            Return cad_main有償版.My.MyProject.Forms.Print_Proc
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' A message box is answered OK and Mono's file dialog with SaveAs in its name box.
+    ''' </summary>
+    Private Shared Sub Answer(ByVal sender As Object, ByVal e As EventArgs) Handles Answerer.Tick
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            Dim buttons = f.Controls.OfType(Of Button)()
+            Dim ok = buttons.FirstOrDefault(Function(b) b.Text.Replace("&", "") = "OK" OrElse b.Text = "Save")
+            If f.GetType().Name.Contains("MessageBox") AndAlso ok IsNot Nothing Then
+                f.BeginInvoke(New Action(AddressOf ok.PerformClick))
+            ElseIf f.GetType().Name = "DialogForm" AndAlso ok IsNot Nothing Then
+                f.Controls.OfType(Of ComboBox).Last(Function(c) c.GetType() Is GetType(ComboBox)).Text = SaveAs
+                f.BeginInvoke(New Action(AddressOf ok.PerformClick))
+            End If
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' A drawing named TOP with the first layer, made in the drawing list of the open Print_Proc
+    ''' (New: left button, its question answered OK, then a layer row and Set), and ticked.
+    ''' </summary>
+    Private Shared Sub NewDrawing()
+        CadMainTests.Raise(Proc.CMD_New, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0))
+        Proc.Name_TXT.Text = "TOP"
+        Proc.CMD_LayAdd.PerformClick()
+        Application.DoEvents()
+        Proc.LayerCombo.SelectedIndex = 0
+        Proc.CMD_Set.PerformClick()
+        Application.DoEvents()
+        Proc.ZumenList.Items(0).Checked = True
+    End Sub
+
+    ''' <summary>
+    ''' Letter paper: Mono takes the A sizes that CUPS reports for custom sizes, which the print
+    ''' job refuses.
+    ''' </summary>
+    Private Shared Sub LetterPaper()
+        Dim letter = New Printing.PrinterSettings().PaperSizes.Cast(Of Printing.PaperSize).First(Function(p) p.Kind = Printing.PaperKind.Letter)
+        Proc._box_1.SelectedIndex = Proc._box_1.Items.IndexOf(letter.PaperName)
+    End Sub
+
+    ''' <summary>Prints with Print_Proc's print button and waits for the new page file of the PDF printer.</summary>
+    Private Shared Function PrintedPages() As Integer
+        Dim pdf = Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF")
+        Directory.CreateDirectory(pdf)
+        Dim before = Directory.GetFiles(pdf, "*.pdf").Length
+        LetterPaper()
+        Proc.CMD_PRI.PerformClick()
+        Dim t0 = Now
+        While Directory.GetFiles(pdf, "*.pdf").Length = before AndAlso (Now - t0).TotalSeconds < 30
+            Application.DoEvents()
+            Threading.Thread.Sleep(50)
+        End While
+        Return Directory.GetFiles(pdf, "*.pdf").Length - before
+    End Function
+
+    <Fact>
+    Public Sub ImagePrintPrintsTheScreenOnThePrinter()
+        CadMainTests.OpenBoard()
+        CadMainTests.Main.PrintMenu_Click(New ToolStripMenuItem("全体画面イメージ印刷"), EventArgs.Empty)
+        Application.DoEvents()
+        Assert.True(Proc.Visible)
+        Assert.Equal(1, PrintedPages())
+        ' the job closes its window when the page is out
+        Assert.False(Proc.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub ContinuousPrintPrintsTheTickedDrawing()
+        CadMainTests.OpenBoard()
+        CadMainTests.Main.PrintMenu_Click(New ToolStripMenuItem("連続印刷"), EventArgs.Empty)
+        Application.DoEvents()
+        Assert.Equal(0, Proc.PutTarget.SelectedIndex)
+        NewDrawing()
+        Assert.Equal(1, PrintedPages())
+        Proc.Close()
+    End Sub
+
+    <Fact>
+    Public Sub DxfOutputWritesTheDrawingToADxfFile()
+        CadMainTests.OpenBoard()
+        CadMainTests.Main.OutputMenu_Click(New ToolStripMenuItem("DXF"), EventArgs.Empty)
+        Application.DoEvents()
+        ' the DXF item opens the drawing print with the file output chosen
+        Assert.Equal(2, Proc.PutTarget.SelectedIndex)
+        NewDrawing()
+        SaveAs = Path.Combine(Path.GetTempPath(), "dxf" & Guid.NewGuid().ToString("N") & ".DXF")
+        Proc.CMD_PRI.PerformClick()
+        Application.DoEvents()
+        Proc.Close()
+        Dim dxf = File.ReadAllLines(SaveAs).Select(Function(l) l.Trim()).ToList()
+        ' the board's extent in the header, then the layer table and the entities, and the end
+        Dim ext = dxf.IndexOf("$EXTMAX")
+        Assert.Equal(100.0, Val(dxf(ext + 2)))
+        Assert.Equal(80.0, Val(dxf(ext + 4)))
+        Assert.Contains("ENTITIES", dxf)
+        Assert.Equal("EOF", dxf.Last())
+    End Sub
+
+    <Fact>
+    Public Sub MiniWindowMovesTheViewWhereItIsClicked()
+        CadMainTests.OpenBoard()
+        ' zoomed in past 1 the mini window shows the whole board
+        While FileLyoutModule.BAI <= 1
+            CadMainTests.Main.a2(0).PerformClick()
+        End While
+        Dim mini = cad_main有償版.My.MyProject.Forms.mini
+        Assert.True(mini.Visible)
+        Dim left = FileLyoutModule.MX1, top = FileLyoutModule.MY2
+        ' a right click near its top-left corner moves the view there, keeping its size
+        CadMainTests.Raise(mini, "OnMouseDown", New MouseEventArgs(MouseButtons.Right, 1, 10, 10, 0))
+        Assert.True(FileLyoutModule.MX1 < left)
+        Assert.True(FileLyoutModule.MY2 > top)
+    End Sub
+
+    <Fact>
+    Public Sub ThreeDViewOpensOnTheBoard()
+        CadMainTests.OpenBoard()
+        CadMainTests.Main.a2_Click(CadMainTests.Main.a2(6), EventArgs.Empty)
+        Application.DoEvents()
+        Dim view = cad_main有償版.My.MyProject.Forms.frm_3D
+        Assert.True(view.Visible)
+        Assert.Equal(ShowStatus.Show, mini_win_ON(42))
+        view.Close()
+        Assert.Equal(ShowStatus.Hide, mini_win_ON(42))
+    End Sub
+
+    ''' <summary>
+    ''' Without the protect key the paid outputs stay out of the viewer: the mount data output and
+    ''' the hole drawing print are hidden, while DXF output and the prints are offered.
+    ''' </summary>
+    <Fact>
+    Public Sub PaidOutputsStayBehindTheKeyCheck()
+        CadMainTests.OpenBoard()
+        Assert.False(CadMainTests.Main.a1(68).Available, "mount output")
+        Assert.False(CadMainTests.Main.a1(9).Available, "hole drawing")
+        Assert.True(CadMainTests.Main.a1(71).Available, "DXF output")
+    End Sub
+End Class
