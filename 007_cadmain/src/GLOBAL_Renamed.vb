@@ -1254,7 +1254,7 @@ ERR_SOUPROC:
         End If
 
         '------ master image filr -----------
-        BPATH = SYS_DIR & "CUT\A" & CStr(i) & ".BMP"
+        BPATH = CUT_DIR & "A" & CStr(i) & ".BMP"
         CUT.SARA.Image.Save(BPATH)
 
         '------ code update ---------
