@@ -7,7 +7,7 @@ Imports cad_main有償版
 ''' <summary>
 ''' 007_cadmain's output jobs as the main window runs them on a loaded board (CadMainTests.OpenBoard):
 ''' whole-screen image print and continuous print to the printer (the virtual PDF printer, whose
-''' pages land in ~/PDF), DXF output, the 3D view, the mini window, and the outputs the protect key
+''' pages land in ~/PDF), DXF and HPGL output, the 3D view, the mini window, and the outputs the protect key
 ''' keeps out of the viewer. Dialogs are answered as a user answers them.
 ''' </summary>
 Public Class CadOutputTests
@@ -116,6 +116,24 @@ Public Class CadOutputTests
         Assert.Equal(80.0, Val(dxf(ext + 4)))
         Assert.Contains("ENTITIES", dxf)
         Assert.Equal("EOF", dxf.Last())
+    End Sub
+
+    <Fact>
+    Public Sub HpglOutputWritesThePlotterFile()
+        CadMainTests.OpenBoard()
+        CadMainTests.Main.PrintMenu_Click(New ToolStripMenuItem("連続印刷"), EventArgs.Empty)
+        Application.DoEvents()
+        Proc.PutTarget.SelectedIndex = 1
+        NewDrawing()
+        SaveAs = Path.Combine(Path.GetTempPath(), "hp" & Guid.NewGuid().ToString("N") & ".PGL")
+        Proc.CMD_PRI.PerformClick()
+        Application.DoEvents()
+        Proc.Close()
+        Dim plot = File.ReadAllLines(SaveAs)
+        ' initialised, pen and letter size chosen, the board and drawing named, and the pen put away
+        Assert.Equal("IN;", plot.First())
+        Assert.Contains(plot, Function(l) l.Contains(";LBVIEW") AndAlso l.Contains("TOP"))
+        Assert.Equal("PU;SP0;", plot.Last())
     End Sub
 
     <Fact>
