@@ -17,17 +17,6 @@ Public Class CadDrcTests
         End Get
     End Property
 
-    ''' <summary>A step of CadMainTests (private there): NewBoard, OpenBoard.</summary>
-    Private Shared Function Core(ByVal name As String) As Object
-        Return GetType(CadMainTests).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Static).Invoke(Nothing, Nothing)
-    End Function
-
-    Private Shared Sub Raise(ByVal c As Control, ByVal name As String, ByVal e As EventArgs)
-        c.GetType().GetMethod(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public,
-                              Nothing, New Type() {e.GetType()}, Nothing).Invoke(c, New Object() {e})
-        Application.DoEvents()
-    End Sub
-
     Private Shared OpenPath As String = ""
     Private Shared Answer As String = "Yes"
     ''' <summary>Answers the message boxes a job shows (OK, or Answer) and its file dialog (OpenPath).</summary>
@@ -59,7 +48,7 @@ Public Class CadDrcTests
 
     ''' <summary>The test board with two planes and an empty signal table, as the checks read them.</summary>
     Private Shared Sub OpenBoard()
-        Core("OpenBoard")
+        CadMainTests.OpenBoard()
         With DataSet.ActiveBoardFile
             .PLayer.SetPNo(0, 3)
             .PLayer.SetPNo(1, 1) : .PLayer.SetP_ZOK(1, 1)
@@ -72,7 +61,7 @@ Public Class CadDrcTests
     ''' <summary>Clicks a ribbon item as the mouse does (its MenuButton's MouseUp).</summary>
     Private Shared Sub Ribbon(ByVal name As String)
         Dim b As Control = Forms.MIRACLE_1.MainMenuTab.Controls.Find(name, True)(0)
-        Raise(b.Controls(0), "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0))
+        CadMainTests.Raise(b.Controls(0), "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0))
     End Sub
 
     ''' <summary>
@@ -82,10 +71,10 @@ Public Class CadDrcTests
     Private Shared Function SetErrorLayers(ByVal page As Control, ByVal label As Integer, ByVal rules As Integer) As Control
         Dim rows As Control = page.Controls.OfType(Of GenericDRCTabpage).First().Controls(0)
         For r As Integer = 1 To rules
-            Raise(rows.Controls(r).Controls(label), "OnClick", EventArgs.Empty)
+            CadMainTests.Raise(rows.Controls(r).Controls(label), "OnClick", EventArgs.Empty)
             Dim lst = page.Controls.OfType(Of ListBox).First()
             lst.SelectedIndex = 1
-            Raise(lst, "OnClick", EventArgs.Empty)
+            CadMainTests.Raise(lst, "OnClick", EventArgs.Empty)
             Assert.Equal(" 2", rows.Controls(r).Controls(label).Text)
         Next
         Return rows
@@ -165,7 +154,7 @@ Public Class CadDrcTests
         Dim f = Forms.formDRC
         Dim rows As Control = f.TabControl1.TabPages(0).Controls.OfType(Of GenericDRCTabpage).First().Controls(0)
         ' the clearance of the second rule
-        Raise(rows.Controls(2).Controls(6), "OnClick", EventArgs.Empty)
+        CadMainTests.Raise(rows.Controls(2).Controls(6), "OnClick", EventArgs.Empty)
         Dim g = Forms.frmPTN_Gap
         Assert.True(g.Visible)
         Assert.Equal(1, f.GetGapPrmID())
@@ -181,7 +170,7 @@ Public Class CadDrcTests
     <Fact>
     Public Sub BoardComparisonPlacesBothBoards()
         Dim tm = Answering()
-        Dim second = CStr(Core("NewBoard"))
+        Dim second = CadMainTests.NewBoard()
         OpenBoard()
         Dim first = FileLyoutModule.B_FILE_NAME
         OpenPath = second
