@@ -7,8 +7,8 @@ Imports cad_main有償版
 ''' <summary>
 ''' 007_cadmain's output jobs as the main window runs them on a loaded board (CadMainTests.OpenBoard):
 ''' whole-screen image print and continuous print to the printer (the virtual PDF printer, whose
-''' pages land in ~/PDF), DXF and HPGL output, the 3D view, the mini window, and the outputs the protect key
-''' keeps out of the viewer. Dialogs are answered as a user answers them.
+''' pages land in ~/PDF), DXF and HPGL output, the 3D view, the mini window, cut registration, and
+''' the outputs the protect key keeps out of the viewer. Dialogs are answered as a user answers them.
 ''' </summary>
 Public Class CadOutputTests
     Private Shared SaveAs As String = ""
@@ -150,6 +150,31 @@ Public Class CadOutputTests
         CadMainTests.Raise(mini, "OnMouseDown", New MouseEventArgs(MouseButtons.Right, 1, 10, 10, 0))
         Assert.True(FileLyoutModule.MX1 < left)
         Assert.True(FileLyoutModule.MY2 > top)
+    End Sub
+
+    <Fact>
+    Public Sub CutRegistersTheBoxedPartOfTheScreen()
+        CadMainTests.OpenBoard()
+        CadMainTests.Main.a5_Click(CadMainTests.Main.a5(40), EventArgs.Empty)
+        Application.DoEvents()
+        Dim cut = cad_main有償版.My.MyProject.Forms.CUT
+        Assert.True(cut.Visible)
+        Dim before = CUT_VR(0).flg
+        ' a box from one click to the next on the drawing area, the mouse moved there (the job
+        ' reads the screen position)
+        Dim p1 = cad_main有償版.My.MyProject.Forms.work_dw.P1
+        For Each pt In New Point() {New Point(40, 40), New Point(100, 80)}
+            Cursor.Position = p1.PointToScreen(pt)
+            CadMainTests.Raise(p1, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, pt.X, pt.Y, 0))
+            CadMainTests.Raise(p1, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, pt.X, pt.Y, 0))
+            CadMainTests.Raise(p1, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, pt.X, pt.Y, 0))
+        Next
+        Assert.Equal(before + 1, CUT_VR(0).flg)
+        Using img = Image.FromFile(CUT_VR(before + 1).PASS)
+            ' the box less its one-pixel border
+            Assert.Equal(New Size(58, 38), img.Size)
+        End Using
+        cut.Close()
     End Sub
 
     <Fact>
