@@ -56,6 +56,9 @@ Public Class DataSetLibraryTests
         Dim files = DataSet.Instance().FileManager
         Dim board As New BoardFile(name)
         files.Add(board, 0, 0)
+        ' Tables not loaded yet (a board from Gerber input has no NET or SIG file) count none.
+        Assert.Equal(0, CInt(board.Nets.GetAt(0).X))
+        Assert.Equal(0, board.Signal.DataCount)
         board.ClearBoard(False)
         Assert.Equal(0, board.Netc.DataCount)
         Assert.Equal(99, CInt(board.Tfix.GetAt(0).EP))

@@ -14,6 +14,12 @@ Namespace FilePackage
 Public Class NetsCollection
     Inherits FileDataCollection(Of NETPARA)
 
+    ' A table not loaded yet counts no records: its control record 0 stands.
+    Public Sub New()
+        ReDim_UTILITY.DoReDim(_datas, 0)
+        _datas(0).InitializeControlData()
+    End Sub
+
     ''' <summary>
     ''' The first array element is passed by reference. LoadWork sizes the array from
     ''' GetNetDatasCount before calling this.

@@ -20,6 +20,12 @@ Public Class SignalCollection
     ''' <summary>XEDファイル基板情報内の先頭フィールドのバージョンに対して書き込むバージョンの値</summary>
     Private Const SIGVER As Integer = 9
 
+    ' A table not loaded yet counts no records: its control record 0 stands.
+    Public Sub New()
+        ReDim_UTILITY.DoReDim(_datas, 0)
+        _datas(0).InitializeControlData()
+    End Sub
+
     ''' <summary>
     ''' レコードタイプの唯一の要素数を取得または設定します。
     ''' </summary>
