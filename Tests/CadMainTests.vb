@@ -259,6 +259,9 @@ Public Class CadMainTests
         Dim mark() As PointF = {New PointF(BoadFileModule.TF_IX(278).KGX, BoadFileModule.TF_IX(278).KGY)}
         Work.P1Graphics.ToPixelsPoints(mark)
         Dim p As New Point(CInt(mark(0).X), CInt(mark(0).Y) - 10)
+        ' the window on top, with its pending paints done, before the area is painted red
+        Main.Activate()
+        Application.DoEvents()
         Using g = Work.P1.CreateGraphics()
             g.Clear(Color.Red)
         End Using

@@ -11,8 +11,18 @@ Imports cad_main有償版
 ''' the outputs the protect key keeps out of the viewer. Dialogs are answered as a user answers them.
 ''' </summary>
 Public Class CadOutputTests
+    Implements IDisposable
     Private Shared SaveAs As String = ""
-    Private Shared WithEvents Answerer As New Timer With {.Interval = 200, .Enabled = True}
+    Private Shared WithEvents Answerer As New Timer With {.Interval = 200}
+
+    ''' <summary>Dialogs are answered only while a test of this class runs.</summary>
+    Public Sub New()
+        Answerer.Start()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Answerer.Stop()
+    End Sub
 
     Private Shared ReadOnly Property Proc() As Print_Proc
         Get

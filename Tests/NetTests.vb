@@ -10,6 +10,7 @@ Imports net
 ''' Message boxes the code shows are closed and kept in Shown, so no test waits on one.
 ''' </summary>
 Public Class NetTests
+    Implements IDisposable
     Private Shared ReadOnly Shown As New List(Of String)
     Private Shared WithEvents Closer As Timer
 
@@ -17,7 +18,15 @@ Public Class NetTests
         Common.PathUtility.DirectorySetting()
         ConvertPortal.Format_Initialize()
         Closer = New Timer With {.Interval = 100}
+    End Sub
+
+    ''' <summary>Message boxes are closed only while a test of this class runs.</summary>
+    Public Sub New()
         Closer.Start()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Closer.Stop()
     End Sub
 
     Private Shared Sub CloseMessageBoxes(ByVal sender As Object, ByVal e As EventArgs) Handles Closer.Tick
