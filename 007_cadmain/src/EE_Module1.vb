@@ -1313,8 +1313,7 @@ MAE_TORIKOOT3:
         ' No tab exists on the MENU_code 0/208 path, so one is made here and the board is saved at
         ' once through PCB_SAVE mode 1, under the .PCB name held in st.
         If MIRACLE_1.OpenFileTab.TabPages.Count = 0 Then
-            MIRACLE_1.OpenFileTab.TabPages.Insert(0, New TabPage(FileUtility.GetFileName(st)))
-            MIRACLE_1.OpenFileTab.TabPages(0).Name = st
+            MIRACLE_1.OpenFileTab.TabPages.Insert(0, New TabPage(FileUtility.GetFileName(st)) With {.Name = st})
             Instance().FileManager.Load(New BoardFile(st), Owner, lpt, 0)
             Instance().CommandManager.ExecuteCppSend()
 
@@ -2662,9 +2661,16 @@ Again:
 
         On Error GoTo SYS_PARA_ERR
 
-        ' The SYS and PARA folders are copied from the program folder only when missing.
-        If Not FileUtility.GetDirectoryExists(SYS_DIR) Then FileUtility.CopyDirectory(EXE_DIR & "SYS", SYS_DIR, False)
-        If Not FileUtility.GetDirectoryExists(PARA_DIR) Then FileUtility.CopyDirectory(EXE_DIR & "PARA", PARA_DIR, False)
+        ' The SYS and PARA folders of the program folder are copied, each file the user's folders lack.
+        For Each fn In {"SYS", "PARA"}
+            FileUtility.CreateDirectory(PUB_PATH & fn)
+            If Not FileUtility.GetDirectoryExists(EXE_DIR & fn) Then Continue For
+            For Each f As String In IO.Directory.GetFiles(EXE_DIR & fn, "*", IO.SearchOption.AllDirectories)
+                Dim dest As String = PUB_PATH & f.Substring(EXE_DIR.Length)
+                IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(dest))
+                If Not FileUtility.GetFileExists(dest) Then FileUtility.CopyFile(f, dest)
+            Next
+        Next
 
         If FileUtility.InnerDirectory(SYS_DIR, "*") Is Nothing Then Exit Sub
 

@@ -192,13 +192,13 @@ err_Renamed:
         comdialSave.Filter = ResourcesGetFilter(4022)
         comdialSave.FileName = ""
         Dim idx_slash As Short
-        ' The default save name is the board file name after its last backslash, minus a
-        ' 4-character extension. Example: "C:\B\BOARD.PCB" gives "BOARD.VIEW". With no backslash
+        ' The default save name is the board file name after its last "\" or "/", minus a
+        ' 4-character extension. Example: "C:\B\BOARD.PCB" gives "BOARD.VIEW". With no separator
         ' the loop ends at 0 and the whole name is used.
         i_slash_FA = Len(FilePackage.FileLyoutModule.B_FILE_NAME)
         If i_slash_FA > 0 Then
             For idx_slash = i_slash_FA To 1 Step -1
-                If Mid(FilePackage.FileLyoutModule.B_FILE_NAME, idx_slash, 1) = "\" Then Exit For
+                If Mid(FilePackage.FileLyoutModule.B_FILE_NAME, idx_slash, 1) Like "[\/]" Then Exit For
             Next
             fa_slash = Mid(FilePackage.FileLyoutModule.B_FILE_NAME, idx_slash + 1, i_slash_FA - idx_slash)
             fa_slash = VB.Left(fa_slash, Len(fa_slash) - 4)
@@ -222,15 +222,15 @@ err_Renamed:
         fileName1 = POST_DIR & "\*.*"
 160:
         DirectoryAllClear(GetFilePath(fileName1))
-        COMP_FILE_NAME = UCase(COMP_FILE_NAME)
+        COMP_FILE_NAME = GetFilePath(COMP_FILE_NAME) & UCase(GetFileName(COMP_FILE_NAME))
         If VB.Right(COMP_FILE_NAME, 3) = "COM" Then COMP_FILE_NAME = COMP_FILE_NAME & "P"
         i_slash_FA = Len(COMP_FILE_NAME)
         For idx_slash = i_slash_FA To 1 Step -1
-            If Mid(COMP_FILE_NAME, idx_slash, 1) = "\" Then Exit For
+            If Mid(COMP_FILE_NAME, idx_slash, 1) Like "[\/]" Then Exit For
         Next
         ' Drops the folder and the last five characters, which are ".VIEW" or ".COMP", so this
         ' must follow the COM to COMP step. Example: "C:\OUT\BOARD.VIEW" has length 17 and its
-        ' last backslash at 7, so Mid takes 5 characters from 8, giving "BOARD".
+        ' last separator at 7, so Mid takes 5 characters from 8, giving "BOARD".
         fa_slash = Mid(COMP_FILE_NAME, idx_slash + 1, Len(COMP_FILE_NAME) - idx_slash - 5)
         okBIT = 0
 
