@@ -17,10 +17,10 @@ Public Class CadDrcTests
         End Get
     End Property
 
-    Private Shared OpenPath As String = ""
-    Private Shared Answer As String = "Yes"
+    Friend Shared OpenPath As String = ""
+    Friend Shared Answer As String = "Yes"
     ''' <summary>Answers the message boxes a job shows (OK, or Answer) and its file dialog (OpenPath).</summary>
-    Private Shared Function Answering() As Timer
+    Friend Shared Function Answering() As Timer
         Dim tm As New Timer With {.Interval = 300}
         AddHandler tm.Tick, Sub()
                                 For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
@@ -38,7 +38,7 @@ Public Class CadDrcTests
         Return tm
     End Function
 
-    Private Shared Sub WaitFor(ByVal done As Func(Of Boolean))
+    Friend Shared Sub WaitFor(ByVal done As Func(Of Boolean))
         Dim limit = Date.Now.AddSeconds(20)
         Do Until done() OrElse Date.Now > limit
             Application.DoEvents()
