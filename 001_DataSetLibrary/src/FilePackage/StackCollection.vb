@@ -75,6 +75,7 @@ Public Class StackCollection
         Try
             ''''' 1) Clear old data
             ReDim_UTILITY.DoReDim(myDatas, 0, False)
+            myDatas(0).InitializeControlData()
 
             ''''' 2) Read new data
             FileUtility.BinaryGet(FileUtility.ChangeExtention(filename, "STK"), myDatas)
