@@ -249,4 +249,19 @@ Public Class CadPatternTests
                     Assert.Equal(0.2, CType(LayerDatas(n), CheckData)._Min)
                 End Sub)
     End Sub
+
+    <Fact>
+    Public Sub LayerCheckTakesTheLinesInItsSizeRange()
+        OnBoard(Sub()
+                    Dim n = LayerDatas.Count
+                    ' the 0.2 lines of layer 1, checked from 0.1 and from 0.3 to 1
+                    For Each min In {"0.1", "0.3"}
+                        Main._ll_CheckMode.PerformClick()
+                        Forms.frmCheckMode.Controls.OfType(Of ComboBox).First().SelectedIndex = 1
+                        EnterCheck("L" & min, min)
+                    Next
+                    Assert.Single(CType(LayerDatas(n), CheckData).Items)
+                    Assert.Empty(CType(LayerDatas(n + 1), CheckData).Items)
+                End Sub)
+    End Sub
 End Class
