@@ -1,0 +1,265 @@
+﻿Imports Xunit
+Imports Common
+Imports DataSetLibrary
+Imports DataSetLibrary.FilePackage
+Imports cad_main有償版
+
+''' <summary>
+''' 007_cadmain: the table and settings dialogs (aperture, stack and layer tables, layer names,
+''' options, palettes, the measurement window), opened from the main window with a board loaded
+''' (CadMainTests).
+''' </summary>
+Public Class CadSettingsTests
+
+    Private Shared ReadOnly Property Forms() As cad_main有償版.My.MyProject.MyForms
+        Get
+            Return cad_main有償版.My.MyProject.Forms
+        End Get
+    End Property
+
+    Private Shared Sub Ribbon(ByVal name As String)
+        Dim b As Control = CadMainTests.Main.MainMenuTab.Controls.Find(name, True)(0)
+        CadMainTests.Raise(b.Controls(0), "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0))
+    End Sub
+
+    ''' <summary>Names the file in the save dialog that a job shows next.</summary>
+    Private Shared Function SavingAs(ByVal path As String) As Timer
+        Dim tm As New Timer With {.Interval = 300}
+        AddHandler tm.Tick, Sub()
+                                For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
+                                    If f.GetType().Name = "DialogForm" AndAlso path <> "" Then
+                                        f.Controls.OfType(Of ComboBox).Last(Function(c) c.GetType() Is GetType(ComboBox)).Text = path
+                                        path = ""
+                                        f.Controls.OfType(Of Button).First(Function(b) b.Text = "Save").PerformClick()
+                                    End If
+                                Next
+                            End Sub
+        tm.Start()
+        Return tm
+    End Function
+
+    ''' <summary>The D codes of an aperture file, as a board reads it.</summary>
+    Private Shared Function Codes(ByVal name As String) As List(Of Integer)
+        Dim apt As New AptCollection()
+        apt.Load(name)
+        Dim list As New List(Of Integer)
+        For i = 1 To apt.DataCount
+            list.Add(apt.GetAt(i).cd)
+        Next
+        Return list
+    End Function
+
+    <Fact>
+    Public Sub ApertureTableAddsCodesAndSavesAndLoadsAptFiles()
+        Dim tm = CadDrcTests.Answering()
+        Try
+            CadMainTests.OpenBoard()
+            Ribbon("Rbn_DcodeSetting")
+            Dim f = Forms.AP_TBL
+            Assert.True(f.Visible)
+            Assert.Equal("D10", f._D_COD_0.Text.Trim())
+            Dim apt = IO.Path.Combine(IO.Path.GetDirectoryName(FileLyoutModule.B_FILE_NAME), "COPY.APT")
+            Using s = SavingAs(apt)
+                f.FM_cmd(2).PerformClick()
+            End Using
+            Assert.Equal({10}, Codes(apt))
+            ' a code below 10 is refused; D11 of 0.3 is added and applied to the board's file
+            f._KYIN_0.Text = "5"
+            CadMainTests.Raise(f._KYIN_0, "OnLeave", EventArgs.Empty)
+            Assert.Equal("", f._KYIN_0.Text)
+            f._KYIN_0.Text = "11"
+            CadMainTests.Raise(f._KYIN_0, "OnLeave", EventArgs.Empty)
+            f._KYIN_1.Text = "0.3"
+            CadMainTests.Raise(f._KYIN_1, "OnLeave", EventArgs.Empty)
+            Assert.Equal("D11", f._D_COD_1.Text.Trim())
+            f.FM_cmd(0).PerformClick()
+            Assert.Equal({10, 11}, Codes(FileLyoutModule.B_FILE_NAME))
+            ' the saved file brings back D10 alone
+            CadDrcTests.OpenPath = apt
+            f.FM_cmd(4).PerformClick()
+            Assert.Equal("D10", f._D_COD_0.Text.Trim())
+            Assert.Equal("D***", f._D_COD_1.Text.Trim())
+            f.FM_cmd(1).PerformClick()
+        Finally
+            tm.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Runs a job that changes the user's settings (SYSTEM.PAR, App.Config), then puts the files
+    ''' back and the settings as they were before it.
+    ''' </summary>
+    Private Shared Sub KeepingSettings(ByVal job As Action)
+        Dim files = {PathUtility.SYS_DIR & "SYSTEM.PAR", PathUtility.SettingDir & "App.Config", PathUtility.SettingDir & "KeyAction"}
+        Dim kept = files.Select(Function(n) If(IO.File.Exists(n), IO.File.ReadAllBytes(n), Nothing)).ToArray()
+        Dim para = SYS_PARA.ToArray(), com = SYS_COM(0), pcb = PathUtility.PCB_DIR
+        ' the settings held now, read back after the job
+        DataSet.Instance().SystemValues.Save()
+        Try
+            job()
+        Finally
+            DataSet.Instance().SystemValues.Load()
+            For i = 0 To files.Length - 1
+                If kept(i) Is Nothing Then IO.File.Delete(files(i)) Else IO.File.WriteAllBytes(files(i), kept(i))
+            Next
+            Array.Copy(para, SYS_PARA, para.Length) : SYS_COM(0) = com : PathUtility.PCB_DIR = pcb
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub OptionPagesSaveTheSettings()
+        Dim tm = CadDrcTests.Answering()
+        Try
+            KeepingSettings(
+                Sub()
+                    CadMainTests.OpenBoard()
+                    Ribbon("Rbn_Setting")
+                    Dim f = Forms.frmOptions
+                    Dim hatch = SYS_PARA(2), zoom = SubFileLyoutModule.Config().Custom.CenterZoom
+                    ' drawing: grid limit 7; a hatching pitch of 0 is refused and the old one kept
+                    f.TreeView1.SelectedNode = f.TreeView1.Nodes.Find("DrawingStyle", True)(0)
+                    Dim style = CType(f.SplitContainer1.Panel2.Controls(0), DrawingStyle)
+                    style._txt_sys_in_3.Text = "7"
+                    style._txt_sys_in_2.Text = "0"
+                    ' mouse: zoom about the centre switched
+                    f.TreeView1.SelectedNode = f.TreeView1.Nodes.Find("Mouse", True)(0)
+                    Dim mouse = CType(f.SplitContainer1.Panel2.Controls(0), Operation)
+                    mouse._chk_zoom_center.Checked = zoom = 0
+                    ' board drawing: reference names on the back only
+                    f.TreeView1.SelectedNode = f.TreeView1.Nodes.Find("DrawingInfo", True)(0)
+                    Dim info = CType(f.SplitContainer1.Panel2.Controls(0), DrawingInfo)
+                    info._chk_ref_front.Checked = False
+                    info._chk_ref_back.Checked = True
+                    f.Button3.PerformClick()
+                    Assert.False(f.Visible)
+                    Assert.Equal(If(zoom = 0, 1, 0), SubFileLyoutModule.Config().Custom.CenterZoom)
+                    Assert.Equal(2, SubFileLyoutModule.Config().SysVal.REF_TYPE)
+                    ' SYSTEM.PAR read again
+                    SYS_PARA(2) = 0 : SYS_PARA(3) = 0
+                    DataSet.Instance().Par.Load()
+                    Assert.Equal(7.0F, SYS_PARA(3))
+                    Assert.Equal(hatch, SYS_PARA(2))
+                End Sub)
+        Finally
+            tm.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub LayerNamesAreSavedAsTheSystemNames()
+        Dim tm = CadDrcTests.Answering()
+        Dim atr = PathUtility.SYS_DIR & "System.atr"
+        Dim kept = If(IO.File.Exists(atr), IO.File.ReadAllBytes(atr), Nothing)
+        Try
+            CadMainTests.OpenBoard()
+            CadMainTests.Main.a1(90).PerformClick()
+            Dim f = Forms.frmLayerName
+            Assert.True(f.Visible)
+            Assert.Equal(DataSet.Instance().Atr.Attr(1).znm.Trim(), f.txtLName(1).Text.Trim())
+            f.txtLName(1).Text = "FIRST"
+            CadMainTests.Raise(f.txtLName(1), "OnLeave", EventArgs.Empty)
+            f.cmdOK.PerformClick()
+            Dim read As New SysAtrFile()
+            read.Load(atr)
+            Assert.Equal("FIRST", read.Attr(1).znm.Trim())
+            ' closing with a name changed and not saved asks, and Yes saves it
+            f.txtLName(2).Text = "SECOND"
+            CadMainTests.Raise(f.txtLName(2), "OnLeave", EventArgs.Empty)
+            f.Close()
+            CadDrcTests.WaitFor(Function() Not f.Visible)
+            read.Load(atr)
+            Assert.Equal("SECOND", read.Attr(2).znm.Trim())
+        Finally
+            tm.Dispose()
+            If kept Is Nothing Then IO.File.Delete(atr) Else IO.File.WriteAllBytes(atr, kept)
+            DataSet.Instance().Atr.Load()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub MeasureWindowShowsTheDistanceOfTwoClicks()
+        Dim tm = CadDrcTests.Answering()
+        Try
+            CadMainTests.OpenBoard()
+            Ribbon("Rbn_Measure")
+            Dim f = Forms.HOLE_OTHR
+            Assert.True(f.Visible)
+            Assert.Equal(100S, FileLyoutModule.MENU_code)
+            f.Measure.Checked = True
+            Dim w = Forms.work_dw
+            For Each x In {100, 200}
+                CadMainTests.Raise(w.P1, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, x, 100, 0))
+                CadMainTests.Raise(w.P1, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, x, 100, 0))
+                CadMainTests.Raise(w.P1, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, x, 100, 0))
+            Next
+            CadDrcTests.WaitFor(Function() f.LL(0).Text.Trim() <> "" AndAlso f.LL(0).Text.Trim() <> "---")
+            Assert.Equal(StringUtility.GDS(Math.Abs(w.ConvX(200) - w.ConvX(100))), f.LL(0).Text.Trim())
+            f.Close()
+        Finally
+            tm.Dispose()
+        End Try
+    End Sub
+    <Fact>
+    Public Sub LayerAttributeIsSetFromTheLayerButton()
+        Dim tm = CadDrcTests.Answering()
+        Try
+            CadMainTests.OpenBoard()
+            Dim layer = FileLyoutModule.ACT_SOU_NO
+            CadMainTests.Raise(CadMainTests.Main.sou(0), "OnMouseDown", New MouseEventArgs(MouseButtons.Right, 1, 2, 2, 0))
+            Dim f = Forms.ZokuSet
+            Assert.True(f.Visible)
+            ' both layers still named alike: refused, the window stays
+            f.Cmd1.PerformClick()
+            Assert.True(f.Visible)
+            ' the active layer made bottom copper (attribute 12), the first physical layer
+            f.Zok_Lay.SelectedIndex = 11
+            Assert.Equal(12S, BoadFileModule.TF_IX(layer).L_ZOK)
+            f.Cmd1.PerformClick()
+            CadDrcTests.WaitFor(Function() Not f.Visible)
+            Assert.False(f.Visible)
+            Assert.Equal(1S, BoadFileModule.TF_IX(layer).PNo)
+        Finally
+            tm.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub PaletteColoursTheLayerClicked()
+        Dim tm = CadDrcTests.Answering()
+        Try
+            CadMainTests.OpenBoard()
+            Dim m = CadMainTests.Main
+            Dim layer = mdlPTN_Input.GetLayerNoBT(m.sou(0).Text)
+            CadMainTests.Raise(m.L_COL(0), "OnMouseDown", New MouseEventArgs(MouseButtons.Right, 1, 2, 2, 0))
+            Dim f = Forms.frmPalette
+            Assert.True(f.Visible)
+            Dim pick = If(f.c(3).BackColor.ToArgb() = m.L_COL(0).BackColor.ToArgb(), f.c(4), f.c(3))
+            CadMainTests.Raise(pick, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 2, 2, 0))
+            Dim ole = ColorTranslator.ToOle(pick.BackColor) And &HFFFFFF
+            Assert.Equal(pick.BackColor.ToArgb(), m.L_COL(0).BackColor.ToArgb())
+            Assert.Equal(ole, BoadFileModule.TF_IX(layer).L_COL)
+            f.Close()
+        Finally
+            tm.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub PaidTablesStayBehindTheKeyAndPartColoursNeedParts()
+        Dim tm = CadDrcTests.Answering()
+        Try
+            CadMainTests.OpenBoard()
+            ' the unpaid viewer opens neither the physical layer table nor the layer display sets
+            Ribbon("Rbn_LayerSetting")
+            CadMainTests.Main.a5_Click(CadMainTests.Main.a5(20), EventArgs.Empty)
+            Assert.False(Forms.P_LAY.Visible)
+            Assert.False(Forms.frmDisLay.Visible)
+            ' a board without parts has no part colours: refused with a message
+            Assert.Equal(0S, DD_Data_MODULE.PcolTbl(0).col)
+            CadMainTests.Main.PartCol.PerformClick()
+            Assert.False(Forms.frmSigCol.Visible)
+        Finally
+            tm.Dispose()
+        End Try
+    End Sub
+End Class
