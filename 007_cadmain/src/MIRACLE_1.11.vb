@@ -244,8 +244,9 @@ Partial Friend Class MIRACLE_1
 				B_FILE_NAME_WK = SSS_FileName
 				MENU_code = 1
 				flgWait = 1 'メニュー実行中フラグON
-				' Modal; the state below is set only after ONE_P closes.
-				ONE_P.ShowDialog()
+				' As the board list opens one: ONE_P loads the board and closes in its Load (a dialog of
+				' a form closed in its Load throws under Mono, and the tick would open the board again).
+				ShowForm(ONE_P, 0, Me)
 				BoardType = 0
 				Call SetJunction(0)
 				Call MENU_LOCK_OFF()

@@ -438,6 +438,9 @@ Partial Friend Class MIRACLE_1
                 Imagein = True
                 Call a5_Click(a5.Item(50), New System.EventArgs())
                 Imagein = False
+            Case 89 '基板を閉じる
+                If PCB_CLOSE(0) Then FileLyoutModule.B_FILE_NAME = ""
+                Exit Sub
             Case 90 'Layer名称
                 WindowShow(frmLayerName, Nothing)
             Case 150 ' load

@@ -240,7 +240,8 @@ Partial Public Class ODBIn
             Exit Sub
         End If
 
-        SelectStep = StepCmb.Text
+        ' The list shows the step upper-cased; its folder under steps is lower-case, as ODB++ names are.
+        SelectStep = LCase(StepCmb.Text)
 
         If StepCmb.SelectedIndex > 0 Then
             YobiFlg = True

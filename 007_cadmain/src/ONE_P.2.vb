@@ -151,6 +151,8 @@ Partial Friend Class ONE_P
                 Call DeleteDirectory(PCB_DIR & VB.Trim(zh(10).Text)) 'OK
             End If
             Call DataSet.Instance().FileManager.Add(New FilePackage.BoardFile(B_FILE_NAME), 0, 0)
+            ' The new board starts from an empty layer index (layer 1 keeps records 0-99).
+            Call DataSet.ActiveBoardFile().ResetTfix()
             BoardKind = 1 ' 90/08/13
         End If
         '*** PCNAME READ
@@ -180,11 +182,9 @@ Partial Friend Class ONE_P
             '90/09/01
             Call CreateDirectory(F_PASS & VB.Trim(zh(10).Text))
         End If
-        ' A new board starts from an empty layer index and the master tables that SetInitialFile
-        ' put in TEMP.*.
+        ' A new board starts from the master tables that SetInitialFile put in TEMP.*.
         If MENU_code = 0 Or MENU_code = 208 Then
             With DataSet.ActiveBoardFile()
-                Call .ResetTfix()
                 OK_node = PathUtility.TEMP_DIR & "TEMP.PCB"
                 Call .Apt.Load(OK_node) : Call .Stack.Load(OK_node)
                 Call .PLayer.Load(OK_node) : Call .Pcnv.Load(OK_node)

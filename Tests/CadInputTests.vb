@@ -1,0 +1,267 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Runtime.CompilerServices
+Imports Xunit
+Imports DataSetLibrary
+Imports DataSetLibrary.FilePackage
+Imports cad_main有償版
+
+''' <summary>
+''' 007_cadmain's input jobs as the main window runs them: Gerber input and the board report, the
+''' board saved and opened again (board folder and compressed archive), ODB++ input, and the inputs
+''' the protect key keeps out of the viewer. The dialogs the jobs open are answered as a user
+''' answers them: file dialogs with the names queued in Answers, message boxes with OK or Yes.
+''' </summary>
+Public Class CadInputTests
+    Implements IDisposable
+    Friend Shared ReadOnly Answers As New Queue(Of String)
+    Friend Shared ReadOnly OnForm As New Dictionary(Of String, Action(Of Form))
+    Private Shared ReadOnly Typed As New Dictionary(Of Form, Tuple(Of Date, String))
+    Private Shared WithEvents Answerer As Timer
+
+    Shared Sub New()
+        Answerer = New Timer With {.Interval = 100}
+    End Sub
+
+    ''' <summary>Dialogs are answered only while a test of this class runs.</summary>
+    Public Sub New()
+        Answerer.Start()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Answerer.Stop()
+        Answers.Clear()
+        OnForm.Clear()
+    End Sub
+
+    Private Shared ReadOnly Property Main() As MIRACLE_1
+        Get
+            Return cad_main有償版.My.MyProject.Forms.MIRACLE_1
+        End Get
+    End Property
+
+    Friend Shared Function DataFile(ByVal name As String, <CallerFilePath> Optional ByVal here As String = "") As String
+        Return Path.Combine(Path.GetDirectoryName(here), "Data", name)
+    End Function
+
+    Private Shared Function Field(ByVal o As Object, ByVal name As String) As Object
+        Dim t = o.GetType()
+        While t IsNot Nothing
+            Dim f = t.GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public)
+            If f IsNot Nothing Then Return f.GetValue(o)
+            t = t.BaseType
+        End While
+        Return Nothing
+    End Function
+
+    ''' <summary>
+    ''' Answers what is open: a file dialog with the next queued name (Mono's dialog: its name box
+    ''' and its open/save button), a message box and the viewer's own MSGBX with OK or Yes, and a
+    ''' form named in OnForm with its action, once.
+    ''' </summary>
+    Private Shared Sub Answer(ByVal sender As Object, ByVal e As EventArgs) Handles Answerer.Tick
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If Not f.Visible Then Continue For
+            Dim dlg = Field(f, "owner")
+            If TypeOf dlg Is FileDialog Then
+                ' The dialog is answered once it has settled, and again while it stays open.
+                If Not Typed.ContainsKey(f) Then
+                    If Answers.Count > 0 Then Typed(f) = Tuple.Create(Now, Answers.Dequeue())
+                ElseIf (Now - Typed(f).Item1).TotalMilliseconds >= 500 Then
+                    Typed(f) = Tuple.Create(Now, Typed(f).Item2)
+                    CType(Field(dlg, "fileNameComboBox"), Control).Text = Typed(f).Item2
+                    Dim b = CType(Field(dlg, "openSaveButton"), Button)
+                    f.BeginInvoke(New Action(AddressOf b.PerformClick))
+                End If
+            ElseIf f.GetType().Name.Contains("MessageBox") Then
+                Dim b = f.Controls.OfType(Of Button).FirstOrDefault(Function(x) x.Text.Replace("&", "") = "OK" OrElse x.Text.Replace("&", "") = "Yes")
+                If b IsNot Nothing Then f.BeginInvoke(New Action(AddressOf b.PerformClick)) Else f.Close()
+            ElseIf TypeOf f Is MSGBX Then
+                Dim b = CType(f, MSGBX)._CMD_0
+                f.BeginInvoke(New Action(AddressOf b.PerformClick))
+            ElseIf OnForm.ContainsKey(f.Name) Then
+                Dim act = OnForm(f.Name)
+                OnForm.Remove(f.Name)
+                f.BeginInvoke(New Action(Sub() act(f)))
+            End If
+        Next
+    End Sub
+
+    Friend Shared Sub Pump(ByVal until As Func(Of Boolean), Optional ByVal seconds As Integer = 30)
+        Dim t0 = Now
+        While Not until() AndAlso (Now - t0).TotalSeconds < seconds
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        End While
+    End Sub
+
+    ''' <summary>Records of the active board by layer and kind: "1:L2 A1 F3" is layer 1 with two
+    ''' lines, one arc and three flashes.</summary>
+    Friend Shared Function Records() As String
+        Dim s As New List(Of String)
+        For layer = 1 To 255
+            Dim ix = BoadFileModule.TF_IX(layer)
+            If ix.flg = 0 OrElse ix.EP <= ix.SP Then Continue For
+            Dim lines = 0, arcs = 0, flashes = 0
+            For i = CInt(ix.SP) To CInt(ix.EP) - 1
+                Dim d = BoadFileModule.TF_DT(i)
+                If d.flg <> 1 OrElse d.L <> layer Then Continue For
+                If d.typ = 1 Then lines += 1
+                If d.typ = 4 Then arcs += 1
+                If d.typ = 2 Then flashes += 1
+            Next
+            s.Add(layer & ":L" & lines & " A" & arcs & " F" & flashes)
+        Next
+        Return String.Join("|", s)
+    End Function
+
+    ''' <summary>The Gerber input of the main window (a1(60)) given the two files of the test board.</summary>
+    Friend Shared Sub GerberInput()
+        Main.Show()
+        Application.DoEvents()
+        Answers.Enqueue("""" & DataFile("gerber/TOP.GTL") & """ """ & DataFile("gerber/BOTTOM.GBL") & """")
+        Main.a1_Click(Main.a1(60), EventArgs.Empty)
+        Application.DoEvents()
+    End Sub
+
+    Private Const Board As String = "1:L2 A1 F3|2:L1 A0 F0"
+
+    <Fact>
+    Public Sub GerberInputReadsTheFilesAndTheReportCountsThem()
+        GerberInput()
+        Assert.Equal(Same(PathUtility_PCB("Gerber.pcb")), Same(FileLyoutModule.B_FILE_NAME))
+        Assert.Equal(Board, Records())
+        ' The board report (a3(30)) counts the three flashes as pads.
+        Main.a3_Click(Main.a3(30), EventArgs.Empty)
+        Pump(Function() cad_main有償版.My.MyProject.Forms.Breport.Visible)
+        Assert.Equal("3", cad_main有償版.My.MyProject.Forms.Breport.Lbl2(7).Text)
+        cad_main有償版.My.MyProject.Forms.Breport._Cmd1_1.PerformClick()
+    End Sub
+
+    ' A path in the board folder, with the platform's separators as a dialog takes it.
+    Private Shared Function PathUtility_PCB(ByVal name As String) As String
+        Return Path.Combine(Common.PathUtility.PUB_PATH, "PCB", name)
+    End Function
+
+    Private Shared Function Same(ByVal p As String) As String
+        Return p.Replace("\", "/")
+    End Function
+
+    <Fact>
+    Public Sub BoardSavedIntoTheBoardFolderOpensAgain()
+        GerberInput()
+        Dim name = "IN" & Guid.NewGuid().ToString("N").Substring(0, 6).ToUpper()
+        ' Save (a1(151)) writes the board into its own folder under the board folder.
+        Answers.Enqueue(PathUtility_PCB(name & ".PCB"))
+        Main.a1_Click(Main.a1(151), EventArgs.Empty)
+        Assert.True(File.Exists(Path.Combine(PathUtility_PCB(name), name & ".PCB")))
+        ' Open (a1(150)) lists the boards; a click on the board's row asks, and opens it.
+        OnForm("MOJI") = Sub(f)
+                             Dim lv = CType(f, MOJI).LV1
+                             Dim item = lv.Items.Cast(Of ListViewItem).First(Function(x) x.Text = name)
+                             Dim c = New Drawing.Point(item.Bounds.X + 5, item.Bounds.Y + item.Bounds.Height \ 2)
+                             lv.GetType().GetMethod("OnMouseDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(lv, New Object() {New MouseEventArgs(MouseButtons.Left, 1, c.X, c.Y, 0)})
+                         End Sub
+        Main.a1_Click(Main.a1(150), EventArgs.Empty)
+        Pump(Function() FileLyoutModule.B_FILE_NAME.EndsWith(name & ".PCB") AndAlso FileLyoutModule.MENU_code = 999)
+        Assert.Equal(Same(Path.Combine(PathUtility_PCB(name), name & ".PCB")), Same(FileLyoutModule.B_FILE_NAME))
+        Assert.Equal(Board, Records())
+    End Sub
+
+    <Fact>
+    Public Sub BoardSavedAsCompressedArchiveOpensAgain()
+        GerberInput()
+        Dim name = "IN" & Guid.NewGuid().ToString("N").Substring(0, 6).ToUpper()
+        Dim archive = Path.Combine(Common.PathUtility.PUB_PATH, "COMP", name & ".VIEW")
+        Common.FileUtility.CreateDirectory(Common.PathUtility.COMP_DIR)
+        ' Compressed save (a1(10)) packs the board through 7z; its timer renames the archive.
+        Answers.Enqueue(archive)
+        Main.a1_Click(Main.a1(10), EventArgs.Empty)
+        Pump(Function() File.Exists(archive))
+        Assert.True(File.Exists(archive))
+        ' Compressed open (a1(1)) unpacks it into the board folder and opens it.
+        Answers.Enqueue(archive)
+        Main.a1_Click(Main.a1(1), EventArgs.Empty)
+        Pump(Function() FileLyoutModule.B_FILE_NAME.EndsWith(name & ".PCB") AndAlso FileLyoutModule.MENU_code = 999)
+        Assert.EndsWith(name & ".PCB", FileLyoutModule.B_FILE_NAME)
+        Assert.Equal(Board, Records())
+    End Sub
+
+    <Fact>
+    Public Sub OdbInputReadsTheTreeIntoANewBoard()
+        ' The job lower-cases the paths of the step's layers, so the tree is read from a
+        ' lower-case folder.
+        Dim tree = Path.Combine(Path.GetTempPath(), "odb" & Guid.NewGuid().ToString("N"), "testbrd")
+        For Each f In Directory.GetFiles(DataFile("odb/testbrd"), "*", SearchOption.AllDirectories)
+            Dim dest = tree & f.Substring(DataFile("odb/testbrd").Length)
+            Directory.CreateDirectory(Path.GetDirectoryName(dest))
+            File.Copy(f, dest)
+        Next
+        OdbInput(tree)
+        Assert.Equal(Same(Path.Combine(PathUtility_PCB("testbrd"), "testbrd.PCB")), Same(FileLyoutModule.B_FILE_NAME))
+        Assert.Equal("1:L2 A0 F2|2:L1 A0 F0", Records())
+    End Sub
+
+    ''' <summary>
+    ''' ODB++ input (Input menu) of the tree: Check reads it and makes the board named after it, the
+    ''' first step is chosen, and Read converts the layers.
+    ''' </summary>
+    Private Shared Sub OdbInput(ByVal tree As String)
+        Dim board = PathUtility_PCB(Path.GetFileName(tree))
+        If Directory.Exists(board) Then Directory.Delete(board, True)
+        Main.Show()
+        Application.DoEvents()
+        OnForm("ODBIn") = Sub(f)
+                              Dim o = CType(f, ODBIn)
+                              o.InFld.Text = tree
+                              o.ChkBtn.PerformClick()
+                              o.StepCmb.SelectedIndex = 1
+                              o.ExecBtn.PerformClick()
+                              ' The dialog is closed as a user closes it after the read.
+                              If Not o.IsDisposed AndAlso o.Visible Then o.Close()
+                          End Sub
+        Main.InputMenu_Click(New ToolStripMenuItem("ODB++"), EventArgs.Empty)
+    End Sub
+
+    ''' <summary>ODB++ output (Output menu) writes the loaded board (a line on each copper layer) as a
+    ''' tree, and ODB++ input reads the tree back into a new board with the same records.</summary>
+    <Fact>
+    Public Sub OdbOutputWritesATreeThatOdbInputReadsBack()
+        ' The boards of the earlier tests are closed (a1(89)), so only the loaded one has a tab.
+        Main.a1_Click(Main.a1(89), EventArgs.Empty)
+        CadMainTests.OpenBoard()
+        ' The physical layer one past the copper layers is the board outline, as in a board the
+        ' program writes (the Gerber scratch board's table).
+        DataSet.ActiveBoardFile().PLayer.Add(New Common.P_TBL_MODULE.P_TBL With {.PNo = 3, .P_ZOK = 0})
+        Dim outDir = Path.Combine(Path.GetTempPath(), "odbout" & Guid.NewGuid().ToString("N"))
+        OnForm("ODBOut") = Sub(f)
+                               Dim o = CType(f, ODBOut)
+                               o.OutFld.Text = outDir
+                               o.ExecBtn.PerformClick()
+                               o.Close()
+                           End Sub
+        Main.OutputMenu_Click(New ToolStripMenuItem("ODB++"), EventArgs.Empty)
+        Dim tree = Path.Combine(outDir, "pelrano")
+        Assert.True(File.Exists(Path.Combine(tree, "matrix", "matrix")))
+        OdbInput(tree)
+        Assert.Equal(Same(Path.Combine(PathUtility_PCB("pelrano"), "pelrano.PCB")), Same(FileLyoutModule.B_FILE_NAME))
+        Assert.Equal("1:L1 A0 F0|2:L1 A0 F0", Records())
+    End Sub
+
+    ''' <summary>
+    ''' Without the protect key the paid inputs stay out of the viewer: their menu items are hidden
+    ''' (NC, design file, mount, DXF) and their commands stop at the key check (NC, design file).
+    ''' </summary>
+    <Fact>
+    Public Sub PaidInputsStayBehindTheKeyCheck()
+        Main.Show()
+        Application.DoEvents()
+        For Each ix In New Short() {40, 50, 67, 70}
+            Assert.False(Main.a1(ix).Available, "a1(" & ix & ")")
+        Next
+        Main.a1_Click(Main.a1(40), EventArgs.Empty)
+        Main.a1_Click(Main.a1(50), EventArgs.Empty)
+        Application.DoEvents()
+        Assert.DoesNotContain(Application.OpenForms.Cast(Of Form), Function(f) f.Visible AndAlso (TypeOf f Is NCIN OrElse TypeOf f Is frmCR))
+    End Sub
+End Class
