@@ -287,16 +287,16 @@ Partial Public Class ODBOut
                     ' written back, so no row is overwritten before it has been read.
                     If S = 4 Then
                         hn = 0
-                        Do
-                            ' Picks the layer of rank hn for hn = 0, 1, ... in turn. Each rank
-                            ' from 0 to S-1 has to occur once in tbl_ptr(0, ·) for hn to reach S.
+                        For M = 0 To 3
+                            ' Takes the layers rank by rank (0 to 3); hn counts those taken, so a
+                            ' group short of a kind is ranked too.
                             For I = 0 To S - 1
-                                If tbl_ptr(0, I) = hn Then
+                                If tbl_ptr(0, I) = M Then
                                     LVs(hn) = LayerData(tbl_ptr(1, I))
                                     hn += 1
                                 End If
                             Next I
-                        Loop Until hn >= S
+                        Next M
 
                         J = 0
                         ' Writes the ranked layers back into the same rows, smallest index first.
@@ -351,14 +351,14 @@ Partial Public Class ODBOut
                         ' reordered here, including a top-side group with fewer than four entries.
                         If S > 0 Then
                             hn = 0
-                            Do
+                            For M = 0 To 3
                                 For I = 0 To S - 1
-                                    If tbl_ptr(0, I) = hn Then
+                                    If tbl_ptr(0, I) = M Then
                                         LVs(hn) = LayerData(tbl_ptr(1, I))
                                         hn += 1
                                     End If
                                 Next I
-                            Loop Until hn >= S
+                            Next M
 
                             J = 0
                             Do While True
@@ -384,14 +384,14 @@ Partial Public Class ODBOut
             ' Reorders a group still pending after the last layer.
             If S > 0 Then
                 hn = 0
-                Do
+                For M = 0 To 3
                     For I = 0 To S - 1
-                        If tbl_ptr(0, I) = hn Then
+                        If tbl_ptr(0, I) = M Then
                             LVs(hn) = LayerData(tbl_ptr(1, I))
                             hn += 1
                         End If
                     Next I
-                Loop Until hn >= S
+                Next M
 
                 J = 0
                 Do While True
