@@ -252,9 +252,6 @@ Partial Friend Class STC_TBL
                     ''''''データが無いはじめの場合
                     If ST_TABL(0).SCD = 0 Then
 
-                        ActiveBoardFile.Stack.SetSCD(0, 1)
-                        ActiveBoardFile.Stack.SetSCD(1, NEW_SCD)
-
                         ' Elements 0 to 7 get the DIN(9) value, then element 5 is forced to 0;
                         ' element 8 stays 0.
                         ReDim NEW_SCD_DT(8)
@@ -264,6 +261,9 @@ Partial Friend Class STC_TBL
 
                         NEW_SCD_DT(5) = 0
                         ActiveBoardFile.Stack.Add(NEW_SCD, NEW_SCD_DT, 0)
+                        ' Add makes entry 1 and counts it; the count and code are set after it.
+                        ActiveBoardFile.Stack.SetSCD(0, 1)
+                        ActiveBoardFile.Stack.SetSCD(1, NEW_SCD)
                     Else
                         ''''''''''''''''''''入れる所を求める
 
