@@ -162,6 +162,8 @@ Public Class CadSettingsTests
             Dim read As New SysAtrFile()
             read.Load(atr)
             Assert.Equal("FIRST", read.Attr(1).znm.Trim())
+            ' the layer list names the board's layer of that attribute anew
+            Assert.Equal("1:FIRST", FileLyoutModule.ACT_SOU_NAME(1))
             ' closing with a name changed and not saved asks, and Yes saves it
             f.txtLName(2).Text = "SECOND"
             CadMainTests.Raise(f.txtLName(2), "OnLeave", EventArgs.Empty)
