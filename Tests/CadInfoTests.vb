@@ -113,7 +113,9 @@ Public Class CadInfoTests
             f._Cmd1_0.PerformClick()
             Assert.False(IO.File.Exists(report))
             For Each box As CheckBox In boxes : box.Checked = True : Next
+            Dim since = Date.Now
             f._Cmd1_0.PerformClick()
+            CadPatternTests.CloseViewer(report, since)
             Dim text = IO.File.ReadAllText(report)
             ' the part counts (two on the top), and the parts with their names
             Assert.Contains(vbTab & Str(87) & "   2", text)
@@ -135,7 +137,9 @@ Public Class CadInfoTests
             CadMainTests.Main.a3(10).PerformClick()
             Assert.False(IO.File.Exists(list))
             OpenBoardWithParts()
+            Dim since = Date.Now
             CadMainTests.Main.a3(10).PerformClick()
+            CadPatternTests.CloseViewer(list, since)
             Dim lines = IO.File.ReadAllLines(list)
             Assert.Contains("VIEW】", lines(0))
             Assert.Equal({"GND  C220(1) ;", "SIGA R100(1) ;"}, lines.Skip(2).ToArray())

@@ -36,7 +36,7 @@ Public Class CadPatternTests
     End Sub
 
     ''' <summary>Ends the report viewer (REPORT.exe) that the job started on the file, by its id.</summary>
-    Private Shared Sub CloseViewer(ByVal file As String, ByVal since As Date)
+    Friend Shared Sub CloseViewer(ByVal file As String, ByVal since As Date)
         For Each p In Process.GetProcesses()
             Dim cmd = ""
             Try

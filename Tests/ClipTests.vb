@@ -15,53 +15,58 @@ Public Class ClipTests
     <Fact>
     Public Sub SavesPagesAsMailAndOpensThemAgain()
         Dim form = Global.CLIP.My.MyProject.Forms.CLIP
-        form.Show()
-        Application.DoEvents()
-        FileUtility.DirectoryClear(PathUtility.POST_DIR, "*.*")
-        FileUtility.DirectoryClear(PathUtility.TEMP_DIR, "*.*")
-        ' two captured pages, as the viewer leaves them in POST_DIR
-        For i As Integer = 1 To 2
-            Using bmp As New Bitmap(120, 80), fs As New IO.FileStream(PageName(i) & ".bmp", IO.FileMode.Create)
-                Graphics.FromImage(bmp).Clear(If(i = 1, Color.White, Color.Yellow))
-                bmp.Save(fs, Imaging.ImageFormat.Bmp)
-            End Using
-        Next
-        Dim n As Integer
-        PostCheck(n)
-        Assert.Equal(2, n)
-        Assert.Equal(1, CInt(GAMEN_NO))
-
-        ' a filled red rectangle drawn on page 1
-        form.ToolItem_Select(-1)
-        M_MODE = MENU_MODE.Rectangle
-        OBJECT_FILLS = True
-        SYSCOL = Color.Red
-        form.Paint_MouseDown(MouseButtons.Left, New Point(10, 10))
-        form.Paint_MouseMove(New Point(40, 40))
-        form.Paint_MouseUp(MouseButtons.Left, New Point(50, 50))
-
-        B_FILE_NAME = IO.Path.Combine(IO.Path.GetTempPath(), "clip_" & Guid.NewGuid().ToString("N") & ".MAIL")
-        COMP_PRC_SW = 1
-        Save_Image(2)
-        ZIP_PRC()
-        Dim limit As Date = Now.AddSeconds(20)
-        Do While Not IO.File.Exists(B_FILE_NAME) And Now < limit
+        ' the editor's window is hidden again after, so it covers no later test's window
+        Try
+            form.Show()
             Application.DoEvents()
-            Threading.Thread.Sleep(50)
-        Loop
-        Assert.True(IO.File.Exists(B_FILE_NAME))
+            FileUtility.DirectoryClear(PathUtility.POST_DIR, "*.*")
+            FileUtility.DirectoryClear(PathUtility.TEMP_DIR, "*.*")
+            ' two captured pages, as the viewer leaves them in POST_DIR
+            For i As Integer = 1 To 2
+                Using bmp As New Bitmap(120, 80), fs As New IO.FileStream(PageName(i) & ".bmp", IO.FileMode.Create)
+                    Graphics.FromImage(bmp).Clear(If(i = 1, Color.White, Color.Yellow))
+                    bmp.Save(fs, Imaging.ImageFormat.Bmp)
+                End Using
+            Next
+            Dim n As Integer
+            PostCheck(n)
+            Assert.Equal(2, n)
+            Assert.Equal(1, CInt(GAMEN_NO))
 
-        ' opened again: the pages come back with the drawing
-        FileUtility.DirectoryClear(PathUtility.POST_DIR, "*.*")
-        IO.File.Copy(B_FILE_NAME, PathUtility.PUT_DIR & "SSS.ZIP", True)
-        UN_ZIP_PRC()
-        form._timer_zip.Enabled = False
-        PostCheck(n)
-        Assert.Equal(2, n)
-        Dim page1 = DirectCast(form._pic_Capture.BackgroundImage, Bitmap)
-        Assert.Equal(Color.Red.ToArgb(), page1.GetPixel(30, 30).ToArgb())
-        Assert.Equal(Color.White.ToArgb(), page1.GetPixel(70, 70).ToArgb())
-        IO.File.Delete(B_FILE_NAME)
+            ' a filled red rectangle drawn on page 1
+            form.ToolItem_Select(-1)
+            M_MODE = MENU_MODE.Rectangle
+            OBJECT_FILLS = True
+            SYSCOL = Color.Red
+            form.Paint_MouseDown(MouseButtons.Left, New Point(10, 10))
+            form.Paint_MouseMove(New Point(40, 40))
+            form.Paint_MouseUp(MouseButtons.Left, New Point(50, 50))
+
+            B_FILE_NAME = IO.Path.Combine(IO.Path.GetTempPath(), "clip_" & Guid.NewGuid().ToString("N") & ".MAIL")
+            COMP_PRC_SW = 1
+            Save_Image(2)
+            ZIP_PRC()
+            Dim limit As Date = Now.AddSeconds(20)
+            Do While Not IO.File.Exists(B_FILE_NAME) And Now < limit
+                Application.DoEvents()
+                Threading.Thread.Sleep(50)
+            Loop
+            Assert.True(IO.File.Exists(B_FILE_NAME))
+
+            ' opened again: the pages come back with the drawing
+            FileUtility.DirectoryClear(PathUtility.POST_DIR, "*.*")
+            IO.File.Copy(B_FILE_NAME, PathUtility.PUT_DIR & "SSS.ZIP", True)
+            UN_ZIP_PRC()
+            form._timer_zip.Enabled = False
+            PostCheck(n)
+            Assert.Equal(2, n)
+            Dim page1 = DirectCast(form._pic_Capture.BackgroundImage, Bitmap)
+            Assert.Equal(Color.Red.ToArgb(), page1.GetPixel(30, 30).ToArgb())
+            Assert.Equal(Color.White.ToArgb(), page1.GetPixel(70, 70).ToArgb())
+            IO.File.Delete(B_FILE_NAME)
+        Finally
+            form.Hide()
+        End Try
     End Sub
 
     <Fact>
