@@ -124,10 +124,12 @@ Public Class CadPatternTests
     <Fact>
     Public Sub VGPinsSwitchOnAndOff()
         OnBoard(Sub()
+                    ' the display starts as the user's settings left it
+                    Dim shown = FileLyoutModule.NET_VGDSP
                     Main.a3(6).PerformClick()
-                    Assert.Equal(1S, FileLyoutModule.NET_VGDSP)
+                    Assert.Equal(1S - shown, FileLyoutModule.NET_VGDSP)
                     Main.a3(6).PerformClick()
-                    Assert.Equal(0S, FileLyoutModule.NET_VGDSP)
+                    Assert.Equal(shown, FileLyoutModule.NET_VGDSP)
                 End Sub)
     End Sub
 
