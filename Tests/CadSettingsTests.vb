@@ -264,4 +264,30 @@ Public Class CadSettingsTests
             tm.Dispose()
         End Try
     End Sub
+
+    ''' <summary>
+    ''' The stack table of a board without a .STK file: the first ST code is added, the same code
+    ''' again refused.
+    ''' </summary>
+    <Fact>
+    Public Sub StackTableAddsTheFirstCodeAndRefusesItAgain()
+        Dim tm = CadDrcTests.Answering()
+        Try
+            CadMainTests.OpenBoard()
+            Ribbon("Rbn_STcodeSetting")
+            Dim f = Forms.STC_TBL
+            Assert.True(f.Visible)
+            Assert.Equal(0S, BoadFileModule.ST_TABL(0).SCD)
+            For Each again In {False, True}
+                f.DIN(8).Text = "3"
+                f.DIN(9).Text = "1.2"
+                f._OK_0.PerformClick()
+                Assert.Equal(1S, BoadFileModule.ST_TABL(0).SCD)
+                Assert.Equal(3S, BoadFileModule.ST_TABL(1).SCD)
+            Next
+            f.Close()
+        Finally
+            tm.Dispose()
+        End Try
+    End Sub
 End Class

@@ -78,7 +78,8 @@ Public Class StackCollection
             myDatas(0).InitializeControlData()
 
             ''''' 2) Read new data
-            FileUtility.BinaryGet(FileUtility.ChangeExtention(filename, "STK"), myDatas)
+            ' A missing file keeps the control record 0, as the layer table does.
+            If FileUtility.GetFileExists(FileUtility.ChangeExtention(filename, "STK")) Then FileUtility.BinaryGet(FileUtility.ChangeExtention(filename, "STK"), myDatas)
 
             ''''' 3) reset version
             myDatas(0).DC0 = 7
