@@ -244,8 +244,7 @@ Partial Friend Class MIRACLE_1
 				B_FILE_NAME_WK = SSS_FileName
 				MENU_code = 1
 				flgWait = 1 'メニュー実行中フラグON
-				' As the board list opens one: ONE_P loads the board and closes in its Load (a dialog of
-				' a form closed in its Load throws under Mono, and the tick would open the board again).
+				' As the board list opens one: ONE_P loads the board and closes in its Load.
 				ShowForm(ONE_P, 0, Me)
 				BoardType = 0
 				Call SetJunction(0)
