@@ -234,17 +234,19 @@ Public Class CadInputTests
         ' program writes (the Gerber scratch board's table).
         DataSet.ActiveBoardFile().PLayer.Add(New Common.P_TBL_MODULE.P_TBL With {.PNo = 3, .P_ZOK = 0})
         Dim outDir = Path.Combine(Path.GetTempPath(), "odbout" & Guid.NewGuid().ToString("N"))
+        Dim product As String = Nothing
         OnForm("ODBOut") = Sub(f)
                                Dim o = CType(f, ODBOut)
+                               product = o.PdctName.Text
                                o.OutFld.Text = outDir
                                o.ExecBtn.PerformClick()
                                o.Close()
                            End Sub
         Main.OutputMenu_Click(New ToolStripMenuItem("ODB++"), EventArgs.Empty)
-        Dim tree = Path.Combine(outDir, "pelrano")
+        Dim tree = Path.Combine(outDir, product)
         Assert.True(File.Exists(Path.Combine(tree, "matrix", "matrix")))
         OdbInput(tree)
-        Assert.Equal(Same(Path.Combine(PathUtility_PCB("pelrano"), "pelrano.PCB")), Same(FileLyoutModule.B_FILE_NAME))
+        Assert.Equal(Same(Path.Combine(PathUtility_PCB(product), product & ".PCB")), Same(FileLyoutModule.B_FILE_NAME))
         Assert.Equal("1:L1 A0 F0|2:L1 A0 F0", Records())
     End Sub
 

@@ -73,7 +73,7 @@ Public Class ClipTests
     Public Sub ScreenClipWritesNumberedPageAndLayout()
         ' S_CLIP's folders are named after its own program folder (PathUtility), which differs from
         ' this process's when the test host runs shadow copies
-        Dim clp As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "Cynotia", _
+        Dim clp As String = IO.Path.Combine(IO.Path.GetDirectoryName(PathUtility.PUB_PATH.TrimEnd(IO.Path.DirectorySeparatorChar)), _
             New IO.DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory).Name, "CLP")
         Dim page As String = IO.Path.Combine(clp, UpgradeUtility.ResourcesGetString(1112) & "1")
         If IO.Directory.Exists(clp) Then IO.Directory.Delete(clp, True)
