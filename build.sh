@@ -22,5 +22,5 @@ lpadmin -d PDF
 if [ -f stubs/native/Makefile ]; then make -s -C stubs/native OUT="$PWD/bin"; fi
 dotnet build PCBViewer.sln -nologo -v q
 if [ "${1:-}" = test ]; then
-  xvfb-run -a env LD_LIBRARY_PATH="$PWD/bin" dotnet test Tests/Tests.vbproj -nologo --no-build
+  xvfb-run -a env MONO_IOMAP=all LD_LIBRARY_PATH="$PWD/bin" dotnet test Tests/Tests.vbproj -nologo --no-build
 fi
