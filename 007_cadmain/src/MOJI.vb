@@ -56,7 +56,9 @@ Friend Class MOJI
         LV1.Items.Clear()
         '----- 物理フォルダにある基板の情報（*.PID）を読む -------
         'フルネーム(ファイル検索)
-        For Each fIn As IO.FileInfo In InnerFiles(PASS, "*.PID")
+        For Each fIn As IO.FileInfo In InnerFiles(PASS, "*.*")
+            ' The extension is matched in any case, as on a case-blind file system.
+            If UCase(fIn.Extension) <> ".PID" Then Continue For
             PID_FILE = fIn.Name
             PID_PATH = fIn.FullName
             Dim fAcsID As New FileAccessor
@@ -77,7 +79,7 @@ Friend Class MOJI
                 '---基板ＩＤ---
                 ITEMX.SubItems(1).Text = Trim(PCB_ID.m(2))
                 '---ファイルサイズ---
-                PCB_TMP = ChangeExtention(PID_PATH, "pdt")
+                PCB_TMP = BoardFilePath(PID_PATH, "pdt")
                 ' Rounds the byte size of the .pdt file to whole 1000-byte KB, e.g. 1499 bytes
                 ' gives 1 and 1500 gives 2.
                 FILE_KB = Int(FileLen(PCB_TMP) / 1000 + 0.5)
@@ -112,7 +114,7 @@ Friend Class MOJI
         '----------------------- 物理フォルダ内のサブディレクトリを検索（旧策定） ---------------------
         For Each dIn As IO.DirectoryInfo In InnerDirectory(PASS, "*")
             ' In the folder layout, folder X holds X.PID, so the board name is the folder name.
-            PID_PATH = dIn.FullName & "\" & dIn.Name & ".PID"
+            PID_PATH = BoardFilePath(dIn.FullName & "\" & dIn.Name & ".PID", "PID")
             ' Reads only when the file is at least as long as the PCB_ID record.
             If GetFileSize(PID_PATH, -1) >= Len(PCB_ID) Then
                 Dim fAcsID As New FileAccessor
@@ -125,7 +127,7 @@ Friend Class MOJI
                     '---基板ＩＤ---
                     ITEMX.SubItems.Add(Trim(PCB_ID.m(2)))
                     '---ファイルサイズ---
-                    PCB_TMP = ChangeExtention(PID_PATH, "pdt")
+                    PCB_TMP = BoardFilePath(PID_PATH, "pdt")
                     FILE_KB = Int(GetFileSize(PCB_TMP, -1) / 1000 + 0.5)
                     PCB_TMP = Format(FILE_KB, "###,###,##0") & " KB   "
                     PCB_TMP = LSpace(PCB_TMP, 16)
@@ -164,6 +166,17 @@ L0:
         MsgBox(ErrorToString(), , "KIBAN_DATA_SET Error")
         Resume Next
     End Sub
+
+    ''' <summary>
+    ''' The board's file with extension ext, its extension matched in any case as on a case-blind
+    ''' file system; path with ext when there is none.
+    ''' </summary>
+    Friend Shared Function BoardFilePath(ByVal path As String, ByVal ext As String) As String
+        For Each f As IO.FileInfo In InnerFiles(GetFilePathNY(path), GetFileNameNoExt(path) & ".*")
+            If UCase(f.Extension) = "." & UCase(ext) Then Return f.FullName
+        Next
+        Return ChangeExtention(path, ext)
+    End Function
 
     Private Sub CMD_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CMD.Click
         MENU_code = 999
@@ -414,6 +427,11 @@ L0:
             B_FILE_NAME_WK = PASS & "\" & Item.Text & "\" & Item.Text & ".PCB"
             Global_Data_MODULE.BoardKind = 1
         End If
+        ' The list finishes its mouse-down before the form closes and disposes its items.
+        Me.BeginInvoke(New MethodInvoker(AddressOf OpenChosenBoard))
+    End Sub
+
+    Private Sub OpenChosenBoard()
         ' Close comes before MENU_code = 1, as in Cmd1_Click, so FormClosed does not reset the
         ' code.
         Me.Close()
