@@ -68,7 +68,8 @@ Partial Friend Class ONE_P
             If B_FILE_NAME_SV <> "" Then
                 If MENU_code < 2 Then
                     ' If the open board cannot be closed, the dialog closes and nothing is
-                    ' loaded.
+                    ' loaded. The close empties the board name; the chosen one is kept in B_FLE.
+                    B_FLE = B_FILE_NAME
                     If PCB_CLOSE(0) = False Then
                         Me.Close()
                         GoTo ERR_EXIT
@@ -143,9 +144,10 @@ Partial Friend Class ONE_P
 10:
         My.Forms.MIRACLE_1.Text = "PELRANO Review " & VB.Trim(zh(10).Text) & ".PCB" & ResourcesGetString(162) & PD_NAME
 
-        ' The path is PCB_DIR\name\name.PCB. It is only built when no name was restored.
+        ' The path is PCB_DIR\name\name.PCB, or the board chosen to open. It is only built when no
+        ' name was restored.
         If VB.Len(B_FILE_NAME) = 0 Then
-            B_FILE_NAME = PCB_DIR & VB.Trim(zh(10).Text) & "\" & VB.Trim(zh(10).Text) & ".PCB"
+            B_FILE_NAME = If(MENU_code = 1, B_FLE, PCB_DIR & VB.Trim(zh(10).Text) & "\" & VB.Trim(zh(10).Text) & ".PCB")
             '2004.08.26
             If MENU_code = 0 And (PayViewer And &H40) = 64 And GetFileExists(B_FILE_NAME) Then
                 Call DeleteDirectory(PCB_DIR & VB.Trim(zh(10).Text)) 'OK

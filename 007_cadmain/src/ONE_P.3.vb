@@ -166,21 +166,21 @@ SAME_BUTTON_63:
         I_Renamed = Len(B_FILE_NAME)
         ' The scan starts 4 characters from the end so the extension is skipped. For
         ' "C:\PCB\BOARD1.PCB" (length 17) the last "\" is at 7, giving F_PASS "C:\PCB\" and F_NM =
-        ' Mid(name, 8, 17-7-4) = "BOARD1". If there is no "\", the loop ends with L_Renamed = 0,
-        ' F_PASS becomes "" and F_NM is the name minus 4 characters.
+        ' Mid(name, 8, 17-7-4) = "BOARD1"; "/" counts as "\". With neither, the loop ends with
+        ' L_Renamed = 0, F_PASS becomes "" and F_NM is the name minus 4 characters.
         For L_Renamed = I_Renamed - 4 To 1 Step -1
-            If Mid(B_FILE_NAME, L_Renamed, 1) = "\" Then Exit For
+            If Mid(B_FILE_NAME, L_Renamed, 1) Like "[\/]" Then Exit For
         Next L_Renamed
         F_PASS = Mid(B_FILE_NAME, 1, L_Renamed)
         F_NM = Mid(B_FILE_NAME, L_Renamed + 1, I_Renamed - L_Renamed - 4)
-        Fn = ChangeExtention(B_FILE_NAME, "PID")
+        Fn = MOJI.BoardFilePath(B_FILE_NAME, "PID")
 
 10:     If FileLen(Fn) = 0 Then GoTo T_UNMATCH_0
 
 19:     CType(ActiveBoardFile(), BaseFile).Pid.Load(Fn)
 
         For I_Renamed = Len(B_FILE_NAME) To 1 Step -1
-            If Mid(B_FILE_NAME, I_Renamed, 1) = "\" Then Exit For
+            If Mid(B_FILE_NAME, I_Renamed, 1) Like "[\/]" Then Exit For
         Next I_Renamed
         Fn = Mid(B_FILE_NAME, I_Renamed + 1, Len(B_FILE_NAME) - I_Renamed)
         Fn = Mid(Fn, 1, Len(Fn) - 4)
