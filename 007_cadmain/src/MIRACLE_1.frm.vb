@@ -317,7 +317,7 @@ err_Renamed:
         End If
 
         ExtName = UCase(VB.Right(style, Len(style) - StrRev(style, ".")))
-        FileName = VB.Right(style, Len(style) - StrRev(style, "\"))
+        FileName = VB.Right(style, Len(style) - Math.Max(StrRev(style, "\"), StrRev(style, "/")))
         fn = VB.Left(FileName, StrRev(FileName, ".") - 1)
 
         Select Case ExtName
