@@ -287,7 +287,7 @@ Partial Module DD_Module1
         Dim nam As String
         Dim buf As String
         ' An existing VSW file is never overwritten here.
-        nam = ChangeExtention(B_FILE_NAME, "vsw")
+        nam = ChangeExtention(B_FILE_NAME, "VSW")
         If GetFileExists(nam) Then
             Exit Sub
         End If
@@ -333,7 +333,7 @@ Partial Module DD_Module1
             tmp = fp
         End If
 
-        Dim nam As String = ChangeExtention(tmp, "vsw")
+        Dim nam As String = ChangeExtention(tmp, "VSW")
 
 100:
         FileDelete(nam)
@@ -371,7 +371,7 @@ ErrorHandler:
             Vlay(0).LayOn(0) = 1
             Vlay(1).Pname = ResourcesGetString(3321)
 
-            Dim nam As String = ChangeExtention(tmp, "vsw")
+            Dim nam As String = ChangeExtention(tmp, "VSW")
 
 100:
             Dim fa As New FileAccessor
