@@ -384,8 +384,9 @@ Public Module FileUtility
     ''' <param name="Path">パスを調べるファイル名</param>
     ''' <returns>パス部分</returns>
     Public Function GetFilePath(ByVal Path As String) As String
-        ' The result always ends in a backslash: "C:\d\a.txt" gives "C:\d\".
-        Return System.IO.Path.GetDirectoryName(Path) & "\"
+        ' The result always ends in the separator the program's folders end with: "C:\d\a.txt"
+        ' gives "C:\d\".
+        Return System.IO.Path.GetDirectoryName(Path) & System.IO.Path.DirectorySeparatorChar
     End Function
     Public Function GetFilePathNY(ByVal Path As String) As String
         Return System.IO.Path.GetDirectoryName(Path)

@@ -459,7 +459,7 @@ L_UnCompress_ERROR:
 		If UCase(fn1) = UCase(pp2) Then
 			pp1 = GetFilePath(pp1)
 		Else
-			pp1 = pp1 + "\"
+			pp1 = pp1 + IO.Path.DirectorySeparatorChar
 		End If
 
 
@@ -467,7 +467,7 @@ L_UnCompress_ERROR:
 		' file's base name. For example, D:\job\B1\B1.PCB gives D:\job\DUMMY\DUMMY.PCB.
 		DmyBrd = "DUMMY"
 		CreateDirectory(pp1 & DmyBrd)
-		DmyBrd = pp1 & DmyBrd & "\" & DmyBrd & ".PCB"
+		DmyBrd = pp1 & DmyBrd & IO.Path.DirectorySeparatorChar & DmyBrd & ".PCB"
 
 
 		' The dummy is written with every EP set to its SP. The saved EP values are put back right
