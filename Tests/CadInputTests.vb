@@ -60,6 +60,10 @@ Public Class CadInputTests
     ''' form named in OnForm with its action, once.
     ''' </summary>
     Private Shared Sub Answer(ByVal sender As Object, ByVal e As EventArgs) Handles Answerer.Tick
+        ' A dialog's form is shown again for the dialog's next use, which takes the next name.
+        For Each f In Typed.Keys.Where(Function(x) Not x.Visible).ToList()
+            Typed.Remove(f)
+        Next
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
             If Not f.Visible Then Continue For
             Dim dlg = Field(f, "owner")
@@ -155,17 +159,33 @@ Public Class CadInputTests
         Answers.Enqueue(PathUtility_PCB(name & ".PCB"))
         Main.a1_Click(Main.a1(151), EventArgs.Empty)
         Assert.True(File.Exists(Path.Combine(PathUtility_PCB(name), name & ".PCB")))
-        ' Open (a1(150)) lists the boards; a click on the board's row asks, and opens it.
+        ' Open (a1(150)) lists the boards, the board's .pid in lower case as an archive leaves it; a
+        ' click on the board's row (through the list's item area, as the mouse's) asks, and opens it.
+        File.Move(Path.Combine(PathUtility_PCB(name), name & ".PID"), Path.Combine(PathUtility_PCB(name), name & ".pid"))
+        Dim failure As Exception = Nothing
         OnForm("MOJI") = Sub(f)
                              Dim lv = CType(f, MOJI).LV1
                              Dim item = lv.Items.Cast(Of ListViewItem).First(Function(x) x.Text = name)
                              Dim c = New Drawing.Point(item.Bounds.X + 5, item.Bounds.Y + item.Bounds.Height \ 2)
-                             lv.GetType().GetMethod("OnMouseDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(lv, New Object() {New MouseEventArgs(MouseButtons.Left, 1, c.X, c.Y, 0)})
+                             Dim area = CType(Field(lv, "item_control"), Control)
+                             Cursor.Position = lv.PointToScreen(c)
+                             Try
+                                 For Each e In {"OnMouseDown", "OnMouseUp"}
+                                     area.GetType().GetMethod(e, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(area, New Object() {New MouseEventArgs(MouseButtons.Left, 1, c.X - area.Left, c.Y - area.Top, 0)})
+                                 Next
+                             Catch ex As TargetInvocationException
+                                 failure = ex.InnerException
+                             End Try
                          End Sub
         Main.a1_Click(Main.a1(150), EventArgs.Empty)
         Pump(Function() FileLyoutModule.B_FILE_NAME.EndsWith(name & ".PCB") AndAlso FileLyoutModule.MENU_code = 999)
-        Assert.Equal(Same(Path.Combine(PathUtility_PCB(name), name & ".PCB")), Same(FileLyoutModule.B_FILE_NAME))
+        ' The list ends its mouse-down on a live form (a real click raises this in the message loop).
+        Assert.Null(failure)
+        ' The list joins the board folder's trailing separator and another.
+        Assert.Equal(Same(Path.Combine(PathUtility_PCB(name), name & ".PCB")), Path.GetFullPath(Same(FileLyoutModule.B_FILE_NAME)))
         Assert.Equal(Board, Records())
+        ' The view groups Gerber input made (one for each file) are read back with the board.
+        Assert.Equal({"TOP", "BOTTOM"}, Main.lstViewLay.Items.Cast(Of String))
     End Sub
 
     <Fact>
@@ -263,5 +283,66 @@ Public Class CadInputTests
         Main.a1_Click(Main.a1(50), EventArgs.Empty)
         Application.DoEvents()
         Assert.DoesNotContain(Application.OpenForms.Cast(Of Form), Function(f) f.Visible AndAlso (TypeOf f Is NCIN OrElse TypeOf f Is frmCR))
+    End Sub
+
+    ''' <summary>The Gerber board saved into a folder of its own outside the board folder; the
+    ''' Gerber board is then read again, so another board is open.</summary>
+    Private Shared Function BoardElsewhere(ByVal ext As String) As String
+        GerberInput()
+        Dim name = "EL" & Guid.NewGuid().ToString("N").Substring(0, 6).ToUpper()
+        Dim dir = Path.Combine(Path.GetTempPath(), "brd" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(dir)
+        ' Save (a1(151)) writes dir\NAME\NAME.PCB; compressed save (a1(10)) packs dir\NAME.VIEW.
+        Answers.Enqueue(Path.Combine(dir, name & "." & ext))
+        Main.a1_Click(Main.a1(If(ext = "PCB", 151S, 10S)), EventArgs.Empty)
+        Pump(Function() ext = "PCB" OrElse File.Exists(Path.Combine(dir, name & ".VIEW")))
+        GerberInput()
+        Return Path.Combine(dir, If(ext = "PCB", Path.Combine(name, name & ".PCB"), name & ".VIEW"))
+    End Function
+
+    <Fact>
+    Public Sub BoardBrowsedFromTheBoardListOpensOverTheOpenBoard()
+        Dim chosen = BoardElsewhere("PCB")
+        ' The board list's browse button (Cmd1) opens a chosen board; the open one is closed first.
+        Answers.Enqueue(chosen)
+        OnForm("MOJI") = Sub(f) CType(f, MOJI).Cmd1.PerformClick()
+        Main.a1_Click(Main.a1(150), EventArgs.Empty)
+        Pump(Function() Same(FileLyoutModule.B_FILE_NAME) = Same(chosen) AndAlso FileLyoutModule.MENU_code = 999)
+        Assert.Equal(Same(chosen), Same(FileLyoutModule.B_FILE_NAME))
+        Assert.Equal(Board, Records())
+    End Sub
+
+    <Fact>
+    Public Sub ViewerStartedWithAnArchivePathOpensIt()
+        Dim archive = BoardElsewhere("VIEW")
+        Dim name = Path.GetFileNameWithoutExtension(archive)
+        ' A second viewer started with the archive's full path unpacks it into the board folder.
+        Dim viewer = Process.Start(New ProcessStartInfo("mono", """" & GetType(MIRACLE_1).Assembly.Location & """ """ & archive & """") With {.UseShellExecute = False})
+        Pump(Function() File.Exists(Path.Combine(PathUtility_PCB(name), name & ".PCB")), 60)
+        viewer.Kill()
+        Assert.True(File.Exists(Path.Combine(PathUtility_PCB(name), name & ".PCB")))
+    End Sub
+
+    <Fact>
+    Public Sub ComparisonWithNoBoardOpenLoadsBothArchives()
+        Dim archives = {BoardElsewhere("VIEW"), BoardElsewhere("VIEW")}
+        ' Aux > comparison with no board open (a1(89) closes it) asks for both boards; data 1 leaves
+        ' POST before data 2 is unpacked there.
+        Main.a1_Click(Main.a1(89), EventArgs.Empty)
+        Answers.Enqueue(archives(0)) : Answers.Enqueue(archives(1))
+        Dim f = cad_main有償版.My.MyProject.Forms.frmCmp
+        Main._a5_comp.PerformClick()
+        f.selPcb.PerformClick()
+        f.cmdExe.PerformClick()
+        Assert.Equal(archives.Select(Function(a) Path.GetFileNameWithoutExtension(a) & ".PCB").Concat({"DUMMY.PCB"}),
+                     Main.OpenFileTab.TabPages.Cast(Of TabPage).Select(Function(t) t.Text))
+        ' Each board's tab shows its records, then the dummy board's tab is shown again.
+        For i = 0 To 1
+            Main.OpenFileTab.SelectTab(i)
+            Assert.Equal(Board, Records())
+        Next
+        Main.OpenFileTab.SelectTab(2)
+        f.Close()
+        Pump(Function() Not f.Visible)
     End Sub
 End Class
