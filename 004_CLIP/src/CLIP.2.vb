@@ -77,6 +77,8 @@ Partial Class CLIP
 
         Dim Index As Integer = Common.CollectionUtility.GetSelectedIndex(sender, mn_LoadList)
 
+        ' The open page's changes are saved before another page is shown.
+        If GAMEN_NO > 0 And GAMEN_NO <> Index And UPDATE_sw = 1 Then Call Save_Image(1)
         Load_Image(1, Index)
 
     End Sub
