@@ -144,30 +144,30 @@ Partial Public Class Page
                     wCUT_MG = ALL_CUT_DATA(old_no, i3)
                     mg(i2, i3) = wCUT_MG
                 Next
-                PP1 = POST_DIR & ResourcesGetString(1091) & old_no & ".BMP"
-                PP2 = POST_DIR & ResourcesGetString(1090) & i2 & ".BMP"
+                PP1 = POST_DIR & ResourcesGetString(1091) & old_no & ".bmp"
+                PP2 = POST_DIR & ResourcesGetString(1090) & i2 & ".bmp"
                 Rename(PP1, PP2)
                 PP1 = POST_DIR & ResourcesGetString(1091) & old_no & ".LAY"
                 PP2 = POST_DIR & ResourcesGetString(1090) & i2 & ".LAY"
                 Rename(PP1, PP2)
-                PP1 = TEMP_DIR & "P1-" & old_no & ".BMP"
-                PP2 = TEMP_DIR & "Q" & i2 & ".BMP"
+                PP1 = TEMP_DIR & "P1-" & old_no & ".bmp"
+                PP2 = TEMP_DIR & "Q" & i2 & ".bmp"
                 pp_no(i2) = 0
                 ' Every kept page ends up with a "Q" temp preview, copied from the renamed BMP
                 ' when no "P1-" preview exists.
                 If GetFileExists(PP1) = True Then
                     Rename(PP1, PP2)
                 Else
-                    PP1 = POST_DIR & ResourcesGetString(1090) & i2 & ".BMP"
+                    PP1 = POST_DIR & ResourcesGetString(1090) & i2 & ".bmp"
                     FileCopy(PP1, PP2)
                 End If
             Else
                 old_no = BOX(i1) + 1
-                PP1 = POST_DIR & ResourcesGetString(1091) & old_no & ".BMP"
+                PP1 = POST_DIR & ResourcesGetString(1091) & old_no & ".bmp"
                 FileDelete(PP1)
                 PP1 = POST_DIR & ResourcesGetString(1091) & old_no & ".LAY"
                 FileDelete(PP1)
-                PP1 = TEMP_DIR & "P1-" & old_no & ".BMP"
+                PP1 = TEMP_DIR & "P1-" & old_no & ".bmp"
                 If GetFileExists(PP1) = True Then
                     FileDelete(PP1)
                 End If
