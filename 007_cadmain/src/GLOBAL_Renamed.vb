@@ -1031,8 +1031,8 @@ line60:
         FileUtility.DirectoryClear(POST_DIR, "*.*")
 
         For i = 1 To GMANEN_NO
-            a1 = CLP_DIR & ResourcesGetString(1088) & CStr(i) & ".BMP"
-            a2 = POST_DIR & ResourcesGetString(1091) & CStr(i) & ".BMP"
+            a1 = CLP_DIR & ResourcesGetString(1088) & CStr(i) & ".bmp"
+            a2 = POST_DIR & ResourcesGetString(1091) & CStr(i) & ".bmp"
             FileUtility.CopyFile(a1, a2, False)
             a1 = CLP_DIR & ResourcesGetString(1088) & CStr(i) & ".LAY"
             a2 = POST_DIR & ResourcesGetString(1091) & CStr(i) & ".LAY"
