@@ -69,21 +69,119 @@ Public Class ClipTests
         End Try
     End Sub
 
+    ''' <summary>Pages 1.. in POST_DIR (image and empty label file), each filled with its colour, opened as the editor opens them.</summary>
+    Private Shared Sub OpenPages(ByVal ParamArray colors() As Color)
+        FileUtility.DirectoryClear(PathUtility.POST_DIR, "*.*")
+        FileUtility.DirectoryClear(PathUtility.TEMP_DIR, "*.*")
+        For i As Integer = 1 To colors.Length
+            Using bmp As New Bitmap(120, 80), fs As New IO.FileStream(PageName(i) & ".bmp", IO.FileMode.Create)
+                Graphics.FromImage(bmp).Clear(colors(i - 1))
+                bmp.Save(fs, Imaging.ImageFormat.Bmp)
+            End Using
+            IO.File.WriteAllBytes(PageName(i) & ".LAY", New Byte() {})
+        Next
+        Dim n As Integer
+        PostCheck(n)
+        Assert.Equal(colors.Length, n)
+    End Sub
+
+    Private Shared Function ShownPixel(ByVal x As Integer, ByVal y As Integer) As Integer
+        Return DirectCast(Global.CLIP.My.MyProject.Forms.CLIP._pic_Capture.BackgroundImage, Bitmap).GetPixel(x, y).ToArgb()
+    End Function
+
     <Fact>
-    Public Sub ScreenClipWritesNumberedPageAndLayout()
+    Public Sub SwitchingPagesKeepsTheOpenPagesDrawing()
+        Dim form = Global.CLIP.My.MyProject.Forms.CLIP
+        Try
+            form.Show()
+            OpenPages(Color.White, Color.Yellow)
+            form.ToolItem_Select(-1)
+            M_MODE = MENU_MODE.Rectangle
+            OBJECT_FILLS = True
+            SYSCOL = Color.Red
+            form.Paint_MouseDown(MouseButtons.Left, New Point(10, 10))
+            form.Paint_MouseMove(New Point(40, 40))
+            form.Paint_MouseUp(MouseButtons.Left, New Point(50, 50))
+            ' Display -> page 2, then page 1 again
+            form.mn_MoniterList(2).PerformClick()
+            Assert.Equal(Color.Yellow.ToArgb(), ShownPixel(30, 30))
+            form.mn_MoniterList(1).PerformClick()
+            Assert.Equal(Color.Red.ToArgb(), ShownPixel(30, 30))
+        Finally
+            form.Hide()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DeletingAPageMovesTheNextPageUp()
+        Dim form = Global.CLIP.My.MyProject.Forms.CLIP
+        Try
+            form.Show()
+            OpenPages(Color.White, Color.Yellow)
+            ' the page list: page 1 chosen, deleted, and the list closed with OK
+            Dim list = Global.CLIP.My.MyProject.Forms.Page
+            list.Show()
+            Application.DoEvents()
+            CadMainTests.Raise(list._PP_0, "OnClick", EventArgs.Empty)
+            list.CMD_0.PerformClick()
+            list.CMD_5.PerformClick()
+            Assert.Equal(1, CInt(GAMEN_NO_MAX))
+            Assert.Equal(Color.Yellow.ToArgb(), ShownPixel(30, 30))
+            Assert.False(IO.File.Exists(PageName(2) & ".bmp"))
+        Finally
+            form.Hide()
+        End Try
+    End Sub
+
+    ''' <summary>S_CLIP started as the viewer starts it: the name of the page it writes in its CLP folder.</summary>
+    Private Shared Function ScreenClip(ByVal args As String) As String
         ' S_CLIP's folders are named after its own program folder (PathUtility), which differs from
         ' this process's when the test host runs shadow copies
         Dim clp As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "Cynotia", _
             New IO.DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory).Name, "CLP")
-        Dim page As String = IO.Path.Combine(clp, UpgradeUtility.ResourcesGetString(1112) & "1")
         If IO.Directory.Exists(clp) Then IO.Directory.Delete(clp, True)
-        ' /G1 saves without the message box, as the viewer's analysis monitor starts it
         Dim exe As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "S_CLIP.exe")
-        Dim p = Process.Start(New ProcessStartInfo("mono", """" & exe & """ /G1") With {.UseShellExecute = False})
-        Assert.True(p.WaitForExit(60000))
-        Using img As Image = Image.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes(page & ".bmp")))
-            Assert.True(img.Width > 0 And img.Height > 0)
+        Dim p = Process.Start(New ProcessStartInfo("mono", """" & exe & """ " & args) With {.UseShellExecute = False})
+        Dim limit As Date = Now.AddSeconds(60)
+        Do Until p.HasExited Or Now > limit
+            Application.DoEvents()
+            Threading.Thread.Sleep(50)
+        Loop
+        Assert.True(p.HasExited)
+        Return IO.Path.Combine(clp, UpgradeUtility.ResourcesGetString(1112) & "1")
+    End Function
+
+    <Fact>
+    Public Sub ScreenClipWritesNumberedPageAndLayout()
+        ' a window on the screen, all of one colour, is seen in the capture
+        Dim page As String
+        Using win As New Form With {.FormBorderStyle = FormBorderStyle.None, .StartPosition = FormStartPosition.Manual,
+                                    .Bounds = New Rectangle(100, 100, 200, 150), .BackColor = Color.Magenta, .TopMost = True}
+            win.Show()
+            Application.DoEvents()
+            ' /G1 saves without the message box, as the viewer's analysis monitor starts it
+            page = ScreenClip("/G1")
+        End Using
+        Using img As New Bitmap(New IO.MemoryStream(IO.File.ReadAllBytes(page & ".bmp")))
+            Assert.Equal(Color.Magenta.ToArgb(), img.GetPixel(200, 175).ToArgb())
         End Using
         Assert.True(IO.File.Exists(page & ".LAY"))
+    End Sub
+
+    <Fact>
+    Public Sub ViewerHandsTheScreenClipToTheEditor()
+        ' capture & edit: S_CLIP's page is copied from CLP_DIR to POST_DIR, where the editor opens it
+        Dim form = Global.CLIP.My.MyProject.Forms.CLIP
+        Try
+            form.Show()
+            ScreenClip("/G1")
+            cad_main有償版.Global_Data_MODULE.GMANEN_NO = 1
+            cad_main有償版.GLOBAL_Renamed.COPY_CLP_to_POST()
+            Dim n As Integer
+            PostCheck(n)
+            Assert.Equal(1, n)
+        Finally
+            form.Hide()
+        End Try
     End Sub
 End Class
