@@ -139,6 +139,7 @@ Err_Renamed:
 			FINOUT.Top = Cmd2(4).Top
 			FINOUT.Left = System.Math.Round(Compatibility.VB6.TwipsToPixelsX(Compatibility.VB6.PixelsToTwipsX(Cmd2(4).Left) + Compatibility.VB6.PixelsToTwipsX(Cmd2(4).Width)))
 			FINOUT.Visible = True
+			FINOUT.BringToFront()
 			Exit Sub
 		End If
 
