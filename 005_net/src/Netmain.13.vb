@@ -211,7 +211,7 @@ Partial Friend Class Netmain
             End
         End If
 
-        B_Name = bufs
+        B_Name = B_FILE_NAME
         ' Each model sets CadnesF and may force Out_FLG. Unlisted models keep CadnesF "0" and the
         ' Out_FLG from the file.
         Select Case FileLyoutModule.License.MODELNO
