@@ -167,9 +167,9 @@ LoadCmdHandler:
 		x = New DialogUtility.OpenFileDialogEX
 		x.Filter = ResourcesGetString(2180) & Tmp
 		If Not (INFNAME = "") Then
-			' Left keeps the trailing backslash. If there is no backslash, p is 0 and the initial
+			' Left keeps the trailing separator (\ or /). If there is none, p is 0 and the initial
 			' directory is empty.
-			p = InStrRev(INFNAME, "\")
+			p = Math.Max(InStrRev(INFNAME, "\"), InStrRev(INFNAME, "/"))
 			x.InitialDirectory = Strings.Left(INFNAME, p)
 		End If
 		x.CheckFileExists = True
@@ -194,7 +194,7 @@ LoadCmdHandler:
 		' "IN.TMP" and "C:\DATA\IN" becomes "IN.TMP". When the dot is the first character, p is
 		' below 2, so ".CSV" becomes ".CSV.TMP".
 		Do While p >= 1
-			If Mid(Fnm, p, 1) = "\" Then Exit Do
+			If Mid(Fnm, p, 1) = "\" Or Mid(Fnm, p, 1) = "/" Then Exit Do
 			p = p - 1
 		Loop 
 		Tmp = Strings.Right(Fnm, Len(Fnm) - p)
