@@ -982,7 +982,7 @@ next_cmd9_4:
             '----------int オートフレームワーク対応
             While dn1 >= 1
                 sn1 = Asc(Mid(Tmp1, dn1, 1))
-                If sn1 = 92 Then
+                If sn1 = 92 Or sn1 = 47 Then
                     Exit While
                 End If
                 dn1 = dn1 - 1
@@ -990,7 +990,7 @@ next_cmd9_4:
 
             Dim Nm As String
 
-            ' With no folder in the output path, or a path ending in a backslash, the list goes to
+            ' With no folder in the output path, or a path ending in a separator, the list goes to
             ' NPath with the name in CSYS.Listnm.
             If dn1 < 2 Or dn1 = Len(Tmp1) Then
                 LISTNAME = Trim(NPath) & "\" & Trim(CSYS.Listnm)
