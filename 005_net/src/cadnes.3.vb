@@ -527,11 +527,11 @@ ErrLine1:
 
         s = Fnm
 
-        ' Scans back to the last backslash; s1 keeps the folder with its trailing backslash and s2
+        ' Scans back to the last \ or /; s1 keeps the folder with its trailing separator and s2
         ' the bare file name.
         ii = Len(s)
         Do Until ii < 1
-            If Mid(s, ii, 1) = "\" Then Exit Do
+            If Mid(s, ii, 1) = "\" Or Mid(s, ii, 1) = "/" Then Exit Do
             ii = ii - 1
         Loop
 
@@ -663,10 +663,10 @@ ErrLine1:
         Dim InFnmPath As String = Trim(LISTNAME)
         lp1ns = Len(InFnmPath)
 
-        ' Keeps the folder of LISTNAME including its backslash; with no backslash the initial
+        ' Keeps the folder of LISTNAME including its \ or /; with no separator the initial
         ' folder is empty.
         Do Until lp1ns < 1
-            If Mid(InFnmPath, lp1ns, 1) = "\" Then Exit Do
+            If Mid(InFnmPath, lp1ns, 1) = "\" Or Mid(InFnmPath, lp1ns, 1) = "/" Then Exit Do
             lp1ns = lp1ns - 1
         Loop
 

@@ -364,10 +364,10 @@ OpenError1: '例外が発生したとき
         Dim S1 As String
         Dim i As Short
         S1 = Fnm
-        ' Scans backward for the last backslash. If there is none, i ends at 0 and the proposed
+        ' Scans backward for the last \ or /. If there is none, i ends at 0 and the proposed
         ' output is just "CADNET.NET".
         For i = Len(S1) To 1 Step -1
-            If Mid(S1, i, 1) = "\" Then Exit For
+            If Mid(S1, i, 1) = "\" Or Mid(S1, i, 1) = "/" Then Exit For
         Next i
         ' For example, "C:\WORK\A.NET" gives "C:\WORK\CADNET.NET", written next to the source
         ' file.

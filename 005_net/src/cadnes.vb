@@ -272,10 +272,10 @@ dataerr:
 		End If
 		sd = New DialogUtility.SaveFileDialogEX
 		sd.InitialDirectory = PathUtility.NET_DIR
-		' This finds the last "\". If there is none, fpos ends at 0 and the whole input name is
+		' This finds the last "\" or "/". If there is none, fpos ends at 0 and the whole input name is
 		' kept.
 		For fpos = Len(InputName) To 1 Step -1
-			If (Mid(InputName, fpos, 1) = "\") Then Exit For
+			If (Mid(InputName, fpos, 1) = "\" Or Mid(InputName, fpos, 1) = "/") Then Exit For
 		Next
 		Filter = VB.Right(InputName, Len(InputName) - fpos)
 		For fpos = Len(Filter) To 1 Step -1
