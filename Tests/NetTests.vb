@@ -6,8 +6,9 @@ Imports net
 
 ''' <summary>
 ''' The net editor's jobs: each format's netlist converted through ConvertPortal to the
-''' intermediate file, FormatCheck's detection, the send file, and the editor's start.
-''' Message boxes the code shows are closed and kept in Shown, so no test waits on one.
+''' intermediate file, FormatCheck's detection, the send file, the editor's start, and the
+''' converter's jobs through their dialogs. Message boxes the code shows are closed and kept in
+''' Shown, and file dialogs are answered from Answers, so no test waits on one.
 ''' </summary>
 Public Class NetTests
     Implements IDisposable
@@ -22,6 +23,7 @@ Public Class NetTests
 
     ''' <summary>Message boxes are closed only while a test of this class runs.</summary>
     Public Sub New()
+        Answers.Clear()
         Closer.Start()
     End Sub
 
@@ -29,14 +31,46 @@ Public Class NetTests
         Closer.Stop()
     End Sub
 
+    ''' <summary>Names typed into the next file dialogs (Nothing keeps the proposed name), and the
+    ''' folder each answered dialog started in.</summary>
+    Private Shared ReadOnly Answers As New Queue(Of String)
+    Private Shared ReadOnly Folders As New List(Of String)
+    Private Shared ReadOnly Typed As New Dictionary(Of Form, Tuple(Of Date, String))
+
     Private Shared Sub CloseMessageBoxes(ByVal sender As Object, ByVal e As EventArgs) Handles Closer.Tick
+        For Each f In Typed.Keys.Where(Function(x) Not x.Visible).ToList()
+            Typed.Remove(f)
+        Next
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
             If f.GetType().Name.Contains("MessageBox") Then
                 Shown.Add(f.Text)
                 f.Close()
+            ElseIf f.Visible AndAlso TypeOf Field(f, "owner") Is FileDialog Then
+                ' Mono's dialog: once settled, the name goes into its name box and its open/save
+                ' button is clicked, again while it stays open; with no name queued it is cancelled.
+                Dim dlg = CType(Field(f, "owner"), FileDialog)
+                If Not Typed.ContainsKey(f) Then
+                    If Answers.Count = 0 Then f.BeginInvoke(New Action(AddressOf CType(Field(dlg, "cancelButton"), Button).PerformClick)) : Continue For
+                    Typed(f) = Tuple.Create(Now, Answers.Dequeue()) : Folders.Add(dlg.InitialDirectory)
+                ElseIf (Now - Typed(f).Item1).TotalMilliseconds >= 500 Then
+                    Typed(f) = Tuple.Create(Now, Typed(f).Item2)
+                    If Typed(f).Item2 IsNot Nothing Then CType(Field(dlg, "fileNameComboBox"), Control).Text = Typed(f).Item2
+                    Dim b = CType(Field(dlg, "openSaveButton"), Button)
+                    f.BeginInvoke(New Action(AddressOf b.PerformClick))
+                End If
             End If
         Next
     End Sub
+
+    Private Shared Function Field(ByVal o As Object, ByVal name As String) As Object
+        Dim t = o.GetType()
+        While t IsNot Nothing
+            Dim fi = t.GetField(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public)
+            If fi IsNot Nothing Then Return fi.GetValue(o)
+            t = t.BaseType
+        End While
+        Return Nothing
+    End Function
 
     Private Shared Function DataFile(ByVal index As Integer, <CallerFilePath> Optional ByVal here As String = "") As String
         Return Path.Combine(Path.GetDirectoryName(here), "Data", "net", index.ToString("00") & ".txt")
@@ -214,19 +248,137 @@ Public Class NetTests
     ''' </summary>
     <Fact>
     Public Sub NetEditorStartsFromTheViewersNetinter()
-        Dim board = Common.PathUtility.TEMP_DIR & "DUMMY.PCB"
-        DataSetLibrary.DataSet.ActiveBaseFile.Tfix.Save(board)
-        DataSetLibrary.DataSet.ActiveBaseFile.PLayer.Save(board)
-        DataSetLibrary.DataSet.ActiveBaseFile.Pcnv.Save(board)
-        File.WriteAllLines(Common.PathUtility.PUT_DIR & "netinter.txt", {board, "0", board, "0", "0", "0"}, Common.FileUtility.Encode)
-        Shown.Clear()
-        ' The program's code reaches the main window through its default instance. Closing it is
-        ' the program's exit (End), so the window is disposed without closing.
-        Dim f = net.My.MyProject.Forms.Netmain
-        f.Show()
-        Assert.Equal(board, DataSetLibrary.FilePackage.FileLyoutModule.B_FILE_NAME)
+        Dim f = StartEditor()
+        Assert.Equal(Board, DataSetLibrary.FilePackage.FileLyoutModule.B_FILE_NAME)
         Assert.Equal(" 0", f.L0.Text)
         f.Dispose()
         Assert.Empty(Shown)
+    End Sub
+
+    Private Shared ReadOnly Board As String = Common.PathUtility.TEMP_DIR & "DUMMY.PCB"
+
+    ''' <summary>
+    ''' The program's code reaches the main window through its default instance. Closing it is
+    ''' the program's exit (End), so the tests dispose the window without closing.
+    ''' </summary>
+    Private Shared Function StartEditor() As Netmain
+        DataSetLibrary.DataSet.ActiveBaseFile.Tfix.Save(Board)
+        DataSetLibrary.DataSet.ActiveBaseFile.PLayer.Save(Board)
+        DataSetLibrary.DataSet.ActiveBaseFile.Pcnv.Save(Board)
+        File.WriteAllLines(Common.PathUtility.PUT_DIR & "netinter.txt", {Board, "0", Board, "0", "0", "0"}, Common.FileUtility.Encode)
+        Shown.Clear()
+        Dim f = net.My.MyProject.Forms.Netmain
+        f.Show()
+        Return f
+    End Function
+
+    ''' <summary>
+    ''' The net input/output panel (Cmd2(4), enabled for the models with the converter) opens over
+    ''' the grid; its net input (Cmd2(5)) loads the chosen netlist and writes the board's .NDT
+    ''' (date and netlist name) beside the board, in the board path's own case.
+    ''' </summary>
+    <Fact>
+    Public Sub NetInputThroughThePanelLoadsTheGridAndWritesTheNdt()
+        Dim f = StartEditor()
+        Try
+            File.Delete(Path.ChangeExtension(Board, "NDT"))
+            f.Cmd2(4).Enabled = True
+            f.Cmd2(4).PerformClick()
+            Assert.Equal(0, f.Controls.GetChildIndex(f.FINOUT))
+            Answers.Enqueue(DataFile(0))
+            f.Cmd2(5).PerformClick()
+            Assert.Equal(" 5", f.L0.Text)
+            Assert.Equal(DataFile(0), File.ReadAllLines(Path.ChangeExtension(Board, "NDT"))(1))
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The manual conversion (tyukan): the open dialog starts in the last input's folder, and the
+    ''' intermediate file it proposes is the input's name with .TMP in NET_DIR.
+    ''' </summary>
+    <Fact>
+    Public Sub ManualConversionWritesTheIntermediateFileInTheNetFolder()
+        Dim outFile = Common.PathUtility.NET_DIR & "00.TMP"
+        File.Delete(outFile)
+        NetDef.INFNAME = DataFile(1)
+        NetDef.tp = 0
+        Folders.Clear()
+        Answers.Enqueue(DataFile(0)) : Answers.Enqueue(Nothing)
+        Using f As New tyukan
+            f.Show()
+            Dim t0 = Now
+            While Not f.F3D1.Visible AndAlso (Now - t0).TotalSeconds < 30
+                Application.DoEvents()
+            End While
+            f._Cmd1_0.PerformClick()
+        End Using
+        Assert.Equal(Path.GetDirectoryName(DataFile(0)) & Path.DirectorySeparatorChar, Folders(0))
+        Assert.Equal({"S0001 IC1 7", "S0001 R2 2", "VCC U6 4", "VCC R1 2", "VCC R2 1"}, File.ReadAllLines(outFile).Skip(1).ToArray())
+    End Sub
+
+    ''' <summary>
+    ''' The send file from its own menu (sousin, Autoflg 0): the .CNV chosen in the dialog, with its
+    ''' check list beside it.
+    ''' </summary>
+    <Fact>
+    Public Sub SendFileFromItsOwnMenuWritesItsListBesideIt()
+        Dim dir = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "net_own_send")).FullName
+        Dim tmp = Path.Combine(dir, "BOARD.TMP")
+        File.WriteAllLines(tmp, {"CADNES,COMPUTER VISION netlist", "S0001 IC1 7", "VCC U6 4"})
+        File.Delete(Path.Combine(dir, "BOARD.CNV")) : File.Delete(Path.Combine(dir, "BOARD.LST"))
+        NetDef.CSYS.Initialize()
+        NetDef.CSYS.Vcc(0) = "VCC"
+        NetDef.Sig_Len(0) = 8 : NetDef.Sig_Len(1) = 15 : NetDef.Sig_Len(2) = 7
+        NetDef.Autoflg = 0
+        NetDef.Tmp = tmp
+        Answers.Enqueue(Nothing)
+        Using f As New sousin
+            f.Show()
+            f._Cmd9_0.PerformClick()
+            f._Cmd4_0.PerformClick()
+            f.Close()
+        End Using
+        Assert.Equal({"CADNES,CNVNET", "S0001 IC1 7", "VCC U6 4"}, File.ReadAllLines(Path.Combine(dir, "BOARD.CNV")))
+        Assert.Equal({"CADNES CHECK LIST", "S0001 S0001", "VCC VCC"}, File.ReadAllLines(Path.Combine(dir, "BOARD.LST")))
+    End Sub
+
+    ''' <summary>
+    ''' The signal-name job (cadnes' Sf menu) on the send file: the output it proposes and the check
+    ''' list sit in the send file's folder, and the dialog that changes the list starts there.
+    ''' </summary>
+    <Fact>
+    Public Sub SignalNameJobKeepsItsFilesInTheSendFilesFolder()
+        Dim dir = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "net.sig")).FullName & Path.DirectorySeparatorChar
+        File.WriteAllLines(dir & "BOARD", {"CADNES,CNVNET", "S0001 IC1 7"})
+        File.WriteAllLines(dir & "OTHER.LST", {"CADNES CHECK LIST"})
+        File.Delete(dir & "CADNET.NET")
+        Folders.Clear()
+        Answers.Enqueue(dir & "OTHER.LST")
+        Using f As New cadnes
+            f.Show()
+            NetDef.Cnv = dir & "BOARD"
+            f.Sf.PerformClick()
+            f._Cmd13_0.PerformClick()
+            Assert.Equal(dir & "CADNET.NET", f._Opt11_0.Text)
+            f._Cmd3_0.PerformClick()
+            Assert.Equal(dir & "BOARD.LST", NetDef.LISTNAME)
+            f._Cmd12_2.PerformClick()
+        End Using
+        Assert.Equal(dir & "OTHER.LST", NetDef.LISTNAME)
+        Assert.Equal({dir}, Folders)
+    End Sub
+
+    ''' <summary>The line-end job (cadnes' Fl menu) proposes the input's name with .NET in NET_DIR.</summary>
+    <Fact>
+    Public Sub LineEndJobProposesTheInputsNameInTheNetFolder()
+        File.Delete(Common.PathUtility.NET_DIR & "00.NET")
+        Answers.Enqueue(DataFile(0)) : Answers.Enqueue(Nothing)
+        Using f As New cadnes
+            f.Show()
+            f._Lftocrfr_0.PerformClick()
+            Assert.Equal(Common.PathUtility.NET_DIR & "00.NET", f._Label1_1.Text)
+        End Using
     End Sub
 End Class
