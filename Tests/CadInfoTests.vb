@@ -259,6 +259,8 @@ Public Class CadInfoTests
             Dim f = Forms.NET_VWIE
             Assert.True(f.Visible)
             Assert.Equal(55S, FileLyoutModule.MENU_code)
+            ' the net list opened beside it, with the board's nets read back from the engine
+            Assert.Equal(2, Forms.NETF_LIST.LV1.Items.Count)
             Dim p1 = Forms.work_dw.P1
             CadMainTests.Raise(p1, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 50, 50, 0))
             CadMainTests.Raise(p1, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 50, 50, 0))
@@ -270,6 +272,27 @@ Public Class CadInfoTests
             Assert.Equal(999S, FileLyoutModule.MENU_code)
             ' the net list the view opened beside it
             Forms.NETF_LIST.Close()
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' The board opened again with its saved nets, which the open and the net search read back
+    ''' from the engine's net table: the search lists each net's pin.
+    ''' </summary>
+    <Fact>
+    Public Sub NetSearchListsThePinsOfTheOpenedBoard()
+        Using Answering()
+            OpenBoardWithParts()
+            DataSet.ActiveBoardFile.Nets.Save(FileLyoutModule.B_FILE_NAME)
+            FileLyoutModule.MENU_code = 1
+            PCB_LOAD(FileLyoutModule.B_FILE_NAME, True, 0, 0)
+            PCB_LOAD_OKOK()
+            FileLyoutModule.MENU_code = 999
+            Assert.Equal(2.0, BoadFileModule.NETS(0).X)
+            CadMainTests.Main.a3(2).PerformClick()
+            Dim f = Forms.NETF_LIST
+            Assert.Equal({"C220-1", "R100-1"}, f.LV1.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).OrderBy(Function(t) t).ToArray())
+            f._CMD_2.PerformClick()
         End Using
     End Sub
 

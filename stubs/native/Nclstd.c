@@ -2,13 +2,16 @@
    renderer), built as libNclstd.so. The engine is not rebuilt: every entry point the programs
    reach answers with the neutral value (nothing done, 0, False, nothing drawn, an empty result)
    and leaves the tables it is handed as they are; the COM_VCMP*Crypt* calls leave files and
-   buffers unencrypted. The exception is the board record files: the TF and NET record calls
+   buffers unencrypted. The exceptions are the board record files: the TF and NET record calls
    below really read and write the records, byte for byte as 002_Common lays out TFDATA and
    NETPARA, back to back with no header (the record count follows from the file's length), and
-   the DXF and HPGL file writers (DXF_*, hp_*), which are plain text output. The board type that
+   the DXF and HPGL file writers (DXF_*, hp_*), which are plain text output; and the net table
+   the viewer sends (SetFileDataBaseNets), which is kept for GetNetTable. The board type that
    COM_VCMPSetCrypt records for a board is kept in a file beside it (<board>.TYP), where
    COM_VCMPGetCrypt reads it back. */
 #include <stdio.h>
+#include <stdlib.h>
+#include <string.h>
 #include <sys/stat.h>
 #include "unixpath.h"
 
@@ -60,6 +63,33 @@ void PutAllNetDatas(const char *filename, const void *records, int count)
     write_records(filename, records, NETPARA_SIZE, count);
 }
 
+/* The net table: NETPARA records whose record 0 holds the count in X (the double at byte 64).
+   A copy is kept, as the caller's array is only lent for the call. */
+static unsigned char *net_table;
+static int net_table_count;
+
+int SetFileDataBaseNets(const unsigned char *records)
+{
+    double count = 0;
+    free(net_table);
+    net_table = NULL;
+    net_table_count = 0;
+    if (records == NULL) return 0;
+    memcpy(&count, records + 64, sizeof count);
+    net_table_count = (count > 0 ? (int)count : 0) + 1;
+    if ((net_table = malloc((size_t)net_table_count * NETPARA_SIZE)) == NULL) net_table_count = 0;
+    else memcpy(net_table, records, (size_t)net_table_count * NETPARA_SIZE);
+    return net_table != NULL;
+}
+
+/* Record index of the kept table into the caller's one-record array (passed by reference). */
+int GetNetTable(int index, unsigned char **record)
+{
+    if (record == NULL || *record == NULL || index < 0 || index >= net_table_count) return 0;
+    memcpy(*record, net_table + (size_t)index * NETPARA_SIZE, NETPARA_SIZE);
+    return 1;
+}
+
 /* Records returned by value keep their size: an empty record. */
 typedef struct { unsigned char bytes[TFDATA_SIZE]; } tfdata_record;
 typedef struct { unsigned char bytes[BFINDEX_SIZE]; } bfindex_record;
@@ -107,15 +137,13 @@ ZERO(DRCCHK_FREEP) ZERO(DRCCHK_LINE) ZERO(DRCCHK_TEMP) ZERO(DRCCHK_TPSET) ZERO(D
 ZERO(DRCDSP_LINES) ZERO(DRCDSP_TEMP) ZERO(DRCMAP_ALL) ZERO(DRCMAP_CAPSET) ZERO(DRCMAP_DATA)
 ZERO(DRCPCK_ALL) ZERO(DRCPCK_ALLPIN) ZERO(DRCPCK_GET) ZERO(DRCPCK_LAY) ZERO(DRCPCK_PIN3)
 ZERO(DRCPCK_VER) ZERO(DRCPSH_EXEC) ZERO(DRCSAR_LINE) ZERO(DRCSPC_DCD) ZERO(DRCSPC_DCK)
-ZERO(DRCSPC_EQU) ZERO(DRCSPC_JOIN) ZERO(DRCSRF_CHK)
- ZERO(GetNetTable)
- ZERO(LayMinMax) ZERO(NETEXT_SIG)
+ZERO(DRCSPC_EQU) ZERO(DRCSPC_JOIN) ZERO(DRCSRF_CHK) ZERO(LayMinMax) ZERO(NETEXT_SIG)
 ZERO(NETMOV_ALL) ZERO(NETPCK_ALL) ZERO(NETPCK_GET) ZERO(NETRAT_GET) ZERO(NETSET_INI2)
 ZERO(NETSET_IST) ZERO(NETSET_IST2) ZERO(NETUPD_ALL) ZERO(NETUPD_CON) ZERO(NETVG_GET2)
 ZERO(PGetRLine2) ZERO(PICK_Branch) ZERO(PICK_DATA) ZERO(PICK_DSP) ZERO(PICK_INI) ZERO(PICK_PCK)
 ZERO(PICK_PCKREC) ZERO(PSCarcclc) ZERO(PSCcrsaa) ZERO(PSCcrsal) ZERO(PSCcrscl) ZERO(PSCcrsll)
 ZERO(PSCdirct) ZERO(PSCdstpl) ZERO(PSCplygof) ZERO(SetFileDataBaseApt) ZERO(SetFileDataBaseBfdata)
-ZERO(SetFileDataBaseLayer) ZERO(SetFileDataBaseNetc) ZERO(SetFileDataBaseNets)
+ZERO(SetFileDataBaseLayer) ZERO(SetFileDataBaseNetc)
 ZERO(SetFileDataBaseStack) ZERO(SetFileDataBaseTfdata) ZERO(SetFileDataBaseVia2)
 
 ZERO_DOUBLE(COM_MinCinR) ZERO_DOUBLE(COM_MinLtoL) ZERO_DOUBLE(COM_MinLtoR)
