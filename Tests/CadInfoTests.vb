@@ -297,6 +297,20 @@ Public Class CadInfoTests
     End Sub
 
     <Fact>
+    Public Sub SignalNetDisplayShowsWhatTheEngineExtracts()
+        Using Answering()
+            OpenBoardWithParts()
+            CadMainTests.Main.a3(5).PerformClick()
+            Dim f = Forms.frmSig
+            Assert.True(f.Visible)
+            ' the engine stand-in extracts no signal
+            Assert.Equal(0, f.lvwSig.Items.Count)
+            f.cmdClose.PerformClick()
+            Assert.False(f.Visible)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub VersionShowsTheProgramsVersion()
         Using Answering()
             CadMainTests.OpenBoard()

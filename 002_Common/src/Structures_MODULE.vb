@@ -1123,10 +1123,11 @@ Public Module Structures_MODULE
         Implements IFixedArrayInterface
         Dim sid As Int32
         <Runtime.InteropServices.MarshalAs(Runtime.InteropServices.UnmanagedType.ByValArray, SizeConst:=2), VBFixedArray(1)> Dim PID() As Int32
-        <Runtime.InteropServices.MarshalAs(Runtime.InteropServices.UnmanagedType.ByValArray, SizeConst:=2), VBFixedArray(1)> Dim ref(), PIN() As String
+        <Runtime.InteropServices.MarshalAs(Runtime.InteropServices.UnmanagedType.ByValArray, SizeConst:=2), VBFixedArray(1)> Dim ref(), PIN() As IntPtr
 
         ''' <summary>
-        ''' PID, ref and PIN each get 2 entries, matching SizeConst 2.
+        ''' PID, ref and PIN each get 2 entries, matching SizeConst 2. ref and PIN are the engine's
+        ''' string pointers (Mono marshals no array of strings in a record).
         ''' </summary>
         Public Sub Initialize() Implements IFixedArrayInterface.Initialize
             ReDim PID(1)
@@ -2653,9 +2654,9 @@ Public Module Structures_MODULE
         Dim eid As Int32
 
         ''' <summary>
-        ''' Marshalled as a BSTR rather than the default string type.
+        ''' A string pointer, as a BSTR is (Mono marshals no BSTR in a record).
         ''' </summary>
-        <Runtime.InteropServices.MarshalAs(Runtime.InteropServices.UnmanagedType.BStr)> Dim SIG As String  '信号名
+        <Runtime.InteropServices.MarshalAs(Runtime.InteropServices.UnmanagedType.LPStr)> Dim SIG As String  '信号名
     End Structure
     Public Structure TBoardList
         Dim FSize As Int32  'ファイルサイズ
