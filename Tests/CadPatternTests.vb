@@ -266,4 +266,26 @@ Public Class CadPatternTests
                     Assert.Empty(CType(LayerDatas(n + 1), CheckData).Items)
                 End Sub)
     End Sub
+
+    ''' <summary>The search on a board made by Gerber input, whose stack table holds no record.</summary>
+    <Fact>
+    Public Sub CodeSearchCountsTheFiguresOfAGerberMadeBoard()
+        Using New CadInputTests()
+            CadInputTests.GerberInput()
+        End Using
+        Main.a3_Click(Main.a3(32), EventArgs.Empty)
+        Dim f = Forms.frmBrink
+        Try
+            ' the scratch board's D10, then the files' codes in turn, and no ST code
+            Dim list = f.Controls.OfType(Of ListBox).First()
+            Assert.Equal({"D10", "D11", "D12", "D13", "D14"}, list.Items.Cast(Of String)().ToArray())
+            ' the two rectangle flashes of the top, the line of the bottom
+            list.SelectedItem = "D12"
+            Assert.Equal("2", f.Controls.OfType(Of Label).First().Text)
+            list.SelectedItem = "D14"
+            Assert.Equal("1", f.Controls.OfType(Of Label).First().Text)
+        Finally
+            f.Close()
+        End Try
+    End Sub
 End Class

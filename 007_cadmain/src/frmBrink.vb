@@ -36,7 +36,9 @@ Public Class frmBrink
             For i As Integer = 1 To DC_TBL(0).cd
                 List1.Items.Add("D" & DC_TBL(i).cd)
             Next
-            For i As Integer = 1 To ST_TABL(0).SCD
+            ' Up to the records the table holds: that of a board made by Gerber input counts one
+            ' and holds none.
+            For i As Integer = 1 To Math.Min(ST_TABL(0).SCD, DataSetLibrary.DataSet.ActiveBaseFile.Stack.Count - 1)
                 List1.Items.Add("ST" & ST_TABL(i).SCD)
             Next
             Exit Sub
