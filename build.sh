@@ -4,7 +4,7 @@
 set -euo pipefail
 cd "$(dirname "$0")"
 need=()
-for p in mono-complete:mono xvfb:xvfb-run xauth:xauth p7zip-full:7z gcc:gcc make:make; do
+for p in mono-complete:mono xvfb:xvfb-run xauth:xauth p7zip-full:7z gcc:gcc make:make xdg-utils:xdg-open; do
   command -v "${p#*:}" >/dev/null 2>&1 || need+=("${p%%:*}")
 done
 if [ ${#need[@]} -gt 0 ]; then
