@@ -266,14 +266,20 @@ Public Class CadSettingsTests
     End Sub
 
     ''' <summary>
-    ''' The stack table of a board without a .STK file: the first ST code is added, the same code
-    ''' again refused.
+    ''' The stack table of a board without a .STK file and of a board made by Gerber input (its
+    ''' template's table): the first ST code is added, the same code again refused.
     ''' </summary>
-    <Fact>
-    Public Sub StackTableAddsTheFirstCodeAndRefusesItAgain()
+    <Theory, InlineData(False), InlineData(True)>
+    Public Sub StackTableAddsTheFirstCodeAndRefusesItAgain(ByVal gerber As Boolean)
         Dim tm = CadDrcTests.Answering()
         Try
-            CadMainTests.OpenBoard()
+            If gerber Then
+                Using New CadInputTests()
+                    CadInputTests.GerberInput()
+                End Using
+            Else
+                CadMainTests.OpenBoard()
+            End If
             Ribbon("Rbn_STcodeSetting")
             Dim f = Forms.STC_TBL
             Assert.True(f.Visible)
