@@ -178,6 +178,38 @@ Public Class CadSettingsTests
         End Try
     End Sub
 
+    ''' <summary>The layer names saved into a named file and loaded back from it.</summary>
+    <Fact>
+    Public Sub LayerNamesAreSavedToAndLoadedFromANamedFile()
+        Dim tm = CadDrcTests.Answering()
+        Dim atr = IO.Path.Combine(IO.Path.GetTempPath(), "names" & Guid.NewGuid().ToString("N") & ".atr")
+        Try
+            CadMainTests.OpenBoard()
+            CadMainTests.Main.a1(90).PerformClick()
+            Dim f = Forms.frmLayerName
+            ' row 2: the focused box (row 1) writes its name back when the rows are redrawn
+            f.txtLName(2).Text = "NAMED"
+            CadMainTests.Raise(f.txtLName(2), "OnLeave", EventArgs.Empty)
+            Using s = SavingAs(atr)
+                f.cmdPut.PerformClick()
+            End Using
+            Assert.True(IO.File.Exists(atr))
+            f.txtLName(2).Text = "OTHER"
+            CadMainTests.Raise(f.txtLName(2), "OnLeave", EventArgs.Empty)
+            CadDrcTests.OpenPath = atr
+            f.cmdGet.PerformClick()
+            Assert.Equal("NAMED", f.txtLName(2).Text.Trim())
+            ' closed without saving the system names
+            CadDrcTests.Answer = "No"
+            f.Close()
+            CadDrcTests.WaitFor(Function() Not f.Visible)
+        Finally
+            CadDrcTests.Answer = "Yes"
+            tm.Dispose()
+            DataSet.Instance().Atr.Load()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub MeasureWindowShowsTheDistanceOfTwoClicks()
         Dim tm = CadDrcTests.Answering()

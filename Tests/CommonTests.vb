@@ -169,12 +169,17 @@ End Class
 ''' What the viewer's windows and dialogs take from Common while the string table is absent.
 ''' </summary>
 Public Class ViewerSupportTests
+    ''' <summary>
+    ''' A missing string set as it is gets all files as its pattern; with the caller's own pattern
+    ''' it stays as given.
+    ''' </summary>
     <Fact>
     Public Sub FilterOfAMissingStringIsOneTheFileDialogTakes()
-        Using dialog As New OpenFileDialog
-            dialog.Filter = UpgradeUtility.ResourcesGetFilter(3370)
-            Assert.EndsWith("|*.*", dialog.Filter)
-        End Using
+        Dim save As New DialogUtility.SaveFileDialogEX, open As New DialogUtility.OpenFileDialogEX
+        save.Filter = UpgradeUtility.ResourcesGetString(3370)
+        Assert.Equal(UpgradeUtility.ResourcesGetString(3370) & "|*.*", save.Filter)
+        open.Filter = UpgradeUtility.ResourcesGetFilter(3370) & "|*.atr"
+        Assert.Equal(UpgradeUtility.ResourcesGetString(3370) & "|*.atr", open.Filter)
     End Sub
 
     <Fact>

@@ -75,6 +75,9 @@ Public Module DialogUtility
                 Return _sfd.Filter
             End Get
             Set(value As String)
+                ' A text missing from the string table is its key alone: a filter of an odd number
+                ' of parts gets all files as its pattern, so the dialog takes it.
+                If Not String.IsNullOrEmpty(value) AndAlso value.Split("|"c).Length Mod 2 = 1 Then value &= "|*.*"
                 _sfd.Filter = value
             End Set
         End Property
@@ -188,6 +191,9 @@ Public Module DialogUtility
                 Return _ofd.Filter
             End Get
             Set(value As String)
+                ' A text missing from the string table is its key alone: a filter of an odd number
+                ' of parts gets all files as its pattern, so the dialog takes it.
+                If Not String.IsNullOrEmpty(value) AndAlso value.Split("|"c).Length Mod 2 = 1 Then value &= "|*.*"
                 _ofd.Filter = value
             End Set
         End Property

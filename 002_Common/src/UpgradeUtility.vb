@@ -260,9 +260,6 @@ Public Module UpgradeUtility
         ' with ArgumentException. Only one bar is removed.
         If str.EndsWith("|") Then
             Return str.Remove(str.Length - 1, 1)
-        ElseIf Not str.Contains("|") Then
-            ' A text missing from the string table is its key alone: pair it with all files.
-            Return str & "|*.*"
         Else
             Return str
         End If

@@ -71,7 +71,7 @@ Partial Friend Class frmLayerName
             .CheckPathExists = True
             .ReadOnlyChecked = True
             .Title = ResourcesGetString(ResID.String7588)
-            .Filter = ResourcesGetFilter(ResID.String7589) & "|*.ATR"
+            .Filter = ResourcesGetFilter(ResID.String7589) & "|*.atr"
             .FileName = ""
             If .ShowDialog() = Windows.Forms.DialogResult.Cancel Then
                 Exit Sub
@@ -107,7 +107,7 @@ FServErrH:
             .InitialDirectory = PathUtility.SYS_DIR
             .OverwritePrompt = True
             .Title = ResourcesGetString(ResID.String7590)
-            .Filter = ResourcesGetFilter(ResID.String7589) & "|*.ATR"
+            .Filter = ResourcesGetFilter(ResID.String7589) & "|*.atr"
             .FileName = ""
             If .ShowDialog() = Windows.Forms.DialogResult.Cancel Then
                 Exit Sub
