@@ -61,21 +61,11 @@ Public Class CadOutputTests
         Proc.ZumenList.Items(0).Checked = True
     End Sub
 
-    ''' <summary>
-    ''' Letter paper: Mono takes the A sizes that CUPS reports for custom sizes, which the print
-    ''' job refuses.
-    ''' </summary>
-    Private Shared Sub LetterPaper()
-        Dim letter = New Printing.PrinterSettings().PaperSizes.Cast(Of Printing.PaperSize).First(Function(p) p.Kind = Printing.PaperKind.Letter)
-        Proc._box_1.SelectedIndex = Proc._box_1.Items.IndexOf(letter.PaperName)
-    End Sub
-
     ''' <summary>Prints with Print_Proc's print button and waits for the new page file of the PDF printer.</summary>
     Private Shared Function PrintedPages() As Integer
         Dim pdf = Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF")
         Directory.CreateDirectory(pdf)
         Dim before = Directory.GetFiles(pdf, "*.pdf").Length
-        LetterPaper()
         Proc.CMD_PRI.PerformClick()
         Dim t0 = Now
         While Directory.GetFiles(pdf, "*.pdf").Length = before AndAlso (Now - t0).TotalSeconds < 30

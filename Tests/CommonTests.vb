@@ -182,6 +182,20 @@ Public Class ViewerSupportTests
         Assert.Equal(UpgradeUtility.ResourcesGetString(3370) & "|*.atr", open.Filter)
     End Sub
 
+    ''' <summary>
+    ''' The printer's paper named A4 is of kind A4 where the printer lists it as a custom size (CUPS
+    ''' under Mono), and its printable width is given in millimetres.
+    ''' </summary>
+    <Fact>
+    Public Sub PaperNamedA4IsA4WithItsWidthInMillimetres()
+        Dim printer As New Printer2008
+        Dim papers() As Drawing.Printing.PaperSize = Nothing
+        printer.SetPaperCollection(papers)
+        printer.PaperSize = papers.First(Function(p) p.PaperName = "A4")
+        Assert.Equal(Drawing.Printing.PaperKind.A4, printer.PaperSize.Kind)
+        Assert.InRange(printer.GetDeviceCapsP(4), 150, 210)
+    End Sub
+
     <Fact>
     Public Sub ShellExecuteTakesNoParametersAsTheHelpMenuPassesThem()
         Dim script = IO.Path.Combine(IO.Path.GetTempPath(), "open_" & Guid.NewGuid().ToString("N") & ".sh")

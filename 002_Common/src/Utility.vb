@@ -205,19 +205,10 @@ ByVal nIndex As Integer) As Int32
         If _PrintGraphics Is Nothing Then
             Select Case nIndex
                 Case 4
-                    If PD_Item.PaperSize.Kind = PaperKind.Custom Then
-                        ' Custom paper is converted from hundredths of an inch to millimetres.
-                        ' Other kinds return the raw Bounds value.
-                        Return PD_Item.Bounds.Width * 25.4 / 100
-                    Else
-                        Return PD_Item.Bounds.Width
-                    End If
+                    ' Bounds are in hundredths of an inch for every paper kind.
+                    Return PD_Item.Bounds.Width * 25.4 / 100
                 Case 6
-                    If PD_Item.PaperSize.Kind = PaperKind.Custom Then
-                        Return PD_Item.Bounds.Height * 25.4 / 100
-                    Else
-                        Return PD_Item.Bounds.Height
-                    End If
+                    Return PD_Item.Bounds.Height * 25.4 / 100
                 Case 112
                     Return PD_Item.HardMarginX * 25.4 / 1000
                 Case 113
@@ -253,6 +244,11 @@ ByVal nIndex As Integer) As Int32
 
 
             PCollection(I).RawKind = PPS.Item(I).RawKind
+            ' A printer may list A4, A3 ... under their names as custom sizes (CUPS under Mono):
+            ' the name gives the kind, the size stays as listed.
+            If PPS.Item(I).Kind = Printing.PaperKind.Custom AndAlso System.Enum.IsDefined(GetType(Printing.PaperKind), PPS.Item(I).PaperName) Then
+                PCollection(I).RawKind = System.Enum.Parse(GetType(Printing.PaperKind), PPS.Item(I).PaperName)
+            End If
 
             PCollection(I).Width = IIf(PPS.Item(I).Kind = Printing.PaperKind.Custom, _
                                        PPS.Item(I).Width, PWidth)

@@ -272,8 +272,7 @@ Partial Friend Class X_BUHIN_SRC
             Dim PaperSize As Printing.PaperSize
             Dim find As Boolean = False
             For Each PaperSize In PrintPaperSizes
-                ' A printer may list A4/A3 under their names as custom sizes (CUPS under Mono).
-                If (PaperSize.Kind = PaperKind Or PaperSize.PaperName = PaperLen) Then
+                If (PaperSize.Kind = PaperKind) Then
                     Printer.PaperSize = PaperSize
                     find = True
                     Exit For
