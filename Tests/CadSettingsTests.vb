@@ -178,6 +178,38 @@ Public Class CadSettingsTests
         End Try
     End Sub
 
+    ''' <summary>The layer names saved into a named file and loaded back from it.</summary>
+    <Fact>
+    Public Sub LayerNamesAreSavedToAndLoadedFromANamedFile()
+        Dim tm = CadDrcTests.Answering()
+        Dim atr = IO.Path.Combine(IO.Path.GetTempPath(), "names" & Guid.NewGuid().ToString("N") & ".atr")
+        Try
+            CadMainTests.OpenBoard()
+            CadMainTests.Main.a1(90).PerformClick()
+            Dim f = Forms.frmLayerName
+            ' row 2: the focused box (row 1) writes its name back when the rows are redrawn
+            f.txtLName(2).Text = "NAMED"
+            CadMainTests.Raise(f.txtLName(2), "OnLeave", EventArgs.Empty)
+            Using s = SavingAs(atr)
+                f.cmdPut.PerformClick()
+            End Using
+            Assert.True(IO.File.Exists(atr))
+            f.txtLName(2).Text = "OTHER"
+            CadMainTests.Raise(f.txtLName(2), "OnLeave", EventArgs.Empty)
+            CadDrcTests.OpenPath = atr
+            f.cmdGet.PerformClick()
+            Assert.Equal("NAMED", f.txtLName(2).Text.Trim())
+            ' closed without saving the system names
+            CadDrcTests.Answer = "No"
+            f.Close()
+            CadDrcTests.WaitFor(Function() Not f.Visible)
+        Finally
+            CadDrcTests.Answer = "Yes"
+            tm.Dispose()
+            DataSet.Instance().Atr.Load()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub MeasureWindowShowsTheDistanceOfTwoClicks()
         Dim tm = CadDrcTests.Answering()
@@ -266,14 +298,20 @@ Public Class CadSettingsTests
     End Sub
 
     ''' <summary>
-    ''' The stack table of a board without a .STK file: the first ST code is added, the same code
-    ''' again refused.
+    ''' The stack table of a board without a .STK file and of a board made by Gerber input (its
+    ''' template's table): the first ST code is added, the same code again refused.
     ''' </summary>
-    <Fact>
-    Public Sub StackTableAddsTheFirstCodeAndRefusesItAgain()
+    <Theory, InlineData(False), InlineData(True)>
+    Public Sub StackTableAddsTheFirstCodeAndRefusesItAgain(ByVal gerber As Boolean)
         Dim tm = CadDrcTests.Answering()
         Try
-            CadMainTests.OpenBoard()
+            If gerber Then
+                Using New CadInputTests()
+                    CadInputTests.GerberInput()
+                End Using
+            Else
+                CadMainTests.OpenBoard()
+            End If
             Ribbon("Rbn_STcodeSetting")
             Dim f = Forms.STC_TBL
             Assert.True(f.Visible)

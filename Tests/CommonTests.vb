@@ -169,12 +169,31 @@ End Class
 ''' What the viewer's windows and dialogs take from Common while the string table is absent.
 ''' </summary>
 Public Class ViewerSupportTests
+    ''' <summary>
+    ''' A missing string set as it is gets all files as its pattern; with the caller's own pattern
+    ''' it stays as given.
+    ''' </summary>
     <Fact>
     Public Sub FilterOfAMissingStringIsOneTheFileDialogTakes()
-        Using dialog As New OpenFileDialog
-            dialog.Filter = UpgradeUtility.ResourcesGetFilter(3370)
-            Assert.EndsWith("|*.*", dialog.Filter)
-        End Using
+        Dim save As New DialogUtility.SaveFileDialogEX, open As New DialogUtility.OpenFileDialogEX
+        save.Filter = UpgradeUtility.ResourcesGetString(3370)
+        Assert.Equal(UpgradeUtility.ResourcesGetString(3370) & "|*.*", save.Filter)
+        open.Filter = UpgradeUtility.ResourcesGetFilter(3370) & "|*.atr"
+        Assert.Equal(UpgradeUtility.ResourcesGetString(3370) & "|*.atr", open.Filter)
+    End Sub
+
+    ''' <summary>
+    ''' The printer's paper named A4 is of kind A4 where the printer lists it as a custom size (CUPS
+    ''' under Mono), and its printable width is given in millimetres.
+    ''' </summary>
+    <Fact>
+    Public Sub PaperNamedA4IsA4WithItsWidthInMillimetres()
+        Dim printer As New Printer2008
+        Dim papers() As Drawing.Printing.PaperSize = Nothing
+        printer.SetPaperCollection(papers)
+        printer.PaperSize = papers.First(Function(p) p.PaperName = "A4")
+        Assert.Equal(Drawing.Printing.PaperKind.A4, printer.PaperSize.Kind)
+        Assert.InRange(printer.GetDeviceCapsP(4), 150, 210)
     End Sub
 
     <Fact>
