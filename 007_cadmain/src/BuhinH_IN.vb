@@ -1956,7 +1956,6 @@ JEXIT:
             Exit Sub
         End If
 
-        tbb = UpgradeUtility.StrConv(tbb, UpgradeUtility.ConvCode.UpperCase)
         ' A missing file makes FileLen raise error 53. The handler sets Bufend to 0 and resumes,
         ' so the size check below rejects it. Files under 3 bytes are refused too.
         Bufend = FileLen(tbb)
