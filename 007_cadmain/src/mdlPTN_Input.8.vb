@@ -677,8 +677,8 @@ L0:
         sfnA = Left(sfn, Len(sfn) - 3)
         dfnA = Left(dfn, Len(dfn) - 3)
 
-        sfnA = UpgradeUtility.StrConv(Trim(sfnA), UpgradeUtility.ConvCode.vbUpperCase)
-        dfnA = UpgradeUtility.StrConv(Trim(dfnA), UpgradeUtility.ConvCode.vbUpperCase)
+        sfnA = Trim(sfnA)
+        dfnA = Trim(dfnA)
 
         '同じ場合は何もしない。異なるときだけコピーを行う
         If FilePathCompare(sfnA, dfnA) = True Then Exit Sub '同じ場合は何もしない
