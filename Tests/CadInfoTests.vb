@@ -63,7 +63,7 @@ Public Class CadInfoTests
     ''' The test board with parts R100 at (20, 30) and C220 at (60, 40) placed on the top (layer
     ''' 270: a typ 17 record whose R(7) names its part record), and nets SIGA and GND on their pin 1.
     ''' </summary>
-    Private Shared Sub OpenBoardWithParts()
+    Friend Shared Sub OpenBoardWithParts()
         CadMainTests.OpenBoard()
         Dim board = DataSet.ActiveBoardFile
         Dim names() As String = {"R100", "C220"}

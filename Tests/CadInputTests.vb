@@ -249,6 +249,29 @@ Public Class CadInputTests
     End Sub
 
     ''' <summary>
+    ''' The parts-list input (Aux menu, a5(28)) on a board with parts reads a list chosen in the NET
+    ''' folder under its own mixed-case name: the format is detected and the list parsed, which the error
+    ''' log names the file in. (The references come from the engine, whose stand-in gives none, so no
+    ''' part matches here.)
+    ''' </summary>
+    <Fact>
+    Public Sub PartsListInputReadsTheChosenList()
+        CadInfoTests.OpenBoardWithParts()
+        Dim list = Common.PathUtility.NET_DIR & "Parts_" & Guid.NewGuid().ToString("N").Substring(0, 6) & ".asc"
+        File.WriteAllText(list, "*PADS2000*" & vbCrLf & "*PART*" & vbCrLf & "R100 RES-1K" & vbCrLf & "*NET*" & vbCrLf)
+        Dim log = Common.PathUtility.TEMP_DIR & "ERROR2.Txt"
+        File.Delete(log)
+        Main.a5_Click(Main.a5(28), EventArgs.Empty)
+        Dim f = cad_main有償版.My.MyProject.Forms.BuhinH_IN
+        Answers.Enqueue(list)
+        CadMainTests.Raise(f.LbFile3, "OnClick", EventArgs.Empty)
+        f._Cmd8_0.PerformClick()
+        f.Close()
+        File.Delete(list)
+        Assert.Contains(list, File.ReadAllText(log))
+    End Sub
+
+    ''' <summary>
     ''' Without the protect key the paid inputs stay out of the viewer: their menu items are hidden
     ''' (NC, design file, mount, DXF) and their commands stop at the key check (NC, design file).
     ''' </summary>
