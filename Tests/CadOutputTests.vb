@@ -161,10 +161,11 @@ Public Class CadOutputTests
         Assert.True(cut.Visible)
         Dim before = CUT_VR(0).flg
         ' a box from one click to the next on the drawing area, the mouse moved there (the job
-        ' reads the screen position)
+        ' reads the screen position; it handles every second move, so each point gets two)
         Dim p1 = cad_main有償版.My.MyProject.Forms.work_dw.P1
         For Each pt In New Point() {New Point(40, 40), New Point(100, 80)}
             Cursor.Position = p1.PointToScreen(pt)
+            CadMainTests.Raise(p1, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, pt.X, pt.Y, 0))
             CadMainTests.Raise(p1, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, pt.X, pt.Y, 0))
             CadMainTests.Raise(p1, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, pt.X, pt.Y, 0))
             CadMainTests.Raise(p1, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, pt.X, pt.Y, 0))
