@@ -19,28 +19,10 @@ Public Class ClipTests
         Try
             form.Show()
             Application.DoEvents()
-            FileUtility.DirectoryClear(PathUtility.POST_DIR, "*.*")
-            FileUtility.DirectoryClear(PathUtility.TEMP_DIR, "*.*")
             ' two captured pages, as the viewer leaves them in POST_DIR
-            For i As Integer = 1 To 2
-                Using bmp As New Bitmap(120, 80), fs As New IO.FileStream(PageName(i) & ".bmp", IO.FileMode.Create)
-                    Graphics.FromImage(bmp).Clear(If(i = 1, Color.White, Color.Yellow))
-                    bmp.Save(fs, Imaging.ImageFormat.Bmp)
-                End Using
-            Next
-            Dim n As Integer
-            PostCheck(n)
-            Assert.Equal(2, n)
+            OpenPages(Color.White, Color.Yellow)
             Assert.Equal(1, CInt(GAMEN_NO))
-
-            ' a filled red rectangle drawn on page 1
-            form.ToolItem_Select(-1)
-            M_MODE = MENU_MODE.Rectangle
-            OBJECT_FILLS = True
-            SYSCOL = Color.Red
-            form.Paint_MouseDown(MouseButtons.Left, New Point(10, 10))
-            form.Paint_MouseMove(New Point(40, 40))
-            form.Paint_MouseUp(MouseButtons.Left, New Point(50, 50))
+            DrawRedRectangle(form)
 
             B_FILE_NAME = IO.Path.Combine(IO.Path.GetTempPath(), "clip_" & Guid.NewGuid().ToString("N") & ".MAIL")
             COMP_PRC_SW = 1
@@ -58,6 +40,7 @@ Public Class ClipTests
             IO.File.Copy(B_FILE_NAME, PathUtility.PUT_DIR & "SSS.ZIP", True)
             UN_ZIP_PRC()
             form._timer_zip.Enabled = False
+            Dim n As Integer
             PostCheck(n)
             Assert.Equal(2, n)
             Dim page1 = DirectCast(form._pic_Capture.BackgroundImage, Bitmap)
@@ -85,6 +68,17 @@ Public Class ClipTests
         Assert.Equal(colors.Length, n)
     End Sub
 
+    ''' <summary>A filled red rectangle drawn on the open page, from (10, 10) to (50, 50).</summary>
+    Private Shared Sub DrawRedRectangle(ByVal form As Global.CLIP.CLIP)
+        form.ToolItem_Select(-1)
+        M_MODE = MENU_MODE.Rectangle
+        OBJECT_FILLS = True
+        SYSCOL = Color.Red
+        form.Paint_MouseDown(MouseButtons.Left, New Point(10, 10))
+        form.Paint_MouseMove(New Point(40, 40))
+        form.Paint_MouseUp(MouseButtons.Left, New Point(50, 50))
+    End Sub
+
     Private Shared Function ShownPixel(ByVal x As Integer, ByVal y As Integer) As Integer
         Return DirectCast(Global.CLIP.My.MyProject.Forms.CLIP._pic_Capture.BackgroundImage, Bitmap).GetPixel(x, y).ToArgb()
     End Function
@@ -95,13 +89,7 @@ Public Class ClipTests
         Try
             form.Show()
             OpenPages(Color.White, Color.Yellow)
-            form.ToolItem_Select(-1)
-            M_MODE = MENU_MODE.Rectangle
-            OBJECT_FILLS = True
-            SYSCOL = Color.Red
-            form.Paint_MouseDown(MouseButtons.Left, New Point(10, 10))
-            form.Paint_MouseMove(New Point(40, 40))
-            form.Paint_MouseUp(MouseButtons.Left, New Point(50, 50))
+            DrawRedRectangle(form)
             ' Display -> page 2, then page 1 again
             form.mn_MoniterList(2).PerformClick()
             Assert.Equal(Color.Yellow.ToArgb(), ShownPixel(30, 30))
