@@ -73,12 +73,15 @@ Public Class CommandManager
     ''' </remarks>
     Public Sub Execute()
         ' SortedDictionary enumerates in ascending CommandKey order, which gives the priority
-        ' order. If a command throws, the lock stays set and the registrations are kept.
+        ' order. If a command throws, the lock is released and the registrations are kept.
         Me._cmdLock = True
-        For Each cmd As KeyValuePair(Of CommandKey, Command) In Me._commands
-            cmd.Value.Execute()
-        Next cmd
-        Me._cmdLock = False
+        Try
+            For Each cmd As KeyValuePair(Of CommandKey, Command) In Me._commands
+                cmd.Value.Execute()
+            Next cmd
+        Finally
+            Me._cmdLock = False
+        End Try
         Me._commands.Clear()
     End Sub
 
