@@ -290,6 +290,7 @@ Partial Public Class CppFacade
         Dim ret As Integer
         ' The buffer has the same length as pin. For example, 8 pins give dec_pin(0 To 7).
         Dim dec_pin(pin.GetLength(0) - 1) As Common.Trmtbl_MODULE.Trmtbl_Declare
+        Common.Declare_UTILITY.FromManagedData(pin, dec_pin)
         ' This passes 9 arguments, so it resolves to the other NETSET_PIN overload and does
         ' not recurse.
         ret = NETSET_PIN(TF_IX, BTF_DT, P_TBL, SP, EP, dec_pin(0), PNo, Nothing, Nothing)
