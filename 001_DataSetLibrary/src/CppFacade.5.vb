@@ -84,7 +84,7 @@ Partial Public Class CppFacade
     ''' </summary>
     Public Function CppDRCMINLEN_GET(ByRef DPP As DCR_PP, ByVal gap(,) As Single, ByVal DCD(,) As Short, ByVal clip As Integer, ByVal narea As Integer, ByVal area() As VecTbl, ByVal nsig As Integer, ByVal SIG() As RecTbl, ByRef minlen As Single) As Integer
         DataSet.Instance.CommandManager.ExecuteCppSend()
-        DRCMINLEN_GET(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, DPP, gap, DCD, clip, narea, area, nsig, SIG, minlen)
+        Return DRCMINLEN_GET(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, DPP, gap, DCD, clip, narea, area, nsig, SIG, minlen)
     End Function
 
     ''' <summary>
