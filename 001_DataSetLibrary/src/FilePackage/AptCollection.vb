@@ -233,7 +233,7 @@ Public Class AptCollection
             Dim myDate(-1) As DCAPT
             Dim ret As Boolean
             ret = LoadWork(filename, myDate)
-            FromArray(myDate)
+            If ret Then FromArray(myDate)
             Version = 7
             Return ret
         Catch ex As Exception

@@ -107,7 +107,7 @@ Public Class StackCollection
             Dim ret As Boolean = LoadWork(filename, myDatas)
 
             ''''' 2) Set New Data
-            FromArray(myDatas)
+            If ret Then FromArray(myDatas)
             Version = 7
             Return ret
         Catch ex As Exception
