@@ -51,6 +51,47 @@ Public Class DataSetLibraryTests
     End Sub
 
     <Fact>
+    Public Sub PackedLayerKeepsEveryRecordAndItsLinks()
+        Dim name = NewBoardName()
+        Dim files = DataSet.Instance().FileManager
+        Dim board As New BoardFile(name)
+        files.Add(board, 0, 0)
+        Assert.True(board.PLayer.Load(name) And board.Apt.Load(name) And board.Stack.Load(name) And board.Tfdt.Load(name))
+        board.InitializeTfix()
+        board.TFDT_SOU_set(5S)
+        ' 150 records written as an edit writes them, so the layer runs on into a second block.
+        Dim ep As Single = board.Tfix.GetAt(5).EP
+        Dim cnt As Short = board.Tfix.GetAt(5).CNT
+        Dim pos(150) As Integer
+        For i As Integer = 1 To 150
+            BoadFileModule.TFDT.Initialize()
+            BoadFileModule.TFDT.flg = 1 : BoadFileModule.TFDT.typ = 1 : BoadFileModule.TFDT.L = 5 : BoadFileModule.TFDT.R0 = i
+            BoadFileModule.TFDT_set(ep, cnt)
+            pos(i) = CInt(BoadFileModule.EP_Save)
+        Next
+        board.Tfix.SetEP_CNT(5, ep, cnt, 1)
+        ' Records 120 and 130 become a typ 17 pair that refer to each other by position.
+        Dim a = board.Tfdt.GetAt(pos(120)) : a.typ = 17 : a.R6 = pos(130) : board.Tfdt.SetAt(pos(120), a)
+        Dim b = board.Tfdt.GetAt(pos(130)) : b.typ = 17 : b.R6 = pos(120) : board.Tfdt.SetAt(pos(130), b)
+        For pass As Integer = 1 To 2
+            board.PackTfdt()
+            ' Walked as the viewer walks a layer: an IID 9 record sends the walk on to its R0.
+            Dim found As New Dictionary(Of Integer, Integer)
+            Dim p As Integer = CInt(board.Tfix.GetAt(5).SP)
+            Do While p < board.Tfix.GetAt(5).EP
+                Dim t = board.Tfdt.GetAt(p)
+                If t.IID = 9 Then p = CInt(t.R0) : Continue Do
+                If t.flg = 1 AndAlso t.IID <> 10 Then found(CInt(t.R0)) = p
+                p += 1
+            Loop
+            Assert.Equal(150, found.Count)
+            Assert.Equal(found(130), CInt(board.Tfdt.GetAt(found(120)).R6))
+            Assert.Equal(found(120), CInt(board.Tfdt.GetAt(found(130)).R6))
+        Next
+        files.Remove(board)
+    End Sub
+
+    <Fact>
     Public Sub ClearedBoardCountsNoRecordsAndTakesNewOnes()
         Dim name = NewBoardName()
         Dim files = DataSet.Instance().FileManager

@@ -68,10 +68,9 @@ Partial Module DD_Module1
                             Case Else
 
                                 If TF_DT(PC_SP1).IID = 9 Then
-                                    ' An entry with IID 9 makes the loop jump: R(0) becomes the
-                                    ' loop counter, so scanning resumes at R(0) + 1; e.g. 120
-                                    ' continues at 121.
-                                    PC_SP1 = TF_DT(PC_SP1).R(0)
+                                    ' An entry with IID 9 makes the loop jump: scanning resumes
+                                    ' at R(0), as Next undoes the -1.
+                                    PC_SP1 = TF_DT(PC_SP1).R(0) - 1
                                 Else
                                     Declare_Nclstd.GETFIELD_TFDT(TF_DT(PC_SP1), WW1(0))
                                     ' Entries whose field text starts with "#" get no mark.

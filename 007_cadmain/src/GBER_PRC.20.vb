@@ -189,9 +189,9 @@ Partial Friend Class GBER_PRC
                     DataSetLibrary.FilePackage.BoadFileModule.TFDT = DataSetLibrary.FilePackage.BoadFileModule.TF_DT(EP_Nxt)
                     If DataSetLibrary.FilePackage.BoadFileModule.TFDT.flg <= 0 Then GoTo NEXT_EP1    '削除データは無視する  2007.10.03
                     If DataSetLibrary.FilePackage.BoadFileModule.TFDT.IID = 9 Then
-                        ' Jumps to the entry held in R(0). The increment at NEXT_EP1 still runs,
-                        ' so the walk resumes one past that entry.
-                        EP_Nxt = DataSetLibrary.FilePackage.BoadFileModule.TFDT.R(0)
+                        ' Jumps to the entry held in R(0); the increment at NEXT_EP1 undoes
+                        ' the -1.
+                        EP_Nxt = DataSetLibrary.FilePackage.BoadFileModule.TFDT.R(0) - 1
                         GoTo NEXT_EP1
                     End If
                     If DataSetLibrary.FilePackage.BoadFileModule.TFDT.L <> PUT_SOU_NO Then GoTo NEXT_EP1

@@ -87,8 +87,8 @@ Partial Public Class ODBIn
                                 If TFDT.flg = 0 Then GoTo NextStop
                                 If TFDT.IID = 9 Then
                                     ' An IID 9 entry holds in R(0) the index the scan jumps to;
-                                    ' Next then resumes one past it.
-                                    ff = TFDT.R(0)
+                                    ' Next undoes the -1.
+                                    ff = TFDT.R(0) - 1
                                     GoTo NextStop
                                 End If
                                 ' Both axes must agree within 0.001.

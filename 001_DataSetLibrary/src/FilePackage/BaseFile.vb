@@ -924,6 +924,7 @@ ErrorPart:
                     If Not TF_DT(pP).flg = 0 Then
                         If TF_DT(pP).IID = 9 Then
                             pP = TF_DT(pP).R0
+                            Continue Do
                         ElseIf Not TF_DT(pP).IID = 10 Then
                             TD1 = TF_DT(pP)
                             ' A typ 6 record with R7 > -1 or a typ 17 record with R6 > -1 points
@@ -988,7 +989,7 @@ ErrorPart:
                             End If
                         Next J
                         For J = 1 To tbcnt
-                            If table(4, J) = TD1.R7 And table(3, J) > -1 Then
+                            If table(0, J) = TD1.R7 And table(3, J) > -1 Then
                                 TD1.R7 = table(3, J)
                                 lst(II)(k) = TD1
                                 Exit For
@@ -1014,7 +1015,7 @@ ErrorPart:
                             End If
                         Next J
                         For J = 1 To tbcnt
-                            If table(4, J) = TD1.R6 And table(3, J) > -1 Then
+                            If table(0, J) = TD1.R6 And table(3, J) > -1 Then
                                 TD1.R6 = table(3, J)
                                 lst(II)(k) = TD1
                                 Exit For
@@ -1024,7 +1025,7 @@ ErrorPart:
                             swap = table(4, J)
                             If swap = pP And table(3, J) > -1 Then
                                 TD2 = obj.GetAt(table(3, J))
-                                TD2.R7 = rec
+                                TD2.R6 = rec
                                 obj.SetAt(table(3, J), TD2)
                                 Exit For
                             End If
