@@ -40,8 +40,11 @@ Public Class BfdtCollection
         Try
             Dim fa As New FileAccessor
             fa.Open(filename)
-            fa.GetData(myData, myRecode)
-            fa.Close()
+            Try
+                fa.GetData(myData, myRecode)
+            Finally
+                fa.Close()
+            End Try
             Return True
         Catch ex As Exception
             ' Fails quietly with False, unlike the other load paths, which show a message.
@@ -53,8 +56,11 @@ Public Class BfdtCollection
         Try
             Dim fa As New FileAccessor
             fa.Open(filename)
-            fa.PutData(myData, myRecode)
-            fa.Close()
+            Try
+                fa.PutData(myData, myRecode)
+            Finally
+                fa.Close()
+            End Try
             Return True
         Catch ex As Exception
             Return False
@@ -105,7 +111,7 @@ Public Class BfdtCollection
             Dim myData(-1) As TFDATA
             Dim ret As Boolean
             ret = LoadWork(filename, myData)
-            FromArray(myData)
+            If ret Then FromArray(myData)
             Version = 7
             Return ret
         Catch ex As Exception
