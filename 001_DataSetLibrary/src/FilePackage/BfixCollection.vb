@@ -91,9 +91,11 @@ Namespace FilePackage
 
                 fileAccessor.Open(filename)
 
-                fileAccessor.PutData(myData, myRecode)
-
-                fileAccessor.Close()
+                Try
+                    fileAccessor.PutData(myData, myRecode)
+                Finally
+                    fileAccessor.Close()
+                End Try
 
                 Return True
 
