@@ -336,7 +336,8 @@ do_errors:
 	''' <summary>
 	''' With tp = 0, each routine except SetCrypt first checks the licence model and returns 1 if it
 	''' is not allowed. A nonzero tp skips that check and is used as the board type. Resume Next
-	''' means an error raised by the native call is ignored, and 0 is still returned.
+	''' means an error raised by the native call is ignored, and 0 is still returned, except in
+	''' DeCryptBuf, which returns 1 on any error.
 	''' </summary>
 	Public Module EnCodeModule
 
@@ -384,7 +385,8 @@ do_errors:
 			DeCryptBuf = 0
 			Exit Function
 do_errors:
-			Resume Next
+			DeCryptBuf = 1
+			Exit Function
 
 		End Function
 
