@@ -141,7 +141,6 @@ E100:
         Private Function SaveTfdt(ByRef myFile As BaseFile) As Boolean
             myFile.PackTfdt(1)
             Dim ret As Boolean = myFile.Tfdt.Save(myFile.Name)
-            MsgBox("10000単位に領域を変更する？")
             Return ret
         End Function
         Private Function SaveCfix(ByRef myFile As BaseFile) As Boolean
