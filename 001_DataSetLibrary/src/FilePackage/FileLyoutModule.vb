@@ -122,7 +122,7 @@ Public Module FileLyoutModule
             Return DataSet.ActiveBaseFile.ViewPoint
         End Get
         Set(ByVal Value As PointF)
-            DataSet.ActiveBoardFile.ViewPoint = Value
+            DataSet.ActiveBaseFile.ViewPoint = Value
         End Set
     End Property
 
