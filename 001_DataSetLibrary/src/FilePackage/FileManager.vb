@@ -143,6 +143,7 @@ Namespace FilePackage
 					Return True
 
 				Else
+					Remove(myFile)
 					myFile.Dispose()
 					Return False
 
@@ -160,8 +161,8 @@ Namespace FilePackage
 		''' <param name="myFile">消去するファイル</param>
 		Public Sub Remove(ByRef myFile As PrimitiveFile)
 
-			' Active is read here, so Remove needs an active file.
-			If Active.Name = myFile.Name Then
+			' Active is read here; with no active file there is nothing to clear.
+			If Active IsNot Nothing AndAlso Active.Name = myFile.Name Then
 				Active = Nothing
 			End If
 
