@@ -59,7 +59,7 @@ Namespace FilePackage
         Public Function Clone() As IOpenCollection(Of DRCGAP) Implements IOpenCollection(Of DRCGAP).Clone
             ''★★☆【20090316追加】複製関数を記述
             Dim newHikakuCollection As GapCollection = New GapCollection
-            CopyUtility.CloneArray(newHikakuCollection._datas, _datas)
+            CopyUtility.CloneArray(_datas, newHikakuCollection._datas)
             Clone = newHikakuCollection
         End Function
 
@@ -95,6 +95,7 @@ Namespace FilePackage
                     End If
                     LayCnt = CType(STR, Short)
                     If LayCnt <= 0 Or LayCnt > 64 Then MsgBox(UpgradeUtility.ResourcesGetString(3234))
+                    If LayCnt > 64 Then LayCnt = 0
                 End While
 
                 If LayCnt > 0 Then
