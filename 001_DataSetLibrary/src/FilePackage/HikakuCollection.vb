@@ -85,10 +85,12 @@ Namespace FilePackage
         Public Function Clone() As IOpenCollection(Of Hikaku_LIST) Implements IOpenCollection(Of Hikaku_LIST).Clone
             ''★★☆【20090316追加】複製関数を記述
             Dim newHikakuCollection As HikakuCollection = New HikakuCollection
-            CopyUtility.CloneArray(newHikakuCollection._datas, Me._datas)
-            CopyUtility.CloneArray(newHikakuCollection._backup, Me._backup)
+            CopyUtility.CloneArray(Me._datas, newHikakuCollection._datas)
+            CopyUtility.CloneArray(Me._backup, newHikakuCollection._backup)
             newHikakuCollection._HikakuMAX = Me._HikakuMAX
             newHikakuCollection._HikakuN = Me._HikakuN
+            newHikakuCollection._backupHikakuN = Me._backupHikakuN
+            newHikakuCollection._backupHikakuMAX = Me._backupHikakuMAX
             Return newHikakuCollection
         End Function
 
