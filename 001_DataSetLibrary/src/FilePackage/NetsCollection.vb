@@ -97,7 +97,7 @@ Public Class NetsCollection
             Dim myDatas(-1) As NETPARA
             Dim ret As Boolean = LoadWork(filename, myDatas)
             ' FromArray replaces the header, so Version is set again afterwards.
-            FromArray(myDatas)
+            If ret Then FromArray(myDatas)
             Version = 7
             Return ret
 
@@ -472,7 +472,7 @@ Public Class NetsCollection
                 End If
             Next
             For j As Integer = 0 To refLength
-                If item.SIG(j) <> _datas(i).SIG(j) Then
+                If item.ref(j) <> _datas(i).ref(j) Then
                     GoTo nextCount
                 End If
             Next
