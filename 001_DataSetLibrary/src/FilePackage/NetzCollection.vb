@@ -42,7 +42,7 @@ Namespace FilePackage
             Try
                 Me.Clear()
                 FileUtility.BinaryGetIO(Of NETZOKU, NETZOKU_IO)(FileUtility.ChangeExtention(filename, "PRP"), workDatas)
-                workDatas(0).p(0) = workDatas.Length - 1
+                workDatas(0).p(0) = CShort(workDatas.Length - 1)
                 Return True
             Catch ex As Exception
                 MsgBox(ex.Message)
@@ -76,8 +76,8 @@ Namespace FilePackage
         Public Overrides Function Clone() As Object
             ' Both the live records and the backup array are copied into the new instance.
             Dim newNetzCollection As New NetzCollection
-            CopyUtility.CloneArray(newNetzCollection._datas, Me._datas)
-            CopyUtility.CloneArray(newNetzCollection._backup, Me._backup)
+            CopyUtility.CloneArray(Me._datas, newNetzCollection._datas)
+            CopyUtility.CloneArray(Me._backup, newNetzCollection._backup)
             Return newNetzCollection
         End Function
 
