@@ -56,8 +56,11 @@ Public Class PLayerCollection
         Try
             Dim accessor As New FileAccessor
             accessor.Open(filename)
-            accessor.GetData(myRecode_PLayer, myRecode)
-            accessor.Close()
+            Try
+                accessor.GetData(myRecode_PLayer, myRecode)
+            Finally
+                accessor.Close()
+            End Try
             ' Fails when the record's PNo differs from the header's. The message shows PNo - 1.
             If _datas(0).PNo <> myRecode_PLayer.PNo Then
                 MsgBox(UpgradeUtility.ResourcesGetString(20017, Str(myRecode_PLayer.PNo - 1)) & vbNewLine & UpgradeUtility.ResourcesGetString(3581), MsgBoxStyle.OkOnly, UpgradeUtility.ResourcesGetString(1562))
@@ -91,7 +94,7 @@ Public Class PLayerCollection
         Try
             Dim myDatas(-1) As P_TBL
             Dim ret As Boolean = LoadWork(filename, myDatas)
-            FromArray(myDatas)
+            If ret Then FromArray(myDatas)
             Version = 7
             Return ret
 
