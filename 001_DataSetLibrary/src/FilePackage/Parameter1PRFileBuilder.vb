@@ -14,6 +14,7 @@ Namespace FilePackage
         ''' not overlap.
         ''' </summary>
         Private _keywords As New List(Of String)
+        Private _saveFailed As Boolean
         Public Overrides Function Load(ByRef myFile As PrimitiveFile) As Boolean
             Dim p As Parameter1PRFile = myFile
 
@@ -26,10 +27,11 @@ Namespace FilePackage
         Public Overrides Function Save(ByRef myFile As PrimitiveFile) As Boolean
             Dim p As Parameter1PRFile = myFile
 
+            _saveFailed = False
             For Each KY As String In _keywords
                 Call A_PARA_PUT(p, KY, _filename)
             Next
-            Return True
+            Return Not _saveFailed
         End Function
         'グリッドデータファイルの読み込み
         Public Function LoadGrid(ByRef myFile As PrimitiveFile, ByRef myFilename As String) As Boolean
@@ -314,6 +316,7 @@ ErrPara_Get:
             Dim dpeth As Integer
             Dim w1 As String
             Dim ffp As FileUtility.ReportOut
+            Dim putFailed As Boolean = False
 
             If (myFile.Name = "") Then
                 Exit Sub
@@ -408,12 +411,17 @@ ErrPara_Get:
                     End With
                 End Using
                 ffp.Close()
+                If putFailed Then
+                    Exit Sub
+                End If
                 ' The original is deleted first, then the work file is copied over it.
                 FileDelete(F1PR_FP)           '98.11.26
                 CopyFile(w1, F1PR_FP, False)         '98.11.26
                 Exit Sub
 Err_PARA_PUT:
-                ' Every error continues with the next statement.
+                ' Every error is recorded and continues with the next statement.
+                putFailed = True
+                _saveFailed = True
                 Resume Next
 
             End With
