@@ -147,7 +147,7 @@ Namespace FilePackage
 
             With myFile
 
-                If .cMitsum = 0 Then Return l_bRet
+                If .cMitsum >= .Mitsum.Length Then Return l_bRet
 
                 l_File = ChangeExtention(.Name, "HPG")
 
