@@ -304,13 +304,12 @@ err_ChkWDBound:
                     VI_TBL(itr_v).rf(2) & "," & VI_TBL(itr_v).RT(2)
 
                     ' Only the first via with cd 0 and the first with cd -1 get a note at column
-                    ' 32; a via text over 32 characters makes Space raise and the save return
-                    ' False.
+                    ' 32; a via text over 32 characters gets the note with no padding.
                     If VI_TBL(itr_v).cd = 0 And flg(0) = 0 Then
-                        si = si + Space(32 - Len(si)) & vbTab & UpgradeUtility.ResourcesGetString(769)
+                        si = si + Space(Math.Max(0, 32 - Len(si))) & vbTab & UpgradeUtility.ResourcesGetString(769)
                         flg(0) = 1
                     ElseIf VI_TBL(itr_v).cd = -1 And flg(1) = 0 Then
-                        si = si + Space(32 - Len(si)) & vbTab & UpgradeUtility.ResourcesGetString(766)
+                        si = si + Space(Math.Max(0, 32 - Len(si))) & vbTab & UpgradeUtility.ResourcesGetString(766)
                         flg(1) = 1
                     End If
                     myreport.WriteLine(si)
@@ -361,6 +360,7 @@ err_ChkWDBound:
 
 ' Any error ends the save with False and no message.
 err_PutPtnFile:
+        If myreport IsNot Nothing Then myreport.Close()
         PutPtnFile = False
 
     End Function
