@@ -93,6 +93,7 @@ err_ReadSwpFile:
             ' An error while reading a line stops reading and returns True, keeping the entries
             ' read so far; errors before reading starts show a message and return False.
             If Erl() = 110 Then
+                sw.Dispose()
                 Resume end_ReadSwpFile
             End If
 
@@ -105,6 +106,7 @@ err_ReadSwpFile:
         Dim i As Integer
         Dim si As String
         Dim swpfil As String
+        Dim myreport As FileUtility.ReportOut = Nothing
 
         PutSwpFile = False
 
@@ -113,7 +115,7 @@ err_ReadSwpFile:
         With myFile
             On Error GoTo err_WriteSwpFile002
             swpfil = FileUtility.ChangeExtention(FileName, "SWP")
-            Dim myreport As New FileUtility.ReportOut(swpfil, False)
+            myreport = New FileUtility.ReportOut(swpfil, False)
 
             For i = 0 To .nNetChg - 1
                 si = ""
@@ -133,6 +135,7 @@ err_ReadSwpFile:
         PutSwpFile = True
         Exit Function
 err_WriteSwpFile002:
+        If myreport IsNot Nothing Then myreport.Close()
     End Function
 
 End Class
