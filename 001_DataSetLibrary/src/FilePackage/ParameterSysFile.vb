@@ -165,7 +165,7 @@ Namespace FilePackage
         End Function
 
         Public Overrides Function Clone() As Object
-            Return Me.Clone()
+            Return Me.MemberwiseClone()
         End Function
 
         Public Overrides Function CreateBuilder() As FileBuilder
@@ -262,6 +262,7 @@ Namespace FilePackage
                 Me._RECENTFILES(i) = myObject._RECENTFILES(i)
             Next
             Me._C_DISP_SORT = myObject._C_DISP_SORT
+            Me._LANGUAGE = myObject._LANGUAGE
         End Sub
 
         Public Overrides Function Clone() As Object
