@@ -10,12 +10,13 @@ Friend Class ParameterSysFileBuilder
     Dim i As Integer
     Dim Item As String
     Dim IsStringNumber As String
+    Dim FNum As System.IO.StreamReader = Nothing
     Dim myFile_Parameter_Sys As _ParameterSysFile = CType(myFile, _ParameterSysFile)
 
     ' Stays 1 when the file is missing or has no SILKPOS line.
     myFile_Parameter_Sys.SILKPOS = 1
     If Common.FileUtility.GetFileExists(FileName) Then
-      Dim FNum As New System.IO.StreamReader(FileName, Common.FileUtility.Encode)
+      FNum = New System.IO.StreamReader(FileName, Common.FileUtility.Encode)
       Do While FNum.Peek() <> -1
         iBuf = FNum.ReadLine
         iBuf = Trim(iBuf)
@@ -68,9 +69,11 @@ Friend Class ParameterSysFileBuilder
       FNum.Close()
       FNum.Dispose()
     End If
+    Load = True
     Exit Function
 
 GetOut:
+    If FNum IsNot Nothing Then FNum.Close()
     MsgBox("AccsSVal Error (" & ErrorToString() & ")", MsgBoxStyle.OkOnly, "ERROR")
   End Function
 
@@ -110,6 +113,7 @@ GetOut:
     f.WriteLine("C_DISP_SORT=" & Trim(Str(myFile_Parameter_Sys.C_DISP_SORT)))
     f.WriteLine("LANGUAGE=" & Trim(Str(myFile_Parameter_Sys.LANGUAGE)))
     f.Close()
+    Save = True
     Exit Function
 
 GetOut:
