@@ -92,6 +92,22 @@ Public Class DataSetLibraryTests
     End Sub
 
     <Fact>
+    Public Sub BoardSettingsSavedAndLoadedAgainKeepTheirValues()
+        Dim name = NewBoardName()
+        Dim board As New BoardFile(name)
+        DataSet.Instance().FileManager.Add(board, 0, 0)
+        board.Apt.Load(name) : board.Stack.Load(name)
+        ' both are written in the general section and read back from it
+        FileLyoutModule.MirrorCenter = 1 : FileLyoutModule.psbflg = 0
+        Assert.True(board.ValValues.Save(name))
+        FileLyoutModule.MirrorCenter = 0 : FileLyoutModule.psbflg = 1
+        Assert.True(board.ValValues.Load(name))
+        Assert.Equal(1, CInt(FileLyoutModule.MirrorCenter))
+        Assert.Equal(0S, FileLyoutModule.psbflg)
+        DataSet.Instance().FileManager.Remove(board)
+    End Sub
+
+    <Fact>
     Public Sub ClearedBoardCountsNoRecordsAndTakesNewOnes()
         Dim name = NewBoardName()
         Dim files = DataSet.Instance().FileManager

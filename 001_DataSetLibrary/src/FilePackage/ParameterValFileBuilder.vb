@@ -1034,6 +1034,7 @@ AreaRefEnd:
                                     Line = Right(Line, Len(Line) - 13)
                                     GetVal(Line)
                                     md = Val(Line)
+                                    ._MirrorCenter = md
                                 ElseIf Left(Line, 12) = "bundlepitch=" Then
                                     Line = Right(Line, Len(Line) - 12)
                                     GetVal(Line)
@@ -1385,6 +1386,11 @@ AreaRefEnd:
                                     GetVal(Line)
                                     md = Val(Line)
                                     ._IDFBheight = md
+                                ElseIf Left(Line, 13) = "pinswapblink=" Then
+                                    Line = Right(Line, Len(Line) - 13)
+                                    GetVal(Line)
+                                    md = Val(Line)
+                                    ._psbflg = CShort(md)
                                 End If
                             End If
                         ' The pattern section shares stackcode and dcode with the general section,
@@ -1489,17 +1495,17 @@ AreaRefEnd:
 120:
                 End While
 
-                ' Label 130 next turns DisplayGroup 0 into 1. This covers a missing key, a value
-                ' of 0 and the jump from the error handler.
-                ST.Dispose()
-130:            If ._DisGNo = 0 Then ._DisGNo = 1
+                ' Label 130 next closes the file and turns DisplayGroup 0 into 1. This covers a
+                ' missing key and a value of 0.
+130:            If ST IsNot Nothing Then ST.Dispose()
+                If ._DisGNo = 0 Then ._DisGNo = 1
 
                 Return True
 FileError:
                 ' The error is shown and reading carries on. Every path out of this function
                 ' returns True.
                 MsgBox("mdlPTN_Input!GetValFile Error (" & ErrorToString() & ")")
-                If Erl() = 110 Then Resume 130
+                If Erl() = 110 And ST IsNot Nothing Then Resume 120
                 Resume Next
             End With
         End Function
@@ -1516,7 +1522,8 @@ FileError:
             Dim TmpV As String
             Dim TmpVL As String, tmpackl As String
             Dim ValFileName As String
-            Dim myStreamW As StreamWriter
+            Dim myStreamW As StreamWriter = Nothing
+            Dim myStreamR As StreamReader = Nothing
 
             Dim tr As Integer
             Dim Overwrite As Boolean = False
@@ -1546,7 +1553,7 @@ FileError:
 
                 ' Copy pass. Each line is classified on a stripped copy but written back as it was
                 ' read.
-                Dim myStreamR As StreamReader = New StreamReader(ValFileName, FileUtility.Encode)
+                myStreamR = New StreamReader(ValFileName, FileUtility.Encode)
                 While (myStreamR.Peek() >= 0)
                     myStr = myStreamR.ReadLine()
                     tmpackl = myStr
@@ -1617,6 +1624,8 @@ FileError:
             Return True
 FileError:
             MsgBox("mdlPTN_Input!PutValFile Error (" & ErrorToString() & ")")
+            If myStreamR IsNot Nothing Then myStreamR.Dispose()
+            If myStreamW IsNot Nothing Then myStreamW.Dispose()
             Return False
         End Function
 #Region " 書込み関数 "
@@ -1920,7 +1929,7 @@ FileError:
                 SetWriteNormal = SetWriteNormal + "IDFScale= " + CStr(._IDFScale) + vbCrLf  'idf scale  H16.10.18
                 SetWriteNormal = SetWriteNormal + "IDFBheight= " + CStr(._IDFBheight) + vbCrLf  'idf base height H16.10.18
                 SetWriteNormal = SetWriteNormal + vbCrLf
-                SetWriteNormal = SetWriteNormal + "Version = " + My.Application.Info.Version.ToString(3)
+                SetWriteNormal = SetWriteNormal + "Version = " + My.Application.Info.Version.ToString(3) + vbCrLf
             End With
 
         End Function
