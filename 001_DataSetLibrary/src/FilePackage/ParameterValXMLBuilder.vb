@@ -440,7 +440,7 @@ Namespace FilePackage
                     ' Nothing when there is none. Nothing equals "" in VB, so a missing Value
                     ' element and an empty one both read as 0.
                     ValueStr = GeneralData.Descendants(ValueName).Value
-                    Value = IIf(ValueStr = "", 0, ValueStr)
+                    Value = Val(ValueStr)
                     NameStr = GeneralData.Descendants(NameName).Value
                     ' String comparisons in this file ignore case (Option Compare Text), so
                     ' LandDrc matches the written LandDRC and Moji_Rendo matches moji_rendo.
@@ -448,7 +448,7 @@ Namespace FilePackage
                     If NameStr = "StackCode" Then
                         myStkCode = Val(ValueStr)
                         mySTK = New S_TBL
-                        If .Parent.Stack.TryGetValue(myStkCode, mySTK) = False Then
+                        If .Parent.Stack.TryGetValue(myStkCode, mySTK) = True Then
                             ._stack_cd = ValueStr
                         End If
                     ElseIf NameStr = "DCode" Then
@@ -602,7 +602,7 @@ Namespace FilePackage
                     ElseIf NameStr = "GridSelect" Then
                         If JY = 0 And Value > 3 Then Value = 1
                         If Value = 0 Then Value = 1
-                        ._GRID_SELECT = Val(ValueStr)
+                        ._GRID_SELECT = Value
                     ElseIf NameStr = "GridVisible" Then
                         ._GRID_D_SW = Val(ValueStr)
                     ElseIf NameStr = "GridX" Then
@@ -805,6 +805,8 @@ Namespace FilePackage
                         ._ZUKEI_TYP(8) = Val(ValueStr)
                     ElseIf NameStr = "Zukei_Type9" Then
                         ._ZUKEI_TYP(9) = Val(ValueStr)
+                    ElseIf NameStr = "Zukei_Type10" Then
+                        ._ZUKEI_TYP(10) = Val(ValueStr)
                     ElseIf NameStr = "ConstructPt" Then
                         ._ConstructPT = IIf(Value = 0, False, True)
                     ElseIf NameStr = "VGMarkSizeNo" Then
@@ -840,16 +842,16 @@ Namespace FilePackage
                         ._MOJI_SZ(11) = Val(ValueStr)
                     ElseIf NameStr = "ChrAng0" Then
                         If Value < 0 Then Value = 0
-                        ._chrang(0) = Val(ValueStr)
+                        ._chrang(0) = Value
                     ElseIf NameStr = "ChrAng90" Then
                         If Value < 0 Then Value = 90
-                        ._chrang(1) = Val(ValueStr)
+                        ._chrang(1) = Value
                     ElseIf NameStr = "ChrAng180" Then
                         If Value < 0 Then Value = 0
-                        ._chrang(2) = Val(ValueStr)
+                        ._chrang(2) = Value
                     ElseIf NameStr = "ChrAng270" Then
                         If Value < 0 Then Value = 90
-                        ._chrang(3) = Val(ValueStr)
+                        ._chrang(3) = Value
 
                     ElseIf NameStr = "DispMinX" Then
                         ._MX1 = Value
@@ -873,13 +875,18 @@ Namespace FilePackage
                         ._HDCode = Val(ValueStr)
                     ElseIf NameStr = "BetaValid" Then
                         ._BetaValid = IIf(Value = 0, False, True)
-                    ElseIf NameStr = "sdispx" Then
+                    ElseIf NameStr = "sdispx=" Then
                         ._SDPntX(SDcnt) = Val(ValueStr)
-                    ElseIf NameStr = "sdispy" Then
+                    ElseIf NameStr = "sdispy=" Then
                         ._SDPntY(SDcnt) = Val(ValueStr)
                     ElseIf NameStr = "sdispb=" Then
                         ._SDBai(SDcnt) = Val(ValueStr)
                         ._SDcnt = ._SDcnt + 1
+                    ElseIf NameStr = "sdispl=" Then
+                        Dim LayStr() As String = Split(ValueStr, ",")
+                        For k = 0 To UBound(LayStr)
+                            ._SDLay(._SDcnt - 1, k) = Val(LayStr(k))
+                        Next k
                     ElseIf NameStr = "fontseto=" Then
                         ._FontSet(0).OP = ._FontSet(0).OP + 1
                         ' Each fontseto= grows _FontSet by one slot, keeps the existing entries,
