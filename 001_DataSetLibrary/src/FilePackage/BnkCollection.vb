@@ -28,7 +28,7 @@ Namespace FilePackage
         Public Function Clone() As IOpenCollection(Of Common.BNKPARA) Implements IOpenCollection(Of Common.BNKPARA).Clone
             Dim temp As New BnkCollection
             ' The copy goes into the new collection's own array, which New has already sized.
-            Common.CopyUtility.CloneArray(Of Common.BNKPARA)(temp._datas, Me._datas)
+            Common.CopyUtility.CloneArray(Of Common.BNKPARA)(Me._datas, temp._datas)
             Return temp
         End Function
 

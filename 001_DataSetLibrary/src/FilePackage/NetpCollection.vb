@@ -41,7 +41,7 @@ Namespace FilePackage
         Public Function Clone() As IOpenCollection(Of NETPAIR) Implements IOpenCollection(Of NETPAIR).Clone
             ''★★☆【20090316追加】複製関数を記述
             Dim newNetpCollection As NetpCollection = New NetpCollection
-            CopyUtility.CloneArray(newNetpCollection._datas, _datas)
+            CopyUtility.CloneArray(_datas, newNetpCollection._datas)
             Return newNetpCollection
         End Function
 

@@ -49,7 +49,7 @@ Namespace FilePackage
 
 		Public Function Clone() As IOpenCollection(Of Common.PC_TBL) Implements IOpenCollection(Of Common.PC_TBL).Clone
 			Dim tgt As New PcnvCollection
-            CopyUtility.CloneArray(tgt._datas, Me._datas)
+            CopyUtility.CloneArray(Me._datas, tgt._datas)
             Return tgt
         End Function
 
@@ -59,7 +59,8 @@ Namespace FilePackage
 		Public Function LoadWork(ByRef filename As String, ByRef workDatas() As Common.PC_TBL) As Boolean
 			Try
 				Dim fname As String = FileUtility.ChangeExtention(filename, "PLC")
-				Me.Clear(workDatas)
+				ReDim_UTILITY.DoReDim(workDatas, 0, False)
+				workDatas(0) = CreateControlData()
 				' A missing PLC file is not treated as an error; the method returns False without
 				' a message.
 				If FileUtility.GetFileExists(fname) = False Then Return False

@@ -90,7 +90,7 @@ Namespace FilePackage
 
         Public Function Clone() As IOpenCollection(Of Common.Visible_Lay) Implements IOpenCollection(Of Common.Visible_Lay).Clone
             Dim tgt As New VLayerCollection
-            CopyUtility.CloneArray(tgt._datas, Me._datas)
+            CopyUtility.CloneArray(Me._datas, tgt._datas)
             Return tgt
         End Function
 
