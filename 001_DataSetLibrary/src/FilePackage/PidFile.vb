@@ -31,9 +31,8 @@ Public Class PidFile
     ''' </summary>
     ''' <param name="myObject">コピー元</param>
     Public Sub New(ByRef myObject As PidFile)
-        MyBase.New()
-        ' Calls the parameterless base constructor, so the copy takes only PCB_ID; Name and
-        ' ParentName start empty.
+        MyBase.New(myObject)
+        ' Calls the base copy constructor, so Name and ParentName are copied along with PCB_ID.
         _PCB_ID = myObject.PCB_ID.Clone()
     End Sub
 
