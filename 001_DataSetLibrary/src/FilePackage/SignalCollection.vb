@@ -72,13 +72,17 @@ Public Class SignalCollection
             ' file again by path.
             Dim wBF As BinaryReader _
                 = New BinaryReader(File.Open(wSigFile, FileMode.Open))
+            Dim wc As Integer
+            Dim wVer As Integer
 
-            Dim wSUB() As Byte = wBF.ReadBytes(2)
-            Dim wSUM As String = StringUtility.GetStr(wSUB)
-            Dim wc As Integer = wBF.ReadInt32
-            Dim wVer As Integer = wBF.ReadInt32
-
-            wBF.Close()
+            Try
+                Dim wSUB() As Byte = wBF.ReadBytes(2)
+                Dim wSUM As String = StringUtility.GetStr(wSUB)
+                wc = wBF.ReadInt32
+                wVer = wBF.ReadInt32
+            Finally
+                wBF.Close()
+            End Try
 
             Dim wSig() As SigInf = New SigInf() {}
             Dim wFileAccessor As FileAccessor = New FileAccessor
@@ -148,7 +152,7 @@ Public Class SignalCollection
         Dim Sig1() As SigInf1 = New SigInf1() {}
         Dim i As Integer, k As Integer
 
-        ' Any failure here is swallowed with no message.
+        ' Any failure here is reported with a message.
         Try
             ''''' 1) reading Signals
             Dim wSigFile As String = FileUtility.ChangeExtention(filename, "SIG")
@@ -194,8 +198,8 @@ Public Class SignalCollection
             FileUtility.FileDelete(wSigFile)
             FileUtility.BinaryPut(wSigFile, Sig1)
 
-        Catch
-
+        Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
 
