@@ -300,13 +300,13 @@ Namespace FilePackage
                     ' T_DATA holds 2 * cnt + 1 values, and the second list starts at cnt. _wkdatas
                     ' must not hold more elements than _datas, or the copy fails.
                     Dim T_DATA(cnt * 2) As Short
-                    ' wkSW 0 writes _datas first. Any other value writes _wkdatas first, which is
+                    ' wkSW 0 and 2 write _datas first. Other values write _wkdatas first, which is
                     ' the half Load reads into _wkdatas for wkSW 1.
-                    If Me.wkSW <> 0 Then
+                    If Me.wkSW <> 0 And Me.wkSW <> 2 Then
                         Array.Copy(Me._wkdatas, 0, T_DATA, 0, Me._wkdatas.Count)
                         Array.Copy(Me._datas, 0, T_DATA, cnt, Me._datas.Count)
                     End If
-                    If Me.wkSW = 0 Then
+                    If Me.wkSW = 0 Or Me.wkSW = 2 Then
                         Array.Copy(Me._datas, 0, T_DATA, 0, Me._datas.Count)
                         Array.Copy(Me._wkdatas, 0, T_DATA, cnt, Me._wkdatas.Count)
                     End If
