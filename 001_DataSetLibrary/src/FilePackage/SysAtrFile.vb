@@ -214,7 +214,13 @@ Namespace FilePackage
             If (Common.FileUtility.GetFileExists(abc) = True) Then
                 ' LoadWork applies the .atr extension again, so passing filename here reads the
                 ' same file that abc names.
-                Me.LoadWork(filename, _Attr)
+                ' The records are read into a copy first, so a failed or short read leaves the
+                ' current table as it was.
+                Dim loaded() As Common.Attrib = CType(_Attr.Clone(), Common.Attrib())
+                If (Not Me.LoadWork(filename, loaded)) OrElse (loaded Is Nothing) OrElse (loaded.Length <= Me.LayerNameMax) Then
+                    Return False
+                End If
+                _Attr = loaded
                 ' This fills in the defaults first. The loop below then overwrites every slot from
                 ' 0 to LayerNameMax with the name read from the file.
                 SetLayerName()
@@ -223,13 +229,14 @@ Namespace FilePackage
                 For I = 0 To Me.LayerNameMax
                     Me.LayerName(I) = _Attr(I).znm
                 Next
+                Load = True
             ElseIf (abc = Common.PathUtility.SYS_DIR & "\System.atr") Then
                 ' Defaults are built and written only when the missing file is exactly the default
                 ' system path. A missing file under any other name leaves the table as it is. The
                 ' test is plain string equality, so the same path spelled differently does not
                 ' match.
                 SetAttr_Renamed()
-                Save(abc)
+                Load = Save(abc)
             End If
 
         End Function
