@@ -55,6 +55,7 @@ Namespace FilePackage
             End While
 
             sr.Close()
+            Load = True
 100:
             Return Load
 err100:
@@ -72,11 +73,13 @@ err100:
                 fp.WriteLine("""" & NM_T(ii) & """")
             Next
             fp.Close()
-
+            Return True
         End Function
         Public Sub New(ByRef myObject As SysNamFile)
             MyBase.New()
             ReDim _NM_T(100)
+            myObject._NM_T.CopyTo(_NM_T, 0)
+            _N9 = myObject._N9
         End Sub
         Public Overrides Function Clone() As Object
             Dim sysnamFile As SysNamFile = Me
