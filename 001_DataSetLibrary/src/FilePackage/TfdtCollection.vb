@@ -6,7 +6,7 @@ Imports Common.Calculation
 Imports Common.LapWatch_MODULE
 Namespace FilePackage
     ''' <summary>
-    ''' Trace records live in _datas, with slot 0 left out of Clone and the layer walk. _TFDT_max is
+    ''' Trace records live in _datas, with slot 0 left out of the layer walk. _TFDT_max is
     ''' the allocated capacity set by ReDimDatas; it is not the record count.
     ''' </summary>
     Public Class TfdtCollection : Inherits FileDataCollection(Of TFDATA)
@@ -104,9 +104,11 @@ Namespace FilePackage
 
                 myFileAccessor.Open(filename)
 
-                myFileAccessor.GetData(myData, myRecode)
-
-                myFileAccessor.Close()
+                Try
+                    myFileAccessor.GetData(myData, myRecode)
+                Finally
+                    myFileAccessor.Close()
+                End Try
 
                 Return True
             Catch ex As Exception
@@ -166,6 +168,7 @@ Namespace FilePackage
                 Dim Fr As Boolean
 
                 Fr = LoadWork(filename, myDatas)
+                If Not Fr Then Return False
 
                 FromArray(myDatas)
 
@@ -371,8 +374,7 @@ Namespace FilePackage
 
         Public Overrides Function Clone() As Object
             Dim myDatas As New TfdtCollection
-            ' The copy starts at slot 1, so slot 0 is not carried over.
-            For i As Integer = 1 To _datas.Count() - 1
+            For i As Integer = 0 To _datas.Count() - 1
                 myDatas.Add(_datas(i).Clone)
             Next
 
@@ -841,7 +843,7 @@ Namespace FilePackage
 
         Public Overrides Function Clone() As Object
             Dim myData As New TfixCollection
-            For i As Integer = 1 To _datas.Count() - 1
+            For i As Integer = 0 To _datas.Count() - 1
                 myData.Add(_datas(i).Clone)
             Next
 
@@ -899,6 +901,7 @@ Namespace FilePackage
             ' first call lands on the lowest enabled layer.
             Do
                 index += 1
+                If index >= _datas.Count() Then Exit Do
                 myData = _datas.GetAt(index)
             Loop While myData.flg <> 1
 
