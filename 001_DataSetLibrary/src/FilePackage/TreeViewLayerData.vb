@@ -119,7 +119,6 @@ Public Class LDLConnectData
                         Do
                             b += 1
                             If TF_DT(b).flg = 0 Then
-                                b += 1
                             Else
                                 If TF_DT(b).IID = 9 Then
                                     b = TF_DT(b).R0 - 1
