@@ -115,7 +115,7 @@ Namespace FilePackage
                 Next
             End If
         Next
-
+        Return True
     End Function
     Public Function SetByNets(ByVal Nets As NetsCollection) As Boolean
         Dim MyPcks As Common.RP0_TBL_MODULE.RP0_TBL()
@@ -185,7 +185,7 @@ TorowS:
         DataSet.Instance().CommandManager.Execute(CommandKey.CppSendTfdtAll)
         DataSet.Instance().CommandManager.Execute(CommandKey.CppSendTfdt)
         DataSet.Instance().CommandManager.Execute(CommandKey.CppSendBfdata)
-
+        Return True
     End Function
 
     Public Function GetPsg(ByVal sgnl As String) As Short
