@@ -112,6 +112,7 @@ Namespace FilePackage
             DoReDim(sigTbl1.con, 0, False)
             Add(sigTbl1)
         Next i
+        DataCount = cSignal
         Dim wSigtbl1 As SigInf
         For i = 1 To GetAt(0).col
             For j = 1 To wSigtbl(0).col
@@ -132,10 +133,11 @@ Namespace FilePackage
     Public Overridable Sub SetAt(ByVal index As Integer, ByVal data As SigInf)
         Dim i As Integer
         If _datas.Count - 1 < index Then
+            Dim oldCount As Integer = _datas.Count
             DoReDim(True, _datas, index)
             Dim dmy As New SigInf
             dmy.Initialize()
-            For i = _datas.Count To index - 1
+            For i = oldCount To index - 1
                 _datas(i) = dmy
             Next i
             _datas(index) = data.Clone()
@@ -160,11 +162,11 @@ Namespace FilePackage
             Dim fl_name = ChangeExtention(filename, "SIG")
             Dim SigTbl(-1) As SigInf
             BinaryGet(fl_name, SigTbl)
-            Dim SigTbl1(FileLyoutModule.SigTbl(0).col) As SigInf1
+            Dim SigTbl1(SigTbl(0).col) As SigInf1
             SigTbl1(0).sid = 7
-            SigTbl1(0).col = FileLyoutModule.SigTbl(0).col
+            SigTbl1(0).col = SigTbl(0).col
             Dim i, j As Integer
-            For i = 1 To FileLyoutModule.SigTbl(0).col
+            For i = 1 To SigTbl(0).col
                 SigTbl1(i).SIG = SigTbl(i).SIG
                 SigTbl1(i).col = SigTbl(i).col
                 SigTbl1(i).sid = SigTbl(i).sid
@@ -178,17 +180,18 @@ Namespace FilePackage
                     ReDim SigTbl1(i).rpt(0)
                 End If
                 For j = 0 To SigTbl1(i).CNT - 1
-                    SigTbl1(i).rpt(j).fid = FileLyoutModule.SigTbl(i).rpt(j).fid
-                    SigTbl1(i).rpt(j).bsr = FileLyoutModule.SigTbl(i).rpt(j).bsr
-                    SigTbl1(i).rpt(j).ber = FileLyoutModule.SigTbl(i).rpt(j).ber
-                    SigTbl1(i).rpt(j).psr = FileLyoutModule.SigTbl(i).rpt(j).psr
-                    SigTbl1(i).rpt(j).PER = FileLyoutModule.SigTbl(i).rpt(j).PER
+                    SigTbl1(i).rpt(j).fid = SigTbl(i).rpt(j).fid
+                    SigTbl1(i).rpt(j).bsr = SigTbl(i).rpt(j).bsr
+                    SigTbl1(i).rpt(j).ber = SigTbl(i).rpt(j).ber
+                    SigTbl1(i).rpt(j).psr = SigTbl(i).rpt(j).psr
+                    SigTbl1(i).rpt(j).PER = SigTbl(i).rpt(j).PER
                 Next j
             Next i
             ReDim Preserve SigTbl1(SigTbl1(0).col)
             FileDelete(fl_name)
             BinaryPut(fl_name, SigTbl1)
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
     Public Function Save(ByRef filename As String) As Boolean
