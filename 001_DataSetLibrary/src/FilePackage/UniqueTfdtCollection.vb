@@ -102,7 +102,7 @@ Public Class UniqueTfdtCollection
     Public Overrides Function Clone() As Object
 
         Dim uniqueTfdts As New UniqueTfdtCollection()
-        For i As Integer = 1 To Me._datas.Count - 1
+        For i As Integer = 0 To Me._datas.Count - 1
             uniqueTfdts.Add(DirectCast(Me._datas(i).Clone(), TFDATA_MODULE.TFDATA))
         Next i
         Return uniqueTfdts
