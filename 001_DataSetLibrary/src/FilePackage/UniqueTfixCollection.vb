@@ -73,7 +73,7 @@ Public Class UniqueTfixCollection
     End Function
     Public Overrides Function Clone() As Object
         Dim uniqueTfixs As New UniqueTfixCollection()
-        For i As Integer = 1 To Me._datas.Count - 1
+        For i As Integer = 0 To Me._datas.Count - 1
             uniqueTfixs.Add(DirectCast(Me._datas(i).Clone(), TFIndex))
         Next i
         Return uniqueTfixs
