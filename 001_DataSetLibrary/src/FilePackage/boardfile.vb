@@ -69,9 +69,9 @@ Partial Public Class BoardFile
     End Sub
 
     Public Sub ClearBoard(Optional ByVal GapLoad As Boolean = True)
-        ' All four bits are set, so every group of the board returned by ActiveBoardFile() is
+        ' All four bits are set, so every group of this board is
         ' cleared.
-        ActiveBoardFile().Clear(New System.Collections.BitArray(4, True))
+        Me.Clear(New System.Collections.BitArray(4, True))
         ' This must come after the clear so the colour table is rebuilt from the emptied Netc.
         SetNetColor()           '元のネットの色を設定
         If (GapLoad = True) Then
