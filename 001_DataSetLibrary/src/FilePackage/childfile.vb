@@ -143,6 +143,7 @@ SKIP:
             Exit Do
         Loop
 
+        Return True
     End Function
 
     Public Overloads Function Save(ByRef filename As String, Optional ByVal tp As Integer = -1) As Boolean
@@ -152,8 +153,11 @@ SKIP:
         Dim pfn As String
         Dim rfn As String
 
-        ' With no entries nothing is written, so any existing .CLD file is left as it was.
+        ' With no entries nothing is written, and any existing .CLD file is removed.
         If CHILD_DT.Count < 1 Then                  '無ければ無視
+            If Common.FileUtility.GetFileExists(Common.FileUtility.ChangeExtention(filename, "CLD")) Then
+                System.IO.File.Delete(Common.FileUtility.ChangeExtention(filename, "CLD"))
+            End If
             Return True
         End If
 
