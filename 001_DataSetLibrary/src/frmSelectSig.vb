@@ -40,10 +40,10 @@ Public Class frmSelectSig
     End Sub
 
     Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox1.SelectedIndexChanged
-        ' The separator cannot be kept: selection reverts to the item that begins with the
+        ' The separator cannot be kept: selection reverts to the item that equals the
         ' previous Result.
         If ComboBox1.SelectedItem = "----------" Then
-            ComboBox1.SelectedIndex = ComboBox1.FindString(Result)
+            ComboBox1.SelectedIndex = ComboBox1.Items.IndexOf(Result)
             Exit Sub
         End If
         Result = ComboBox1.SelectedItem
