@@ -12,6 +12,7 @@ Public Module BezierConvert
         Dim tmp As New List(Of PointF)
 
         tmp.AddRange(tempPath.PathPoints)
+        tempPath.Dispose()
         Return PointsToArc(tmp)
 
     End Function
@@ -35,6 +36,7 @@ Public Module BezierConvert
         Dim tmp As New List(Of PointF)
 
         tmp.AddRange(tempPath.PathPoints)
+        tempPath.Dispose()
         Return PointsToArc(tmp)
     End Function
     Public Function BezierToArcs(ByVal pts As PointF()) As List(Of ArcData)
@@ -48,6 +50,7 @@ Public Module BezierConvert
         Dim tmp As New List(Of PointF)
 
         tmp.AddRange(tempPath.PathPoints)
+        tempPath.Dispose()
         Return PointsToArc(tmp)
     End Function
     ''' <summary>
@@ -69,16 +72,19 @@ Public Module BezierConvert
                 Dim is_ok = True
                 For k As Integer = i To j
                     Dim l2 As Double = GetOneLine(Rdt.cx, Rdt.cy, lst(k).X, lst(k).Y)
-                    If (Math.Abs(Rdt.cr - l2) > 100) Then
+                    If Not (Math.Abs(Rdt.cr - l2) <= 100) Then
                         is_ok = False
                     End If
                 Next
                 If (is_ok) Then
                     tmp = Rdt
                 Else
-                    tbl.Add(tmp)
-                    ' The outer Next then raises i to j, so the next run starts at point j.
-                    i = j - 1
+                    If Not (tmp.sa = 0 And tmp.ea = 0) Then
+                        tbl.Add(tmp)
+                    End If
+                    tmp = New ArcData
+                    ' The outer Next then raises i to j - 1, so the next run starts at point j - 1.
+                    i = j - 2
                     Exit For
                 End If
                 If j = lst.Count - 1 Then
@@ -90,8 +96,8 @@ Public Module BezierConvert
                 Exit For
             End If
         Next
-        ' If no arc was accepted (for example, fewer than three points), tmp is still all zero and
-        ' nothing more is added. An arc with both angles exactly 0 is also dropped.
+        ' If no arc is pending (for example, fewer than three points, or the last arc was already
+        ' added), tmp is all zero and nothing more is added. An arc with both angles exactly 0 is also dropped.
         If (tmp.sa = 0 And tmp.ea = 0) Then
             Return tbl
 
