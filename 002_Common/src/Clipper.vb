@@ -72,16 +72,27 @@ Public Class Clipper
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Function GetPoints() As List(Of List(Of Pnt))
-        ' Each PolyLineSegment becomes one list. A figure's StartPoint is not included.
+        ' Each PolyLineSegment becomes one list; a figure's LineSegments together become one list.
+        ' A figure's StartPoint is not included.
         Dim ret As New List(Of List(Of Pnt))
         For Each fig As PathFigure In ClipPath.Figures
-            For Each sg As PolyLineSegment In fig.Segments
-                Dim ls As New List(Of Pnt)
-                For Each pt As Point In sg.Points
-                    ls.Add(New Pnt(pt.X, pt.Y))
-                Next
-                ret.Add(ls)
+            Dim lineLs As New List(Of Pnt)
+            For Each seg As PathSegment In fig.Segments
+                Dim sg As PolyLineSegment = TryCast(seg, PolyLineSegment)
+                If sg IsNot Nothing Then
+                    Dim ls As New List(Of Pnt)
+                    For Each pt As Point In sg.Points
+                        ls.Add(New Pnt(pt.X, pt.Y))
+                    Next
+                    ret.Add(ls)
+                ElseIf TypeOf seg Is LineSegment Then
+                    Dim lp As Point = DirectCast(seg, LineSegment).Point
+                    lineLs.Add(New Pnt(lp.X, lp.Y))
+                End If
             Next
+            If lineLs.Count > 0 Then
+                ret.Add(lineLs)
+            End If
         Next
         Return ret
     End Function
