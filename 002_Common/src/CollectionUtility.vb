@@ -39,7 +39,7 @@ Public Module CollectionUtility
     Public Function GetSelectedIndex(ByRef items() As ToolStripButton) As Integer
         For i As Integer = 0 To items.Length - 1
             Try
-                If Not items(i) Is Nothing AndAlso items(i).Selected Then
+                If Not items(i) Is Nothing AndAlso items(i).Checked Then
                     Return i
                 End If
             Catch ex As Exception
