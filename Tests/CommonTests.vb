@@ -136,6 +136,24 @@ Public Class RecordFileTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub SignalRecordKeepsItsPartListThroughSaveAndLoad()
+        Dim path = TempFile("SIG")
+        Dim sigs(0) As SigInf_MODULE.SigInf
+        sigs(0).Initialize()
+        sigs(0).SIG = "GND"
+        sigs(0).ReDimRpt(1)
+        FileUtility.BinaryPutOriginal(path, sigs)
+        Try
+            Dim back() As SigInf_MODULE.SigInf = Nothing
+            FileUtility.BinaryGetOriginal(path, back)
+            Assert.Equal("GND", back(0).SIG)
+            Assert.Equal(2, back(0).rpt.Length)
+        Finally
+            IO.File.Delete(path)
+        End Try
+    End Sub
+
     ''' <summary>
     ''' The net colour and net attribute records load and keep the byte layout the engine reads.
     ''' </summary>

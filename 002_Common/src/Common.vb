@@ -93,6 +93,14 @@ Public Module SigInf_MODULE
             For k = 0 To con.GetLength(0) - 1
                 BS.con(k) = con(k)
             Next
+            BS.num = num			 ' 端子数
+            BS.SNO = SNO
+            If Not stk Is Nothing Then
+                ReDim_UTILITY.DoReDim(BS.stk, stk.GetLength(0) - 1)
+                For k = 0 To stk.GetLength(0) - 1
+                    BS.stk(k) = stk(k)
+                Next
+            End If
             Return BS			' ベースコピー
 
         End Function
@@ -134,7 +142,7 @@ Public Module SigInf_MODULE
             L_rpt = BR.ReadInt16()
             If L_rpt > 0 Then
                 Dim count As Long = ReadCount(BR)
-                ReDim rpt(count)
+                ReDim rpt(count - 1)
                 For i As Integer = 0 To count - 1
                     rpt(i).Load(BR) ' 部品リスト
                 Next
@@ -149,7 +157,7 @@ Public Module SigInf_MODULE
             L_con = BR.ReadInt16()
             If L_con > 0 Then
                 Dim count As Long = ReadCount(BR)
-                ReDim con(count)
+                ReDim con(count - 1)
                 For i As Integer = 0 To count - 1
                     con(i).Load(BR) ' 端子情報
                 Next
@@ -160,7 +168,7 @@ Public Module SigInf_MODULE
             L_stk = BR.ReadInt16()
             If L_stk > 0 Then
                 Dim count As Long = ReadCount(BR)
-                ReDim stk(count)
+                ReDim stk(count - 1)
                 For i As Integer = 0 To count - 1
                     stk(i).Load(BR)
                 Next
