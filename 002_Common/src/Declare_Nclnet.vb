@@ -16,7 +16,7 @@ Public Module Declare_Nclnet
     '選択用の新規モジュール
     Public Function SCplygof(ByVal off As Integer, ByRef Intbl() As Integer, ByRef Outbl() As Integer) As Integer
         ' Intbl and Outbl are handed on by reference, so PSCplygof can change the caller's arrays.
-        Declare_Nclstd.PSCplygof(off, Intbl, Outbl)
+        SCplygof = Declare_Nclstd.PSCplygof(off, Intbl, Outbl)
     End Function
 
     '複数件取得用のモジュール
