@@ -433,11 +433,10 @@ Declare Sub CppLapStop Lib "Nclstd" (ByVal myTitle As String)
        ' exception from the native call is caught here and not passed on to the caller.
        Try
            COPY_BITMAP(fromHdc, fromArea, toHdc, toArea)
-           fromGraphics.ReleaseHdc(fromHdc)
-           toGraphics.ReleaseHdc(toHdc)
        Catch ex As Exception
-           fromGraphics.ReleaseHdc(fromHdc)
-           toGraphics.ReleaseHdc(toHdc)
+       Finally
+           If fromGraphics IsNot Nothing Then fromGraphics.ReleaseHdc(fromHdc)
+           If toGraphics IsNot Nothing Then toGraphics.ReleaseHdc(toHdc)
        End Try
    End Sub
 
@@ -451,10 +450,10 @@ Declare Sub CppLapStop Lib "Nclstd" (ByVal myTitle As String)
        ' stops here.
        Try
            CREATE_BITMAP(hdc, area)
-           mainGraphics.ReleaseHdc(hdc)
 
        Catch ex As Exception
-           mainGraphics.ReleaseHdc(hdc)
+       Finally
+           If mainGraphics IsNot Nothing Then mainGraphics.ReleaseHdc(hdc)
        End Try
    End Sub
 
@@ -468,9 +467,9 @@ Declare Sub CppLapStop Lib "Nclstd" (ByVal myTitle As String)
        ' stops here.
        Try
            DISP_BITMAP(hdc, area)
-           mainGraphics.ReleaseHdc(hdc)
        Catch ex As Exception
-           mainGraphics.ReleaseHdc(hdc)
+       Finally
+           If mainGraphics IsNot Nothing Then mainGraphics.ReleaseHdc(hdc)
        End Try
    End Sub
 
