@@ -112,14 +112,14 @@ Public Module Declare_System
     ''' </summary>
     Declare Function GetDiskFreeSpace Lib "kernel32" Alias "GetDiskFreeSpaceA" (ByVal lpRootPathName As String, ByRef lpSectorsPerCluster As Integer, ByRef lpBytesPerSector As Integer, ByRef lpNumberOfFreeClusters As Integer, ByRef lpTotalNumberOfClusters As Integer) As Integer
 
-    Declare Sub CopyMemory Lib "kernel32" Alias "RtlMoveMemory" (ByRef hpvDest As Integer, ByRef hpvSource As Structures_MODULE.DEVMODE_TYPE, ByVal cbCopy As Integer)
-    Declare Sub CopyMemory Lib "kernel32" Alias "RtlMoveMemory" (ByRef hpvDest As Integer, ByRef hpvSource As Structures_MODULE.DEVNAMES_TYPE, ByVal cbCopy As Integer)
+    Declare Sub CopyMemory Lib "kernel32" Alias "RtlMoveMemory" (ByVal hpvDest As Integer, ByRef hpvSource As Structures_MODULE.DEVMODE_TYPE, ByVal cbCopy As Integer)
+    Declare Sub CopyMemory Lib "kernel32" Alias "RtlMoveMemory" (ByVal hpvDest As Integer, ByRef hpvSource As Structures_MODULE.DEVNAMES_TYPE, ByVal cbCopy As Integer)
     ''' <summary>
     ''' Here the DEVMODE or DEVNAMES record comes first, so it is filled from memory starting at
     ''' hpvDest. In the two overloads above, the Integer side is the one written.
     ''' </summary>
-    Declare Sub CopyMemory Lib "kernel32" Alias "RtlMoveMemory" (ByRef hpvSource As Structures_MODULE.DEVMODE_TYPE, ByRef hpvDest As Integer, ByVal cbCopy As Integer)
-    Declare Sub CopyMemory Lib "kernel32" Alias "RtlMoveMemory" (ByRef hpvSource As Structures_MODULE.DEVNAMES_TYPE, ByRef hpvDest As Integer, ByVal cbCopy As Integer)
+    Declare Sub CopyMemory Lib "kernel32" Alias "RtlMoveMemory" (ByRef hpvSource As Structures_MODULE.DEVMODE_TYPE, ByVal hpvDest As Integer, ByVal cbCopy As Integer)
+    Declare Sub CopyMemory Lib "kernel32" Alias "RtlMoveMemory" (ByRef hpvSource As Structures_MODULE.DEVNAMES_TYPE, ByVal hpvDest As Integer, ByVal cbCopy As Integer)
     Declare Sub CopyMemory Lib "kernel32" Alias "RtlMoveMemory" (<System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.AnsiBStr)> ByRef hpvSource As String, ByRef hpvDest As Byte, ByVal cbCopy As Integer)
     ''' <summary>
     ''' RtlMoveMemory always writes into its first argument and reads from its second, whatever the
@@ -187,7 +187,7 @@ Public Module Declare_System
 
     Declare Function GetCurrentProcess Lib "kernel32" () As Integer
     Declare Function CreateThread Lib "kernel32" (ByRef lpThreadAttributes As Structures_MODULE.SECURITY_ATTRIBUTES, ByVal dwStackSize As Integer, _
-                                                        ByRef lpStartAddress As Integer, ByRef lpParameter As Integer, _
+                                                        ByVal lpStartAddress As Integer, ByRef lpParameter As Integer, _
                                                         ByVal dwCreationFlags As Integer, ByRef lpThreadId As Integer) As Integer
     Declare Function DuplicateHandle Lib "kernel32" (ByVal hSourceProcessHandle As Integer, ByVal hSourceHandle As Integer, _
                                                        ByVal hTargetProcessHandle As Integer, ByRef lpTargetHandle As Integer, _
