@@ -128,8 +128,8 @@ Public Class Execute
     Public Function EventsStart(ByRef Dlgt As EventHandler) As Boolean
         ' Exited is raised only while EnableRaisingEvents is True.
         Me.Exe.EnableRaisingEvents = True
-        ShellError = Exe.Start
         AddHandler Exe.Exited, Dlgt
+        ShellError = Exe.Start
 
         Return ShellError
     End Function
