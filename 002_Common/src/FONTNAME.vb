@@ -167,11 +167,14 @@ Public Module FONTNAME_MODULE
                 ' Under a multi-byte code page one character can take two bytes, so the byte
                 ' count, not the length of Value, bounds the copy.
                 b = sc.GetBytes(Value)
-                ' Only the encoded bytes are written; no zero is added after them, and bytes past
+                ' The encoded bytes are written and the remaining name bytes are zeroed; bytes past
                 ' index 31 are dropped by the indexed setter. Example: "AB" on a zeroed record
                 ' stores 65, 66 and reads back as "AB".
                 For xx As Integer = 0 To sc.GetByteCount(Value) - 1
                     Me.F_NM(xx) = b(xx)
+                Next
+                For xx As Integer = sc.GetByteCount(Value) To F_NM_Size
+                    Me.F_NM(xx) = 0
                 Next
             End Set
         End Property
