@@ -138,7 +138,7 @@ Partial Public Class FileAccessor
         Lock.Close()
         Dim generic_FileAccess As New FileAccessor
         generic_FileAccess.Open(_fileName, False, Len(New USER_IO))
-        generic_FileAccess.GetData(Of ItemType, ItemType_IO)(datas, 1)
+        generic_FileAccess.GetData(Of ItemType, ItemType_IO)(datas, RecordNumber)
         generic_FileAccess.Close()
         Lock = New IO.FileStream(_fileName, IO.FileMode.Open)
     End Sub
@@ -214,10 +214,9 @@ Partial Public Class FileAccessor
     ''' <param name="datas">データ</param>
     Public Sub GetAllData(ByRef filename As String, ByRef datas() As TFDATA)
         LapStart()
-        ' A count of zero gives a zero-length array, and datas(0) on the next line then throws
-        ' IndexOutOfRangeException.
+        ' A count of zero gives a zero-length array, and the copy into datas is then skipped.
         ReDim datas(GetTfDatasCount(filename) - 1)
-        GetAllTfDatas(datas(0))
+        If datas.Length > 0 Then GetAllTfDatas(datas(0))
         LapStop("Get_" & filename)
     End Sub
     ''' <summary>
@@ -279,7 +278,7 @@ Partial Public Class FileAccessor
 
             ' Grows the array so the record index fits. Skipped records stay at default values.
             If MemDatas.Length < RecordNumber Then
-                ReDim Preserve MemDatas(RecordNumber)
+                ReDim Preserve MemDatas(RecordNumber - 1)
             End If
             MemDatas(RecordNumber - 1) = datas
             ' The whole array is rewritten on every call, so each PutData costs a full file write.
