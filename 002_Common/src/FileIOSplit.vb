@@ -13,6 +13,7 @@ Public Module FileIOSplit
             Open(FileName)
         End Sub
         Public Sub Open(ByVal FileName As String)
+            If _myFileStream IsNot Nothing Then _myFileStream.Close()
             _myFileStream = New System.IO.StreamReader(FileName, _LocalEncoding)
         End Sub
         Public ReadOnly Property Peek As Integer
@@ -55,6 +56,7 @@ Public Module FileIOSplit
         End Sub
 
         Public Sub Open(ByVal FileName As String, ByVal Split As Integer, Optional ByVal Delimiter As String = ",")
+            If _myFileStream IsNot Nothing Then _myFileStream.Close()
             _myFileStream = New System.IO.StreamWriter(FileName, False, _LocalEncoding)
             _Delimiter = Delimiter
             _SplitsCount = Split
