@@ -98,6 +98,12 @@ Public Class CadDrcTests
         Assert.Equal(0S, FILE_LYOUT.DRCP(1).exe(0))
         f.Close()
         WaitFor(Function() Not f.Visible)
+        ' Rules kept in the older layout, one record of 1280 bytes, are read, not replaced.
+        Dim old(1279) As Byte : old(6) = 5
+        IO.File.WriteAllBytes(FileUtility.ChangeExtention(FileLyoutModule.B_FILE_NAME, "DRC"), old)
+        Ribbon("Rbn_DesignRuleCheck")
+        Assert.Equal(5S, FILE_LYOUT.DRCP(0).ERR_Renamed)
+        Forms.formDRC2.Close()
         tm.Stop()
     End Sub
 

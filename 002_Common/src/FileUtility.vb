@@ -206,7 +206,7 @@ Public Module FileUtility
             ' A file longer than Integer.MaxValue bytes makes CInt throw an overflow.
             Return CInt(My.Computer.FileSystem.GetFileInfo(File).Length)
         Else
-            Return -1
+            Return Ret
         End If
     End Function
     ''' <summary>
@@ -219,9 +219,9 @@ Public Module FileUtility
     Public Function GetFileRecodes(ByVal File As String, ByVal Length As Integer) As Integer
         If GetFileExists(File) = False Then Return -1
 
-        ' The quotient is rounded by CInt. A 250-byte file with 80-byte records gives 3, and 280
-        ' bytes gives 4, because 3.5 rounds to the even 4.
-        Return CInt(GetFileSize(File) / Length)
+        ' The quotient is rounded down, so a partial trailing record is not counted. A 250-byte
+        ' file with 80-byte records gives 3, and 280 bytes gives 3.
+        Return GetFileSize(File) \ Length
     End Function
 
 #End Region
@@ -253,7 +253,7 @@ Public Module FileUtility
     End Function
     Public Function ChangeExtention(ByVal FileName As String, ByVal Extention As String, ByVal AddName As String) As String
         Dim NoExtFileName As String = GetFileNameNoExt(FileName) & AddName
-        NoExtFileName = GetFilePath(FileName) & "\" & NoExtFileName
+        NoExtFileName = Path.Combine(GetFilePathNY(FileName), NoExtFileName)
         ' Here Extention may have a dot or not. For example, "a.dat" with Extention "csv" and
         ' AddName "_1" gives the name part "a_1.csv".
         Return Path.ChangeExtension(NoExtFileName, Extention)
@@ -396,10 +396,9 @@ Public Module FileUtility
 
 #Region "ファイル名を変更する"
     Public Sub RenameFile(ByVal OldPath As String, ByVal NewPath As String)
-        ' Across folders the file is copied, so OldPath stays in place and an existing NewPath
-        ' raises.
+        ' Across folders the file is moved, and an existing NewPath raises.
         If GetFilePath(OldPath) <> GetFilePath(NewPath) Then
-            My.Computer.FileSystem.CopyFile(OldPath, NewPath)
+            My.Computer.FileSystem.MoveFile(OldPath, NewPath)
         Else
             ' RenameFile takes only the new name, so the folder part of NewPath is dropped.
             My.Computer.FileSystem.RenameFile(OldPath, GetFileName(NewPath))
@@ -539,11 +538,11 @@ Public Module FileUtility
 
         Dim Recodes As Integer
 
-        ' The record count is file size over record size, rounded by CInt. An 800-byte file of
+        ' The record count is file size over record size, rounded down. An 800-byte file of
         ' 80-byte records gives 10, and the array is then sized 0 to 9.
-        Recodes = CInt(GetFileSize(FileName) / Len(Value(0)))
+        Recodes = GetFileSize(FileName) \ Len(Value(0))
 
-        ' A file too short to round up to one record reports failure, with Value left at one
+        ' A file shorter than one record reports failure, with Value left at one
         ' element.
         If Recodes = 0 Then Return False
 
@@ -700,12 +699,13 @@ Public Module FileUtility
         Dim FS As FileStream = File.Open(FileName, FileMode.Open)
         Dim Reader As New BinaryReader(FS)
         Dim i As Integer = 0, size As Integer = 0
+        Try
 
         ' The array grows in steps of 100 elements, starting with bounds 0 to 100.
         size = 100
         ReDim_UTILITY.DoReDim(Value, size, True)
 
-        Do While (Reader.PeekChar() <> -1)
+        Do While (FS.Position < FS.Length)
             '配列の方をチェックし、拡張する
             If i > size Then
                 size += 100
@@ -718,7 +718,9 @@ Public Module FileUtility
         ' This trims the unused tail so that the upper bound is the last loaded record.
         ReDim_UTILITY.DoReDim(Value, i - 1, True)
 
-        FS.Close()
+        Finally
+            FS.Close()
+        End Try
     End Sub
     Public Sub BinaryPutOriginal(Of ItemType _
                                  As {Structure, IFixedArrayInterface, IBinnaryIO}
@@ -943,7 +945,10 @@ Public Module FileUtility
         Public Sub WriteLine(ByVal Value1 As String, ByVal TabCount As Integer, ByVal Value2 As String)
             If Opens = False Then Exit Sub
             'Value1 : 調書ーー指定　　　　TabCount : 出力位置　　　　Value2 : データ項目ーー文字列指定
-            Writer.WriteLine(Value1, TAB(TabCount), Value2)
+            Dim Line As String = String.Format(Value1, vbNullChar, Value2)
+            Dim p As Integer = Line.IndexOf(vbNullChar)
+            If p >= 0 Then Line = Line.Remove(p, 1).Insert(p, Space(Math.Max(TabCount - 1 - p, 0)))
+            Writer.WriteLine(Line)
 
             '書き込みがあったことを宣言
             Flgs = True

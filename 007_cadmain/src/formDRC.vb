@@ -174,7 +174,7 @@ Partial Public Class formDRC
         If FileUtility.GetFileExists(fileName) Then
             ' The record count is stored as Short, so more than 32767 records overflow.
             prno(1) = CShort(FileUtility.GetFileRecodes(fileName, Len(FILE_LYOUT.DRCP(0))))
-            If prno(1) <> 0 Then
+            If FileUtility.GetFileSize(fileName, -1) >= Len(New OLD_DRCPARA) Then
                 ' A file size that is not a whole number of current records means the older record
                 ' layout, which OldArray converts; prno(1) then takes the converted count.
                 If FileUtility.GetFileSize(fileName, -1) Mod Len(FILE_LYOUT.DRCP(0)) <> 0 Then

@@ -122,9 +122,9 @@ Partial Public Class formDRC2
         End If
         fn = FileUtility.ChangeExtention(FILE_NAME, "DRC")
         If FileUtility.GetFileExists(fn) Then
-            ' Zero records leads to the default per-layer checks.
+            ' A file shorter than one record of the older layout leads to the default checks.
             prno(1) = FileUtility.GetFileRecodes(fn, Len(DRCP(0)))
-            If prno(1) Then
+            If FileUtility.GetFileSize(fn, -1) >= Len(New OLD_DRCPARA) Then
                 ' A size that is not a whole number of current records means the older layout.
                 If FileUtility.GetFileSize(fn, -1) Mod Len(DRCP(0)) Then
                     Dim old_drc As New OldArray(Of DRCPARA, OLD_DRCPARA)
