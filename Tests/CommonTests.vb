@@ -97,6 +97,8 @@ Public Class RecordFileTests
             Assert.Equal(CByte(0), back(270).KASI)
             Assert.Equal(CByte(0), back(273).KASI)
             Assert.Equal(CByte(1), back(274).KASI)
+            fa.GetAllData_Rec(path, back)
+            Assert.Equal(300, back.Length)
         Finally
             IO.File.Delete(path)
         End Try

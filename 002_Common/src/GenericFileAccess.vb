@@ -125,7 +125,7 @@ Friend Class GenericFileAccessBase(Of ItemType As {Structure, IFixedArrayInterfa
 		inFl = FreeFile()
 		i = 0
 		' Any failure, including running past the end of Values, ends the loop without an error;
-		' Finally then resizes Values to upper bound i, keeping the records read so far.
+		' Finally then resizes Values to the i records read so far.
 		Try
 			FileOpen(inFl, FileName, OpenMode.Binary)
 			readSize = FileUtility.GetFileSize(FileName, -1)
@@ -137,7 +137,7 @@ Friend Class GenericFileAccessBase(Of ItemType As {Structure, IFixedArrayInterfa
 		Catch OutOfIndexE As System.Exception
 		Finally
 			FileClose(inFl)
-			ReDim_UTILITY.DoReDim(Values, i, True)
+			ReDim_UTILITY.DoReDim(Values, Math.Max(i - 1, 0), True)
 		End Try
 
 		LapStop("Get_" & FileName)
@@ -225,11 +225,13 @@ Friend Class GenericFileAccessBase(Of ItemType As {Structure, IFixedArrayInterfa
 
 		Me.Mode = OpenMode.Binary
 		Try
-			Open(FileName, Values(0))
+			If File.Exists(FileName) Then File.Delete(FileName)
+			Open(FileName, New ItemType)
 			FilePut(Me.Number, Values)
 			Close()
 		Catch e1 As System.Exception
 			Close()
+			Throw
 		End Try
 
 		LapStop("Put_" & FileName)
@@ -379,11 +381,13 @@ Friend Class GenericFileAccessFix(Of ItemType As {Structure, IFixedArrayInterfac
 
 		Me.Mode = OpenMode.Binary
 		Try
-			Open(FileName, FileVals(0))
+			If File.Exists(FileName) Then File.Delete(FileName)
+			Open(FileName, New ItemType_IO)
 			FilePut(Me.Number, FileVals)
 			Close()
 		Catch e As System.Exception
 			Close()
+			Throw
 		End Try
 
 		LapStop("Put_" & FileName)
