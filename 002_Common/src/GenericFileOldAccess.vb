@@ -108,6 +108,7 @@ End Sub
 
 Public Overridable Sub Close()
 	FileClose(Me.Number)
+	Me.Number = -1
 End Sub
 
 Public Overridable Sub GetAllData(ByVal FileName As String, ByRef Values() As ItemType_IO)
@@ -160,6 +161,10 @@ Public Overridable Sub GetAllData(ByVal FileName As String, ByRef Value As ItemT
 	LapStart()
 
 	Value.Initialize()
+	If Not File.Exists(FileName) Then
+		LapStop("Get_" & FileName)
+		Return
+	End If
 	Try
 		Open(FileName, Value)
 		GetData(Value, 1)
@@ -186,16 +191,18 @@ End Sub
 Public Overridable Sub PutAllData(ByVal FileName As String, ByRef Values() As ItemType_IO)
 
 	If Values Is Nothing Then Return
+	File.WriteAllBytes(FileName, New Byte() {})
 
 	LapStart()
 
 	Me.Mode = OpenMode.Binary
 	Try
-		Open(FileName, Values(0))
+		Open(FileName, New ItemType_IO)
 		FilePut(Me.Number, Values)
 		Close()
 	Catch e1 As System.Exception
 		Close()
+		Throw
 	End Try
 
 	LapStop("Put_" & FileName)
@@ -212,6 +219,7 @@ Public Overridable Sub PutAllData(ByVal FileName As String, ByRef Value As ItemT
 		Close()
 	Catch e As System.Exception
 		Close()
+		Throw
 	End Try
 
 	LapStop("Put_" & FileName)
