@@ -107,6 +107,11 @@ Public Module GeometryUtility
                 PSCarclin(tbl(i * 7 + 1), tbl(i * 7 + 2), tbl(i * 7 + 3), st, ed, x, y, ex, ey)
                 LR1.Point = New Windows.Point(ex, ey)
                 LR1.Size = New Size(tbl(i * 7 + 3), tbl(i * 7 + 3))
+                Dim sw As Double = ed - st
+                If (tbl(i * 7 + 6) <> 0) Then sw = -sw
+                sw = sw Mod (2 * Math.PI)
+                If (sw < 0) Then sw += 2 * Math.PI
+                LR1.IsLargeArc = (sw > Math.PI)
                 PC1.Add(LR1)
             End If
         Next
