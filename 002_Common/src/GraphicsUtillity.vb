@@ -47,7 +47,7 @@ Public Module GraphicsUtillity
             If target.GetPixel(lx, cy) <> col Then
                 Continue Do
             End If
-            While rx < target.Width
+            While rx < target.Width - 1
                 If target.GetPixel(rx + 1, cy) <> col Then Exit While
                 rx += 1
             End While
@@ -76,7 +76,7 @@ Public Module GraphicsUtillity
                     BitMapScaline(target, lx, rx, cy + 1, cy, col)
                 End If
             End If
-        Loop Until Ids.Count = IdIndex - 1
+        Loop Until Ids.Count = IdIndex
         Ids.Clear()
     End Sub
 
@@ -132,6 +132,8 @@ Public Module GraphicsUtillity
         g.DrawImage(_bmp, New Rectangle(New Point(), _bmp.Size), _
                     0, 0, _bmp.Width, _bmp.Height, _
                     GraphicsUnit.Pixel, ia)
+        g.Dispose()
+        ia.Dispose()
 
         Return bmp2
     End Function
