@@ -107,7 +107,7 @@ Public Class ListViewItemComparer
 
         If lvi1.SubItems.Count <= _column Then
             '項目数が異なるときは、項目の少ない方を小さいとする
-            Rtn = -1
+            Rtn = If(lvi2.SubItems.Count <= _column, 0, -1)
         ElseIf lvi2.SubItems.Count <= _column Then
             '項目数が異なるときは、項目の少ない方を小さいとする
             If Rtn = -1 Then
