@@ -218,13 +218,13 @@ Public Module MathUtility
 
         If tp = 0 Then
 
-            ang1 = sa
-            ang2 = ea
+            ang1 = sa / PI2 * 3600000
+            ang2 = ea / PI2 * 3600000
 
         Else
 
-            ang1 = ea
-            ang2 = sa
+            ang1 = ea / PI2 * 3600000
+            ang2 = sa / PI2 * 3600000
 
         End If
 
@@ -233,7 +233,7 @@ Public Module MathUtility
 
         SCstdang2(ang1, ang2, dr)
 
-        dang = Math.Abs(ang1 - ang2)
+        dang = Math.Abs(ang1 - ang2) / 3600000 * PI2
         hang = dd / cr
 
         If dang < hang Then
@@ -643,7 +643,8 @@ Public Module MathUtility
             Dim RenP As List(Of Pnt) = Nothing
             Do
                 AutoSearch(0).Execute(AutoSearch)
-
+                RenP = AutoSearch(0).Root
+                Return RenP
             Loop
         End Function
         ''' <summary>
@@ -677,6 +678,11 @@ Public Module MathUtility
         Private CallLine As List(Of Pnt)                '線の情報
         Private RootLine As New List(Of Pnt)                   '検索済みのRootのリスト(便宜上RootNumberを1減らす)
         Private _RootLength As Double
+        Public ReadOnly Property Root As List(Of Pnt)
+            Get
+                Return RootLine
+            End Get
+        End Property
         Public ReadOnly Property RootLength As Double
             Get
                 Return _RootLength
@@ -1048,7 +1054,7 @@ RootMag:
             ' Crossings are compared by segment index and, on equal index, by distance from that
             ' segment's start point UseRoot(Index).
             For i = 0 To CrossList.Count - 1
-                For i2 = 1 To CrossList.Count - 1
+                For i2 = i + 1 To CrossList.Count - 1
 
                     If CrossList(i).Index > CrossList(i2).Index Then
                         Dim tmpCross As CrossPoint = CrossList(i)
@@ -1123,6 +1129,7 @@ RootMag:
                             'ロジック・・・取得した終点と他のすべてのHitLine始点とのDistansが1μｍ以内だった場合(すでにHitLine）の同じ方向にチェックを行う
                             Sx = tNP.Last.X
                             Sy = tNP.Last.Y
+                            Dim WalkCount As Integer = tNP.Count
                             For i As Integer = 0 To RootTbl.GetUpperBound(0)
                                 ' Each step of the walk adds one point. Once the walk adds more
                                 ' points than the upper bound of RootTbl, it is treated as
@@ -1149,6 +1156,10 @@ RootMag:
                                     End If
                                 End If
                             Next
+                            If tNP.Count = WalkCount Then
+                                _Delete = True
+                                Exit Sub
+                            End If
                         Loop
                         ' Ret now indexes the crossing where the walk rejoins the route. Start
                         ' points of segments up to and including that crossing's segment are not
