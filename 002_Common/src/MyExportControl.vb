@@ -33,6 +33,12 @@ Public Class PanelGraphics
             If Not DrawGraphics Is Nothing Then
                 DrawGraphics.Dispose()
             End If
+            If ControlGraphics IsNot Nothing Then
+                ControlGraphics.Dispose()
+            End If
+            If DrawBitmap IsNot Nothing AndAlso DrawBitmap.Image IsNot Nothing Then
+                DrawBitmap.Image.Dispose()
+            End If
         End If
         Me.disposedValue = True
     End Sub
@@ -243,8 +249,9 @@ Public Class PanelGraphics
     End Sub
     Public Overloads Sub Print(ByRef wkDspAll As DspArc, ByVal x0 As Double, ByVal y0 As Double, ByVal textHeight As Double, ByRef str As String)
         InitByDspArc(wkDspAll)
-        Dim MyFont As New Font(FontName, CType(textHeight, Single))
-        Print(str, MyFont, wkDspAll.getX(Me, CSng(x0)), wkDspAll.getY(Me, CSng(y0)))
+        Using MyFont As New Font(FontName, CType(textHeight, Single))
+            Print(str, MyFont, wkDspAll.getX(Me, CSng(x0)), wkDspAll.getY(Me, CSng(y0)))
+        End Using
     End Sub
 
     Public Overrides Sub SetPixelV(ByVal x0 As Single, ByVal y0 As Single, ByVal color As Integer)
@@ -267,6 +274,7 @@ Public Class PanelGraphics
             End If
 
             ControlGraphics.DrawImage(myImage, origin)
+            myImage.Dispose()
 
         End If
 
@@ -290,10 +298,13 @@ Public Class PanelGraphics
         End If
     End Sub
     Public Sub SavePicture(ByRef name As String)
-        Dim _BITMAP As New Bitmap(CInt(Me.Width), CInt(Me.Height), Me.ControlGraphics)
+        Using _BITMAP As Bitmap = CType(DrawBitmap.Image.Clone(), Bitmap)
+            If Me.ScaleMode <> Vb6Enum_MODULE.Vb6ScaleMode.VbPixels Then
+                _BITMAP.RotateFlip(RotateFlipType.RotateNoneFlipY)
+            End If
 
-
-        _BITMAP.Save(name)
+            _BITMAP.Save(name)
+        End Using
     End Sub
     Private Sub postDraw()
         If Update = True Then
