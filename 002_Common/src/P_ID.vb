@@ -40,7 +40,7 @@ Public Module P_ID_MODULE
                 m(i) = Space(mStr_Size)
             Next
             For i As Integer = 0 To dt.GetLength(0) - 1
-                dt(i) = Space(mStr_Size)
+                dt(i) = Space(dtStr_Size)
             Next
         End Sub
 
