@@ -97,10 +97,11 @@ Public Module ShellUtility
 
         '起動する
         Try
-            Dim p As Process = Process.Start(psi)
-            If waitExit = True Then
-                p.WaitForExit()
-            End If
+            Using p As Process = Process.Start(psi)
+                If waitExit = True Then
+                    p.WaitForExit()
+                End If
+            End Using
         Catch ex As Win32Exception
             ' A declined elevation prompt or failed launch surfaces as Win32Exception and returns
             ' False. A missing file throws instead.
