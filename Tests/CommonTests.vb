@@ -178,6 +178,9 @@ Public Class FixedNameFieldTests
     Public Sub NameBytesAreShiftJisUpToTheFirstNul()
         Dim b() As Byte = {&H95, &H94, &H95, &H69, 0, &H41}
         Assert.Equal("部品", StringUtility.GetStr(b))
+        Dim c() As Byte = Nothing
+        StringUtility.PutStr("部品", c)
+        Assert.Equal(New Byte() {&H95, &H94, &H95, &H69}, c)
         Dim p As P_TBL_MODULE.P_TBL
         p.NM_String = "TOP"
         Assert.Equal("TOP", p.NM_String)

@@ -114,23 +114,21 @@ Public Module StringUtility
     End Function
 
     ''' <summary>
-    ''' With c Nothing, a new array of one byte per character is made. Otherwise c is zeroed
-    ''' first, so bytes past the string stay 0, and c must hold at least Len(s) bytes.
+    ''' With c Nothing, a new array of the string's Shift_JIS bytes is made. Otherwise c is zeroed
+    ''' first, so bytes past the string stay 0, and c must hold all of the string's Shift_JIS bytes.
     ''' </summary>
     Public Sub PutStr(ByRef s As String, ByRef c() As Byte)
 
         Dim i As Integer
         If c Is Nothing = True Then
             Dim byte_array As New System.Collections.Generic.List(Of Byte)
-            For Each ch As Char In s.ToCharArray()
-                byte_array.Add(Asc(ch))
-            Next
+            byte_array.AddRange(System.Text.Encoding.GetEncoding("shift_jis").GetBytes(s))
             c = byte_array.ToArray()
         Else
             Array.Clear(c, 0, c.Length)
             i = 0
-            For Each ch As Char In s.ToCharArray()
-                c(i) = Asc(ch)
+            For Each bt As Byte In System.Text.Encoding.GetEncoding("shift_jis").GetBytes(s)
+                c(i) = bt
                 i += 1
             Next
         End If
