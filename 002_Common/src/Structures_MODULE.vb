@@ -344,7 +344,7 @@ Public Module Structures_MODULE
             ' Double-byte text stays whole, and bytes after a zero are decoded too.
             retSTr = iso.GetString(c)
             '空白や"\0"削除
-            Return Trim(retSTr)
+            Return retSTr.Trim(" "c, ControlChars.NullChar)
         End Function
     End Structure
     Public Structure DEB1
@@ -982,6 +982,17 @@ Public Module Structures_MODULE
             retValue.Initialize()
             retValue.NO = NO
             retValue.nm = nm
+            retValue.ar = ar
+            retValue.ph = ph
+            retValue.IM = IM
+            retValue.wd = wd
+            retValue.ht = ht
+            retValue.BT = BT
+            retValue.fg = fg
+            retValue.wp = wp
+            retValue.ML = ML
+            retValue.CF = CF
+            retValue.sc = sc
             retValue.ad = ad
             ' pr on this value must be allocated, since its length drives the loop. Nothing
             ' entries stay Nothing in the copy.
@@ -1644,14 +1655,14 @@ Public Module Structures_MODULE
 
             Me.ct = ol.ct
 
-            ReDim_UTILITY.DoReDim(sl, CNT, False)
+            ReDim_UTILITY.DoReDim(sl, Me.ct, False)
             For loopNR As Int32 = 0 To Me.ct - 1
                 sl(loopNR) = ol.sl(loopNR)
             Next
 
             Me.cp = ol.cp
 
-            ReDim_UTILITY.DoReDim(pt, CNT, False)
+            ReDim_UTILITY.DoReDim(pt, Me.cp, False)
             For loopNR As Int32 = 0 To Me.cp - 1
                 pt(loopNR) = ol.pt(loopNR)
             Next
@@ -1766,7 +1777,7 @@ Public Module Structures_MODULE
             ' Any positive flag means a block follows, although Save only ever writes 1 or 0.
             If stktype > 0 Then
                 Dim stkcnt As Int64 = ReadCount(BR)
-                ReDim stk(stkcnt)
+                ReDim stk(stkcnt - 1)
                 For stkloop As Int32 = 0 To stkcnt - 1
                     stk(stkloop).Load(BR)
                 Next
@@ -1779,7 +1790,7 @@ Public Module Structures_MODULE
             Dim sltype As Int16 = BR.ReadInt16
             If sltype > 0 Then
                 Dim slcnt As Int64 = ReadCount(BR)
-                ReDim sl(slcnt)
+                ReDim sl(slcnt - 1)
                 For slloop As Int32 = 0 To slcnt - 1
                     sl(slloop).Load(BR)
                 Next
@@ -1790,7 +1801,7 @@ Public Module Structures_MODULE
             Dim pttype As Int16 = BR.ReadInt16
             If pttype > 0 Then
                 Dim ptcnt As Int64 = ReadCount(BR)
-                ReDim pt(ptcnt)
+                ReDim pt(ptcnt - 1)
                 For ptloop As Int32 = 0 To ptcnt - 1
                     pt(ptloop).Load(BR)
                 Next
@@ -1968,7 +1979,7 @@ Public Module Structures_MODULE
                 retValue.pin = Nothing
                 Return retValue
             End If
-            retValue.ReDimPin(pin.Length)
+            retValue.ReDimPin(pin.Length - 1)
             For i As Int32 = 0 To pin.GetLength(0) - 1
                 If pin(i) Is Nothing Then
                     retValue.pin(i) = Nothing
