@@ -60,7 +60,7 @@ ByVal e As DoWorkEventArgs)
     End Sub
 
     Private Sub WThread_RunWorkerCompleted(ByVal sender As Object, ByVal e As RunWorkerCompletedEventArgs)
-        If CBool(e.Result) = True Then
+        If e.Error Is Nothing AndAlso CBool(e.Result) = True Then
             If MsgBox("最新バージョンが公開されています。" & vbNewLine & "更新しますか？(更新時 アプリケーションは終了します。)", MsgBoxStyle.YesNo, "バージョンアップ通知") = MsgBoxResult.Yes Then
                 Process.Start(UpdateURL)
                 ' The process ends at once after the browser is started, without closing the
@@ -124,6 +124,7 @@ ByVal e As DoWorkEventArgs)
         End If
 
         HWND.ResumeLayout()
+        Return True
 
     End Function
 
