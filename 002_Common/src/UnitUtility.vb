@@ -47,7 +47,7 @@ Public Module UnitUtility
             Case Common.Vb6Enum_MODULE.Vb6ScaleMode.VbMillimeters
                 Return value / 25.4
             Case Common.Vb6Enum_MODULE.Vb6ScaleMode.VbMill
-                Return value / 25.4 * 1000
+                Return value / 1000
             Case Common.Vb6Enum_MODULE.Vb6ScaleMode.VbTwips
                 ' This divides by 1439.99966 while ToTwip multiplies by 1440. So 1440 twips
                 ' come back as slightly more than 1 inch.
@@ -62,8 +62,8 @@ Public Module UnitUtility
     End Function
 
     Public Function ToDegree(ByVal value As Double) As Single
-        ' The sign is dropped, so -π/2 returns 90. The result is Single.
-        Return Math.Abs(value) * 180 / Math.PI
+        ' The sign is kept, so -π/2 returns -90. The result is Single.
+        Return value * 180 / Math.PI
     End Function
 
 End Module
