@@ -187,7 +187,7 @@ Public Class Printer2008
         Set(ByVal value As PaperSize)
             ' The cached page data is refreshed after the change so the getter and GetDeviceCapsP
             ' see the new size.
-            _Printer.PrinterSettings.DefaultPageSettings.PaperSize = value
+            _Printer.DefaultPageSettings.PaperSize = value
             PD_Item.Input(_Printer)
         End Set
     End Property
@@ -198,7 +198,7 @@ ByVal nIndex As Integer) As Int32
     ''' <summary>
     ''' With no page Graphics, indexes 4 and 6 give page width and height and 112 and 113 give the
     ''' hard margins, all from cached settings. Any other index gives 0. The result is rounded to
-    ''' Integer, so a width of 827 becomes 210 and a margin of 25 becomes 0.635, then 1.
+    ''' Integer, so a width of 827 becomes 210 and a margin of 25 becomes 6.35, then 6.
     ''' </summary>
     Public Function GetDeviceCapsP(ByRef nIndex As Integer) As Integer
         Dim result As Int32
@@ -210,9 +210,9 @@ ByVal nIndex As Integer) As Int32
                 Case 6
                     Return PD_Item.Bounds.Height * 25.4 / 100
                 Case 112
-                    Return PD_Item.HardMarginX * 25.4 / 1000
+                    Return PD_Item.HardMarginX * 25.4 / 100
                 Case 113
-                    Return PD_Item.HardMarginY * 25.4 / 1000
+                    Return PD_Item.HardMarginY * 25.4 / 100
                 Case Else
                     Return 0
             End Select
@@ -263,7 +263,7 @@ ByVal nIndex As Integer) As Int32
 
     Public Property Orientation() As Short
         Get
-            If _Printer.PrinterSettings.DefaultPageSettings.Landscape Then
+            If _Printer.DefaultPageSettings.Landscape Then
                 Return vbPRORLandscape
             Else
                 Return vbPRORPortrait
@@ -273,9 +273,9 @@ ByVal nIndex As Integer) As Int32
             ' Any value other than portrait selects landscape. The cache is refreshed because the
             ' bounds swap.
             If Value = vbPRORPortrait Then
-                _Printer.PrinterSettings.DefaultPageSettings.Landscape = False
+                _Printer.DefaultPageSettings.Landscape = False
             Else
-                _Printer.PrinterSettings.DefaultPageSettings.Landscape = True
+                _Printer.DefaultPageSettings.Landscape = True
             End If
             PD_Item.Input(_Printer)
 
@@ -284,7 +284,7 @@ ByVal nIndex As Integer) As Int32
 
     Public Property Color() As Short
         Get
-            If _Printer.PrinterSettings.DefaultPageSettings.Color Then
+            If _Printer.DefaultPageSettings.Color Then
                 Return vbPRCMColor
             Else
                 Return vbPRCMMonochrome
@@ -293,9 +293,9 @@ ByVal nIndex As Integer) As Int32
         Set(ByVal Value As Short)
             ' Any value other than monochrome selects colour.
             If Value = vbPRCMMonochrome Then
-                _Printer.PrinterSettings.DefaultPageSettings.Color = False
+                _Printer.DefaultPageSettings.Color = False
             Else
-                _Printer.PrinterSettings.DefaultPageSettings.Color = True
+                _Printer.DefaultPageSettings.Color = True
             End If
         End Set
     End Property
@@ -342,10 +342,10 @@ ByVal nIndex As Integer) As Int32
         Dim PaperSize As PaperSize
 
         Sub Input(ByVal _p As PrintDocument)
-            Bounds = _p.PrinterSettings.DefaultPageSettings.Bounds
-            HardMarginX = _p.PrinterSettings.DefaultPageSettings.HardMarginX
-            HardMarginY = _p.PrinterSettings.DefaultPageSettings.HardMarginY
-            PaperSize = _p.PrinterSettings.DefaultPageSettings.PaperSize
+            Bounds = _p.DefaultPageSettings.Bounds
+            HardMarginX = _p.DefaultPageSettings.HardMarginX
+            HardMarginY = _p.DefaultPageSettings.HardMarginY
+            PaperSize = _p.DefaultPageSettings.PaperSize
         End Sub
     End Structure
 
@@ -372,15 +372,18 @@ ByVal nIndex As Integer) As Int32
             P2X = Math.Abs(P2X - P1X)
             P2Y = Math.Abs(P2Y - P1Y)
             If fill Then
-                Dim B As New SolidBrush(ColorTranslator.FromOle(col))
-                _PrintGraphics.FillRectangle(B, P1X, P1Y, P2X, P2Y)
+                Using B As New SolidBrush(ColorTranslator.FromOle(col))
+                    _PrintGraphics.FillRectangle(B, P1X, P1Y, P2X, P2Y)
+                End Using
             Else
-                Dim p As New Pen(ColorTranslator.FromOle(col), _DrawWidth)
-                _PrintGraphics.DrawRectangle(p, P1X, P1Y, P2X, P2Y)
+                Using p As New Pen(ColorTranslator.FromOle(col), _DrawWidth)
+                    _PrintGraphics.DrawRectangle(p, P1X, P1Y, P2X, P2Y)
+                End Using
             End If
         Else
-            Dim p As New Pen(ColorTranslator.FromOle(col), _DrawWidth)
-            _PrintGraphics.DrawLine(p, P1X, P1Y, P2X, P2Y)
+            Using p As New Pen(ColorTranslator.FromOle(col), _DrawWidth)
+                _PrintGraphics.DrawLine(p, P1X, P1Y, P2X, P2Y)
+            End Using
         End If
     End Sub
 
@@ -400,12 +403,14 @@ ByVal nIndex As Integer) As Int32
         PX = PX * _Double / 25.4 * 100 - SIZE
         PY = PY * _Double / 25.4 * 100 - SIZE
         If Fill Then
-            Dim B As New SolidBrush(ColorTranslator.FromOle(col))
-            _PrintGraphics.FillEllipse(B, PX, PY, SIZE * 2, SIZE * 2)
+            Using B As New SolidBrush(ColorTranslator.FromOle(col))
+                _PrintGraphics.FillEllipse(B, PX, PY, SIZE * 2, SIZE * 2)
+            End Using
 
         Else
-            Dim p As New Pen(ColorTranslator.FromOle(col), _DrawWidth)
-            _PrintGraphics.DrawEllipse(p, PX, PY, SIZE * 2, SIZE * 2)
+            Using p As New Pen(ColorTranslator.FromOle(col), _DrawWidth)
+                _PrintGraphics.DrawEllipse(p, PX, PY, SIZE * 2, SIZE * 2)
+            End Using
         End If
     End Sub
 
@@ -545,8 +550,8 @@ Public Module ReDim_UTILITY
             ReDim values(size0, size1)
         End If
 
-        If start_index0 < size0 And Preserve Then
-            For I As Integer = start_index0 To size0
+        If start_index1 <= size1 And Preserve Then
+            For I As Integer = 0 To size0
                 For J As Integer = start_index1 To size1
                     values(I, J).Initialize()
                 Next
