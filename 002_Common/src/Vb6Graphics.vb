@@ -266,7 +266,11 @@ Public Class Vb6Graphics
 		Get
 			' The stored pixel value is reported in the current ScaleMode, so changing ScaleMode
 			' changes the value read back.
-			CurrentX = ScaleX(_currentX, Vb6Enum_MODULE.Vb6ScaleMode.VbPixels, ScaleMode)
+			If ScaleMode = Vb6Enum_MODULE.Vb6ScaleMode.VbTwips Then
+				CurrentX = Compatibility.VB6.PixelsToTwipsX(_currentX)
+			Else
+				CurrentX = ScaleX(_currentX, Vb6Enum_MODULE.Vb6ScaleMode.VbPixels, ScaleMode)
+			End If
 		End Get
 		Set(ByVal pValue As Single)
 			_currentX = ToPixelsX(pValue, ScaleMode)
@@ -282,7 +286,11 @@ Public Class Vb6Graphics
 	'－－－－－－－－－－－－－－－－－－－－－－－－－－－－－－－－－－－－－
 	Public Property CurrentY() As Single
 		Get
-			CurrentY = ScaleY(_currentY, Vb6Enum_MODULE.Vb6ScaleMode.VbPixels, ScaleMode)
+			If ScaleMode = Vb6Enum_MODULE.Vb6ScaleMode.VbTwips Then
+				CurrentY = Compatibility.VB6.PixelsToTwipsY(_currentY)
+			Else
+				CurrentY = ScaleY(_currentY, Vb6Enum_MODULE.Vb6ScaleMode.VbPixels, ScaleMode)
+			End If
 		End Get
 		Set(ByVal pValue As Single)
 			_currentY = ToPixelsY(pValue, ScaleMode)
@@ -479,8 +487,8 @@ Public Class Vb6Graphics
 			End If
 
 		End If
-		CurrentX = x0
-		CurrentY = y0
+		_currentX = x0
+		_currentY = y0
 
 		'---色を戻す
 		Pen.Color = ColorTranslator.FromOle(ForeColor)
@@ -509,8 +517,8 @@ Public Class Vb6Graphics
 		y2 = myPoint(1).Y
 
 		DrawGraphics.DrawLine(Pen, x1, y1, x2, y2)
-		CurrentX = x2
-		CurrentY = y2
+		_currentX = x2
+		_currentY = y2
 	End Sub
 
 	'－－－－－－－－－－－－－－－－－－－－－－－－－－－－－－－－－－－－－
@@ -545,16 +553,29 @@ Public Class Vb6Graphics
 		'---ラインの表示
 		Pen.Color = ColorTranslator.FromOle(color)
 
+		Dim sx1 As Single = x1
+		Dim sy1 As Single = y1
+		If relativeS = True Then
+			sx1 = sx1 + CurrentX
+			sy1 = sy1 + CurrentY
+		End If
+		Dim sx2 As Single = x2
+		Dim sy2 As Single = y2
+		If relativeE = True Then
+			sx2 = sx2 + sx1
+			sy2 = sy2 + sy1
+		End If
+
 		' The fill here uses the Brush at FillColor; only the string overload paints BF in the
 		' line colour.
 		If box = True Then
 			If fill = True Then
-				Rectangle(x1, y1, x2, y2, True)
+				Rectangle(sx1, sy1, sx2, sy2, True)
 			Else
-				Rectangle(x1, y1, x2, y2, False)
+				Rectangle(sx1, sy1, sx2, sy2, False)
 			End If
 		Else
-			Line(x1, y1, x2, y2)
+			Line(sx1, sy1, sx2, sy2)
 		End If
 
 		Pen.Color = ColorTranslator.FromOle(ForeColor)
@@ -620,8 +641,8 @@ Public Class Vb6Graphics
 		' With no usable surface, the current position still moves to the far corner.
 		If DrawGraphics Is Nothing = True Then
 			'---位置を設定して処理しない
-			CurrentX = x2
-			CurrentY = y2
+			_currentX = x2
+			_currentY = y2
 			Exit Sub
 		End If
 
@@ -631,8 +652,8 @@ Public Class Vb6Graphics
 			DrawGraphics.FillRectangle(Brush, x1, y1, w, h)
 		End If
 		DrawGraphics.DrawRectangle(Pen, x1, y1, w, h)
-		CurrentX = x2
-		CurrentY = y2
+		_currentX = x2
+		_currentY = y2
 	End Sub
 
 	'－－－－－－－－－－－－－－－－－－－－－－－－－－－－－－－－－－－－－
@@ -759,9 +780,12 @@ Public Class Vb6Graphics
 			d2 = UnitUtility.ToDegree(t2)
 
 			'---角度を設定
-			dd = Math.Abs(d1 - d2)
+			dd = d2 - d1
+			If dd < 0 Then
+				dd = dd + 360.0#
+			End If
 			d1 = 360.0# - d1
-			DrawGraphics.DrawArc(Pen, myRectangle, d1, dd)
+			DrawGraphics.DrawArc(Pen, myRectangle, d1, -dd)
 		Else
 			DrawGraphics.DrawEllipse(Pen, myRectangle)
 			If FillStyle <> Vb6FillStyle.VbFSTransparent Then
@@ -772,8 +796,8 @@ Public Class Vb6Graphics
 		End If
 
 		'---描画場所保持
-		CurrentX = myRectangle.X + myRectangle.Width / 2.0#
-		CurrentY = myRectangle.Y + myRectangle.Height / 2.0#
+		_currentX = myRectangle.X + myRectangle.Width / 2.0#
+		_currentY = myRectangle.Y + myRectangle.Height / 2.0#
 	End Sub
 
 	Public Sub Arc(ByVal x1 As Single, ByVal y1 As Single, ByVal x2 As Single, ByVal y2 As Single, Optional ByRef t1 As Single = 0, Optional ByRef t2 As Single = 0)
@@ -883,7 +907,7 @@ Public Class Vb6Graphics
 
 		'---出力
 		Brush.Color = Pen.Color
-		DrawGraphics.DrawString(str, font, Brush, New Drawing.RectangleF(x0, y0, x1, y1))
+		DrawGraphics.DrawString(str, font, Brush, New Drawing.RectangleF(x0, y0, x1 - x0, y1 - y0))
 		Brush.Color = ColorTranslator.FromOle(FillColor)
 	End Sub
 	Public Sub Print(ByRef str1 As String, ByRef str2 As String)
@@ -894,6 +918,7 @@ Public Class Vb6Graphics
 
 		' Print does not move the current position, so repeated calls draw at the same place.
 		Print(str, font, CurrentX, CurrentY)
+		font.Dispose()
 	End Sub
 
 	'－－－－－－－－－－－－－－－－－－－－－－－－－－－－－－－－－－－－－
@@ -934,8 +959,8 @@ Public Class Vb6Graphics
 		' This always draws a 1 by 1 box, whatever DrawWidth is.
 		DrawGraphics.DrawEllipse(Pen, x0, y0, 1, 1)
 		Brush.Color = ColorTranslator.FromOle(FillColor)
-		CurrentX = x0
-		CurrentY = y0
+		_currentX = x0
+		_currentY = y0
 
 		'---色を戻す
 		Pen.Color = ColorTranslator.FromOle(ForeColor)
@@ -955,6 +980,7 @@ Public Class Vb6Graphics
 
 		'---文字列の幅を求める
 		Dim size As SizeF = MyGraphics.MeasureString(str, myFont)
+		myFont.Dispose()
 		f = size.Width
 
 		If ScaleMode <> Vb6ScaleMode.VbUser Then
@@ -986,11 +1012,12 @@ Public Class Vb6Graphics
 
 		'---文字列の高さを求める
 		Dim size As SizeF = MyGraphics.MeasureString(str, myFont)
+		myFont.Dispose()
 		f = size.Height
 
 		If ScaleMode <> Vb6ScaleMode.VbUser Then
 			'---ピクセル単位でそのまま処理
-			Return ScaleX(f, Vb6ScaleMode.VbPixels, ScaleMode)
+			Return ScaleY(f, Vb6ScaleMode.VbPixels, ScaleMode)
 		End If
 
 		'---ワールド単位に変換
@@ -1185,9 +1212,9 @@ Public Class Vb6Graphics
 		dx = Math.Abs(myX2 - myX1)
 		dy = Math.Abs(myY2 - myY1)
 
-		' Math.Abs is used, so a reversed range of exactly Width by Height also counts as plain
-		' pixels.
-		If dx = Width And dy = Height Then
+		' Math.Abs is used, so a reversed range of exactly Width by Height starting at the origin
+		' also counts as plain pixels.
+		If dx = Width And dy = Height And myX1 = 0 And myY1 = 0 Then
 			'---標準設定
 			ScaleMode = Vb6ScaleMode.VbPixels
 			Exit Sub
