@@ -75,7 +75,7 @@ Partial Friend Class CLIP
             ' returns while re-packing runs.
             Case System.Windows.Forms.CloseReason.UserClosing
                 UNLOAD_PROC()
-                Cancel = True
+                eventArgs.Cancel = True
                 Exit Sub
             Case Else
         End Select
@@ -158,7 +158,7 @@ ErrorHandler:
         Width = WID
 
         _StatusBar.Height = 34
-        _pic_Capture.CreateGraphics()
+        _pic_Capture.CreateGraphics().Dispose()
 
         Top = 0
         Left = 0
@@ -271,7 +271,7 @@ ErrorHandler:
             Kill(CUT_NO_NAME)
             FileCopy(B_FILE_NAME, CUT_NO_NAME)
 
-            If Strings.Right(B_FILE_NAME, 3) = "exe" Then
+            If LCase(Strings.Right(B_FILE_NAME, 3)) = "exe" Then
                 ReComp()    'ﾘｺﾝﾊﾟｲﾙ
                 Exit Sub
             End If
@@ -588,6 +588,9 @@ CLIP_Load_Error:
                     Call Save_Image(2)
 
                     ZIP_PRC()
+                Else
+                    END_SW = 0
+                    Exit Sub
                 End If
             End If
             ' After a save on exit the program stays open, and state 1 of the zip timer ends it
