@@ -17,7 +17,7 @@ Partial Friend Class CLIP
     Private Sub CLIP_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Resize
 
         Dim mainform_waidth As Integer = Screen.PrimaryScreen.Bounds.Width
-        Dim bmap As New Bitmap(mainform_waidth, Screen.PrimaryScreen.Bounds.Height) ' ﾃﾞｨｽﾌﾟﾚｲｻｲｽﾞの画面ｺﾋﾟｰ用
+        Dim bmap As Bitmap ' ﾃﾞｨｽﾌﾟﾚｲｻｲｽﾞの画面ｺﾋﾟｰ用
         Dim bmapGraph As Graphics
         If Me.WindowState = FormWindowState.Minimized Then '最小化
             Me.Text = ResourcesGetString(5240)
@@ -35,6 +35,7 @@ Partial Friend Class CLIP
 
             Me.SetBounds(0, 0, Screen.PrimaryScreen.Bounds.Width + 1, Screen.PrimaryScreen.Bounds.Height + 1)
 
+            bmap = New Bitmap(mainform_waidth, Screen.PrimaryScreen.Bounds.Height)
             bmapGraph = Graphics.FromImage(bmap)
             bmapGraph.CopyFromScreen(Screen.PrimaryScreen.Bounds.Left, Screen.PrimaryScreen.Bounds.Top, 0, 0, Screen.PrimaryScreen.Bounds.Size) ' ﾃﾞｨｽﾌﾟﾚｲｻｲｽﾞで画面をｺﾋﾟｰ
 
@@ -82,9 +83,14 @@ Partial Friend Class CLIP
         BMap.Save(TEMP_DIR & "f31img.bmp", System.Drawing.Imaging.ImageFormat.Bmp)
 
         fStrm = System.IO.File.Open(TEMP_DIR & "f31img.bmp", System.IO.FileMode.Open)
-        BMap = DirectCast(Image.FromStream(fStrm), Bitmap)
-        fStrm.Close()
-        fStrm.Dispose()
+        Try
+            Using img As Image = Image.FromStream(fStrm)
+                BMap = New Bitmap(img)
+            End Using
+        Finally
+            fStrm.Close()
+            fStrm.Dispose()
+        End Try
         ''戻す----------------------------------------------------------------
         _pic_Capture.BackgroundImage = CopyBitmap(BMap, New Rectangle(0, 0, BMap.Width, BMap.Height))
         ' This marks the page as changed after the colours are inverted.
@@ -593,7 +599,7 @@ L0:
     Private Sub _btn_StringSet_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _btn_StringSet.Click
 
         ' LABEL_EDIT must still hold the index set by LabelEdit when Set is pressed.
-        LABEL_DATA(LABEL_EDIT).Label = _txt_StringEdit.Text
+        If LABEL_EDIT > -1 Then LABEL_DATA(LABEL_EDIT).Label = _txt_StringEdit.Text
         _pnl_StringEdit.Visible = 0
 
     End Sub
