@@ -54,7 +54,7 @@ Public Class Cut
         ' The scroll bar appears from four cuts on: 4 cuts gives Int(3/3) = 1.
         Dim n As Integer = Int((CUT_VR(0).flg - 1) / 3)
         If n > 0 Then
-            V1.Maximum = CUT_VR(0).flg
+            V1.Maximum = CUT_VR(0).flg - 1
             V1.Value = 0
             V1.Visible = True
         Else
