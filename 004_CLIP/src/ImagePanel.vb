@@ -153,9 +153,11 @@ Public Class ImagePanel
 
         myGraphics = Me.CreateGraphics
         myBitmap = New Bitmap(Me.Width, Me.Height, myGraphics)
+        myGraphics.Dispose()
         Dim Bitmap1 As System.Drawing.Graphics
         Bitmap1 = System.Drawing.Graphics.FromImage(myBitmap)
         Bitmap1.DrawImage(Me.BackgroundImage, 0, 0)
+        Bitmap1.Dispose()
 
         ' Label1 fills the panel, so its bounds cover the whole bitmap.
         Label1.DrawToBitmap(myBitmap, Label1.Bounds)
