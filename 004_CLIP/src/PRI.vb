@@ -201,6 +201,7 @@ Public Class PRI
                     If DUMMY_LABEL(i).Visible Then
                         Dim bm As Bitmap = DUMMY_LABEL(i).GetImage
                         Printer.BitMap(bm, DUMMY_LABEL(i).Location.X, DUMMY_LABEL(i).Location.Y, CInt(PBAI))
+                        bm.Dispose()
                     End If
                 Next
             Else
@@ -220,6 +221,7 @@ Public Class PRI
                     If DUMMY_LABEL(i).Visible Then
                         Dim bm As Bitmap = DUMMY_LABEL(i).GetImage
                         Printer.BitMap(bm, DUMMY_LABEL(i).Location.X, DUMMY_LABEL(i).Location.Y, CInt(PBAI))
+                        bm.Dispose()
                     End If
                 Next
                 ' A new page is requested only while more screens remain, so the job ends after
@@ -231,6 +233,9 @@ Public Class PRI
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
+        Finally
+            If LL.Image IsNot Nothing Then LL.Image.Dispose()
+            LL.Dispose()
         End Try
     End Sub
 
@@ -251,11 +256,11 @@ ErrorHandler:
             filename = Common.PathUtility.POST_DIR & Common.UpgradeUtility.ResourcesGetString(1091) & GAMEN_NO & ".bmp"
             Dim fso As IO.FileStream = IO.File.Open(filename, IO.FileMode.Open)
             Dim img As Bitmap = System.Drawing.Image.FromStream(fso)
-            fso.Close()
-            fso.Dispose()
 
             BackUp_BackGround = CopyBitmap(img, New Rectangle(0, 0, img.Width, img.Height))
             img.Dispose()
+            fso.Close()
+            fso.Dispose()
 
             ' Continues with the statement after the one that failed, so the overlay loading still
             ' runs after the fallback.
