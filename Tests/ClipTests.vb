@@ -172,4 +172,45 @@ Public Class ClipTests
             form.Hide()
         End Try
     End Sub
+
+    <Fact>
+    Public Sub SelectingAPageAfterADeleteOpensThatPage()
+        Dim form = Global.CLIP.My.MyProject.Forms.CLIP
+        Try
+            form.Show()
+            OpenPages(Color.White, Color.Yellow, Color.Green, Color.Cyan)
+            ' page 1 deleted, then the green page (now page 2) chosen with the select-page button
+            Dim list = Global.CLIP.My.MyProject.Forms.Page
+            list.Show()
+            Application.DoEvents()
+            CadMainTests.Raise(list._PP_0, "OnClick", EventArgs.Empty)
+            list.CMD_0.PerformClick()
+            CadMainTests.Raise(list._PP_2, "OnClick", EventArgs.Empty)
+            list.CMD_3.PerformClick()
+            Assert.Equal(2, CInt(GAMEN_NO))
+            Assert.Equal(Color.Green.ToArgb(), ShownPixel(30, 30))
+        Finally
+            form.Hide()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub OkDuringASwapKeepsTheSwappedOrder()
+        Dim form = Global.CLIP.My.MyProject.Forms.CLIP
+        Try
+            form.Show()
+            OpenPages(Color.White, Color.Yellow)
+            ' pages 1 and 2 swapped, and OK pressed while they still move
+            Dim list = Global.CLIP.My.MyProject.Forms.Page
+            list.Show()
+            Application.DoEvents()
+            CadMainTests.Raise(list._PP_0, "OnClick", EventArgs.Empty)
+            list.CMD_2.PerformClick()
+            CadMainTests.Raise(list._PP_1, "OnClick", EventArgs.Empty)
+            list.CMD_5.PerformClick()
+            Assert.Equal(Color.Yellow.ToArgb(), ShownPixel(30, 30))
+        Finally
+            form.Hide()
+        End Try
+    End Sub
 End Class

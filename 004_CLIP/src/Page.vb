@@ -96,6 +96,7 @@ Partial Public Class Page
         BOX(i2) = k
         FLG(i1) = 1
         FLG(i2) = 1
+        UPDATE_sw = 1
         wpos = PP(IND).Left
         p_pos = PP(IND2).Left
         ' Each thumbnail moves one eighth of the gap per Timer2 tick. For example, Left 3 and 163
@@ -294,6 +295,7 @@ Partial Public Class Page
 
 
     Private Sub CMD_3_ClickEvent(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CMD_3.Click
+        Dim j As Short
         If CNT >= 0 Or IND = -1 Then Exit Sub
         If MODE = 2 And IND2 > 0 Then
             IND2 = -1
@@ -303,9 +305,12 @@ Partial Public Class Page
         MODE = 3
         CMD_3.ForeColor = System.Drawing.ColorTranslator.FromOle(&HFF&)
         ' A kept page is opened at once. Otherwise only the button states are refreshed.
-        If FLG(IND + 1) = 1 Then
+        If FLG(i1) = 1 Then
             UPDATE_sw = 1
-            GAMEN_NO = i1
+            GAMEN_NO = 0
+            For j = 1 To i1
+                If FLG(j) = 1 Then GAMEN_NO += 1
+            Next j
             UNLOAD_PROC()
         Else
             Timer1.Enabled = True
@@ -325,7 +330,8 @@ Partial Public Class Page
     End Sub
 
     Private Sub CMD_5_ClickEvent(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CMD_5.Click
-        If MODE = 2 And IND2 > 0 Then
+        ' While a swap still moves (CNT >= 0), OK closes at once and keeps the swap.
+        If MODE = 2 And IND2 > 0 And CNT < 0 Then
             IND2 = -1
             MK2.Visible = False
             Exit Sub
@@ -439,9 +445,9 @@ Partial Public Class Page
         M_MODE = MENU_MODE.None
         CMD_IND = -1
         CURS_SW = 0
-        ' The first page is shown again only if any pages remain.
+        ' The chosen page (select-page) or else the first page is shown, only if any pages remain.
         If GAMEN_NO_MAX > 0 Then
-            Load_Image(1, 1)
+            Load_Image(1, IIf(MODE = 3, GAMEN_NO, 1))
         End If
         CLIP.ToolItem_Select(-1)
     End Sub
@@ -507,17 +513,17 @@ Partial Public Class Page
         Timer1.Enabled = False
         Select Case MODE
             Case 0
-                CMD_0.ForeColor = Color.Red
+                CMD_0.ForeColor = System.Drawing.ColorTranslator.FromOle(&HFF0000)
             Case 1
-                CMD_1.ForeColor = Color.Red
+                CMD_1.ForeColor = System.Drawing.ColorTranslator.FromOle(&HFF0000)
             Case 2
-                CMD_2.ForeColor = Color.Red
+                CMD_2.ForeColor = System.Drawing.ColorTranslator.FromOle(&HFF0000)
             Case 3
-                CMD_3.ForeColor = Color.Red
+                CMD_3.ForeColor = System.Drawing.ColorTranslator.FromOle(&HFF0000)
             Case 4
-                CMD_4.ForeColor = Color.Red
+                CMD_4.ForeColor = System.Drawing.ColorTranslator.FromOle(&HFF0000)
             Case Else
-                CMD_5.ForeColor = Color.Red
+                CMD_5.ForeColor = System.Drawing.ColorTranslator.FromOle(&HFF0000)
         End Select
         CMD_FLG_SET()
     End Sub
