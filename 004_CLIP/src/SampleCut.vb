@@ -74,13 +74,16 @@ Public Class SampleCut
             Return False
         End If
         'ピクチャー設定
-        Dim FS As IO.FileStream = IO.File.Open(VR.PASS, IO.FileMode.Open)
-        Dim bmp As Bitmap = CType(Image.FromStream(FS), Bitmap)
-        FS.Close()
-        FS.Dispose()
-        ' The PictureBox keeps a copy, so bmp can be disposed straight after.
-        PictureBox1.Image = GlobalModule.CopyBitmap(bmp, New Rectangle(0, 0, bmp.Width, bmp.Height))
-        bmp.Dispose()
+        Dim FS As IO.FileStream = IO.File.Open(VR.PASS, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.ReadWrite)
+        Try
+            Dim bmp As Bitmap = CType(Image.FromStream(FS), Bitmap)
+            ' The PictureBox keeps a copy, so bmp can be disposed straight after.
+            PictureBox1.Image = GlobalModule.CopyBitmap(bmp, New Rectangle(0, 0, bmp.Width, bmp.Height))
+            bmp.Dispose()
+        Finally
+            FS.Close()
+            FS.Dispose()
+        End Try
 
         PictureBox1.Dock = DockStyle.None
         PictureBox1.SizeMode = PictureBoxSizeMode.CenterImage
