@@ -85,7 +85,7 @@ Public Class NetTests
     ''' <summary>Each format's reader writes the header line and one "signal ref pin" line a pin.</summary>
     <Theory>
     <InlineData(0, "S0001 IC1 7|S0001 R2 2|VCC U6 4|VCC R1 2|VCC R2 1")>
-    <InlineData(1, "S0001 IC3 C1|S0001 R2 1|S0002 Q1 1")>
+    <InlineData(1, "S0001 IC3 C1|S0001 R2 1|S0002 Q1 1|S0003 U8 13|S0003 R4 2")>
     <InlineData(2, "1 CN2 47|1 IC118 2|VCC IC100 13|VCC R1 1")>
     <InlineData(3, "N0001 Q1 A6|N0001 R2 2|VCC R2 1|VCC R1 1|VCC IC2 7")>
     <InlineData(4, "S0001 Q1 C12|S0001 R2 2|VCC R1 1")>

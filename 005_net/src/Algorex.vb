@@ -55,10 +55,15 @@ NEXT_READ:
         If MoreFg Then GoTo MORE_0
         OutBf = ""
         PntPos = InStr(TopRBF, " ")
-        ' A net name must be one token. If it holds a space, the record is logged and OutBf stays
+        ' A net name must be one token, and its first pin may follow on the same line. Otherwise,
+        ' if it holds a space, the record is logged and OutBf stays
         ' empty, so the pins that follow are written with no net name.
         If PntPos < 1 Then
             OutBf = Trim(TopRBF)
+        ElseIf InStr(TopRBF, "(") > PntPos Then
+            OutBf = Trim(Left(TopRBF, PntPos - 1))
+            TopRBF = Trim(Mid(TopRBF, PntPos + 1))
+            GoTo MORE_0
         Else
             RBF = Common.UpgradeUtility.ResourcesGetString(8474) & " " & Str(RecCnt) & "<-->" & Bf1
             ' The report header is written only before the first error, while ConvertErr is still
@@ -123,8 +128,8 @@ MORE_0:
         If InStr(RefName, " ") > 0 Then
             RBF = Common.UpgradeUtility.ResourcesGetString(8475) & " " & Str(RecCnt) & "<-->" & Bf1 & vbCr & " REF= " & RefName
             If ConvertErr = 0 Then
-                Call ConvertEOut.WriteLine(Common.UpgradeUtility.ResourcesGetString(2387) & INFNAME & "]  " & SetDate())
-                Call ConvertEOut.WriteLine(Common.UpgradeUtility.ResourcesGetString(2387) & "ALGOREX")
+                Call ConvertEOut.WriteLine(Common.UpgradeUtility.ResourcesGetString(1571) & INFNAME & "]  " & SetDate())
+                Call ConvertEOut.WriteLine(Common.UpgradeUtility.ResourcesGetString(2395) & "ALGOREX")
             End If
             Call ConvertEOut.WriteLine(RBF)
             ConvertErr = ConvertErr + 1
@@ -134,8 +139,8 @@ MORE_0:
             RBF = Common.UpgradeUtility.ResourcesGetString(8476) & " " & Str(RecCnt) & "<-->" & Bf1 & vbCr & " REF = " & RefName & _
                   " PIN = (" & TanName & ")"
             If ConvertErr = 0 Then
-                Call ConvertEOut.WriteLine(Common.UpgradeUtility.ResourcesGetString(2387) & INFNAME & "]  " & SetDate())
-                Call ConvertEOut.WriteLine(Common.UpgradeUtility.ResourcesGetString(2387) & "ALGOREX")
+                Call ConvertEOut.WriteLine(Common.UpgradeUtility.ResourcesGetString(1571) & INFNAME & "]  " & SetDate())
+                Call ConvertEOut.WriteLine(Common.UpgradeUtility.ResourcesGetString(2395) & "ALGOREX")
             End If
             Call ConvertEOut.WriteLine(RBF)
             ConvertErr = ConvertErr + 1
@@ -148,15 +153,20 @@ MORE_0:
             MoreFg = 1
             GoTo MORE_GET
         End If
-' After a malformed pin, the next line is still read as a pin of the same net, through MORE_GET.
+' After a malformed pin, a trailing "," decides whether the next line is read as a pin or as a net name.
 ERR_EXIT:
         TopRBF = TopRBF & "<-->" & Bf1
         If ConvertErr = 0 Then
-            Call ConvertEOut.WriteLine(Common.UpgradeUtility.ResourcesGetString(2387) & INFNAME & "]  " & SetDate())
-            Call ConvertEOut.WriteLine(Common.UpgradeUtility.ResourcesGetString(2387) & "ALGOREX")
+            Call ConvertEOut.WriteLine(Common.UpgradeUtility.ResourcesGetString(1571) & INFNAME & "]  " & SetDate())
+            Call ConvertEOut.WriteLine(Common.UpgradeUtility.ResourcesGetString(2395) & "ALGOREX")
         End If
         Call ConvertEOut.WriteLine(TopRBF)
         ConvertErr = ConvertErr + 1
+        If Right(Trim(Tabsp(Bf1)), 1) <> "," Then
+            MoreFg = 0
+            GoTo NEXT_READ
+        End If
+        MoreFg = 1
         GoTo MORE_GET
 Name_Err:
         TopRBF = Common.UpgradeUtility.ResourcesGetString(11118) & " " & Str(RecCnt)
