@@ -12,7 +12,7 @@ Public Class CR2000
     Public Overrides Function PutDatas(ByVal data As List(Of PINLIST)) As Boolean
         On Error GoTo Err_CONV
 
-        Dim i As Short
+        Dim i As Integer
         Dim SNAME As String = ""
         Dim SE As String
         Dim RN As String
@@ -49,13 +49,14 @@ Public Class CR2000
                     ' Answering No leaves the loop, but the lines after it still write the buffer
                     ' and "$END".
                     If MsgBox(LD, MsgBoxStyle.Question + MsgBoxStyle.YesNo, "エラ－") = MsgBoxResult.No Then Exit For
+                    TD = SE & " "
                 End If
             End If
             LD = RN & "-" & PN
             ' Example: a 65-character buffer plus "IC5-13" (6) gives 71, so the buffer is written
             ' first. The continuation line is 21 spaces and ",", which puts the comma in column
             ' 22.
-            If Len(TD) + Len(LD) > 70 Then '1行の文字数が70字を越えない様に。
+            If Len(TD) + Len(LD) > 70 And WC <> 0 Then '1行の文字数が70字を越えない様に。
                 ConvertOut.WriteLine(TD)
                 TD = Space(21) & ","
                 WC = 0
@@ -72,7 +73,7 @@ Public Class CR2000
 
         ConvertOut.WriteLine(TD)
         ConvertOut.WriteLine("$END")
-        Return False
+        Return True
 Err_CONV:
         MsgBox(ErrorToString(), MsgBoxStyle.OkOnly, "エラ－")
         Return False
@@ -161,7 +162,7 @@ PNEXT_OUT:
         Do
             If (Len(LD) > 1) Then
                 If (Left(LD, 1) = ",") Then
-                    LD = Right(LD, Len(LD) - CPOS)
+                    LD = Right(LD, Len(LD) - 1)
                     LD = Trim(LD)
                 End If
             End If
