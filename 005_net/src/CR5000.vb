@@ -43,7 +43,7 @@ Public Class CR5000
     ''' error log, then writes the records sorted to the intermediate file.
     ''' </summary>
     Public Overrides Function Convert() As Boolean
-        Dim pinrec, J As Short
+        Dim pinrec As Short, J As Integer
         Dim recode As Short
         Dim memory, card As String
         Dim pointer As Short
@@ -140,11 +140,20 @@ Public Class CR5000
             pointer = InStr(card, ":")
             ' A line with no colon at all goes to LOADERR1.
             If pointer >= 1 Then    '--- ':' ｶﾞｱｯﾀ
-                If pointer > 1 Then '--- 信号名のみ有
+                If pointer >= 1 Then '--- 信号名のみ有
                     '--- 信号名 ｶﾞ NULL ノ ﾄｷ ｴﾗｰ
                     CurrentRef = Trim(Left(card, pointer - 1))
                     If CurrentRef = "" Then
-                        GoTo LOADERR1
+                        If refcurrent = "" Then GoTo LOADERR1
+                        EOUT = ResourcesGetString(11117) & " " & Str(nrec) & "<-->" & rs
+                        If ConvertErr = 0 Then
+                            ConvertEOut.WriteLine(ResourcesGetString(1571) & INFNAME & "]  " & NetDef.SetDate())
+                            ConvertEOut.WriteLine(ResourcesGetString(2395) & "CR5000")
+                            ConvertEOut.WriteLine("")
+                        End If
+                        ConvertEOut.WriteLine(EOUT)
+                        ConvertErr += 1
+                        CurrentRef = refcurrent
                     Else
                         refcurrent = CurrentRef
                     End If
@@ -287,8 +296,7 @@ LOADERR2:
 CONVERR:
         ' Sorting is done only when there are more than two records.
         If ConvertData > 2 Then Call Inputs.Pinsort(pindat)
-        ' ConvertData equals pindat.Count here, because every Add is paired with an increment. J
-        ' is a Short, so more than 32767 records overflow into CONVERR_END.
+        ' ConvertData equals pindat.Count here, because every Add is paired with an increment.
         For J = 0 To ConvertData - 1
             Dim BUF(4) As String
             BUF(0) = Trim(pindat.Item(J).Sig)
