@@ -74,7 +74,7 @@ LopNet:
         st = Tabsp(st)
         If st = "" Then GoTo LopNet
         If st = ".EODNET" Or st = ".end of file" Then
-            Exit Function
+            Return True
         End If
 
         If Left(st, 7) <> "SIGNAL:" Then GoTo LopNet
@@ -197,7 +197,7 @@ Err_Renamed:
         ' signal, or one signal is split over several blocks.
         On Error GoTo Err_Renamed
         Dim st As String
-        Dim jj As Short
+        Dim jj As Integer
         Dim ref, sig As String, re, sc, tan As String
         st = ""
         sig = ""
@@ -207,7 +207,7 @@ Err_Renamed:
         ConvertOut.WriteLine(".EODCOM")
         ConvertOut.WriteLine(".NET")
 
-        ' jj is Short, so more than 32767 rows overflow it and end in the error handler.
+        ' jj is Integer, so the row count is not limited to the Short range.
         For jj = 0 To data.Count - 1
             With data(jj)
                 ref = Trim(.Sig)
@@ -250,7 +250,7 @@ Err_Renamed:
         ConvertOut.WriteLine(".EODWID")
 
         ConvertOut.WriteLine(".end of file")
-        Exit Function
+        Return True
 
 Err_Renamed:
         MsgBox(ErrorToString(), MsgBoxStyle.OkOnly, "エラ－")
