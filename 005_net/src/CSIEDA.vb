@@ -61,7 +61,7 @@ LopStart:
 LopEDA:
         st = Inputs.GetRecode(LDAT) 'Read Next Line
         If LDAT Then
-            Exit Function
+            Return True
         End If
         OUTdata = st
         If st = "" Then GoTo LopEDA
@@ -70,7 +70,7 @@ LopEDA:
         If st = "" Then GoTo LopEDA
         ' Only this exact text ends the read; other "*" lines are skipped as comments.
         If st = "* End of Netlist" Then
-            Exit Function
+            Return True
         End If
         If Left(st, 1) = "*" Then GoTo LopEDA
 
@@ -216,7 +216,7 @@ Err_Renamed:
         ' A .SIGNALNAME line is written whenever the trimmed Sig differs from the previous row.
         ' The list must be ordered by signal to get one such line per signal.
         On Error GoTo Err_Renamed
-        Dim jj As Short
+        Dim jj As Integer
         Dim sig, ref As String
         Dim st, re, sc, tan As String
         st = ""
@@ -239,7 +239,6 @@ Err_Renamed:
         Dim strData As String
         ConvertOut.WriteLine("**************************")
 
-        ' jj is Short, so more than 32767 rows overflow it and end in the error handler.
         For jj = 0 To data.Count - 1
             With data(jj)
                 strData = Trim(.Sig)
@@ -261,7 +260,7 @@ Err_Renamed:
             st = ".NODE " & Chr(34) & re & Chr(34) & " " & Chr(34) & tan & Chr(34)
             ConvertOut.WriteLine(st)
         Next jj
-        Exit Function
+        Return True
 
 Err_Renamed:
         MsgBox(ErrorToString(), MsgBoxStyle.OkOnly, "CSIEDA エラ－")
