@@ -73,7 +73,7 @@ CSIEDAnext1:
 
 CSIEDAnext2:
         STRING_inf = Inputs.GetRecode(errflg)
-        If errflg <> 0 Then Exit Function
+        If errflg <> 0 Then Convert = True : Exit Function
         WRKINF = STRING_inf
         If (STRING_inf = "") Then GoTo CSIEDAnext2
         inf_of = inf_of + 1
@@ -83,6 +83,7 @@ CSIEDAnext2:
 
         ' This heading ends the net section, and nothing after it is read.
         If (Left(STRING_inf, 20) = "* Net Color Transfer") Then
+            Convert = True
             Exit Function
         End If
         If Not (Left(STRING_inf, 4) = "Net." Or Left(STRING_inf, 4) = "NET.") Then GoTo CSIEDAnext2
@@ -184,7 +185,7 @@ convert_exit:
         ConvertOut.WriteLine("* Net List")
         ConvertOut.WriteLine("*********************************************")
 
-        Dim i As Short
+        Dim i As Integer
         Dim Out1 As String = ""
         ' An empty list makes Item(0) fail. That is caught below and returns False.
         Dim tmp As String = Trim(data.Item(0).Sig)
@@ -213,6 +214,7 @@ convert_exit:
         Out1 = "**************************"
         ConvertOut.WriteLine(Out1)
 
+        PutDatas = True
         Exit Function
 
 Putdata_exit_function:
