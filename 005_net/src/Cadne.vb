@@ -178,6 +178,9 @@ L_4:
                 wk = Right(wk, Len(wk) - sp)
                 wk = Trim(wk)
             End If
+            If net = "" OrElse InStr(net, " ") > 0 Then
+                GoTo L_27
+            End If
             '   output
             buf = net & " " & subname & " " & pin
             ConvertOut.WriteLine(buf)
@@ -226,7 +229,8 @@ L_12:
             wk = NetDef.Tabsp(wk)
             sp = InStr(wk, " ")
             If sp < 1 Then
-                GoTo L_18
+                net = wk
+                GoTo L_10
             End If
             net = Left(wk, sp - 1)
             wk = Right(wk, Len(wk) - sp)
@@ -260,6 +264,11 @@ L_12:
             If net = "" Then
                 wk = Common.UpgradeUtility.ResourcesGetString(3099) & " " & Str(gnet)
                 wk = wk & "<-->" & ch
+                If ConvertErr = 0 Then
+                    ConvertEOut.WriteLine(Common.UpgradeUtility.ResourcesGetString(1571) & INFNAME & "]  " & NetDef.SetDate())
+                    ConvertEOut.WriteLine(Common.UpgradeUtility.ResourcesGetString(2395) & "CADNETIX/SCICRDSﾞ")
+                    ConvertEOut.WriteLine("")
+                End If
                 ConvertEOut.WriteLine(wk)
                 ConvertErr = ConvertErr + 1
                 GoTo L_10
@@ -320,7 +329,7 @@ Err_Renamed: ' Errrorhandling
     ''' </summary>
     Public Overrides Function PutDatas(data As List(Of Common.PINLIST)) As Boolean
         On Error GoTo trap
-        Dim j As Short
+        Dim j As Integer
         Dim rfdes, wk, snam, df As String
         Dim n As String
         snam = ""
