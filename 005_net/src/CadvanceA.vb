@@ -48,7 +48,7 @@ Public Class CadvanceA
         ' Any runtime error shows a message box and returns False.
         On Error GoTo PutDatas_Err
 
-        Dim i As Int16
+        Dim i As Integer
         Dim Dat As PINLIST
         Dim Ref As String, Sig As String, Tan As String
         Dim bSig As String = ""
@@ -81,7 +81,7 @@ Public Class CadvanceA
             ' Lines are wrapped near 70 characters: the full line ends with "," so the reader
             ' continues it, and the next line starts with 7 spaces, e.g. "NET001: IC1-1,K5-1,"
             ' then "       K33-1".
-            If (Len(wTrim) + Len(strDetail)) > 70 Then
+            If (Len(wTrim) + Len(strDetail)) > 70 And Right(wTrim, 1) <> " " Then
                 ConvertOut.WriteLine(wTrim & ",")
                 wTrim = Space(7)
             End If
@@ -100,7 +100,7 @@ Public Class CadvanceA
         ConvertOut.WriteLine("$NEND")
         ConvertOut.WriteLine("$END")
 
-        Exit Function
+        Return True
 PutDatas_Err:
         Dim msg As String
         msg = "CADVANCE α ERR=" & Err.Number & " " & ErrorToString()
@@ -173,7 +173,7 @@ READ2:      DATmain = Inputs.GetRecode(Pt1)
             DATmain = Tabsp(DATmain)
             If DATmain = "" Then GoTo READ2
 
-DATMAIN_1:  If (DATmain = "$NEND") Then Exit Function
+DATMAIN_1:  If (DATmain = "$NEND") Then Return True
 
             ' A line with neither "," nor "." is treated as ending with ".", so it closes the net.
             If (Not (Right(DATmain, 1) = "." Or Right(DATmain, 1) = ",")) Then DATmain = DATmain & "."
