@@ -262,7 +262,7 @@ ErrEND:
 
         On Error GoTo ErrEND
         Dim KIND, SIG, REF, TAN, OLSIG, TMP As String
-        Dim I, PIN As Short
+        Dim I, PIN As Integer
 
         OLSIG = ""
         PIN = 0
