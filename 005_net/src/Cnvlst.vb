@@ -55,6 +55,7 @@ Friend Class Cnvlst
 
         lfname = Trim(PUT_DIR + "Netlist.txt")
         reportplot = New Common.FileUtility.ReportOut(lfname, False)
+        oflg = 1
         reportplot.WriteLine(ResourcesGetString(1167) & w2 & Space(5) & SetDate())
 
         ' Opt3 selects the power and ground sections, Opt4 the general section, and Opt5 all
@@ -278,6 +279,9 @@ ReadNext:
         ' The old name is the text before the first space and the rest is the new name, so "VCC5
         ' VDD" gives "VCC5" and "VDD".
         pos = InStr(buf, " ")
+        If pos = 0 Then
+            GoTo FormatErr
+        End If
         oldsig = Microsoft.VisualBasic.Left(buf, pos - 1)
         newsig = Microsoft.VisualBasic.Right(buf, Len(buf) - pos)
         newsig = Trim(newsig)
@@ -294,6 +298,9 @@ ReadNext:
             wk = Trim(CSYS.Vcc(i))
             If wk = "" Then
             ElseIf InStr(oldsig, wk) = 1 Then
+                If Vcnt > 200 Then
+                    GoTo GndOver
+                End If
                 V(Vcnt).OldSig = oldsig
                 V(Vcnt).newsig = newsig
                 Vcnt = Vcnt + 1
@@ -342,8 +349,8 @@ Cmd1ERR:
         End If
         buf = ResourcesGetString(4268) & ErrorToString()
         MsgBox(buf, MsgBoxStyle.OkOnly, ResourcesGetString(1570))
-        ' Other errors are shown, and reading then resumes at the next statement.
-        Resume Next
+        ' Other errors are shown, and reading then stops.
+        Exit Sub
     End Sub
 
     Private Sub _Cmd1_1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _Cmd1_1.Click
