@@ -136,7 +136,7 @@ ErrorHandler:
 	End Sub
 
 	''' <summary>
-	''' obj is late-bound, so Charset and NAME are resolved at run time. Any failure ends the sub
+	''' obj is replaced by a new Font with the locale's face and charset. Any failure ends the sub
 	''' silently through the handler.
 	''' </summary>
 	Private Sub SetProperFont(ByRef obj As Object)
@@ -148,23 +148,19 @@ ErrorHandler:
 		' Simplified Chinese. Japanese keeps the designed font.
 		Select Case lcid
 			Case 1028
-				obj.Charset = CHINESEBIG5_CHARSET
-				obj.NAME = "新細明體"
+				obj = New System.Drawing.Font("新細明體", obj.Size, obj.Style, obj.Unit, CByte(CHINESEBIG5_CHARSET))
 				Exit Sub
 			Case 1041
 				Exit Sub
 			Case 1042
-				obj.Charset = HANGEUL_CHARSET
-				obj.NAME = "굴림"
+				obj = New System.Drawing.Font("굴림", obj.Size, obj.Style, obj.Unit, CByte(HANGEUL_CHARSET))
 				Exit Sub
 			Case 2052
-				obj.Charset = CHINESESIMPLIFIED_CHARSET
-				obj.NAME = "宋体"
+				obj = New System.Drawing.Font("宋体", obj.Size, obj.Style, obj.Unit, CByte(CHINESESIMPLIFIED_CHARSET))
 				Exit Sub
 		End Select
 
-		obj.Charset = DEFAULT_CHARSET
-		obj.NAME = ""
+		obj = New System.Drawing.Font("", obj.Size, obj.Style, obj.Unit, CByte(DEFAULT_CHARSET))
 		Exit Sub
 ErrorHandler: 
 		VB.Err.Number = VB.Err.Number
@@ -182,10 +178,12 @@ ErrorHandler:
 		Dim fnt As Object
 		fnt = frm.Font
 		SetProperFont(fnt)
+		frm.Font = fnt
 
 		For	Each c In frm.Controls
 			fnt = c.Font
 			SetProperFont(fnt)
+			c.Font = fnt
 		Next c
 
 	End Sub
@@ -321,7 +319,7 @@ DISP_:
 
 		If FilePackage.BoadFileModule.TFDT.typ = 13 Then
 			' The stack lookup runs only when the raw code changes. data_no keeps the last raw
-			' code and p_cl the last converted one, which repeats reuse.
+			' code and dc the last converted one, which repeats reuse.
 			If data_no <> FilePackage.BoadFileModule.TFDT.DCD Then
 				data_no = FilePackage.BoadFileModule.TFDT.DCD
 				dc = FilePackage.BoadFileModule.TFDT.DCD
@@ -331,7 +329,7 @@ DISP_:
 				STAC_TO_DCODE2(dc)
 				FilePackage.BoadFileModule.TFDT.DCD = dc
 			Else
-				FilePackage.BoadFileModule.TFDT.DCD = p_cl
+				FilePackage.BoadFileModule.TFDT.DCD = dc
 			End If
 
 		End If
