@@ -47,7 +47,7 @@ Public Class Computer_Vision
                 m2 = REF & "-" & m3
 
                 'バッファーの長さが>70なら、あらたにバッファーを設ける
-                If Len(buf) + Len(m2) > 70 Then
+                If Len(buf) + Len(m2) + If(Right(buf, 1) <> " ", 1, 0) > 70 And Right(buf, 1) <> " " Then
                     ' Wraps before a line would pass 70 characters. The trailing "," marks
                     ' continuation.
                     ConvertOut.WriteLine(buf & ",")
@@ -117,13 +117,14 @@ Public Class Computer_Vision
 LOOP1:  '   /*** １レコ－ド作成 ***/
         rec = GetRecode(eofFlag)
 
-        ' End of file always returns False. The message appears only if no non-empty line was
-        ' read.
+        ' End of file returns True, or shows the message and returns False if no non-empty line
+        ' was read.
         If eofFlag <> 0 Then                'END OF FILE
             If c1 = 0 Then
                 MsgBox(UpgradeUtility.ResourcesGetString(2336), MsgBoxStyle.OkOnly, UpgradeUtility.ResourcesGetString(1562))
+                Return False
             End If
-            Return False
+            Return True
         End If
 
         Rdatas = rec                'オリジナル部品名称 Save
@@ -293,6 +294,7 @@ LOOP2:  '   /*** 部品データが複数行に渡る時 ***/
 ERR1:   '   /*** エラー表示 ***/
         rec = UpgradeUtility.ResourcesGetString(11117) & " " & Str(no)
 ERR1_:  '    '着地点 ***
+        c2 = 0
         If ConvertErr = 0 Then
             ConvertEOut.WriteLine(UpgradeUtility.ResourcesGetString(1571) & INFNAME & "]  " & SetDate())
             ConvertEOut.WriteLine(UpgradeUtility.ResourcesGetString(2395) & "COMPUTER VISION")
