@@ -82,7 +82,7 @@ Public Class PCAD_ASC
         Dim ref_left As String = ""
         Dim outs As String = ""
         Dim refs As String = ""
-        Dim i As Int16
+        Dim i As Integer
         Dim j As Int16
         Dim outs1 As String
         For i = 0 To data.Count - 1
@@ -133,7 +133,7 @@ PRTERR:   'ラベル行
         'データの取り込みAll
         Dim datas As New List(Of PINLIST)
         On Error GoTo CAPERR
-        Dim seq As Integer = 1
+        Dim seq As Integer = 0
         Dim refs As String = ""
         ConvertData = 0   '有効データのカウント
         ConvertErr = 0
@@ -171,7 +171,7 @@ PCR1:   '
             GoTo EE10
         End If
         recodes = Trim(Right(recodes, Len(recodes) - 2))
-        Dim pos1 As Int16
+        Dim pos1 As Integer
         pos1 = InStrRev(recodes, " ")
         If pos1 < 1 Then
             GoTo EE10
@@ -343,7 +343,7 @@ Public Class Protel
         Dim netn As String
         Dim ref_name As String
         Dim tan_name As String
-        Dim i As Int16
+        Dim i As Integer
         For i = 0 To data.Count - 1
             netn = Trim(data.Item(i).Sig)
             ref_name = Trim(data.Item(i).Ref)
