@@ -187,6 +187,7 @@ Public Class NetTests
     <InlineData(9, "$NETS", "N1; U1.3 U2.4")>
     <InlineData(20, "$NETS", "N1: U1-3")>
     <InlineData(11, "/* made by", "   hand */", "NETLIST,4")>
+    <InlineData(11, "/* made by hand */", "NETLIST,4")>
     Public Sub FormatCheckReadsOnWhereTheFirstLineIsNotEnough(ByVal expected As Integer, ByVal ParamArray lines() As String)
         Assert.Equal(expected, ConvertPortal.FormatCheck(TempFile("net_check.txt", lines)))
     End Sub

@@ -169,7 +169,7 @@ Line1:
             If Len(c) > 128 Then Continue While
             c = Tabsp(c)
             If c = "" Then Continue While
-            If Left(c, 2) = "/*" Then
+            If Left(c, 2) = "/*" AndAlso Not (Len(c) >= 4 AndAlso Right(c, 2) = "*/") Then
                 ct = 0
                 While ct = 0
                     c = GetRecode(recode)
@@ -745,14 +745,18 @@ Line9:
         c = GetRecode(err)
         If err Then
             MsgBox(Common.UpgradeUtility.ResourcesGetString(2336), , Common.UpgradeUtility.ResourcesGetString(1562))
-            Return ConvertCheck
+            Idb.Close()
+            ERR_FO.Close()
+            Return -1
         End If
 
         c = Trim(c)
         ' Only a normalised CADNES file can be checked; its first line must contain "CADNES".
         If InStr(c, "CADNES") < 1 Then
             MsgBox(Common.UpgradeUtility.ResourcesGetString(4241), , Common.UpgradeUtility.ResourcesGetString(1562))
-            Return ConvertCheck
+            Idb.Close()
+            ERR_FO.Close()
+            Return -1
         End If
         ' GetNetData skips this header because it has no space.
         Idb.WriteLine("CADNES,CNVNET")
