@@ -18,7 +18,7 @@ Public Class Cr3000
 		Dim errorMessage As String
 		Dim line As Integer
 
-		line = 1
+		line = 0
 		used = ""
 		ConvertData = 0
 		ConvertErr = 0
@@ -35,6 +35,7 @@ Public Class Cr3000
 				MsgBox("Invalid CCF Format", MsgBoxStyle.OkOnly, "エラー")
 				Exit Function
 			End If
+			line += 1
 			If outline = "" Then Continue Do
 			outline = NetDef.Tabsp(outline)
 			namP = InStr(outline, "$CCF")
@@ -52,8 +53,8 @@ ReadHead:
 				MsgBox(ResourcesGetString(2149), MsgBoxStyle.OkOnly, "エラー")
 				Exit Function
 			End If
+			line += 1
 		Loop While outline = ""
-		line += 1
 CheckHead:
 		outline = NetDef.Tabsp(outline)
 		If outline = "" Then GoTo ReadHead
@@ -62,9 +63,9 @@ CheckHead:
 		While True
 			outline = Inputs.GetRecode(i)
 			If i <> 0 Then Exit Function
+			line += 1
 			If outline = "" Then Continue While
 			lin = outline
-			line += 1
 			outline = NetDef.Tabsp(outline)
 			If outline = "" Then Continue While
 			If cmt Then
@@ -99,9 +100,9 @@ CheckHead:
 					MsgBox(ResourcesGetString(2151), MsgBoxStyle.OkOnly, ResourcesGetString(1562))
 					Exit Function
 				End If
+				line += 1
 				If outline = "" Then Continue While
 				lin = outline
-				line += 1
 				outline = NetDef.Tabsp(outline)
 				If outline = "" Then Continue While
 				' stp is 0 when the next line must start with "signal :" and 1 when it continues
@@ -291,7 +292,7 @@ ConvErr:
 		Dim r As String
 		Dim sigName As String
 		Dim temp As String
-		Dim i As Short
+		Dim i As Integer
 		For i = 0 To data.Count - 1
 			sigName = Trim(data(i).Sig)
 			r = Trim(data(i).Ref)
@@ -314,7 +315,7 @@ ConvErr:
 			temp = r & "(" & s & ")"
 			' Lines are kept near 70 characters. The broken line ends with ',', which Convert
 			' reads as a list continued on the next line.
-			If (Len(ccflast) + Len(temp)) > 70 Then
+			If (Len(ccflast) + Len(temp)) > 70 AndAlso Right(ccflast, 1) <> " " Then
 				ConvertOut.WriteLine(ccflast & ",")
 				ccflast = StrDup(19, " ")
 			End If
