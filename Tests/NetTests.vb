@@ -131,7 +131,7 @@ Public Class NetTests
     <InlineData(44, "GND C1 2|GND C2 2|N$1 R6 2|N$1 R8 1")>
     <InlineData(45, "AD<0> IC1 D8|AD<0> R110 1|GND U1 7")>
     <InlineData(46, "S001 U1 5|S001 R3 2|S002 U2 3")>
-    <InlineData(47, "S0001 R1 1|S0097 R1 2|VDD U2 7")>
+    <InlineData(47, "A U3 1|S0001 R1 1|S0097 R1 2|VDD U2 7")>
     <InlineData(48, "SIG001 C3 2|SIG001 R1 2|5V Z2 2")>
     <InlineData(49, "S0001 U1 5|S0001 R203 1|S0001 U2 6|S0002 U3 11")>
     <InlineData(50, "S0002 U1 2|S0005 C1 1|S0006 C1 2|S0012 U1 1")>

@@ -17,7 +17,7 @@ Public Class D2CAD
         Dim pinnum As Integer
         Dim line_number As Integer
         Dim sig, tan, outbuf As String
-        Dim i, e As Short
+        Dim i, e As Integer
 
         Dim Pinbuf As New List(Of PINLIST)
 
@@ -96,6 +96,7 @@ CONVERTSTART3:
                 ConvertOut.WriteLine(outbuf)
             Next
             Pinbuf.Clear()
+            Convert = True
             Exit Function
         End If
 
@@ -110,8 +111,8 @@ CONVERTSTART3:
         If (Left(STRING_inf, 1) <> "#") Then GoTo d2cad_cursor
         If (Left(STRING_inf, 7) <> "#define") Then GoTo CONVERTSTART3
 
-        ' "#define 1 A" has 11 characters and is rejected.
-        If (Len(STRING_inf) < 12) Then GoTo d2cad_cursor
+        ' "#define 1 A" has 11 characters, the shortest accepted.
+        If (Len(STRING_inf) < 11) Then GoTo d2cad_cursor
         STRING_inf = Trim(Right(STRING_inf, Len(STRING_inf) - 7))
         i = InStr(STRING_inf, " ")
         If (i < 1) Then GoTo errf1
@@ -171,7 +172,7 @@ convert_exit:
         ConvertOut.WriteLine(" *  D2 CAD Net List File")
         ConvertOut.WriteLine("*/")
 
-        Dim i As Short
+        Dim i As Integer
         Dim out1, pin, cmp, sig As String
 
         Dim tmp As String = ""
@@ -199,6 +200,7 @@ convert_exit:
 
         Next
 
+        PutDatas = True
         Exit Function
 
 Putdata_exit_function:
