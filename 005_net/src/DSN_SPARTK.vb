@@ -172,7 +172,7 @@ ErrCHK:
         Dim rCnt As Integer
         rCnt = 0
 
-        Dim I As Short
+        Dim I As Integer
         Dim dOLD As String
         Dim tREF As String
         Dim tSIN As String
