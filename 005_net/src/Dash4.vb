@@ -94,7 +94,7 @@ Fmt4b:
             "<-->" & p
             If ConvertErr = 0 Then
                 ConvertEOut.WriteLine(UpgradeUtility.ResourcesGetString(1571) & INFNAME & "]  " & SetDate)
-                ConvertEOut.WriteLine(UpgradeUtility.ResourcesGetString(2395) & "COMPUTER VISION")
+                ConvertEOut.WriteLine(UpgradeUtility.ResourcesGetString(2395) & "DASH 4")
                 ConvertEOut.WriteLine("")
             End If
             ConvertEOut.WriteLine(p)
@@ -214,11 +214,11 @@ fmt4_err:
     Public Overrides Function PutDatas(ByVal data As List(Of PINLIST)) As Boolean
         On Error GoTo PutData4_Err
 
-        Dim i As Short, Sign, bc, pin2 As String
+        Dim i As Integer, Sign, bc, pin2 As String
         Dim ct As String = "" : bc = ""
 
         ConvertOut.WriteLine("NETLIST,4")
-        ' i is a Short, so more than 32767 entries overflow and land in PutData4_Err.
+        ' i is an Integer, so the loop covers every entry in data.
         For i = 0 To data.Count - 1
             Sign = Trim(data(i).Sig)
             pin2 = Trim(data(i).Ref)
