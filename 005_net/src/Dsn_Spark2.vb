@@ -11,7 +11,7 @@ Public Class Dsn_Spark2
     Overrides Function Convert() As Boolean
 
         Dim Signal As Short
-        Dim j As Short
+        Dim j As Integer
         Dim GetSt As String
         Dim OutLine As String
         Dim Outlin As String
