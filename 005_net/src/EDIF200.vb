@@ -20,6 +20,7 @@ Public Class EDIF200
         ConvertErr = 0
         Dim ref_Renamed, v_ref, pin_Renamed As String
         Dim net_Renamed As String = ""
+        Dim net_Skip As Boolean = False
         'フォーマットは半角英数
         Buf = "CADNES,EDIF200 netlist"
         ConvertOut.WriteLine(Buf)
@@ -42,6 +43,7 @@ Public Class EDIF200
         Loop
 
 Net_Chk:
+        net_Skip = False
         ' The shortest usable line is "(net", a space and one character.
         If Len(Inbuf) < 6 Then GoTo Net_Err
         ' Drops "(net", so "(net N1108317" leaves "N1108317" after trimming.
@@ -87,6 +89,8 @@ Next_Line:
         If Inbuf = "" Then GoTo Next_Line
         total = total + 1
         If Inbuf.ToLower Like "(net*" Then GoTo Net_Chk
+        ' Lines under a net line that could not be read are skipped until the next net.
+        If net_Skip Then GoTo Next_Line
         ' A bare "(joined" line holds no pin. For "(joined (portRef ...", only the portRef part is
         ' kept.
         If Inbuf.ToLower = "(joined" Then GoTo Next_Line
@@ -146,6 +150,7 @@ Cell_Chk:
 
 ' Both error paths append the line as read, before Tabsp. Str puts a space in front of the count.
 Net_Err:
+        net_Skip = True
         Buf = UpgradeUtility.ResourcesGetString(11117) & " " & Str(total)
 Add_Line:
         Buf = Buf & "<-->" & INBUFW
