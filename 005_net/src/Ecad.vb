@@ -194,7 +194,7 @@ Conv_err2:
 			sigtanblk = 0
 			GoTo Conv_End
 		End If
-		sigtanblk = 1
+		If sigtan <> "" Then sigtanblk = 1
 		
 		GoTo Conv_End
 Conv_err3: 
@@ -218,7 +218,7 @@ Conv_Err:
 	End Sub
 	
 	Public Overrides Function PutDatas(ByVal data As List(Of Common.PINLIST)) As Boolean
-		Dim ii As Short
+		Dim ii As Integer
 		Dim Sigtmp As String
 		Dim kaigyou As String
 		Dim r As String
