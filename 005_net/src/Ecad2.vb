@@ -32,8 +32,8 @@ Public Class Ecad2
 		Dim ref As String
 		Dim tan As String
 		Dim buf As String
-        ' idx is Short, so more than 32767 entries overflows into the error handler.
-        Dim idx As Short
+        ' idx is Integer so that it covers every entry in the list.
+        Dim idx As Integer
 
         oldsig = ""
 		buf = ""
@@ -63,7 +63,7 @@ Public Class Ecad2
             ' A wrapped line ends with "," so the reader treats the next one as a continuation,
             ' and the 11-space indent lines pairs up under the first. The test leaves out the
             ' 3-character " , " added below, so a line can reach 73 characters.
-            If Len(buf) + Len(sigsp) > 70 Then
+            If Len(buf) + Len(sigsp) > 70 And Right(buf, 1) <> " " And Right(buf, 1) <> ":" Then
                 ConvertOut.WriteLine(buf & ",")
                 buf = New String(" "c, 11)
             End If
@@ -140,17 +140,18 @@ MwngChg_DtaTab_001: 				   '1レコード読み込み
         End If
 
         oldLine = inform
+        clnt += 1
 
         '読み込んだレコードから地の文を読み飛ばし始めのTAB、空白を読み飛ばす
         If inform = "" Then GoTo MwngChg_DtaTab_001 ' 次のレコードを読み込む
 
         blidx = 1
-        clnt += 1
         inform = NetDef.Tabsp(inform) '先頭TAB、空白除き
         If inform = "" Then GoTo MwngChg_DtaTab_001 '先頭TAB、空白で空行なら次を読む
-        ' Compared before the terminator is stripped, so only a bare END stops reading. Convert is
+        ' Compared before the terminator is stripped, so END in any case, alone or with a period,
+        ' stops reading. Convert is
         ' never set to True, so every exit returns False.
-        If inform = "END" Then Exit Function    'カードファイル終わり
+        If UCase(inform) = "END" Or UCase(inform) = "END." Then Exit Function    'カードファイル終わり
         If Left(inform, 1) = "*" Then GoTo MwngChg_DtaTab_001 '注釈行
         'データの継続があるか？
         If Right(inform, 1) = "," Or Right(inform, 1) <> "." And Right(inform, 1) <> ";" Then
@@ -308,9 +309,10 @@ MwngChg_DtaTab_Err_1:
 
         'データの整合性がおかしいーーーーーーーーーーーーーー
         wk = UpgradeUtility.ResourcesGetString(11117) & " " & Str(clnt)
+        siglin = "" ' 信号名の無い行の継続行は受け付けない
 
 ' Shared error tail: logs wk with the raw line, then reads the next record. The rest of the line
-' is dropped and rfsw keeps its value from before this line.
+' is dropped and rfsw follows this line's ending.
 MwngChg_DtaTab_108_00:
         wk = wk & "<-->" & oldLine
         If ConvertErr = 0 Then
@@ -321,6 +323,11 @@ MwngChg_DtaTab_108_00:
         ConvertEOut.WriteLine(wk)
         ConvertErr += 1
 
+        If movsw <> 0 Then
+            rfsw = 1
+        Else
+            rfsw = 0
+        End If
         GoTo MwngChg_DtaTab_001
 
 MwngChg_DtaTab_Err_2: ' データの整合性がおかしい
