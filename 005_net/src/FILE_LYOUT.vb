@@ -301,20 +301,24 @@ Module FILE_LYOUT
 		If fnam = "" Then Exit Sub
 		Dim nptfnam As String = Left(fnam, Len(fnam) - 3) & "NPT"
 100:
-		' Label 100 covers the delete and the write; an error from either resumes at the next
+		' Label 100 covers the delete; an error from it resumes at the next
 		' statement, so a missing old file does not stop the write.
 		Call Common.FileUtility.FileDelete(nptfnam)
-		' Writes NPTPIN as it stands, even when nNPTPIN is 0.
+		If nNPTPIN = 0 Then Exit Sub
+110:
+		' Writes NPTPIN as it stands; nothing is written when nNPTPIN is 0.
 		Call Common.FileUtility.BinaryPut(Of Common.Npttbl_MODULE.Npttbl)(nptfnam, NPTPIN)
 		Exit Sub
 ErrorHand:
 		If Erl() = 100 Then Resume Next
+		Err.Raise(Err.Number, Err.Source, Err.Description)
 	End Sub
 	Public Sub GetLayerColor()
         On Error GoTo ErrorHand_Renamed
 
         Dim fnam As String = Common.PathUtility.SYS_DIR & "SYSTEM.col"
 		' A non-empty SYSTEM.col is used as it is; otherwise defaults are built and saved.
+100:
 		If Common.FileUtility.GetFileSize(fnam, -1) >= 1 Then
 			Common.FileUtility.BinaryGet(Of Common.LayColorT)(fnam, LayColor)
 			Exit Sub
@@ -380,6 +384,7 @@ ErrorHand_Renamed:
 		r = Common.Declare_Nclstd.ConvertFmt(new_fnam, 4, fl) 'NEW SRF
 		If r <> -1 Then
 			If r > 0 Then new_fnam = fl
+100:
 			ap = Common.FileUtility.GetFileSize(new_fnam, -1)
 			' The current record size is tested first, so an empty file, or a size that divides by
 			' both layouts, is read as the current layout.
@@ -391,8 +396,10 @@ ErrorHand_Renamed:
 				For i = 0 To BETAP_OLD.Length - 1
 					BETAP(i) = BETAP_OLD(i).VerUpData
 				Next
+			Else
+				GoTo 200
 			End If
-
+110:
 			nBETAP = CShort(BETAP.Length)
 			For j = 0 To nBETAP - 1
 				' An afg of 0 is derived from the octant count: oct_Renamed 2 gives afg 3.
@@ -406,8 +413,8 @@ ErrorHand_Renamed:
 		Exit Sub
 ErrorHand_Renamed:
 		If Erl() = 100 Then Resume 200
-		' Errors resume at the next statement, so a failed read still reaches the count and afg
-		' steps.
+		' Other errors resume at the next statement, so one failed step does not stop the
+		' rest.
 		Resume Next
 	End Sub
 

@@ -461,15 +461,18 @@ ErrorHandler:
         End If
         Dim fileName As String = ChangeExtention(baseName, "NPT")
 100:
-        ' An error from the delete resumes at the write. Errors anywhere else end the routine
-        ' without a message.
+        ' An error from the delete resumes at the next statement. With no pins nothing is
+        ' written; a write error reaches the caller.
         FileDelete(fileName)
+        If nNPTPIN = 0 Then Exit Sub
+110:
         BinaryPut(fileName, NPTPIN)
         Exit Sub
 ErrorHandler:
         If Erl() = 100 Then
             Resume Next
         End If
+        Err.Raise(Err.Number, Err.Source, Err.Description)
     End Sub
 
 
@@ -477,8 +480,9 @@ ErrorHandler:
         On Error GoTo ErrorHandler
         Dim fileName As String = SYS_DIR & "SYSTEM.col"
         Dim i As Short
-        ' A SYSTEM.col of at least one byte is used as it is. Only a smaller size leads to the
-        ' defaults below.
+        ' A SYSTEM.col of at least one byte is used as it is. Only a smaller size or a read
+        ' error leads to the defaults below.
+100:
         If GetFileSize(fileName, -1) >= 1 Then
             BinaryGet(fileName, LayColor)
             Exit Sub
