@@ -166,12 +166,11 @@ ErrEnd:
         Dim RefWork As String = ""
         Dim OutWork As String = ""
 
-        Dim i As Int16
+        Dim i As Integer
         Dim Sig As String
         Dim Ref As String
         Dim Tan As String
 
-        ' More than 32767 entries overflow the Int16 index and end in the error message.
         For i = 0 To data.Count - 1
             With data(i)
                 Sig = Trim(.Sig)
@@ -194,6 +193,7 @@ ErrEnd:
         Next
         ' Empty data writes nothing; otherwise the last open block is closed here.
         If OutWork <> "" Then ConvertOut.WriteLine(")")
+        PutDatas = True
         Exit Function
 PutData_Error:
         VB.MsgBox(ErrorToString(), , "TANGO フォーマット出力エラ－")
@@ -325,6 +325,7 @@ Public Class Unknow10
         I = InStr(putds, "-")
         If I < 1 Then GoTo PARTERR
         If Len(putds) = I Then
+            REF_NAME = Trim(Left(putds, I - 1))
             putds = UpgradeUtility.ResourcesGetString(5444) & " REF= " & REF_NAME & vbCr & Str(END_DATA)
             GoTo 110
         ElseIf I > 1 Then
