@@ -233,9 +233,7 @@ ErrEND:
     ''' </summary>
     Public Overrides Function PutDatas(ByVal data As List(Of Common.PINLIST)) As Boolean
         On Error GoTo Err_
-        ' flg is a Short, so a list longer than 32767 entries overflows the loop counter and ends
-        ' in Err_ with False.
-        Dim flg As Short
+        Dim flg As Integer
         Dim m1, REF, m3, tan As String
         Dim sig As String = ""
         Dim buf As String = ""

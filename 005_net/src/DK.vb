@@ -250,8 +250,7 @@ Errfile:
         Dim nowSig As String = ""
         Dim nowStr As String = ""
 
-        ' i is a Short, so more than 32768 entries overflow and end at the error message.
-        For i As Short = 0 To data.Count - 1
+        For i As Integer = 0 To data.Count - 1
             Dim sig As String = Trim(data(i).Sig)
             Dim refer As String = Trim(data(i).Ref)
             Dim pin As String = Trim(data(i).Tan)

@@ -178,7 +178,7 @@ ErrCHK:
         ConvertOut.WriteLine("")
         Dim tMJD As String
         tMJD = NetDef.SetDate
-        Dim I As Short
+        Dim I As Integer
         ' The Mid assignment replaces each year and month marker with a slash and the day marker
         ' with a space, in place, so the length stays the same.
         For I = 1 To Len(tMJD)

@@ -17,7 +17,7 @@ Public Class Future : Inherits _Format
     ''' from the previous entry's, so a net spread through the list comes out as several blocks.
     ''' </summary>
     Public Overrides Function PutDatas(ByVal data As List(Of PINLIST)) As Boolean
-        Dim i As Short
+        Dim i As Integer
         Dim nsig As String
         'ネットの出力
         On Error GoTo PutDatas_Err
@@ -105,6 +105,7 @@ LOOP1:
                 If shead = "" Then GoTo LOOP1
                 i = i + 1
 
+SIGLINE:
                 'SIG行かどうか
                 If Left(shead, 5) <> "(SIG," Then GoTo LOOP1
                 fsig = "" : fsignal = "" : fref = "" : ftan = "" : fnet = ""
@@ -194,7 +195,7 @@ LOOP2:
                 If shead = "" Then GoTo LOOP2
                 i = i + 1
                 If Left(shead, 1) = ")" Then GoTo LOOP1
-                If Left(shead, 5) = "(SIG," Then GoTo LOOP1
+                If Left(shead, 5) = "(SIG," Then GoTo SIGLINE
                 If Left(shead, 4) <> "PIN," Then GoTo LOOP2
                 fref = ""
                 ftan = ""
@@ -280,6 +281,7 @@ PINLENNAME:
                 End If
                 ConvertEOut.WriteLine(shead)
                 ConvertErr += 1
+                If fnet = "" Then GoTo LOOP1
                 GoTo LOOP2
 PINLENERR:
                 If ConvertErr = 0 Then
@@ -347,6 +349,12 @@ LOOP3:
                     ' the next line.
                     If Len(shead) < 8 Then
                         shead = ResourcesGetString(6297) & " Line No.= " & Str(i) & "<-->" & ffile
+                        If ConvertErr = 0 Then
+                            ConvertEOut.WriteLine(ResourcesGetString(1571) & INFNAME & "]  " & SetDate())
+                            ConvertEOut.WriteLine(ResourcesGetString(2395) & "FUTURE NET/DASH 2")
+
+                            ConvertEOut.WriteLine(" ")
+                        End If
                         ConvertEOut.WriteLine(shead)
                         ConvertErr += 1
                         Continue Do
@@ -403,6 +411,12 @@ LOOP5:
                 If fnet = "" Then
                     tmp = ResourcesGetString(3099) & " " & Str(i)
                     tmp = tmp & "<-->" & ffile
+                    If ConvertErr = 0 Then
+                        ConvertEOut.WriteLine(ResourcesGetString(1571) & INFNAME & "]  " & SetDate())
+                        ConvertEOut.WriteLine(ResourcesGetString(2395) & "FUTURE NET/DASH 2")
+
+                        ConvertEOut.WriteLine(" ")
+                    End If
                     ConvertEOut.WriteLine(tmp)
                     ConvertErr += 1
                     fnet = "ERROR_SIGNAL_NAME"
@@ -429,7 +443,8 @@ LOOP5:
                     fsig = Trim(Left(shead, j - 1))
                 End If
                 If Len(shead) = j Then GoTo PINLENERR2
-                shead = Right(shead, Len(shead) - j)
+                shead = Trim(Right(shead, Len(shead) - j))
+                If shead = "" Then GoTo PINLENERR2
                 'FUTURE NETではﾈｯﾄ名や部品番号に空白を使用出来ない
                 If InStr(fnet, " ") > 0 OrElse InStr(fref, " ") > 0 OrElse InStr(shead, " ") > 0 Then
                     GoTo PINLENERR2

@@ -192,7 +192,7 @@ ErrTrap:
 	Public Overrides Function PutDatas(ByVal data As List(Of PINLIST)) As Boolean
 		On Error GoTo ErrTrap
 		Dim WREF, WTAN As String
-        Dim I As Short
+        Dim I As Integer
         Dim WSN, WSIG As String
         Dim TWK As String
 		
