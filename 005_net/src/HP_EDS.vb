@@ -42,11 +42,17 @@ Low:    IN1 = Inputs.GetRecode(RCK)
         If IN1 <> "Net list:" Then GoTo Line_506
 Line_500: IN1 = Inputs.GetRecode(RCK)
         ' A nonzero RCK here is the end of input.
-        If RCK <> 0 Then Exit Function
+        If RCK <> 0 Then
+            Convert = True
+            Exit Function
+        End If
         NR = IN1
         If IN1 = "" Then GoTo Line_500
         NX = NX + 1
-        If Right(IN1, 4) = "$END" Then Exit Function
+        If Right(IN1, 4) = "$END" Then
+            Convert = True
+            Exit Function
+        End If
         If Right(IN1, 1) = "*" Then GoTo Line_500
         IN1 = NetDef.Tabsp(IN1)
         If IN1 = "" Then GoTo Line_500
@@ -173,7 +179,7 @@ ErrTrap: System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Defa
     ''' signal.
     ''' </summary>
     Overrides Function PutDatas(ByVal data As System.Collections.Generic.List(Of PINLIST)) As Boolean
-        Dim rec As Short
+        Dim rec As Integer
 
         On Error GoTo ErrTrap
         Dim before As String = ""
@@ -184,7 +190,6 @@ ErrTrap: System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Defa
         Dim pin As String
         ConvertOut.WriteLine("Net list:")
         Dim s As Integer = 0
-        ' rec is Short, so more than 32767 records raise an overflow that lands in ErrTrap.
         For rec = s To data.Count - 1
             sig = Trim(data(rec).Sig)
             ref = Trim(data(rec).Ref)
@@ -203,7 +208,7 @@ ErrTrap: System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Defa
             pin = ref + "." + tan
             ' Past 70 characters the line ends with "," to mark continuation, and the next line
             ' starts with 10 spaces.
-            If Len(net) + Len(pin) > 70 Then
+            If Len(net) + Len(pin) > 70 And Right(net, 1) <> " " Then
                 ConvertOut.WriteLine(net + ",")
                 net = Space(10)
             End If
