@@ -21,6 +21,7 @@ Public Class Inter
         Dim SIG As String = ""
         ConvertData = 0
         ConvertErr = 0
+        Convert = True
         STS = 0
         STM = "CADNES,INTERGRAPH netlist"
         ConvertOut.WriteLine(STM)
@@ -165,7 +166,7 @@ ErrTrap: System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Defa
     End Sub
 
     Overrides Function PutDatas(ByVal data As System.Collections.Generic.List(Of PINLIST)) As Boolean
-        Dim rec As Short
+        Dim rec As Integer
 
         On Error GoTo ErrTrap
         Dim before As String = ""
@@ -176,7 +177,6 @@ ErrTrap: System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Defa
         Dim pin As String
         ConvertOut.WriteLine("%NET")
         Dim s As Integer = 0
-        ' rec is Short, so more than 32767 records raise an overflow that lands in ErrTrap.
         For rec = s To data.Count - 1
             sig = Trim(data(rec).Sig)
             ref = Trim(data(rec).Ref)
@@ -194,7 +194,7 @@ ErrTrap: System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Defa
             End If
             pin = ref + "-" + tan
             ' Past 70 characters the line ends with "," and the next starts with 10 spaces.
-            If Len(net) + Len(pin) > 70 Then
+            If Len(net) + Len(pin) > 70 And Right(net, 1) <> " " Then
                 ConvertOut.WriteLine(net + ",")
                 net = Space(10)
             End If
