@@ -224,15 +224,30 @@ Friend Class InputMode
 	Private Sub Cmd1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cmd1.Click
 		Dim n As Integer
 
-		' The limits are checked against the values in NetDef, not the text boxes. The zero-padded
-		' digit count must be less than the field length, so 8 digits with a signal name length of
-		' 8 is refused.
-		If NetDef.Npara.SigZerolen >= NetDef.Sig_Len(0) Then
+		' 数値部桁数の範囲確認
+		If Len(Txt1.Text) > 2 OrElse Val(Txt1.Text) < 2 OrElse Val(Txt1.Text) > 15 Then
+			MsgBox(Common.UpgradeUtility.ResourcesGetString(6678), MsgBoxStyle.OKOnly, Common.UpgradeUtility.ResourcesGetString(1562))
+			Txt1.Focus()
+			Exit Sub
+		End If
+		If Len(Txt2.Text) > 2 OrElse Val(Txt2.Text) < 2 OrElse Val(Txt2.Text) > 15 Then
+			MsgBox(Common.UpgradeUtility.ResourcesGetString(6678), MsgBoxStyle.OKOnly, Common.UpgradeUtility.ResourcesGetString(1562))
+			Txt2.Focus()
+			Exit Sub
+		End If
+		If NetDef.L_Model = 21 Or NetDef.L_Model = 22 Then
+			If Check_Len(0) OrElse Check_Len(1) OrElse Check_Len(2) Then Exit Sub
+		End If
+
+		' The limits are checked against the values in the text boxes, which are stored below. The
+		' zero-padded digit count must be less than the field length, so 8 digits with a signal
+		' name length of 8 is refused.
+		If Val(Txt1.Text) >= Val(Txt3(0).Text) Then
 			MsgBox(Common.UpgradeUtility.ResourcesGetString(10226), MsgBoxStyle.OKOnly, Common.UpgradeUtility.ResourcesGetString(1562))
 			Txt1.Focus()
 			Exit Sub
 		End If
-		If NetDef.Npara.RefZerolen >= NetDef.Sig_Len(1) Then
+		If Val(Txt2.Text) >= Val(Txt3(1).Text) Then
 			MsgBox(Common.UpgradeUtility.ResourcesGetString(10227), MsgBoxStyle.OKOnly, Common.UpgradeUtility.ResourcesGetString(1562))
 			Txt2.Focus()
 			Exit Sub
@@ -310,15 +325,18 @@ Friend Class InputMode
 			NetDef.Fnm = Common.PathUtility.SYS_DIR + "NetPara2.prm"
 			Rep = New Common.FileUtility.ReportOut(NetDef.Fnm, False)
 			Dim S As String
-			For n = 0 To 2
-				S = Trim(Str(Txt3(n).Text))
-				Rep.WriteLine(S)
-				NetDef.Sig_Len(n) = CShort(Val(S))
-			Next
-			' The writer is closed before it is disposed, so the file is complete before the form
-			' closes.
-			Rep.Close()
-			Rep.Dispose()
+			Try
+				For n = 0 To 2
+					S = Trim(Str(Txt3(n).Text))
+					Rep.WriteLine(S)
+					NetDef.Sig_Len(n) = CShort(Val(S))
+				Next
+			Finally
+				' The writer is closed before it is disposed, so the file is complete before the form
+				' closes.
+				Rep.Close()
+				Rep.Dispose()
+			End Try
 		End If
 
 		Me.Close()
