@@ -90,7 +90,7 @@ Public Module Inputs
                 str = ""
                 i = 0
                 Do
-                    If _Bufs.Length - 1 <= _BufsPoint Then
+                    If _Bufs.Length <= _BufsPoint Then
                         'ファイルStreamの終わり
                         If str = "" Then
                             e = 1
@@ -106,14 +106,17 @@ Public Module Inputs
                             '改行
                             If code = 13 AndAlso _BufsPoint < _Bufs.Length AndAlso _Bufs(_BufsPoint) = 10 Then _BufsPoint += 1
                             Return str
-                        ' A byte over 128 is held in i and joined with the next one. For example,
-                        ' 200 then 150 gives ChrW(150 + 200 * 256) = ChrW(51350).
+                        ' A byte over 128, other than a single byte from 161 to 223, is held in i and
+                        ' joined with the next one; both are decoded as Shift-JIS (Encode), so 130
+                        ' then 160 gives "あ".
                         Case Is > 128
                             '漢字
-                            If i = &H0 Then
+                            If i = &H0 And code >= &HA1 And code <= &HDF Then
+                                str = str & FileUtility.Encode.GetString(New Byte() {code})
+                            ElseIf i = &H0 Then
                                 i = code
                             Else
-                                str = str & ChrW(code + i * 256)
+                                str = str & FileUtility.Encode.GetString(New Byte() {i, code})
                                 i = &H0
                             End If
 
@@ -121,10 +124,9 @@ Public Module Inputs
                             If i = &H0 Then
                                 str = str & Chr(code)
                             Else
-                                ' A lead byte followed by a byte of 128 or less is joined through
-                                ' Chr, which maps via the system ANSI code page, not as a UTF-16
-                                ' value.
-                                str = str & Chr(code + i * 256)
+                                ' A lead byte followed by a byte of 128 or less is decoded the same
+                                ' way.
+                                str = str & FileUtility.Encode.GetString(New Byte() {i, code})
                             End If
                             i = &H0
 
@@ -141,7 +143,7 @@ Public Module Inputs
                 _DatasRecode = _DatasRecode + 1
                 Return tmp
             Case eFILETYPE_NUM.FT_BIN
-                If _Bufs.Length - 1 <= _BufsPoint Then
+                If _Bufs.Length <= _BufsPoint Then
                     e = 1
                     Return ""
                 End If
