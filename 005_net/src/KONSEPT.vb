@@ -63,7 +63,7 @@ LOOP1:  '
         '
 LOOP_1: Rdbuff = GetRecode(cKY)   'read 1 recode from input file
         If cKY <> 0 Then
-            Convert = False               'return function with abnormal end 
+            Convert = True               'return function with normal end 
             Return Convert
         End If
         preRbuff = Rdbuff 'preserve sline
@@ -84,8 +84,14 @@ LOOP_1: Rdbuff = GetRecode(cKY)   'read 1 recode from input file
         '２つ以上の空白は出力する前にGoodで除かれている
         If sgn = "" Then
 LOOP_1A:    Rdbuff = Common.UpgradeUtility.ResourcesGetString(3099) & " " &
-                              Str(LineNo)
-            GoTo EOUT1
+                              Str(LineNo) & "<-->" & preRbuff
+            If ConvertErr = 0 Then
+                ConvertEOut.WriteLine(Common.UpgradeUtility.ResourcesGetString(1571) & INFNAME & "]  " & SetDate())
+                ConvertEOut.WriteLine(Common.UpgradeUtility.ResourcesGetString(2395) & "CONCEPT")
+                ConvertEOut.WriteLine(" ")
+            End If
+            ConvertEOut.WriteLine(Rdbuff)
+            ConvertErr += 1
         Else
             p = InStr(sgn, " ")
             If p > 0 Then
@@ -127,7 +133,7 @@ LOOP_3: Rdbuff = GetRecode(cKY)   'read 1 recode from input file
         If Rdbuff = "" Then GoTo LOOP_3
         LineNo += 1
         Rdbuff = Tabsp(Rdbuff)
-        If Rdbuff = "" Then GoTo LOOP2
+        If Rdbuff = "" Then GoTo LOOP3
         ' A closing brace ends this signal, and the next non-blank line is read as the next signal
         ' name.
         If Rdbuff = "}" Then GoTo LOOP1
@@ -158,8 +164,10 @@ LOOP_3: Rdbuff = GetRecode(cKY)   'read 1 recode from input file
         sterm = Rdbuff
         'まず信号名と参照名を出力
         sline = sgn & " " & sref & " " & sterm
-        ConvertOut.WriteLine(sline)
-        ConvertData += 1
+        If sgn <> "" Then
+            ConvertOut.WriteLine(sline)
+            ConvertData += 1
+        End If
 
         '端子に空白があればエラー
         b = InStr(sterm, " ")
@@ -218,10 +226,9 @@ CnvErr: 'エラーの場合 Byagain
         crnt = ""
         wrk = ""
         buff = ""
-        ConvertOut.WriteLine("$$NIT")
+        ConvertOut.WriteLine("$$NET")
 
-        ' i is Short, so a list of more than 32768 entries overflows and ends at ErrEnd.
-        For i As Short = 0 To data.Count - 1
+        For i As Integer = 0 To data.Count - 1
             With data(i)
                 '配列の整理(信号名→参照名の順になっていなければならない)
                 '配列内の信号でループ
@@ -260,6 +267,7 @@ ExitOut: 'データの取得がすべて終わった場合
         ' This closes the last block. With empty data, the output is only the header and this
         ' brace.
         ConvertOut.WriteLine("}")
+        PutDatas = True
         Exit Function
 ErrEnd: 'エラーの場合
         MsgBox(ErrorToString(), MsgBoxStyle.OkOnly, "エラ－")
