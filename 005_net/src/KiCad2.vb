@@ -125,7 +125,7 @@ LOOP3:          '
                 '"}"なら正常終了
                 If Left(Rdbuff, 1) = "}" Then
                     ' A closing brace ends the conversion, and no further lines are read.
-                    Convert = False
+                    Convert = True
                     Return Convert
                 End If
                 '"Net "なら次の信号、LOOP2へ
