@@ -72,6 +72,7 @@ GetMENnext0:
 GetMENnext2:
         ' $END stops the conversion, and nothing after it is read.
         If wRecode = "$END" Then
+            Convert = True
             Exit Function
         End If
 
@@ -232,11 +233,10 @@ errexit:
 
     ''' <summary>
     ''' Asks whether to write signal names, then writes $NET, one record per run of equal Sig, and
-    ''' $END. $NET and $END are written even for an empty list. Because i is Int16, more than 32768
-    ''' entries overflow.
+    ''' $END. $NET and $END are written even for an empty list.
     ''' </summary>
     Public Overrides Function PutDatas(ByVal data As System.Collections.Generic.List(Of PINLIST)) As Boolean
-        Dim i As Int16
+        Dim i As Integer
         Dim wstr, wstr2, wstr3, wstr4 As String
         Dim wbuf As String
         Dim wsig As String
@@ -275,7 +275,7 @@ errexit:
             ' A pair that would pass 70 characters ends the line with the comma continuation mark.
             ' The next line is indented by Len(wstr)+1 spaces, e.g. 4 after "VCC;", or by 5 spaces
             ' without names.
-            If Len(wstr3) + Len(wstr4) > 70 Then
+            If Len(wstr3) + Len(wstr4) > 70 And Right(wstr3, 1) <> " " And Right(wstr3, 1) <> ";" Then
                 ConvertOut.WriteLine(wstr3 & ",")
                 If wS4 <> 0 Then
                     wstr3 = Space(Len(wstr) + 1)
