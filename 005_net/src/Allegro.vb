@@ -263,7 +263,7 @@ Err_Handler:
             ' When the next pair would push the line past 70 characters, the line is ended with
             ' "," and continued after 11 spaces, which Convert reads as a continuation line. The
             ' separating space is not counted, so a line can reach 71 characters.
-            If Len(RefOld) + Len(Out_Asql) > 70 Then
+            If Len(RefOld) + Len(Out_Asql) > 70 And Right(RefOld, 1) <> " " Then
                 Call ConvertOut.WriteLine(RefOld & ",")
                 RefOld = Space(11)
             End If

@@ -267,7 +267,7 @@ ErrEND:
 
             ' Wraps before a line would pass 70 characters. The "," marks continuation, and the
             ' next line is indented 10 spaces to the entry column.
-            If Len(buf) + Len(m3) > 70 Then
+            If Len(buf) + Len(m3) > 70 And Trim(buf) <> sig And Trim(buf) <> "" Then
                 ConvertOut.WriteLine(buf & ",")
                 buf = Space(10)
             End If

@@ -268,7 +268,7 @@ Errfile:
 
             ' A line is broken before it would pass 70 characters. The continuation starts with
             ' eight spaces, so the next node gets a leading "," as Convert expects.
-            If Len(nowStr) + Len(node) > 70 Then
+            If Len(nowStr) + Len(node) > 70 And Microsoft.VisualBasic.Right(nowStr, 1) <> "[" Then
                 ConvertOut.WriteLine(nowStr)
                 nowStr = "        "
             End If

@@ -228,9 +228,8 @@ errexit:
     ''' </summary>
     Public Overrides Function PutDatas(ByVal data As System.Collections.Generic.List(Of PINLIST)) As Boolean
         ' Pairs are grouped by runs of equal Sig, so data should be ordered by signal. A signal
-        ' that recurs later gets another NET line with the same name. Because i is Int16, more
-        ' than 32768 entries overflow and end at errexit.
-        Dim i As Int16
+        ' that recurs later gets another NET line with the same name.
+        Dim i As Integer
         Dim wstr, wstr2, wstr3, wstr4 As String
         Dim wbuf As String
         Dim wsig As String
@@ -264,9 +263,9 @@ errexit:
             wstr4 = wbuf + "-" + wsig
             ' A pair that would push the line past 70 characters starts a new NET line with the
             ' same name, since this format has no continuation mark.
-            If Len(wstr3) + Len(wstr4) > 70 Then
+            If Len(wstr3) + Len(wstr4) > 70 And Right(wstr3, 1) <> " " Then
                 ConvertOut.WriteLine(wstr3)
-                wstr = "NET '" & wstr & "'"
+                wstr = "NET '" & wstr2 & "'"
                 If Len(wstr) < 13 Then
                     wstr3 = wstr & Space(13 - Len(wstr))
                 Else
