@@ -54,7 +54,7 @@ Public Class Multi
 
         On Error GoTo PUT_ERR
 
-        Dim I As Short
+        Dim I As Integer
         Dim RECORD As String
         Dim P1, P2, P3 As String
 
@@ -156,7 +156,7 @@ L_100:
         TAB2 = InStr(RECORD, " ")
 
         If TAB2 < 1 Then
-            RECORD = UpgradeUtility.ResourcesGetString(5444) & " REF= " & B_REF & Chr(13) & Str(FCOUNT)
+            RECORD = UpgradeUtility.ResourcesGetString(5444) & " REF= " & RECORD & Chr(13) & Str(FCOUNT)
             GoTo ERR_OUT
         End If
 
