@@ -65,7 +65,7 @@ Public Class Mypcb
 
         On Error GoTo PUT_ERR
 
-        Dim I As Short
+        Dim I As Integer
         Dim KETA_SAV As Short
         Dim RECORD As String
         Dim P1, P2, P3 As String
@@ -219,8 +219,8 @@ L_120:
                 ConvertErr = ConvertErr + 1
             End If
 
-            ' The next non-empty line is always parsed as pins for this signal, even if it has no
-            ' ".".
+            ' The next non-empty line other than "END*" is parsed as pins for this signal, even if
+            ' it has no ".".
             Do
                 'シーケンシャルリード
                 RECORD = Inputs.GetRecode(NRECNO)
@@ -232,6 +232,7 @@ L_120:
 
                 FCOUNT = FCOUNT + 1
                 RECORD = Tabsp(RECORD)
+                If RECORD = "END*" Then Exit Function
                 If RECORD <> "" Then Exit Do
 L_150:
             Loop
