@@ -247,7 +247,7 @@ L2:
         For i = kk To 1 Step -1
             ' Scans from the end while characters are digits. For example, "IC12" gives moji "IC"
             ' and num "12", and a name of only digits goes wholly into num.
-            If Mid(st, i, 1) > "/" And Mid(st, i, 1) < ":" Then   ' 0->9
+            If Mid(temp, i, 1) > "/" And Mid(temp, i, 1) < ":" Then   ' 0->9
                 flg = 1 : p = i
             Else
                 Exit For
@@ -526,8 +526,8 @@ L0:
 
         ' *** カラーファイルも保存 ***
 
+        s2 = DPath & ".COL"
         If Coln <> 1 Then
-            s2 = DPath & ".COL"
             FileDelete(s2)
             nn = Coln - 1
             DoReDim(TT, nn, False)
@@ -564,6 +564,7 @@ L1:
             Next i
         End If
         ReDim Preserve NetCol(Coln - 1)
+        ColEnd = Coln - 1
 
         ' Slot 0 of the colour table is a header: an empty SIG, with col holding the number of
         ' colour entries after it.
@@ -988,7 +989,7 @@ L0:
         point = 0
         If jj >= KETA Then Return sc
         For i = jj To 1 Step -1
-            If Mid(st, i, 1) > "/" And Mid(st, i, 1) < ":" Then   ' 0->9
+            If Mid(sc, i, 1) > "/" And Mid(sc, i, 1) < ":" Then   ' 0->9
                 point = 1 : num = i
             Else
                 Exit For
