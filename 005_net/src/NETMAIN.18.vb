@@ -248,11 +248,12 @@ Timer1_Err:
 		If USER_NO > 1 Then Exit Sub
 
 		' mouse_move_lock_sw guards against re-entry while a backup runs. It is set here and
-		' cleared only at the end.
+		' cleared at the end, or when an error stops the backup.
 		If mouse_move_lock_sw = 1 Then Exit Sub
 
 		System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 		mouse_move_lock_sw = 1
+		On Error GoTo AUTO_SAVE_Err
 
 		bmsg = BMSG_NO
 
@@ -390,6 +391,12 @@ Timer1_Err:
 		'********************************************
 		System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 		mouse_move_lock_sw = 0
+		Exit Sub
+
+AUTO_SAVE_Err: 
+		System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+		mouse_move_lock_sw = 0
+		Err.Raise(Err.Number, Err.Source, Err.Description)
 	End Sub
 
 	''' <summary>
@@ -512,6 +519,7 @@ Timer1_Err:
 				If ZZ <> "" And Len(ZZ) < NetDef.Npara.SigZerolen Then
 					i = NetDef.Npara.SigZerolen - Len(ZZ)
 					S2 = S1 & StrDup(i, "0") & ZZ
+					Txt5(Index).Text = S2
 				End If
 			End If
 			If (Opt3(1).Checked = True) And (NetDef.Npara.RefZeroflg = 1) Then
@@ -519,6 +527,7 @@ Timer1_Err:
 				If ZZ <> "" And Len(ZZ) < NetDef.Npara.RefZerolen Then
 					i = NetDef.Npara.RefZerolen - Len(ZZ)
 					S2 = S1 & StrDup(i, "0") & ZZ
+					Txt5(Index).Text = S2
 				End If
 			End If
 			'ADD END 12/04/03
