@@ -90,7 +90,7 @@ Partial Friend Class Netmain
                     Ww &= Common.UpgradeUtility.ResourcesGetString(3086)
                 End If
                 If Opt8(1).Checked Then
-                    Ww &= Common.UpgradeUtility.ResourcesGetString(3086)
+                    Ww &= Common.UpgradeUtility.ResourcesGetString(3806)
                 End If
                 If Opt8(2).Checked Then
                     Ww &= Common.UpgradeUtility.ResourcesGetString(5419)
@@ -710,6 +710,7 @@ KAKU_JUMP:
             ' typed, not the row count. After Next it is CC + 1, which the decrement below undoes.
             For Dcnt = 1 To CC
                 ONet(Dcnt).STYP = 0
+                SigNo = ONet(Dcnt).Sig
                 ' 2015/02/28
                 If SIG_Slcnt <> 0 Then
 
