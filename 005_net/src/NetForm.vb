@@ -253,7 +253,7 @@ err_Renamed:
 		Dim rtan As String
 		Dim ppin As String
 		Dim rpin As String
-		Dim i As Short
+		Dim i As Integer
 
 		On Error GoTo err_Renamed
 
@@ -263,7 +263,6 @@ err_Renamed:
 
 		ConvertOut.WriteLine("ネットリスト------- " + "作成日付:" + SetDate)
 
-		' i is Short, so more than 32767 entries overflow into the error handler.
 		For i = 0 To data.Count - 1
 			rsigni = Trim(pin(i).Sig)
 			rparts = Trim(pin(i).Ref)
@@ -288,7 +287,7 @@ err_Renamed:
 			ypoint = rparts + "." + rtan
 			' Lines wrap before 70 characters. The new line starts with "| ", which Convert
 			' reads as a continuation of the same signal.
-			If ((Len(rpin) + Len(ypoint)) > 70) Then
+			If ((Len(rpin) + Len(ypoint)) > 70) And Right(rpin, 1) <> " " Then
 				ConvertOut.WriteLine(rpin)
 				rpin = Space(21) + "| "
 			End If
@@ -405,7 +404,7 @@ L500:
 		End If
 		Cl = Cl + 1
 
-		If Left(out, 1) = ";" Then
+		If Left(out, 1) = ";" And out <> ";" Then
 			GoTo L500
 		End If
 		XXX = out
@@ -592,7 +591,7 @@ err_Renamed:
 		Dim rtan As String
 		Dim ppin As String
 		Dim rpin As String
-		Dim i As Short
+		Dim i As Integer
 
 		On Error GoTo err_Renamed
 
@@ -624,7 +623,7 @@ err_Renamed:
 				End If
 			End If
 			ypoint = rparts + "(" + rtan + ")"
-			If ((Len(rpin) + Len(ypoint)) > 70) Then
+			If ((Len(rpin) + Len(ypoint)) > 70) And Right(rpin, 1) <> " " Then
 				' The trailing "," makes Convert treat the next line as a continuation of this
 				' net.
 				ConvertOut.WriteLine(rpin + ",")
