@@ -169,6 +169,11 @@ Partial Friend Class Netmain
                         End If
                     Next
                 End If
+                If fnd = 1 Then
+                    S = ExistPin(lp)
+                    MojiSep(S, rnm, DTON)
+                    If rnm <> Txt Then fnd = 0
+                End If
                 Dcnt = Dcnt + 1
                 If Dcnt >= Bufend Then
                     Bufend = Bufend + Msize
@@ -383,6 +388,7 @@ Cmd20Error:
         ' Error 53 is file not found; execution continues with the next line.
         If Err.Number = 53 Then Resume Next
         If Err.Number = 32755 Then Exit Sub
+        If i <> 0 Then FileClose(i)
         MsgBox("cmd20 " & Err.Number & ": " & ErrorToString(), vbOKOnly, ResourcesGetString(1562))
 
     End Sub
