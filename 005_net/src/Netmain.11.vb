@@ -533,8 +533,9 @@ PGT_ERR0902:
             If M = MsgBoxResult.Yes Then Call DiskSave()
         End If
         FileDelete(PUT_DIR & "netinter.txt")
-        ' Unlike the other handlers, this one continues instead of ending the program.
-        Resume Next
+        ' Unlike the other handlers, this one returns instead of ending the program.
+        SYUset = True
+        Exit Function
 
     End Function
 
