@@ -177,7 +177,7 @@ Partial Friend Class Netmain
         ' Without netinter.txt there is nothing to open, so the program shows a message and ends.
         If Not GetFileExists(path) Then
             MsgBox(ResourcesGetString(1541), , ResourcesGetString(6517))
-            FileDelete(bufs)
+            FileDelete(path)
             End
         End If
 
@@ -275,7 +275,7 @@ Partial Friend Class Netmain
 
         s3 = StrConv(s3, ConvCode.UpperCase)
         fsize = InStr(1, s3, ".PCB")
-        s3 = VB.Left(s3, fsize - 1)
+        If fsize > 0 Then s3 = VB.Left(s3, fsize - 1)
         PCname2 = s3
         YNo = Len(s3)
         ' Scans back to the last folder separator so PCname keeps only the file name. "D:\W\BRD"
