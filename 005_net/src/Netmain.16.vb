@@ -199,7 +199,11 @@ Partial Friend Class Netmain
                     Bufp = Bufp - 1
                     Adisp()
                     Scrol = 0
-                    VS1.Value = ((Bufp - 1) * (VS1.Maximum - VS1.LargeChange + 1)) / (Bufend - Hcnt)
+                    If Bufp = 1 Then
+                        VS1.Value = 1
+                    Else
+                        VS1.Value = ((Bufp - 1) * (VS1.Maximum - VS1.LargeChange + 1)) / (Bufend - Hcnt)
+                    End If
                     Scrol = 1
                 End If
                 Lb4_Click(Lb4.Item(Isave), New System.EventArgs())
@@ -262,24 +266,23 @@ Partial Friend Class Netmain
                                 MojiSep(st1, st2, hst)
                                 SigKeta = Len(hst)
                                 If Npara.I_Mode(0) = 1 Then
-                                    ' Here the count goes through a Short, so a number part of
-                                    ' 32767 or more raises an overflow that ends in Err1. No
-                                    ' digit-count guard applies on this path.
-                                    a = Val(hst) + 1
-                                    st1 = st2 & Format(a, New String("0", SigKeta))
+                                    ' Here the count goes through an Integer. No digit-count
+                                    ' guard applies on this path.
+                                    K = Val(hst) + 1
+                                    st1 = st2 & Format(K, New String("0", SigKeta))
                                     If Len(st1) < 16 Then
                                         T2(Index).Text = st1
                                     Else
                                         T2(Index).Text = TNet(Psave - 1).Sig
                                     End If
                                 Else
-                                    a = Val(hst) - 1
+                                    K = Val(hst) - 1
                                     ' A count down to zero or below copies the row above unchanged
                                     ' instead.
-                                    If a <= 0 Then
+                                    If K <= 0 Then
                                         T2(Index).Text = TNet(Psave - 1).Sig
                                     Else
-                                        T2(Index).Text = st2 & Format(a, New String("0", SigKeta))
+                                        T2(Index).Text = st2 & Format(K, New String("0", SigKeta))
                                     End If
                                 End If
                                 st1 = T2(Index).Text
