@@ -282,7 +282,7 @@ Makki:
         Dim KeyCode As Short = eventArgs.KeyCode
         Dim Shift As Short = eventArgs.KeyData \ &H10000
         Dim Index As Short = T4.GetIndex(eventSender)
-        Dim ns As Short
+        Dim ns As Double
         Dim s, ss, s3 As String
         Dim temp As Integer
         Dim ch As String
@@ -360,7 +360,7 @@ Makki:
                             GoTo Func_Key_Down_Exit
                         End If
                     Else
-                        ns = CShort(Val(s3) + 1)
+                        ns = Val(s3) + 1
                         ss = s & Format(ns, New String("0"c, Len(s3)))
                     End If
 
@@ -381,7 +381,7 @@ Makki:
                         End If
                         T4(Index).Text = ss
                     Else
-                        ns = CShort(Val(s3) - 1)
+                        ns = Val(s3) - 1
                         ' A decrement that would reach 0 or below leaves the entry unchanged.
                         If ns <= 0 Then
                             Exit Sub
@@ -449,7 +449,7 @@ Func_Key_Down_Exit:
     Private Sub T4_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles T4.KeyPress
         Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
         Dim Index As Short = T4.GetIndex(eventSender)
-        Dim ns As Short
+        Dim ns As Double
         Dim s As String
         Dim ss As String
         Dim number_ss As String
@@ -502,7 +502,7 @@ Func_Key_Down_Exit:
                     ss = Trim(TNet(Psave - 1).Tan)
                     Call MojiSep(ss, s, number_ss)
                     If Npara.I_Mode(2) = 1 Then
-                        ns = CShort(Val(number_ss) + 1)
+                        ns = Val(number_ss) + 1
                         ss = s & Format(ns, New String("0"c, Len(number_ss)))
                         ' Incremented terminal values of 8 characters or more fall back to a copy
                         ' of the previous value.
@@ -512,7 +512,7 @@ Func_Key_Down_Exit:
                             T4(Index).Text = TNet(Psave - 1).Tan
                         End If
                     Else
-                        ns = CShort(Val(number_ss) - 1)
+                        ns = Val(number_ss) - 1
                         If ns <= 0 Then
                             T4(Index).Text = TNet(Psave - 1).Tan
                         Else
