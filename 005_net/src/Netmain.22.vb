@@ -83,8 +83,10 @@ Err_Renamed:
 		If Err.Number = 53 Then Resume Next
 		If Err.Number = 32755 Then Exit Sub
 		MsgBox("epalnet " & Err.Number & ": " & ErrorToString(), MsgBoxStyle.OkOnly, Common.UpgradeUtility.ResourcesGetString(1562))
-		fp.Close()
-		fp.Dispose()
+		If fp IsNot Nothing Then
+			fp.Close()
+			fp.Dispose()
+		End If
 	End Sub
 #End Region
 
@@ -628,9 +630,9 @@ NEXT_I:
 		rp.WriteLine(Sigs & ";")
 		rp.Close()
 
-		' Shell returns 0 when the report viewer could not be started. The path is passed quoted
+		' ShellOrZero returns 0 when the report viewer could not be started. The paths are passed quoted
 		' so that spaces survive.
-		If Shell(Common.PathUtility.EXE_DIR & "REPORT.exe " & STR0, 1) = 0 Then
+		If ShellOrZero(Chr(34) & Common.PathUtility.EXE_DIR & "REPORT.exe" & Chr(34) & " " & STR0, AppWinStyle.NormalFocus) = 0 Then
 			MsgBox(Common.UpgradeUtility.ResourcesGetString(2827) & STR0 & Common.UpgradeUtility.ResourcesGetString(411), MsgBoxStyle.OkOnly, Common.UpgradeUtility.ResourcesGetString(5971))
 		End If
 		Exit Sub
@@ -639,6 +641,14 @@ Err_Renamed:
 		MsgBox(Common.UpgradeUtility.ResourcesGetString(2190) & Err.Number & ": " & ErrorToString(), MsgBoxStyle.OkOnly, Common.UpgradeUtility.ResourcesGetString(1562))
 		Resume Next
 	End Sub
+
+	Private Function ShellOrZero(ByVal PathName As String, ByVal Style As AppWinStyle) As Integer
+		Try
+			Return Shell(PathName, Style)
+		Catch ex As Exception
+			Return 0
+		End Try
+	End Function
 #End Region
 
 #Region "回路表示　変更Cmd4"
