@@ -155,9 +155,9 @@ PR_EXT:
                 ii = 0 : Rcount = 0
                 Rcount = FileUtility.GetFileSize(Fnm, -1)
                 ' Rcount becomes the last record index: a 300-byte file with 100-byte records
-                ' gives 2, meaning records 0 to 2. A file no longer than one record skips the
+                ' gives 2, meaning records 0 to 2. A file shorter than one record skips the
                 ' loop, leaves ii at 0, and leads to all dictionary files being deleted below.
-                If Rcount > Len(BK_Tbl(0)) Then
+                If Rcount >= Len(BK_Tbl(0)) Then
                     Rcount = Rcount / Len(BK_Tbl(0)) - 1
                     ReDim_UTILITY.DoReDim(BK_Tbl, Rcount, False)
                     ReDim_UTILITY.DoReDim(Rbnk, Rcount, False)
@@ -273,10 +273,12 @@ L_NEXT:
         Call Wpad(impout)
         Exit Sub
 
-' Every runtime error is skipped and execution continues with the next statement. A failed write
-' or load therefore neither stops the routine nor shows a message.
+' Any runtime error shows a message, closes an open output file and stops the routine, so a failed
+' write or load changes no dictionary file and reports no success.
 Err_9:
-        Resume Next
+        Call MsgBox(ResourcesGetString(1004) & CStr(Err.Number) & " " & ErrorToString(), , ResourcesGetString(1562))
+        If Not OFile Is Nothing Then OFile.Dispose()
+        Exit Sub
     End Sub
 
     Private Sub _SSCommand1_0_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _SSCommand1_0.Click
