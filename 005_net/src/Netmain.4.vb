@@ -56,7 +56,9 @@ Partial Friend Class Netmain
             pwk = GetRecode(ErrorNo)
             If ErrorNo Then
                 MsgBox(ResourcesGetString(2347), MsgBoxStyle.OkOnly, ResourcesGetString(1562))
-                Return Nothing
+                Ferr.Close()
+                Ferr.Dispose()
+                Return True
             End If
             CHR1 = pwk
             ' RecordNo is counted before blank lines are skipped, so report numbers match file
@@ -87,9 +89,9 @@ Partial Friend Class Netmain
                 '★書換時に1recが短くなっている場合
                 BKcntt = 0
                 BKcntt = GetFileSize(fnam, -1)
-                If BKcntt > Len(BK_Tbl(0)) Then
+                If BKcntt >= Len(BK_Tbl(0)) Then
                     ' Turns the file size into the last record index: 5 records of 40 bytes give
-                    ' 200 / 40 - 1 = 4. A file no larger than one record loads nothing, so ErrCnt2
+                    ' 200 / 40 - 1 = 4. A file smaller than one record loads nothing, so ErrCnt2
                     ' stays 0.
                     BKcntt = (BKcntt / Len(BK_Tbl(0))) - 1
                     ReDim_UTILITY.DoReDim(BK_Tbl, BKcntt, False)
