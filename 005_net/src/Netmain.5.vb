@@ -382,7 +382,7 @@ Next_he:
 				MoRef = ""
 			End If
 			If Strings.Right(MoRef, 1) = "@" Then
-				MoRef = Strings.Left(MoRef, Len(MoRef) - 1)
+				GoTo NEXT_C
 			End If
 			Ln = InStr(1, MoRef, "@")
 			If Ln > 0 Then
@@ -571,6 +571,10 @@ ERR_Renamed:
 		Cursor.Current = System.Windows.Forms.Cursors.Default
 		F10.Close()
 		F10.Dispose()
+		If FP10 IsNot Nothing Then
+			FP10.Close()
+			FP10.Dispose()
+		End If
 		MsgBox("change " & Err.Number & ": " & ErrorToString(), , "ERROR")
 	End Function
 End Class
