@@ -140,7 +140,6 @@ L11:
         Exit Function
 L10:
         MsgBox("ALLset : " & Err.Number & ": " & ErrorToString(), MsgBoxStyle.OKOnly, UpgradeUtility.ResourcesGetString(1562))
-        Resume Next
         If Hflg <> 0 Then
             If MsgBox(UpgradeUtility.ResourcesGetString(2116), MsgBoxStyle.YesNo, UpgradeUtility.ResourcesGetString(5359)) = MsgBoxResult.Yes Then
                 DiskSave()
@@ -362,9 +361,11 @@ L13:
             End If
         Next 
         Cnt = Cnt - 1
-        ' Fewer than two complete rows leave nothing to compare, so 0 is returned.
+        ' Fewer than two complete rows leave nothing to compare, so 0 is returned unless the first
+        ' loop found errors, which are then reported.
         If Cnt < 2 Then
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+            If Eflg <> 0 Then GoTo L8
             F1.Enabled = True
             F2.Enabled = True
             F11.Enabled = True
@@ -446,6 +447,7 @@ while226:
             Ertxt.Text = Ertxt.Text & UpgradeUtility.ResourcesGetString(3778) & TNet(i).Sig & vbTab & TNet(i).Ref & vbTab & TNet(i).Tan & vbCrLf
             Eflg = 1
         End If
+L8:
         F1.Enabled = True
         F2.Enabled = True
         F11.Enabled = True
@@ -535,6 +537,6 @@ L9:
         End If
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
         MsgBox("DTchck " & Err.Number & ": " & ErrorToString(), MsgBoxStyle.OKOnly, UpgradeUtility.ResourcesGetString(1562))
-        DTchck = False
+        DTchck = True
     End Function
 End Class
