@@ -90,7 +90,7 @@ SKIPa:              rec = Trim(NetDef.ONet(i).Sig)
                     End If
                 Next 
                 
-                Call NetDef.AddNetColor(col, s)
+                Call NetDef.AddNetColor(col, rec)
             End If
 SKIP_GRP: 
         Next 
@@ -602,7 +602,7 @@ SKIP_pinCK02:
 			Exit Sub
 		End If
 		
-        For i = 1 To NetDef.Dcnt
+        For i = 1 To Tend
             If i <> Psave Then
                 If rec = Trim(NetDef.TNet(i).Sig) Then
                     m = NetDef.Ptbl(Psave)
