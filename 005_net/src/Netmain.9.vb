@@ -90,6 +90,7 @@ L9:
         ' Every line before %PARAM1 overwrites Txt2(1), so only the last one is kept.
         Do While flgg = 0
             St = Fs.ReadLine
+            If St Is Nothing Then GoTo L11
             If Microsoft.VisualBasic.Left(St, 7) <> "%PARAM1" Then '' 2016/05/10
                 Txt2(1).Text = St
             Else
@@ -169,9 +170,9 @@ L9:
         If St = "3" Then Opt8(2).Checked = True
         For i = 0 To 999
             St = Fs.ReadLine
-            ' ReadLine gives Nothing at end of file, and VB's = treats Nothing and "" as equal, so
-            ' both a missing %END and a blank line reject the whole file.
-            If St = vbNullString Then GoTo L11
+            ' ReadLine gives Nothing at end of file, so a missing %END rejects the whole file while
+            ' a blank line is skipped.
+            If St Is Nothing Then GoTo L11
             If St = "" Then GoTo L15
             If Trim(St) = "%END" Then Exit For ' 条件を式に置換
             ' The split is at the first space, so the old name cannot contain a space while the
@@ -551,6 +552,7 @@ LP:
                                     GoTo L17
                                 End If
                                 j = Val(st)
+                                st = CStr(j)
                                 '                           数字判定
                                 If j < 1 Or j > 250 Then '
                                     If j = 999 Then
