@@ -8,7 +8,7 @@ Public Class ORCADPCB2
         Dim Tan As String
         Dim Ref As String
         Dim Fcd As Short
-        Dim Pos As Short
+        Dim Pos As Integer
         Dim Name As String
         Dim Buf2 As String
         Dim Lineno As Integer
@@ -70,6 +70,7 @@ Nextline3:  '----- Detect Parts reference  ----------
 
 
         ' Header fields in order: first field (dropped), BOM-ID, reference, value.
+        PartRef = ""
         Buf2 = Trim(Right(Buf2, Len(Buf2) - 1))   ' Target
         Pos = InStr(Buf2, " ")
         If Pos < 1 Then GoTo ErrSyntax
@@ -83,8 +84,8 @@ Nextline3:  '----- Detect Parts reference  ----------
 
         Pos = InStr(Buf2, " ")  ' reference
         If Pos < 1 Then
-            ' When nothing follows the reference field, the BOM-ID field (Name) becomes PartRef.
-            PartRef = Name
+            ' When nothing follows the reference field, the remaining text is the reference.
+            PartRef = Buf2
         Else
             PartRef = Trim(Left(Buf2, Pos - 1))
         End If
@@ -94,7 +95,7 @@ Nextline3:  '----- Detect Parts reference  ----------
         If PartRef = "(K)" Then     ' orcad/pcb2 keep out area
             Buf2 = Trim(Right(Buf2, Len(Buf2) - Pos))
             Pos = InStr(Buf2, " ")  ' BOM-ID
-            If Pos < 1 Then GoTo ErrSyntax
+            If Pos < 1 Then PartRef = "" : GoTo ErrSyntax
             PartRef = Trim(Left(Buf2, Pos - 1))
             ' The log heading is written once, before the first entry, while ConvertErr is still
             ' 0.
@@ -145,7 +146,7 @@ Nextline1:  '----  Detect pin and signal   ------
         ' Ref here holds the signal name, the text after the pin number, not the part reference.
         Ref = Trim(Right(Buf2, Len(Buf2) - Pos))
         ' if signal name is '?' ----> next
-        If Ref = "?" Then GoTo Nextline1
+        If Ref = "?" Or PartRef = "" Then GoTo Nextline1
 
         ' A signal containing a space is still added and counted, then logged.
         DATA.Add(New PINLIST(Ref, PartRef, Tan))
@@ -206,7 +207,7 @@ ConvErr:
         Dim Name As String
         Dim LastName As String
         Dim Buffer As String
-        Dim i As Short
+        Dim i As Integer
         On Error GoTo RecErr
 
         ' The grouping below needs entries with the same Ref to be adjacent; a new part header
