@@ -85,7 +85,10 @@ LOOP_SIG:
             st = InStr(Tmp, " ")
             ' The header needs a space after the keyword, and at least 6 characters, as in "*Sig
             ' X".
-            If st < 1 OrElse Len(Tmp) < 6 Then GoTo Err_Format
+            If st < 1 OrElse Len(Tmp) < 6 Then
+                Tsp1 = ""
+                GoTo Err_Format
+            End If
 
 
             ' The signal name is everything after the first space, trimmed, so "*Sig  VCC" gives
@@ -127,6 +130,9 @@ LOOP_2:
                 Exit Do
             End If
         Loop
+
+        ' Pin lines under a header that was rejected are dropped.
+        If Tsp1 = "" Then GoTo LOOP_1
 
         ' Each space-separated token is split at its first dot into a reference and a pin.
         Do
@@ -239,7 +245,7 @@ Err_:
     ''' </summary>
     Public Overrides Function PutDatas(ByVal data As List(Of Common.PINLIST)) As Boolean
         Dim tRef, tsig, oldsig, tmp, TmpRec, tTan As String
-        Dim DCount, Line As Short
+        Dim DCount As Short, Line As Integer
         On Error GoTo Err_
 
         DCount = 0
