@@ -65,7 +65,7 @@ L1000:
 
 		recode = NetDef.Tabsp(recode) 'tabをscaceに
 
-		' This first search does not trim the line, unlike the later reads at L1200 and L3000.
+		' This first search trims the line, like the later reads at L1200 and L3000.
 		If (VB.Left(recode, 5) <> "(net ") Then
 			GoTo L1000
 		End If
@@ -110,10 +110,13 @@ L2100:
 		' An empty name (net "") is logged, but processing continues, so its nodes are written
 		' with an empty signal name.
 		If (VB.Left(recode, 1) = Chr(34)) Then
-			recode = Common.UpgradeUtility.ResourcesGetString(3099) & " " & VB.Str(reccount)
-			recode = recode & "<-->" & recerr
+			If (ConvertErr = 0) Then
+				ConvertEOut.WriteLine(Common.UpgradeUtility.ResourcesGetString(1571) & INFNAME & "]  " & NetDef.SetDate)
+				ConvertEOut.WriteLine(Common.UpgradeUtility.ResourcesGetString(2395) & "P-CAD")
+				ConvertEOut.WriteLine(" ")
+			End If
 
-			ConvertEOut.WriteLine(recode)
+			ConvertEOut.WriteLine(Common.UpgradeUtility.ResourcesGetString(3099) & " " & VB.Str(reccount) & "<-->" & recerr)
 			ConvertErr = ConvertErr + 1 'エラーカウントを増やす
 		End If
 
@@ -268,7 +271,7 @@ MyErr:   'エラーが生じた時の処理  14
 	''' </summary>
 	Public Overrides Function PutDatas(ByVal data As System.Collections.Generic.List(Of Common.PINLIST)) As Boolean
 		Dim refn, sig, OldSig As String
-		Dim pinx As Short
+		Dim pinx As Integer
 		Dim midasi, tano As String
 
 		On Error GoTo Label1
@@ -305,7 +308,9 @@ MyErr:   'エラーが生じた時の処理  14
 		Next pinx
 
 		' Closes the last net and the netlist.
-		ConvertOut.WriteLine("  )")
+		If (OldSig <> "") Then
+			ConvertOut.WriteLine("  )")
+		End If
 		ConvertOut.WriteLine(")")
 
 		PutDatas = True

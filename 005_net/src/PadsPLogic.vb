@@ -255,7 +255,7 @@ MyErr:   'エラーが生じた時の処理  14
 	Public Overrides Function PutDatas(ByVal data As System.Collections.Generic.List(Of Common.PINLIST)) As Boolean
 
 		Dim prec, OldSig, sig As String
-		Dim pinx, pine As Short
+		Dim pinx, pine As Integer
 		Dim pin As Short
 		Dim parno As Short
 		Dim midasi, refn, tano, pinrec As String

@@ -145,9 +145,8 @@ Err_Renamed:
     Public Overrides Function PutDatas(ByVal data As System.Collections.Generic.List(Of Common.PINLIST)) As Boolean
         On Error GoTo Err_Renamed
         Dim c, n, m, mref As String
-        Dim i As Short
+        Dim i As Integer
         c = ""
-        ' i is Short, so more than 32767 entries overflows into the handler.
         For i = 0 To data.Count - 1 Step 1
             m = Trim(data(i).Sig) & " /M"
             n = Trim(data(i).Ref)

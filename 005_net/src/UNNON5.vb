@@ -148,7 +148,7 @@ ERROR_PROC:
   ''' </summary>
   Public Overrides Function PutDatas(ByVal data As System.Collections.Generic.List(Of Common.PINLIST)) As Boolean
     On Error GoTo LocalErr
-    Dim k As Short
+    Dim k As Integer
 
     Dim netname As String = ""
     Dim FINE As String = ""
@@ -158,7 +158,6 @@ ERROR_PROC:
     ConvertOut.WriteLine("*PCBoards Netlist Version 8.0: Format 1.0")
     ConvertOut.WriteLine("*timestamp: netlist 1355933349")
 
-    ' k is Short, so more than 32768 entries overflow and end in LocalErr.
     For k = 0 To data.Count - 1
       SIGN = Trim(data(k).Sig)
       REFR = Trim(data(k).Ref)

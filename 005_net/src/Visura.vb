@@ -180,7 +180,7 @@ err_:
 	Public Overrides Function PutDatas(ByVal data As List(Of PINLIST)) As Boolean
 		On Error GoTo err_
 
-		Dim i As Short
+		Dim i As Integer
 		Dim SIGNAME, REFNAME, PINNAME As String
 		Dim n As Short
 		Dim ssn, rfn, pnn, w As String
