@@ -68,7 +68,7 @@ AddLoop2:
         If Left(Recs, 5) = "*END*" Or _
            Left(Recs, 5) = "*End*" Or _
            Left(Recs, 5) = "*end*" Or _
-           Left(Recs, 6) = "*MISC*" Then Convert = False : Exit Function
+           Left(Recs, 6) = "*MISC*" Then Convert = True : Exit Function
         '
         ' Signalの判断
         If Left(Recs, 8) = "*SIGNAL*" Then
@@ -176,7 +176,7 @@ ErrorHandler:
         Else
             sf = ""
         End If
-        Dim i As Short
+        Dim i As Integer
         Dim Ref As String
 
         ' 変数の定義
