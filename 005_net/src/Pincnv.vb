@@ -138,7 +138,7 @@ ERROR_PINCNV_Load:
                             Hflg = 1 : cnt = cnt + 1
                         End If
                     Else
-                        If s = g Then
+                        If s = g And Len(st) <= 30 Then
                             NetDef.pin(i).SigChange(st)
                             Hflg = 1 : cnt = cnt + 1
                         End If
@@ -157,7 +157,7 @@ ERROR_PINCNV_Load:
                             Hflg = 1 : cnt = cnt + 1
                         End If
                     Else
-                        If s = g Then
+                        If s = g And Len(st) <= 15 Then
                             NetDef.pin(i).RefChange(st)
                             Hflg = 1 : cnt = cnt + 1
                         End If
@@ -176,7 +176,7 @@ ERROR_PINCNV_Load:
                             Hflg = 1 : cnt = cnt + 1
                         End If
                     Else
-                        If s = g Then
+                        If s = g And Len(st) <= 7 Then
                             NetDef.pin(i).TanChange(st)
                             Hflg = 1 : cnt = cnt + 1
                         End If
