@@ -220,13 +220,22 @@ _CONTINUE_NX:
 		System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 		Exit Sub
 LOADERR: 
-		' On error 53 (file not found) and on any other error, execution continues at the next
-		' statement.
+		' On error 53 (file not found) execution continues at the next statement; any other
+		' error ends the load.
 		If Err.Number = 53 Then
 			Resume Next
 		End If
+		System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 		MsgBox(ErrorToString(), MsgBoxStyle.OkOnly, ResourcesGetString(3145))
-		Resume Next
+		If Not sw Is Nothing Then
+			sw.Close()
+			sw.Dispose()
+		End If
+		If Not esw Is Nothing Then
+			esw.Close()
+			esw.Dispose()
+		End If
+		Exit Sub
 
 	End Sub
 	
@@ -265,6 +274,7 @@ LOADERR:
 		FileUtility.FileDelete(CMDNM)
 
 		sw = New System.IO.StreamWriter(rcd)
+		opened = 1
 
 		sw.WriteLine(ResourcesGetString(1168) & NetDef.SetDate())
 
