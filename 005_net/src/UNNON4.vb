@@ -154,6 +154,11 @@ S2:
       If netname = "" Then
         wrrec = Common.UpgradeUtility.ResourcesGetString(3099) + " " + Str(ist)
         wrrec = wrrec & "<-->" & saverec
+        If ConvertErr = 0 Then
+          ConvertEOut.WriteLine(Common.UpgradeUtility.ResourcesGetString(1571) & INFNAME & "]  " & SetDate())
+          ConvertEOut.WriteLine(Common.UpgradeUtility.ResourcesGetString(2395) & "UNKNOW 4")
+          ConvertEOut.WriteLine(" ")
+        End If
         ConvertEOut.WriteLine(wrrec)
         ConvertErr = ConvertErr + 1
         GoTo S1
