@@ -59,7 +59,7 @@ Public Class Unknow11
                 sSig = sRef + "-" + sTmp
                 ' A line is written once the next "ref-pin" would take it past 70 characters, and
                 ' the following pairs continue after the sTest prefix.
-                If (Len(sOut) + Len(sSig) > 70) Then
+                If (Len(sOut) + Len(sSig) > 70) And (Right(sOut, 1) <> ",") Then
                     ConvertOut.WriteLine(sOut)
                     sOut = sTest
                 End If
@@ -156,7 +156,7 @@ NxtRec:
 
         ' A signal name with a space drops the whole line.
         If (InStr(sSig, " ") > 0) Then
-            sTmp = Common.UpgradeUtility.ResourcesGetString(8474) + " " + Str(nRt) + "<-->" + sDList 'お名前が変です。
+            sTmp = Common.UpgradeUtility.ResourcesGetString(8474) + " " + Str(nRt) 'お名前が変です。
             GoTo ErrRet
         End If
 
@@ -212,13 +212,13 @@ OneLoop:
         ' The record is already written when a reference with a space is found. It stays in the
         ' output while the error is logged and the rest of the line is dropped.
         If (InStr(sRef, " ") > 0) Then
-            sTmp = Common.UpgradeUtility.ResourcesGetString(8475) & " " & Str(nRt) & "<-->" & sDList 'なまえーでエラー
+            sTmp = Common.UpgradeUtility.ResourcesGetString(8475) & " " & Str(nRt) 'なまえーでエラー
             sTmp = sTmp & vbCr & " REF= " & sRef
             GoTo ErrRet
         End If
 
         If (InStr(sPin, " ") > 0) Then
-            sTmp = Common.UpgradeUtility.ResourcesGetString(8476) & " " & Str(nRt) & "<-->" & sDList
+            sTmp = Common.UpgradeUtility.ResourcesGetString(8476) & " " & Str(nRt)
             sTmp = sTmp & vbCr & " REF = " & sRef & " PIN = (" & sPin & ")"
             GoTo ErrRet
         End If
