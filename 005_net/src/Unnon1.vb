@@ -89,6 +89,11 @@ NxtRepart:
             ConvertData = ConvertData + 1
             If (sRem = "") Then
                 sTmp = Common.UpgradeUtility.ResourcesGetString(3099) + " " + Str(nRec) + "<-->" + pPR
+                If (ConvertErr = 0) Then
+                    ConvertEOut.WriteLine(Common.UpgradeUtility.ResourcesGetString(1571) + INFNAME + "]  " + SetDate())
+                    ConvertEOut.WriteLine(Common.UpgradeUtility.ResourcesGetString(2395) + "UNKNOW 1")
+                    ConvertEOut.WriteLine(" ")
+                End If
                 ConvertEOut.WriteLine(sTmp)
                 ConvertErr = ConvertErr + 1
                 GoTo Cnt
@@ -143,7 +148,7 @@ Err_:        'Error Catch
         Dim sRef As String
         Dim sPin As String
         Dim sTmp As String
-        Dim nRec As Short
+        Dim nRec As Integer
         sSig = ""
         sData = ""
         ConvertOut.WriteLine(".PCB")
