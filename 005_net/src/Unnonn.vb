@@ -96,10 +96,10 @@ Line2:
             If (ar(6) = "COM1") Then
                 f = "COM1"
             Else
-                ' Rows other than COM1 each get a new name from ss, which starts at 0. All COM1
+                ' Rows other than COM1 each get a new name from ss, so names start at S1. All COM1
                 ' rows share the name COM1.
-                f = "S" & Trim(Str(ss))
                 ss = ss + 1
+                f = "S" & Trim(Str(ss))
             End If
             p1 = Trim(ar(1))
             p2 = Trim(ar(2))
@@ -290,6 +290,7 @@ Line1:
                 ff = VB.InStr(buf, ",")
                 buf = Trim(VB.Right(buf, Len(buf) - ff))
             End If
+            If VB.InStr(bu(i), "_") < 2 Then GoTo SErr
             i = i + 1
         Loop Until i > 16
 
@@ -314,8 +315,8 @@ Line1:
 
             buf = bu(i)
             ff = VB.InStr(buf, "_")
-            ' The J-side line for this group has already been written and counted, so an error
-            ' here leaves a half-written net in the output.
+            ' The underscore of every group is checked while the line is parsed, so this test
+            ' does not fire here.
             If ff < 2 Then GoTo SErr
 
             p1 = Trim(VB.Left(buf, ff - 1))
