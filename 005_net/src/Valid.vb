@@ -66,7 +66,7 @@ L1:
 		' messages give this count rather than the physical line number.
 		total = total + 1
 		baktext = net.NetDef.Tabsp(baktext)
-		If baktext = "" Then GoTo L2
+		If baktext = "" Then GoTo L1
 		If VB.Left(baktext, 18) <> "FILE_TYPE=NETLIST;" Then GoTo L1
 L2: 
 		baktext = Inputs.GetRecode(ret)
@@ -177,7 +177,7 @@ abend:
     ''' </summary>
     Public Overrides Function PutDatas(ByVal data As List(Of PINLIST)) As Boolean
         On Error GoTo abend
-        Dim dc As Short
+        Dim dc As Integer
         Dim s As String
         Dim r As String
         Dim b As String
