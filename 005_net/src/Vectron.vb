@@ -128,6 +128,7 @@ err_3:
         End If
         ConvertEOut.WriteLine(backtext)
         ConvertErr = ConvertErr + 1
+        reccom = 0
         ' An error drops the rest of the line, but pins already written from it stay in
         ' ConvertOut.
         GoTo L1
@@ -169,7 +170,7 @@ abend:
         On Error GoTo abend
         Dim buf As String = ""
         Dim line As String = ""
-        Dim dc As Short
+        Dim dc As Integer
 
         Dim sig As String
         Dim ref As String
@@ -199,7 +200,7 @@ abend:
             l = ref & " " & term
             ' With a 66-character line, adding "R12 3" (5 characters) would reach 71. The line is
             ' then closed with " C" and a 10-space continuation line starts.
-            If Len(line) + Len(l) > 70 Then
+            If Len(line) + Len(l) > 70 And Right(line, 1) <> " " Then
                 ConvertOut.WriteLine(line & " C")
                 line = New String(" ", 10)
             End If
