@@ -166,8 +166,8 @@ NEXT_LABEL:
 			' In this phase a nonzero code ends the read without a message, unlike during the
 			' header scan.
 			If Pcode <> 0 Then
-				'読込みエラ－ *************
-				Convert = False
+				'読込み終了 *************
+				Convert = True
 				Exit Function
 			End If
 			rs = s
@@ -200,7 +200,7 @@ err_:
 	Public Overrides Function PutDatas(ByVal data As List(Of PINLIST)) As Boolean
 		On Error GoTo err_
 
-		Dim i As Short
+		Dim i As Integer
 		Dim sig, ref, pn As String
 		Dim cnt As Object = 1
 		Dim nn, wstr, w As String
