@@ -84,7 +84,7 @@ NETLINE:
         lstr = NetDef.Tabsp(lstr)
         If lstr = "" Then GoTo NEXTREC
         ' A repeated $NETS line is skipped rather than parsed.
-        If Right(lstr, 5) = "NETS" Then GoTo NEXTREC
+        If Right(lstr, 5) = "$NETS" Then GoTo NEXTREC
 
         ' A trailing comma means the next line continues the same signal.
         If Right(lstr, 1) = "," Then
@@ -293,8 +293,8 @@ err_Renamed:
         '-------------------例 WORK VIEW$netlist　ここまで---------------
 
         Dim SGNS, PINS, FSIG, REFS, NPINS As String
-        ' PIN is Short, so more than 32767 entries overflow into ERR_Renamed.
-        Dim PIN As Short
+        ' PIN is the index into the pin list.
+        Dim PIN As Integer
         On Error GoTo ERR_Renamed
         SGNS = ""
         PINS = ""
