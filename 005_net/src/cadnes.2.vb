@@ -137,8 +137,8 @@ NEXTRCD:
         pin.Clear()
         Exit Sub
 SORTSTART:
-        Dim Cnt As Short
-        Dim TU, TC, TE As Short
+        Dim Cnt As Integer
+        Dim TU, TC, TE As Integer
         Dim IPINW As PINLIST
         Dim Refx, Refy As String
         ' With zero or one pin there is nothing to sort, and the file is left unchanged.
@@ -146,13 +146,11 @@ SORTSTART:
             Cursor.Current = Cursors.Default
             Exit Sub
         End If
-        ' Cnt, TC, TU and TE are Short, so more than 32767 pins overflows here. Control then goes
-        ' to ErrEND, which clears the list and shows the error number.
-        Cnt = CShort(pin.Count)
+        Cnt = pin.Count
         Do
             ' Comb sort with shrink factor 1.3; for 100 pins the gaps run 76, 58, 44, 33, 25, …
             ' down to 1. The gap is then held at 1 until a pass makes no swap.
-            Cnt = CShort(Int(Cnt / 1.3))
+            Cnt = CInt(Int(Cnt / 1.3))
             If Cnt < 1 Then Cnt = 1
             TE = 0
             For TC = 0 To pin.Count - Cnt - 1
@@ -185,8 +183,9 @@ SORTSTART:
             Next TC
         Loop Until TE = 0 And Cnt = 1
         Dim FP As System.IO.StreamWriter
-        ' Overwrites the input file with the sorted records, one "signal part pin" line each.
+        ' Overwrites the input file with the header record, then the sorted records, one "signal part pin" line each.
         FP = New System.IO.StreamWriter(Fnm)
+        FP.WriteLine(rcd)
         For TC = 0 To pin.Count - 1
             FP.WriteLine(Trim(pin.Item(TC).Sig) + " " + Trim(pin.Item(TC).Ref) + " " + Trim(pin.Item(TC).Tan))
         Next TC
