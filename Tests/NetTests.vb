@@ -371,7 +371,8 @@ Public Class NetTests
         Assert.Equal({dir}, Folders)
     End Sub
 
-    ''' <summary>The line-end job (cadnes' Fl menu) proposes the input's name with .NET in NET_DIR.</summary>
+    ''' <summary>The line-end job (cadnes' Fl menu) proposes the input's name with .NET in NET_DIR and
+    ''' writes the input's lines there, the last one too when no line end follows it.</summary>
     <Fact>
     Public Sub LineEndJobProposesTheInputsNameInTheNetFolder()
         File.Delete(Common.PathUtility.NET_DIR & "00.NET")
@@ -380,6 +381,9 @@ Public Class NetTests
             f.Show()
             f._Lftocrfr_0.PerformClick()
             Assert.Equal(Common.PathUtility.NET_DIR & "00.NET", f._Label1_1.Text)
+            f._Label1_0.Text = DataFile(4)
+            f._d_0.PerformClick()
         End Using
+        Assert.Equal(File.ReadAllLines(DataFile(4)), File.ReadAllLines(Common.PathUtility.NET_DIR & "00.NET"))
     End Sub
 End Class

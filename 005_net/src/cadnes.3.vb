@@ -191,8 +191,9 @@ ErrorLine2:
             MenuUnlock()
             System.Windows.Forms.Cursor.Current = Cursors.Default
             MsgBox(ResourcesGetString(878), MsgBoxStyle.OkOnly, ResourcesGetString(1562))
-            ' Resume Next continues with the statement after the one that failed.
-            Resume Next
+            ' Any open work file is released and the procedure ends here.
+            CloseWriter(wdr)
+            Exit Sub
         End If
 
     End Sub
@@ -234,10 +235,10 @@ ErrorLine2:
             ' Reads the input one character at a time; each record ends at a CR or LF, and only
             ' tabs and characters from space upward are kept, so other control characters are
             ' dropped.
-            Do Until GetIndex() = GetLength
+            Do Until GetIndex() > GetLength
                 Fnminp = ""
 
-                Do Until GetIndex() = GetLength
+                Do Until GetIndex() > GetLength
                     s1 = GetRecode(j)
 
                     If s1 = vbCr Or s1 = vbLf Then Exit Do
@@ -302,12 +303,21 @@ EndDo1:
 ErrorLine:
         System.Windows.Forms.Cursor.Current = Cursors.Default
         MsgBox(ResourcesGetString(2576) & CStr(Err.Number) & " " & ErrorToString(), MsgBoxStyle.OkOnly, ResourcesGetString(1562))
+        CloseWriter(ifp)
 
         MenuUnlock()
 
         F3D12.Visible = False
 
     End Sub
+    Private Sub CloseWriter(ByVal w As StreamWriter)
+        If w Is Nothing Then Exit Sub
+        Try
+            w.Close()
+        Catch ex As IOException
+        End Try
+    End Sub
+
     Private Sub _d_1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _d_1.Click
 		
 		MenuUnlock()
