@@ -202,6 +202,8 @@ Public Module Display
             If Path.PointCount <> 0 Then Graphics.DrawPath(Pen, Path)
 
         Next
+        Path.Dispose()
+        Pen.Dispose()
     End Sub
 
     Public Sub DisplayMini(ByRef mainGraphics As PanelGraphics, ByRef wkPub() As PUB)
@@ -434,6 +436,7 @@ Public Module Display
     Public Sub PrintAll(ByRef Printer As Graphics, ByRef wkPUB() As PUB)
 
         Dim prm As DspAll
+        Dim printerHDC As IntPtr = IntPtr.Zero
 
         Try
             wkPUB(0).toDspAll(prm)
@@ -443,13 +446,15 @@ Public Module Display
             If WW(0).R(22) = 1 Then
                 ' The printer HDC is taken as an argument and released right after the call
                 ' returns.
-                DataSetLibrary.DataSet.Instance.CppFacade.CppDispTfdata(Printer.GetHdc, IntPtr.Zero, prm)
+                printerHDC = Printer.GetHdc
+                DataSetLibrary.DataSet.Instance.CppFacade.CppDispTfdata(printerHDC, IntPtr.Zero, prm)
+                printerHDC = IntPtr.Zero
                 Printer.ReleaseHdc()
             Else
                 DataSetLibrary.DataSet.Instance.CppFacade.CppDispTfdata(IntPtr.Zero, IntPtr.Zero, prm)
             End If
         Catch ex As Exception
-            Printer.ReleaseHdc()
+            If printerHDC <> IntPtr.Zero Then Printer.ReleaseHdc()
         End Try
 
     End Sub
