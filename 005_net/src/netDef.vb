@@ -428,6 +428,7 @@ Public Class Unnon9
 
         Dim wstr As String
         Dim siglin, refin, pnin As String
+        Dim rest As String = ""
         Dim si As Integer
         Dim sgn As String
 
@@ -606,6 +607,7 @@ Get14:
         End If
         GoTo Get13
 Get16:
+        rest = lin
         lin = UpgradeUtility.ResourcesGetString(11118) & " " & Str(cnt)
         lin = lin & "<-->" & LinSv
 
@@ -617,7 +619,12 @@ Get15:
         End If
         ConvertEOut.WriteLine(lin)
         ConvertErr += 1
-        GoTo Get12
+        If rest <> "" Then
+            lin = rest
+            rest = ""
+            GoTo Get14
+        End If
+        GoTo Get13
 
 Just:
 
