@@ -306,6 +306,7 @@ Public Class NetTests
         NetDef.INFNAME = DataFile(1)
         NetDef.tp = 0
         Folders.Clear()
+        Shown.Clear()
         Answers.Enqueue(DataFile(0)) : Answers.Enqueue(Nothing)
         Using f As New tyukan
             f.Show()
@@ -317,6 +318,7 @@ Public Class NetTests
         End Using
         Assert.Equal(Path.GetDirectoryName(DataFile(0)) & Path.DirectorySeparatorChar, Folders(0))
         Assert.Equal({"S0001 IC1 7", "S0001 R2 2", "VCC U6 4", "VCC R1 2", "VCC R2 1"}, File.ReadAllLines(outFile).Skip(1).ToArray())
+        Assert.Empty(Shown)
     End Sub
 
     ''' <summary>
