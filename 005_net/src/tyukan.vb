@@ -30,6 +30,7 @@ Partial Friend Class tyukan
 		'入力ファイルチェック
 		If Not(GetFileExists(NetDef.INFNAME)) Then
             MsgBox(ResourcesGetString(2345), MsgBoxStyle.OKOnly, ResourcesGetString(1588)) '※ｴﾗｰ
+			Ecnt = 1
 			Exit Sub
 		End If
 		
@@ -232,7 +233,7 @@ LoadCmdHandler:
 
             ' The output name must differ from the input. The dialog repeats until it does, or
             ' until it is cancelled.
-            If NetDef.Fnm = NetDef.Outnm Then
+            If UCase(NetDef.Fnm) = UCase(NetDef.Outnm) Then
                 MsgBox(ResourcesGetString(3231), MsgBoxStyle.OKOnly, ResourcesGetString(5971))
             Else
                 Exit Do
