@@ -128,22 +128,18 @@ Module CLP_GLOBAL
         ' Japanese systems keep the designed font.
         If LCID = 1028 Then
             'should be the iDefaultCodePage
-            obj.Charset = CHINESEBIG5_CHARSET
-            obj.Name = "新細明體"
+            obj = NewCharsetFont(obj, "新細明體", CHINESEBIG5_CHARSET)
         ElseIf LCID = 1041 Then
             Exit Sub
         ElseIf LCID = 1042 Then
             'should be the iDefaultCodePage
-            obj.Charset = HANGEUL_CHARSET
-            obj.Name = "굴림"
+            obj = NewCharsetFont(obj, "굴림", HANGEUL_CHARSET)
         ElseIf LCID = 2052 Then
             'should be the iDefaultCodePage
-            obj.Charset = CHINESESIMPLIFIED_CHARSET
-            obj.Name = "宋体"
+            obj = NewCharsetFont(obj, "宋体", CHINESESIMPLIFIED_CHARSET)
         Else
             'should be the iDefaultCodePage
-            obj.Charset = DEFAULT_CHARSET
-            obj.Name = ""
+            obj = NewCharsetFont(obj, "", DEFAULT_CHARSET)
         End If
         Exit Sub
 
@@ -153,6 +149,10 @@ Err_SetProperFont:
             .Number = .Number
         End With
     End Sub
+
+    Private Function NewCharsetFont(ByVal obj As Object, ByVal name As String, ByVal charset As Short) As Object
+        Return New System.Drawing.Font(name, CSng(obj.Size), CType(obj.Style, System.Drawing.FontStyle), CType(obj.Unit, System.Drawing.GraphicsUnit), CByte(charset))
+    End Function
 
     '全てのコントロールにSetProperFont実行するSub
     Public Sub SetCharset(ByRef frm As System.Windows.Forms.Form)

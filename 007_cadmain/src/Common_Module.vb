@@ -131,26 +131,22 @@ ERR_Renamed:
         If cLCID = &H404 Then
 
             'MingLiu
-            obj.Charset = 136
-            obj.NAME = "新細明體" 'CHINESEBIG5_CHARSET
+            obj = New System.Drawing.Font("新細明體", obj.Size, obj.Style, obj.Unit, CByte(136)) 'CHINESEBIG5_CHARSET
 
         ElseIf cLCID = &H411 Then
             'MS Gothic
 
         ElseIf cLCID = &H412 Then
             'Gulim
-            obj.Charset = 129
-            obj.NAME = "굴림" 'HANGEUL_CHARSET
+            obj = New System.Drawing.Font("굴림", obj.Size, obj.Style, obj.Unit, CByte(129)) 'HANGEUL_CHARSET
 
         ElseIf cLCID = &H804 Then
 
-            obj.Charset = 134
-            obj.NAME = "宋体" 'CHINESESIMPLIFIED_CHARSET
+            obj = New System.Drawing.Font("宋体", obj.Size, obj.Style, obj.Unit, CByte(134)) 'CHINESESIMPLIFIED_CHARSET
 
         Else
             'デフォルト
-            obj.Charset = 1
-            obj.NAME = "" 'DEFAULT_CHARSET
+            obj = New System.Drawing.Font("", obj.Size, obj.Style, obj.Unit, CByte(1)) 'DEFAULT_CHARSET
 
         End If
 

@@ -117,20 +117,15 @@ Partial Module mdlPTN_Input
 		sys_lang = GetUserDefaultLCID()
 		Select Case sys_lang
 			Case 1028 'Language=Chinese(Tranditional)
-				obj.Charset = 136
-				obj.Name = "新細明體"
-			' Japanese keeps the current font. Errors from setting the late-bound properties are
-			' ignored at L0.
+				obj = New System.Drawing.Font("新細明體", obj.Size, obj.Style, obj.Unit, CByte(136))
+			' Japanese keeps the current font. Errors are ignored at L0.
 			Case 1041  'Language=Japanese
 			Case 1042 'Language=Korean
-				obj.Charset = 129
-				obj.Name = "굴림"
+				obj = New System.Drawing.Font("굴림", obj.Size, obj.Style, obj.Unit, CByte(129))
 			Case 2052 'Language=Chinese(Simplified)
-				obj.Charset = 134
-				obj.Name = "宋体"
+				obj = New System.Drawing.Font("宋体", obj.Size, obj.Style, obj.Unit, CByte(134))
 			Case Else
-				obj.Charset = 1
-				obj.Name = ""
+				obj = New System.Drawing.Font("", obj.Size, obj.Style, obj.Unit, CByte(1))
 		End Select
 		Exit Sub
 L0:
