@@ -79,6 +79,16 @@ Public Class CadSettingsTests
             f.FM_cmd(4).PerformClick()
             Assert.Equal("D10", f._D_COD_0.Text.Trim())
             Assert.Equal("D***", f._D_COD_1.Text.Trim())
+            ' a text list imported (header line, commas): D12 OVAL, its sizes with X and Y prefixes
+            Dim txt = IO.Path.Combine(IO.Path.GetDirectoryName(apt), "APLIST.TXT")
+            IO.File.WriteAllText(txt, "CODE,SHAPE,X,Y" & vbCrLf & "D12,OVAL,X0.4,Y0.2" & vbCrLf)
+            CadDrcTests.OpenPath = txt
+            CadMainTests.Raise(f.FM_cmd(4), "OnMouseDown", New MouseEventArgs(MouseButtons.Right, 1, 1, 1, 0))
+            Dim since = Date.Now
+            f._Cmd_ASCII_0.PerformClick()
+            CadPatternTests.CloseViewer(PathUtility.PUT_DIR & "Work.txt", since)
+            Dim d12 = Enumerable.Range(1, BoadFileModule.DC_TBL_MAX()).Select(Function(i) BoadFileModule.DC_TBL(i)).Single(Function(a) a.cd = 12)
+            Assert.Equal({0.4F, 0.2F}, {d12.R0, d12.R1})
             f.FM_cmd(1).PerformClick()
         Finally
             tm.Dispose()

@@ -150,7 +150,7 @@ Partial Friend Class AP_TBL
                         ' Clear the previous row's fields so a shorter row reads empty columns
                         ' instead of stale values. Slot 0 is never filled, so a column position of
                         ' 0 always reads an empty field.
-                        Array.Clear(d_col, 1, 19)
+                        Array.Clear(d_col, 1, 20)
 
                         ' Colons split fields as well as the chosen delimiter. Tabs and repeated
                         ' spaces were already collapsed, so with a space delimiter any run of
@@ -158,9 +158,9 @@ Partial Friend Class AP_TBL
                         Dim arg() = s2.Split(New Char() {":", cDeli})
                         If arg.Count > 0 Then
                             lx = 1
-                            ' At most 19 fields per row are kept, in d_col(1) to d_col(19); later
+                            ' At most 20 fields per row are kept, in d_col(1) to d_col(20); later
                             ' fields are ignored.
-                            While lx < 20 AndAlso arg.Count >= lx
+                            While lx < 21 AndAlso arg.Count >= lx
                                 d_col(lx) = arg(lx - 1)
                                 lx = lx + 1
                             End While
@@ -232,7 +232,7 @@ b12:                        Loop
                         End If
 
                         If Strings.Right(s2, 1) = "i" Or Strings.Right(s2, 1) = "I" Then s2 = Strings.Left(s2, Len(s2) - 1)
-                        If Strings.Left(s2, 1) = "X" Or Strings.Right(s2, 1) = "Y" Then s2 = Strings.Right(s2, Len(s2) - 1)
+                        If Strings.Left(s2, 1) = "X" Or Strings.Left(s2, 1) = "Y" Then s2 = Strings.Right(s2, Len(s2) - 1)
                         d = Val(s2)
                         If d < 0 Or d > 9999 Then
                             brow = "SIZE 1 ERROR"
@@ -257,7 +257,7 @@ b12:                        Loop
                                 GoTo b30
                             End If
                             If Strings.Right(s2, 1) = "i" Or Strings.Right(s2, 1) = "I" Then s2 = Strings.Left(s2, Len(s2) - 1)
-                            If Strings.Left(s2, 1) = "X" Or Strings.Right(s2, 1) = "Y" Then s2 = Strings.Right(s2, Len(s2) - 1)
+                            If Strings.Left(s2, 1) = "X" Or Strings.Left(s2, 1) = "Y" Then s2 = Strings.Right(s2, Len(s2) - 1)
                             d = Val(s2)
                             If d < 0 Or d > 9999 Then
                                 brow = "SIZE 2 ERROR"
@@ -449,14 +449,15 @@ NEXT_B:
 ERR_M:
 
         ' Error 62 means input past end of file. Jump to b40 so both files are still closed and
-        ' the results are applied; any other error is shown and execution continues at the next
-        ' statement.
+        ' the results are applied; any other error is shown and the import stops.
         If Err.Number = 62 Then
             Resume b40
         End If
         MsgBox(ErrorToString(), , "Cmd_ASCII ERROR")
+        If wrpt IsNot Nothing Then wrpt.Close()
+        If sr IsNot Nothing Then sr.Close()
 
-        Resume Next
+        Exit Sub
 
     End Sub
 
