@@ -1,9 +1,6 @@
 Public Class NewSSPanel
     Inherits System.Windows.Forms.Panel
 
-    Private myText As TextBox
-
-
     ''' <summary>
     ''' 1 maps to no border and any other value maps to Fixed3D, so the getter only ever returns 1
     ''' or 2.
@@ -26,18 +23,15 @@ Public Class NewSSPanel
     End Property
     Public Property Caption() As String
         Get
-            Return myText.Text
+            Return Me.Text
         End Get
         Set(ByVal Value As String)
-            myText.Text = Value
+            Me.Text = Value
         End Set
     End Property
 
     Sub New()
-        ' This runs before myText exists, which is fine because the setter only touches
-        ' BorderStyle.
         BevelOuter = 1
-        myText = New TextBox
     End Sub
 
     Private Sub OnOffPanel_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Click
@@ -49,11 +43,14 @@ Public Class NewSSPanel
         End If
     End Sub
 
-    '  サイズ変更時にTextBoxのサイズも変更する処理
-    Private Sub OnOffPanel_Resize(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Resize
-        ' Keeps the text box the same outer size as the panel.
-        myText.Width = Me.Width
-        myText.Height = Me.Height
+    '  サイズ・キャプション変更時に描き直す処理
+    Private Sub OnOffPanel_Resize(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Resize, Me.TextChanged
+        Me.Invalidate()
+    End Sub
+
+    '  キャプションを中央に描く処理
+    Private Sub OnOffPanel_Paint(ByVal sender As Object, ByVal e As PaintEventArgs) Handles Me.Paint
+        TextRenderer.DrawText(e.Graphics, Me.Text, Me.Font, Me.ClientRectangle, Me.ForeColor, TextFormatFlags.HorizontalCenter Or TextFormatFlags.VerticalCenter)
     End Sub
 
 End Class
