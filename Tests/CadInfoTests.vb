@@ -25,7 +25,6 @@ Public Class CadInfoTests
     ''' <summary>The dialog answerer, and a quicker timer noting each message box's text.</summary>
     Private Shared Function Answering() As IDisposable
         Messages.Clear()
-        Dim answer = CadDrcTests.Answering()
         Dim note As New Timer With {.Interval = 50}
         AddHandler note.Tick, Sub()
                                   For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
@@ -39,6 +38,8 @@ Public Class CadInfoTests
                                   Next
                               End Sub
         note.Start()
+        ' started after the noting timer, so that a box both find due is noted before it is answered
+        Dim answer = CadDrcTests.Answering()
         Return New CompositeTimers(answer, note)
     End Function
 
