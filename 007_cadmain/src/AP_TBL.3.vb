@@ -35,8 +35,8 @@ DC_CAN_CLICK_2:
 		' gives 0 for both.
 		If PRC_SW = 2 And g = 0 Then
 DC_CAN_CLICK_2_1: 
-			' With no selected row, nothing is deleted and none of the later reset steps run.
-			If BK_CD_IND = -1 Then Exit Sub
+			' With no selected row, nothing is deleted and the later reset steps still run.
+			If BK_CD_IND = -1 Then GoTo DC_CAN_CLICK_3
 DC_CAN_CLICK_2_2: 
 			K_CODE = 0
 DC_CAN_CLICK_2_3: 
