@@ -18,10 +18,11 @@ Partial Friend Class AP_TBL
         Dim TSTR(8), tt, tpos As String
         Dim DUMMY As Integer
         Dim STYP(8) As Short
+        Dim REPOUT As FileUtility.ReportOut = Nothing
 
-        ' Error 70 shows a message and leaves. Errors on the statement labelled 99 and error
-        ' 340 resume at the next statement, and error 32755 leaves. Any other error ends the
-        ' handler without a message.
+        ' Error 70 shows a message and leaves. Errors after the writer on the statement
+        ' labelled 99 is created and error 340 resume at the next statement, and error 32755
+        ' leaves. Any other error shows its description and ends the handler.
         On Error GoTo ERR_
 
         Dim tr As Single
@@ -426,6 +427,7 @@ Partial Friend Class AP_TBL
             REP_NAME_FI.Delete()
             Dim stw As FileUtility.ReportOut
 99:             stw = New FileUtility.ReportOut(REP_NAME_FI.FullName, False)
+            REPOUT = stw
             stw.WriteLine(UpgradeUtility.ResourcesGetString(777))
             stw.WriteLine("     ")
             stw.WriteLine(UpgradeUtility.ResourcesGetString(241) & FileLyoutModule.B_FILE_NAME)
@@ -517,15 +519,19 @@ Partial Friend Class AP_TBL
             stw.WriteLine("     ")
             stw.Close()
             stw.Dispose()
+            REPOUT = Nothing
             ShellUtility.Wpad(FILE_NAME)
             Exit Sub
         End If
 ERR_:
+        If Err.Number = 70 Or Not ((Erl() = 99 And Not REPOUT Is Nothing) Or Err.Number = 340) Then
+            If Not REPOUT Is Nothing Then REPOUT.Close()
+        End If
         If Err.Number = 70 Then
             MsgBox(UpgradeUtility.ResourcesGetString(2351), MsgBoxStyle.OkOnly, UpgradeUtility.ResourcesGetString(3060))
             Exit Sub
         End If
-        If Erl() = 99 Then
+        If Erl() = 99 And Not REPOUT Is Nothing Then
             Resume Next
         End If
         If Err.Number = 340 Then
@@ -534,5 +540,6 @@ ERR_:
         If Err.Number = 32755 Then
             Exit Sub
         End If
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation)
     End Sub
 End Class
