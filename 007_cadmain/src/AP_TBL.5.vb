@@ -341,6 +341,8 @@ err_:
 
 		KYIN(Index).SelectionStart = 0
 		KYIN(Index).SelectionLength = Len(KYIN(Index).Text)
+		first_sw = 0
+		back_text = ""
 		If eventSender.MouseButtons = System.Windows.Forms.MouseButtons.Left Then
 			KYIN(Index).Tag = 1
 		Else
