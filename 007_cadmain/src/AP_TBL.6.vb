@@ -154,7 +154,7 @@ Partial Friend Class AP_TBL
 				
 			Case 48 To 57 ' 0 - 9
 				' A third digit is refused, keeping the entry to two digits.
-				If Len(Txt2.Text) > 1 Then
+				If Len(Txt2.Text) > 1 And Txt2.SelectionLength = 0 Then
 					eventArgs.Handled = True
 				End If
 				
@@ -268,7 +268,7 @@ Partial Friend Class AP_TBL
 		If Button = 0 And K_TYP = -1 Then
 			MSG_DISP(61) '"型の選択を行って 下さい。","Please choose the type", "형을 선택하네요."
 			'型のハイライト処理
-			For i = 0 To 7
+			For i = 0 To 10
 				typ(i).BorderStyle = System.Windows.Forms.BorderStyle.None
 			Next 
 			If typ(Index).BorderStyle = System.Windows.Forms.BorderStyle.None Then
