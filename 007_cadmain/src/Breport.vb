@@ -1170,6 +1170,7 @@ X1:
 			fno.WriteLine(flg2)
 		End If
 		fno.Close()
+		fno = Nothing
 		Call Wpad(flln)
 
 		Exit Sub
@@ -1179,6 +1180,7 @@ ERR_Renamed:
 			Resume Next
 		End If
 
+		If Not fno Is Nothing Then fno.Close()
 		i = MsgBox(ResourcesGetString(4150) & Err.Number & ": " & ErrorToString, , (ResourcesGetString(1562)))
 		Exit Sub
 	End Sub
