@@ -193,7 +193,7 @@ Get_Buhin_L1:
             wkstr = Trim(Strings.Right(wkstr, Len(wkstr) - St))
 
             St = InStr(1, wkstr, "]")
-            If St < 1 Or St = Len(wkstr) Then GoTo Get_Buhin_L1
+            If St < 1 Then GoTo Get_Buhin_L1
 
             mojimoji = Trim(Strings.Left(wkstr, St - 1))
             wkstr = Trim(Strings.Right(wkstr, Len(wkstr) - St))
@@ -341,7 +341,7 @@ Get_Buhin_L1:
             wkstr = Trim(Strings.Right(wkstr, Len(wkstr) - St))
 
             St = InStr(1, wkstr, """")
-            If St < 2 Or St = Len(wkstr) Then GoTo Get_Buhin_L1
+            If St < 2 Then GoTo Get_Buhin_L1
             mojimoji = Trim(Strings.Left(wkstr, St - 1))
 
             For i = 1 To Bcont
@@ -899,7 +899,7 @@ Set_Parts:
         Next i
 
 next1:
-        GoTo GET_buhin_L1
+        GoTo GET_buhin_L2
 
 Get_Buhin_END:
         If b = 0 Then
