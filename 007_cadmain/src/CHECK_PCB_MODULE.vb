@@ -532,7 +532,7 @@ check_pcb_Err:
                             err_str = UpgradeUtility.ResourcesGetString(4075) & Str(TFDTRead.DCD) & Str(DataSetLibrary.FilePackage.BoadFileModule.DC_TBL(1).cd) & UpgradeUtility.ResourcesGetString(1225) & Trim(Str(Layer)) & UpgradeUtility.ResourcesGetString(1309) & Get_Type(TFDTRead.typ)
                             streamCheck.WriteLine(err_str)
                             Eflg = 1
-                            _file.Bfdt.SetDCD(CinSp, DataSetLibrary.FilePackage.BoadFileModule.DC_TBL(1).cd)
+                            _file.Tfdt.SetDCD(CinSp, DataSetLibrary.FilePackage.BoadFileModule.DC_TBL(1).cd)
                         End If
                     End If
 
@@ -783,12 +783,16 @@ check_pcb_Err:
                                 If DFld.INO(0) = 1 Then
                                     DFld.INO(0) = 0
                                     DFld.rno(4) = 0
+                                    TFDTRead = _file.Tfdt.GetAt(CinSp)
                                     Declare_Nclstd.PUTFIELD_TFDT_BYTE(TFDTRead, DFld)
+                                    _file.Tfdt.SetAt(CinSp, TFDTRead)
                                 End If
                                 If DFld.INO(1) = 1 Then
                                     DFld.INO(1) = 0
                                     DFld.rno(6) = 0
+                                    TFDTRead = _file.Tfdt.GetAt(CinSp)
                                     Declare_Nclstd.PUTFIELD_TFDT_BYTE(TFDTRead, DFld)
+                                    _file.Tfdt.SetAt(CinSp, TFDTRead)
                                 End If
                             End If
                         Case 2
@@ -1092,6 +1096,8 @@ check_pcb_Err:
                                         Eflg = 1
                                         _file.Tfdt.SetR(CinSp, 0, Xd)
                                         _file.Tfdt.SetR(CinSp, 1, Yd)
+                                        TFDTRead.R(0) = Xd
+                                        TFDTRead.R(1) = Yd
                                     End If
                                 End If
                                 ' At the chain end, or when the sub-outline changes, the finished
@@ -1169,9 +1175,9 @@ check_pcb_Err:
                             Cc_Dmy = TFDTRead.DCD
                             If Cc_Dmy < 1 Or Cc_Dmy > 9999 Then
                                 If TempCHK = 1 Then
-                                    err_str = err_str & UpgradeUtility.ResourcesGetString(4079) & Str(Cc_Dmy) & " X,Y=" & StringUtility.GDS(TFDTRead.R(0)) & "," & StringUtility.GDS(TFDTRead.R(1))
+                                    err_str = UpgradeUtility.ResourcesGetString(4079) & Str(Cc_Dmy) & " X,Y=" & StringUtility.GDS(TFDTRead.R(0)) & "," & StringUtility.GDS(TFDTRead.R(1))
                                 Else
-                                    err_str = err_str & UpgradeUtility.ResourcesGetString(4079) & Str(Cc_Dmy) & "　->" & Str(Kstack) & UpgradeUtility.ResourcesGetString(1447) & StringUtility.GDS(TFDTRead.R(0)) & "," & StringUtility.GDS(TFDTRead.R(1))
+                                    err_str = UpgradeUtility.ResourcesGetString(4079) & Str(Cc_Dmy) & "　->" & Str(Kstack) & UpgradeUtility.ResourcesGetString(1447) & StringUtility.GDS(TFDTRead.R(0)) & "," & StringUtility.GDS(TFDTRead.R(1))
                                 End If
                                 err_str = err_str & String1184 & Str(CinSp)
                                 streamCheck.WriteLine(err_str)
