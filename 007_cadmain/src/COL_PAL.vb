@@ -390,6 +390,7 @@ EventExitSub:
 
         ' Maps the clicked row to its list entry. Row 2 with the scrollbar at 3 gives entry 6.
         YY = Index + Me.vs1.Value + 1
+        If YY > SOU_NO_MAX Then Exit Sub
         ' Black (OLE 0) marks a hidden row. Here the bit is known to be set, so the Xor clears it
         ' and the layer's own line and fill colours come back.
         If (System.Drawing.ColorTranslator.ToOle(SCOL(Index).BackColor) = 0) Then
