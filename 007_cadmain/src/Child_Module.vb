@@ -408,10 +408,10 @@ WK_PDC_LOOP:
                     For ix2 = 0 To 4
                         wACDT.R(ix2) = IDC_TBL(ix3).R(ix2)
                     Next
-                    ReDim_UTILITY.DoReDim(Of DCAPT)(True, IDC_TBL, IDC_TBL.Count)
-                    IDC_TBL(IDC_TBL.Count - 1) = wACDT
-                    IDC_TBL(0).cd = IDC_TBL.Count - 1
-                    DFLcnt2 = IDC_TBL(0).cd
+                    ReDim_UTILITY.DoReDim(Of DCAPT)(True, PDC_TBL, PDC_TBL.Count)
+                    PDC_TBL(PDC_TBL.Count - 1) = wACDT
+                    PDC_TBL(0).cd = PDC_TBL.Count - 1
+                    DFLcnt2 = PDC_TBL(0).cd
                     Continue For
                 End If
                 ' With no clash and no identical parent entry, the child definition is appended to
@@ -502,7 +502,7 @@ WK_FC_ADD:
             Else
                 SV = Ca_Srch(IDC_TBL(ix2).R(0))
                 If SV >= 0 Then
-                    PDC_TBL(DFLcnt2).R(0) = Ca_Add(SV)
+                    PDC_TBL(DFLcnt2).R(0) = SV
                 Else
                     PDC_TBL(DFLcnt2).R(0) = Ca_Add(IDC_TBL(ix2).R(0))
                 End If
@@ -1210,7 +1210,7 @@ CapS_Err:
                             Ca_Srch = PCAPMDTable(ix).NameNo
                             Exit Function
                         End If
-                        If CCAPDSetCnt > 0 And PCAPDSetCnt > 0 Then
+                        If CCAPDSetCnt > 0 And PCAPDSetCnt > 0 And CCAPMDTable(CPn).DIndex >= 0 And PCAPMDTable(ix).DIndex >= 0 Then
                             '表面処理
                             If CCAPDSet(CCAPMDTable(CPn).DIndex) = PCAPDSet(PCAPMDTable(ix).DIndex) Then
                                 Ca_Srch = PCAPMDTable(ix).NameNo
@@ -1243,7 +1243,7 @@ _Ca_Srch:
         For CPn = 1 To CCAPMDTable(0).NameNo
             If NO = CCAPMDTable(CPn).NameNo Then
                 '材料設定
-                For ix = 0 To PCAPMSetCnt
+                For ix = 0 To PCAPMSetCnt - 1
                     If PCAPMSet(1, ix) = CCAPMSet(1, CCAPMDTable(CPn).MIndex) Then
                         SM = ix : Exit For
                     End If
