@@ -36,7 +36,7 @@ Partial Public Class DBDisplay
         ' failure escaped, the Graphics would stay locked.
         Try
             'CppFacadeの呼出し
-            DataSetLibrary.DataSet.Instance().CppFacade.CppDispBlock(MMG, MSG, wkTFIndex, wkTFDATA, wkBFIndex, wkBTFDATA, wkPub, DD_Data_MODULE.RP_TBL, x, y)
+            DataSetLibrary.DataSet.Instance().CppFacade.CppDispBlock(MMG, MSG, wkTFIndex, wkTFDATA, wkBFIndex, wkBTFDATA, wkPub, rp, x, y)
 
         Catch ex As Exception
 
@@ -176,7 +176,10 @@ Partial Public Class DBDisplay
         SetHdc()
 
         ' CHR_DATA must hold at least one element, and only element 0 is checked for empty data.
-        If CHR_DATA(0).D.Length = 0 Then Return
+        If CHR_DATA(0).D.Length = 0 Then
+            ReleaseHdc()
+            Return
+        End If
 
         ' When SW is 1, a zero device handle is passed instead of the main view's handle.
         If SW = 1 Then
@@ -452,9 +455,11 @@ Partial Public Class DBDisplay
         y = Graphics.MeasureString(str, fnt).Height
         ' The fill starts one pixel left of and above the text origin and is one pixel larger, so
         ' the white frame drawn next sits inside it.
-        Call Graphics.FillRectangle(New SolidBrush(Color.Black), p(0).X - 1, p(0).Y - 1, x + 1, y + 1)
-        Call Graphics.DrawRectangle(New Pen(Color.White), p(0).X, p(0).Y, x, y)
-        Call Graphics.DrawString(str, fnt, New SolidBrush(Col), p(0).X, p(0).Y)
+        Using bgBrush As New SolidBrush(Color.Black), framePen As New Pen(Color.White), textBrush As New SolidBrush(Col)
+            Call Graphics.FillRectangle(bgBrush, p(0).X - 1, p(0).Y - 1, x + 1, y + 1)
+            Call Graphics.DrawRectangle(framePen, p(0).X, p(0).Y, x, y)
+            Call Graphics.DrawString(str, fnt, textBrush, p(0).X, p(0).Y)
+        End Using
 
     End Sub
 
