@@ -146,15 +146,21 @@ Partial Public Class DBDisplay
 
         Select Case d
             Case 0
-                rgn = New Region(CreateCirclePath(cx, cy, a, False))
+                rgn = New Region(CreateCirclePath(cx, cy, a, SubD))
             Case 1
                 '正三角形
                 Dim path As New GraphicsPath
                 Dim tmpPts() As PointF = {New PointF(cx, cy)}
-                work_dw.P1Graphics.ToPixelsPoints(tmpPts)
                 ' ps2 is half the pixel size. The base sits ps2/2 below the centre and the apex
                 ' ps2 above it. Screen Y grows downward, so this triangle points up.
-                Dim ps2 As Double = Work_dw.P1Graphics.ToPixelsRadius(a) / 2
+                Dim ps2 As Double
+                If Not SubD Then
+                    work_dw.P1Graphics.ToPixelsPoints(tmpPts)
+                    ps2 = Work_dw.P1Graphics.ToPixelsRadius(a) / 2
+                Else
+                    work_dw.ZOOM.P1Graphics.ToPixelsPoints(tmpPts)
+                    ps2 = work_dw.ZOOM.P1Graphics.ToPixelsRadius(a) / 2
+                End If
                 path.StartFigure()
                 path.AddLine(New PointF(tmpPts(0).X - ps2, tmpPts(0).Y + ps2 / 2), New PointF(tmpPts(0).X + ps2, tmpPts(0).Y + ps2 / 2))
                 path.AddLine(New PointF(tmpPts(0).X + ps2, tmpPts(0).Y + ps2 / 2), New PointF(tmpPts(0).X, tmpPts(0).Y - ps2))
@@ -165,8 +171,14 @@ Partial Public Class DBDisplay
                 '逆三角形
                 Dim path As New GraphicsPath
                 Dim tmpPts() As PointF = {New PointF(cx, cy)}
-                work_dw.P1Graphics.ToPixelsPoints(tmpPts)
-                Dim ps2 As Double = Work_dw.P1Graphics.ToPixelsRadius(a) / 2
+                Dim ps2 As Double
+                If Not SubD Then
+                    work_dw.P1Graphics.ToPixelsPoints(tmpPts)
+                    ps2 = Work_dw.P1Graphics.ToPixelsRadius(a) / 2
+                Else
+                    work_dw.ZOOM.P1Graphics.ToPixelsPoints(tmpPts)
+                    ps2 = work_dw.ZOOM.P1Graphics.ToPixelsRadius(a) / 2
+                End If
                 path.StartFigure()
                 path.AddLine(New PointF(tmpPts(0).X - ps2, tmpPts(0).Y - ps2 / 2), New PointF(tmpPts(0).X + ps2, tmpPts(0).Y - ps2 / 2))
                 path.AddLine(New PointF(tmpPts(0).X + ps2, tmpPts(0).Y - ps2 / 2), New PointF(tmpPts(0).X, tmpPts(0).Y + ps2))
@@ -177,8 +189,14 @@ Partial Public Class DBDisplay
                 '正方形
                 Dim path As New GraphicsPath
                 Dim tmpPts() As PointF = {New PointF(cx, cy)}
-                work_dw.P1Graphics.ToPixelsPoints(tmpPts)
-                Dim ps2 As Double = Work_dw.P1Graphics.ToPixelsRadius(a) / 2
+                Dim ps2 As Double
+                If Not SubD Then
+                    work_dw.P1Graphics.ToPixelsPoints(tmpPts)
+                    ps2 = Work_dw.P1Graphics.ToPixelsRadius(a) / 2
+                Else
+                    work_dw.ZOOM.P1Graphics.ToPixelsPoints(tmpPts)
+                    ps2 = work_dw.ZOOM.P1Graphics.ToPixelsRadius(a) / 2
+                End If
                 path.StartFigure()
                 path.AddLine(New PointF(tmpPts(0).X - ps2, tmpPts(0).Y - ps2), New PointF(tmpPts(0).X + ps2, tmpPts(0).Y - ps2))
                 path.AddLine(New PointF(tmpPts(0).X + ps2, tmpPts(0).Y - ps2), New PointF(tmpPts(0).X + ps2, tmpPts(0).Y + ps2))
@@ -190,8 +208,14 @@ Partial Public Class DBDisplay
                 'ひし形
                 Dim path As New GraphicsPath
                 Dim tmpPts() As PointF = {New PointF(cx, cy)}
-                work_dw.P1Graphics.ToPixelsPoints(tmpPts)
-                Dim ps2 As Double = Work_dw.P1Graphics.ToPixelsRadius(a) / 2
+                Dim ps2 As Double
+                If Not SubD Then
+                    work_dw.P1Graphics.ToPixelsPoints(tmpPts)
+                    ps2 = Work_dw.P1Graphics.ToPixelsRadius(a) / 2
+                Else
+                    work_dw.ZOOM.P1Graphics.ToPixelsPoints(tmpPts)
+                    ps2 = work_dw.ZOOM.P1Graphics.ToPixelsRadius(a) / 2
+                End If
                 path.StartFigure()
                 path.AddLine(New PointF(tmpPts(0).X, tmpPts(0).Y - ps2), New PointF(tmpPts(0).X + ps2, tmpPts(0).Y))
                 path.AddLine(New PointF(tmpPts(0).X + ps2, tmpPts(0).Y), New PointF(tmpPts(0).X, tmpPts(0).Y + ps2))
@@ -201,7 +225,10 @@ Partial Public Class DBDisplay
                 rgn = New Region(path)
         End Select
 
-        Graphics.FillRegion(New SolidBrush(c), rgn)
+        Using br As New SolidBrush(c)
+            Graphics.FillRegion(br, rgn)
+        End Using
+        rgn.Dispose()
 
     End Sub
 
@@ -333,7 +360,11 @@ Partial Public Class DBDisplay
                 rgn.Exclude(New Region(CreateRectPathA(cx, cy, apt.R3, apt.R4, -a, SubD)))
         End Select
 
-        Graphics.FillRegion(New SolidBrush(c), rgn)
+        Using br As New SolidBrush(c)
+            Graphics.FillRegion(br, rgn)
+        End Using
+        rgn.Dispose()
+        path.Dispose()
 
     End Sub
 
@@ -419,7 +450,9 @@ Partial Public Class DBDisplay
         ' only draws to the main view.
         Dim PF() As PointF = DirectCast(pts.Clone, PointF())
         work_dw.P1Graphics.ToPixelsPoints(PF)
-        Graphics.FillPolygon(New SolidBrush(pen.Color), PF)
+        Using br As New SolidBrush(pen.Color)
+            Graphics.FillPolygon(br, PF)
+        End Using
     End Sub
 
 
