@@ -31,6 +31,7 @@ Partial Public Class DBDisplay
 				DispLine(SubGraphics.BufferGraphics(), xx - sa, yy, xx + sa, yy, dc, True)
 		DispLine(MainGraphics.BufferGraphics(), xx, yy - sa, xx, yy + sa, dc, False) : _
 				DispLine(SubGraphics.BufferGraphics(), xx, yy - sa, xx, yy + sa, dc, True)
+		dc.Dispose()
 
 	End Sub
 	Sub DISP_KIZYUN_BD()
@@ -55,6 +56,7 @@ Partial Public Class DBDisplay
 				DispLine(SubGraphics.BufferGraphics(), xx, yy + sa, xx + sa, yy, dc, True)
 		DispLine(MainGraphics.BufferGraphics(), xx + sa, yy, xx, yy - sa, dc, False) : _
 				DispLine(SubGraphics.BufferGraphics(), xx + sa, yy, xx, yy - sa, dc, True)
+		dc.Dispose()
 
 	End Sub
 
@@ -117,7 +119,7 @@ Partial Public Class DBDisplay
 		Dim colBeforePoint As Color
 		Dim w As Double
 		Dim D_code_save As Short
-		Dim KT_CODEZ, nn As Short
+		Dim KT_CODEZ, nn, KT_DCD As Short
 
 		On Error GoTo ERR_Renamed
 
@@ -189,15 +191,16 @@ HERE2:
 HERE1:
 
 		' For type 13, the raw code goes through STAC_TO_DCODE2 only when it differs from the
-		' previous raw code. Otherwise the code converted last time, held in cc, is reused.
+		' previous raw code. Otherwise the code converted last time, held in KT_DCD, is reused.
 		If TFDT.typ = 13 Then
 			If KT_CODEZ = TFDT.DCD Then
-				TFDT.DCD = cc
+				TFDT.DCD = KT_DCD
 			Else
 				KT_CODEZ = TFDT.DCD
 				nn = TFDT.DCD
 				STAC_TO_DCODE2(nn)
 				TFDT.DCD = nn
+				KT_DCD = nn
 			End If
 		End If
 
@@ -271,6 +274,7 @@ ERR_Renamed:
 			x1 = CSng(xx) : y1 = CSng(MY1) : x2 = CSng(xx) : y2 = CSng(MY2) : DispLine(MainGraphics.BufferGraphics(), x1, y1, x2, y2, dc, False) : DispLine(SubGraphics.BufferGraphics(), x1, y1, x2, y2, dc, True)
 			x1 = CSng(MX1) : y1 = CSng(yy) : x2 = CSng(MX2) : y2 = CSng(yy) : DispLine(MainGraphics.BufferGraphics(), x1, y1, x2, y2, dc, False) : DispLine(SubGraphics.BufferGraphics(), x1, y1, x2, y2, dc, True)
 		End If
+		dc.Dispose()
 	End Sub
 	Sub DISP_KYUSYU()
 		Dim x1, y1, s As Single
@@ -307,7 +311,7 @@ ERR_Renamed:
 
 			' If the point is off the board, the call returns before the stored positions are
 			' updated, so the old lines stay recorded.
-			If xx < MX1 Or xx > MX2 Or yy < MY1 Or yy > MY2 Then Exit Sub
+			If xx < MX1 Or xx > MX2 Or yy < MY1 Or yy > MY2 Then dc.Dispose() : Exit Sub
 
 			'２本目消し
 			If tmpx(0) = 0 And tmpx(1) = 0 Then
@@ -320,6 +324,7 @@ ERR_Renamed:
 			tmpx(2) = xx : tmpy(2) = MY1 : tmpx(3) = xx : tmpy(3) = MY2
 			DispLine(MainGraphics.BufferGraphics(), tmpx(0), tmpy(0), tmpx(1), tmpy(1), dc, False) : DispLine(SubGraphics.BufferGraphics(), tmpx(0), tmpy(0), tmpx(1), tmpy(1), dc, True)
 			DispLine(MainGraphics.BufferGraphics(), tmpx(2), tmpy(2), tmpx(3), tmpy(3), dc, False) : DispLine(SubGraphics.BufferGraphics(), tmpx(2), tmpy(2), tmpx(3), tmpy(3), dc, True)
+			dc.Dispose()
 
 		End If
 
