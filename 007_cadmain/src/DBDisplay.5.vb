@@ -40,7 +40,7 @@ Partial Public Class DBDisplay
         Dim TMPXY(3) As Single
 
         'POINTグリットの表示
-        If GRID_D_SW = 0 Then Exit Sub
+        If GRID_D_SW = 0 Then IPEN1.Dispose() : Exit Sub
 
         Call WIN_MODE_BACK(0)
 
@@ -86,7 +86,7 @@ Partial Public Class DBDisplay
         ' remainder.
         If GX >= DX Or GY >= DY Then GoTo GRID_ONSEN
 
-        If (DX Mod GX) > 0.0001 Or (DY Mod GY) > 0.0001 Then GoTo GRID_ONSEN
+        If ((DX Mod GX) > 0.0001 And (DX Mod GX) < GX - 0.0001) Or ((DY Mod GY) > 0.0001 And (DY Mod GY) < GY - 0.0001) Then GoTo GRID_ONSEN
 
         ' Crosses are drawn only when GX equals GY or GX is 0.15875.
         If GX <> 0.15875 And GX <> GY Then GoTo GRID_ONSEN
@@ -267,6 +267,7 @@ Nextzu1:
         Next IX
 
         Call WIN_MODE_BACK(1)
+        IPEN1.Dispose()
 
     End Sub
 
@@ -297,7 +298,7 @@ Nextzu1:
         buff_Graphics = SubGraphics.BufferGraphics()
 
         'POINTグリットの表示
-        If GRID_D_SW = 0 Then Exit Sub
+        If GRID_D_SW = 0 Then IPEN1.Dispose() : Exit Sub
 
         Call WIN_MODE_BACK(0)
 
@@ -359,7 +360,7 @@ GRID_ONSEN:
 
                 If YB1 < zy1 Or YL12 > zy2 Then GoTo Nextzu0
 
-                If iGRD(IX, 8) / twip_to_sX / p_twip > SYS_PARA(3) Then
+                If iGRD(IX, 8) / twip_to_sX_ZM / p_twip > SYS_PARA(3) Then
                     If BRD_Mrr <> 0 Then
                         ' Distance from the grid origin to the starting corner. It takes the same
                         ' rounding as in DISP_MAINGRID, with the origin added back.
@@ -421,17 +422,17 @@ Nextzu0:
 
                 If BRD_Mrr <> 0 Then
 
-                    If HGRD(IX, 4) < MX1 Or HGRD(IX, 6) > MX2 Then GoTo Nextzu1
+                    If HGRD(IX, 4) < zx1 Or HGRD(IX, 6) > zx2 Then GoTo Nextzu1
 
                 Else
 
-                    If HGRD(IX, 6) < MX1 Or HGRD(IX, 4) > MX2 Then GoTo Nextzu1
+                    If HGRD(IX, 6) < zx1 Or HGRD(IX, 4) > zx2 Then GoTo Nextzu1
 
                 End If
 
-                If HGRD(IX, 7) < MY1 Or HGRD(IX, 5) > MY2 Then GoTo Nextzu1
+                If HGRD(IX, 7) < zy1 Or HGRD(IX, 5) > zy2 Then GoTo Nextzu1
 
-                If HGRD(IX, 10) / twip_to_sX / p_twip > SYS_PARA(3) Then
+                If HGRD(IX, 10) / twip_to_sX_ZM / p_twip > SYS_PARA(3) Then
                     Call H_GRID(IX, I0, ESIZE, IPEN1, OKFLG, buff_Graphics)
                 End If
             End If
@@ -439,6 +440,7 @@ Nextzu1:
         Next IX
 
         Call WIN_MODE_BACK(1)
+        IPEN1.Dispose()
 
     End Sub
 
