@@ -159,10 +159,10 @@ Partial Public Class DBDisplay
             Next
         End If
         ' Both ends are snapped onto the rays counted from stAng. The start goes to the nearest
-        ' ray, and the end to the last ray at least half a pitch below it: with stAng 0 and pitch
-        ' 10 degrees, 23 gives 20, 47 gives 40 and 44 gives 30.
-        amin = Fix((amin - stAng + pitch / 2) / pitch) * pitch + stAng
-        amax = Fix((amax - stAng - pitch / 2) / pitch) * pitch + stAng
+        ' ray, and the end to the last ray at or below it: with stAng 0 and pitch
+        ' 10 degrees, 23 gives 20, 47 gives 40 and 44 gives 40.
+        amin = Math.Floor((amin - stAng + pitch / 2) / pitch) * pitch + stAng
+        amax = Math.Floor((amax - stAng) / pitch) * pitch + stAng
         ' The 0.001 tolerance keeps the last ray when the summed steps land slightly past amax.
         For ang = amin To amax + 0.001 Step pitch
             rad = 0
@@ -517,7 +517,7 @@ Partial Public Class DBDisplay
                     Case DispType.DispSurface
                         Dim sf As WDispSurface = CType(item(i), WDispSurface)
                         ' Surfaces stored with a white pen are drawn with a black one.
-                        work_dw.Disp.DispSurface(g, sf.pts, IIf(sf.Pen.Color = Color.White, New Pen(Brushes.Black), sf.Pen))
+                        work_dw.Disp.DispSurface(g, sf.pts, If(sf.Pen.Color = Color.White, Pens.Black, sf.Pen))
                         sf = Nothing
                 End Select
             Next
@@ -786,6 +786,7 @@ Partial Public Class DBDisplay
                 If item(i).ID = "LayerMode" Then
                     Continue For
                 End If
+                If item(i).EqualType(DispType.DispNet) Then NetCount -= 1
                 item.RemoveAt(i)
             Next
         End Sub
