@@ -70,9 +70,9 @@ Partial Public Class DBDisplay
                                                     ' Rotates the BTF_DT offset (R0, R1) by the angle in
                                                     ' TF_DT R2 and moves it to the TF_DT origin. With h
                                                     ' = 0, offset (2, 3) and origin (10, 20), the point
-                                                    ' is (12, 17).
+                                                    ' is (12, 23).
                                                     x = CSng(BTF_DT(CInt(wrec(i).psr)).R0 * Math.Cos(h) - BTF_DT(CInt(wrec(i).psr)).R1 * Math.Sin(h) + TF_DT(j).R0)
-                                                    y = CSng(BTF_DT(CInt(wrec(i).psr)).R0 * Math.Sin(h) - BTF_DT(CInt(wrec(i).psr)).R1 * Math.Cos(h) + TF_DT(j).R1)
+                                                    y = CSng(BTF_DT(CInt(wrec(i).psr)).R0 * Math.Sin(h) + BTF_DT(CInt(wrec(i).psr)).R1 * Math.Cos(h) + TF_DT(j).R1)
                                                     err.AddPoint(New PointF(x, y))
                                                     Dim fp As Short = BTF_DT(CInt(wrec(i).psr)).DCD
                                                     STAC_TO_DCODE2(fp)
