@@ -193,7 +193,7 @@ Module DD_Data_MODULE
                             Continue Do
                         End If
                         FILE_LYOUT.BFIX = FilePackage.BoadFileModule.BF_IX(CInt(FilePackage.BoadFileModule.TF_DT(l).R(7)))
-                        Dim m As Integer = CInt(IIf(FilePackage.BoadFileModule.TFDT.IID = 11, 0, 1))
+                        Dim m As Integer = CInt(IIf(FilePackage.BoadFileModule.TF_DT(l).IID = 11, 0, 1))
                         For n As Integer = CInt(FILE_LYOUT.BFIX.SP(m)) To CInt(FILE_LYOUT.BFIX.EP(m) - 1.0!)
                             FilePackage.BoadFileModule.BTFDT = FilePackage.BoadFileModule.BTF_DT(n)
                             If FilePackage.BoadFileModule.BTFDT.flg <> 0 AndAlso FilePackage.BoadFileModule.BTFDT.L <= 255 AndAlso Not lays.Contains(CInt(FilePackage.BoadFileModule.BTFDT.L)) Then
@@ -232,7 +232,7 @@ Module DD_Data_MODULE
                 ioFile.Close()
             End Try
         End If
-        If Not FileUtility.GetFileExists(FileUtility.ChangeExtention(fn, "LLL")) Then
+        If Not FileUtility.GetFileExists(FileUtility.ChangeExtention(fn, "LLL")) Or err_flg Then
             For v As Integer = 1 To FilePackage.FileLyoutModule.Vlay(0).LayOn(0)
                 Dim ldl As New FilePackage.LDL_List(FilePackage.FileLyoutModule.Vlay(v).Pname)
                 For x As Integer = 1 To 255
