@@ -202,10 +202,10 @@ Partial Module DD_Module1
                                 ' d becomes the larger of the k = 2 and k = 7 values.
                                 If d < CAPMacro(i) Then d = CAPMacro(i)
                             Case 8
-                                If maxx < px + d Then maxx = px + d / 2 '最大点(X)
-                                If minx > px - d Then minx = px - d / 2 '最小点(X)
-                                If maxy < sx + d Then maxy = sx + d / 2 '最大点(Y)
-                                If miny > sx - d Then miny = sx - d / 2 '最小点(Y)
+                                If maxx < px + d / 2 Then maxx = px + d / 2 '最大点(X)
+                                If minx > px - d / 2 Then minx = px - d / 2 '最小点(X)
+                                If maxy < sx + d / 2 Then maxy = sx + d / 2 '最大点(Y)
+                                If miny > sx - d / 2 Then miny = sx - d / 2 '最小点(Y)
 
                         End Select
                     Case 7 '7:消し四角（始点X,Y,横幅,全高
@@ -213,11 +213,12 @@ Partial Module DD_Module1
                         Select Case k
                             Case 0 : px = CAPMacro(i)
                             Case 1 : sx = CAPMacro(i)
+                            Case 2 : d = CAPMacro(i)
                             Case 5
-                                If maxx < px + d Then maxx = px + d / 2 '最大点(X)
-                                If minx > px - d Then minx = px - d / 2 '最小点(X)
-                                If maxy < sx + d Then maxy = sx + d / 2 '最大点(Y)
-                                If miny > sx - d Then miny = sx - d / 2 '最小点(Y)
+                                If maxx < px + d / 2 Then maxx = px + d / 2 '最大点(X)
+                                If minx > px - d / 2 Then minx = px - d / 2 '最小点(X)
+                                If maxy < sx + d / 2 Then maxy = sx + d / 2 '最大点(Y)
+                                If miny > sx - d / 2 Then miny = sx - d / 2 '最小点(Y)
                         End Select
                     Case 21 '21:回転四角（回転角度,全高,横幅.中心X,中心Yシフト）
 
@@ -233,8 +234,19 @@ Partial Module DD_Module1
                                 If Abs(CAPMacro(i)) > 0 Then
                                     c = Cos(CAPMacro(i) * PI / 180) : s = Sin(CAPMacro(i) * PI / 180)
                                     '中心座標Ｘ，Ｙ
+                                    bx = px : by = tx : ex = rx : ey = sx
                                     RotateAbsPoint(ax, ay, px, sx, c, s)
                                     RotateAbsPoint(ax, ay, rx, tx, c, s)
+                                    RotateAbsPoint(ax, ay, bx, by, c, s)
+                                    RotateAbsPoint(ax, ay, ex, ey, c, s)
+                                    If maxx < bx Then maxx = bx
+                                    If minx > bx Then minx = bx
+                                    If maxx < ex Then maxx = ex
+                                    If minx > ex Then minx = ex
+                                    If maxy < by Then maxy = by
+                                    If miny > by Then miny = by
+                                    If maxy < ey Then maxy = ey
+                                    If miny > ey Then miny = ey
                                 End If
                                 If maxx < px Then maxx = px
                                 If minx > px Then minx = px
@@ -260,8 +272,19 @@ Partial Module DD_Module1
                                     c = Cos(CAPMacro(i) * PI / 180) : s = Sin(CAPMacro(i) * PI / 180)
                                     '中心座標Ｘ，Ｙ
                                     ax = px + d / 2.0 : ay = sx + e / 2.0
+                                    bx = px : by = tx : ex = rx : ey = sx
                                     RotateAbsPoint(ax, ay, px, sx, c, s)
                                     RotateAbsPoint(ax, ay, rx, tx, c, s)
+                                    RotateAbsPoint(ax, ay, bx, by, c, s)
+                                    RotateAbsPoint(ax, ay, ex, ey, c, s)
+                                    If maxx < bx Then maxx = bx
+                                    If minx > bx Then minx = bx
+                                    If maxx < ex Then maxx = ex
+                                    If minx > ex Then minx = ex
+                                    If maxy < by Then maxy = by
+                                    If miny > by Then miny = by
+                                    If maxy < ey Then maxy = ey
+                                    If miny > ey Then miny = ey
                                 End If
                                 If maxx < px Then maxx = px
                                 If minx > px Then minx = px
