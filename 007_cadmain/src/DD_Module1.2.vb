@@ -81,7 +81,7 @@ Partial Module DD_Module1
                                     PC_KAKU = TF_DT(PC_SP1).R(2)
                                     PC_SCALE = TF_DT(PC_SP1).R(7)  'パターン番号
 
-                                    ' Cyan stays when no table name matches.
+                                    ' Cyan is the starting color; a pattern whose name matches no table entry is not drawn.
                                     pc_col = RGB(0, 255, 255)   'デフォルト色
 
                                     With BF_IX(PC_SCALE)
@@ -95,6 +95,7 @@ Partial Module DD_Module1
                                             Exit For
                                         End If
                                     Next
+                                    If HYX > PcolTbl(0).col Then GoTo L_0
 
                                     ' DsipP_Flg 1 hides entries with PSYU 0 and 2 hides those with
                                     ' PSYU 1; 0 shows all.
@@ -453,7 +454,7 @@ ERR_RTN:
                 ' Legs in the same or opposite direction within 0.0001 get no fillet; the radius
                 ' stored in MLINE is cleared, so later calls also draw this corner sharp.
                 If Math.Abs(HKK - EKK) < 0.0001 Or Math.Abs(Math.Abs(HKK - EKK) - PAI) < 0.0001 Then
-                    MLINE(i_p).r = 0
+                    MLINE(If(i_p < F_P, T_P, i_p)).r = 0
                 Else
 
 
@@ -472,7 +473,7 @@ ERR_RTN:
                     ' 4) is 1, so HL2 equals R.
                     HL2 = R * Math.Tan((PAI / 2) - Math.Abs(HKK - EKK) / 2)
                     If HL2 >= HCR1 Or HL2 >= HCR2 Then
-                        MLINE(i_p).r = 0
+                        MLINE(If(i_p < F_P, T_P, i_p)).r = 0
                     Else
 
                         ' Besides fitting both legs, the arc must not start before the point where
