@@ -307,8 +307,8 @@ SKIP5:
 							End If
 
 							' Arcs and circles (3, 4) are compared with each other. Every
-							' candidate is measured against candidate 0 only, so CC ends as the
-							' last one that beats candidate 0, not the best of all.
+							' candidate is measured against the best so far, so CC ends as the
+							' best of all.
 							If (TFDT.typ = BTFDT.typ) Or (TFDT.typ = 3 And BTFDT.typ = 4) Or (TFDT.typ = 4 And BTFDT.typ = 3) Then
 								Select Case TFDT.typ 'IID
 									Case 1
@@ -350,7 +350,10 @@ SKIP5:
 										Else
 											If AA > a1 Then IP = 1
 										End If
-										If IP > 0 Then CC = I
+										If IP > 0 Then
+											CC = I
+											TFDT = BTFDT
+										End If
 									Case Else '面積
 										' Arcs and circles count as the same only when centre and
 										' R(2) match within 0.01. Then the smaller DC_TBL R(0)
@@ -369,7 +372,10 @@ SKIP5:
 														Exit For
 													End If
 												Next JJ
-												If CCC < R1 Then CC = I
+												If CCC < R1 Then
+													CC = I
+													TFDT = BTFDT
+												End If
 											End If
 										End If
 								End Select
@@ -391,6 +397,7 @@ SKIP5:
 					ReDim Preserve RP_TBL1(0)
 					ReDim Preserve TYP0_M(0)
 					ReDim Preserve R0_M(0)
+					NW = 1
 					GoTo SKIP1
 
 				End If
@@ -491,7 +498,7 @@ SKIP1:
 				RP_TBL_SET(CCC, CC)
 			Next
 		Else
-			CCC = RP_TBL1(0).p(1)
+			CCC = RP_TBL1(CC).p(1)
 			' In single mode a second pick of a selected element removes it from RP_TBL by
 			' shifting later entries down. Menu 100 always adds.
 			If SEL_FLG(CCC) = 0 Or MENU_code = 100 Then '二回目から選択は、取り消し
@@ -566,8 +573,8 @@ SKIP3:
 			' An element inside a placed part is transformed by its placement. D2 keeps the angle
 			' for PData.ANG.
 			If RP_TBL(RP_TBL_CNT).p(0) = 1 And RP_TBL(RP_TBL_CNT).p(3) <> -1 Then  '要素選択の時の処理
-				PData(RP_TBL_CNT).PrtTyp = RP_TBL(RP_TBL_CNT).p(1)
-				KR = PData(RP_TBL_CNT).PrtTyp
+				PData(0).PrtTyp = RP_TBL(RP_TBL_CNT).p(1)
+				KR = PData(0).PrtTyp
 				TFDT = BTF_DT(KK)
 				x0 = TF_DT(KR).R(0)
 				y0 = TF_DT(KR).R(1)
@@ -576,7 +583,7 @@ SKIP3:
 				Declare_Nclstd.TransformData(TFDT, x0, y0, A, Cos(A), Sin(A), 1)
 
 			Else
-				PData(RP_TBL_CNT).PrtTyp = -1
+				PData(0).PrtTyp = -1
 				TFDT = TF_DT(KK)
 			End If
 
