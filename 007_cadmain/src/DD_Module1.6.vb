@@ -323,8 +323,8 @@ Partial Module DD_Module1
     End Sub
     'VSWファイルを作る
     Public Sub PutVswFile(Optional ByRef fp As String = "")
-        ' Any error, including one from the delete, resumes at the next statement, so writing is
-        ' still attempted.
+        ' An error from the delete resumes at the next statement, so writing is still attempted;
+        ' an error from the write is passed on to the caller.
         On Error GoTo ErrorHandler
         Dim tmp As String
         If fp = "" Then
@@ -338,9 +338,13 @@ Partial Module DD_Module1
 100:
         FileDelete(nam)
         Dim fa As New FileAccessor
+110:
         fa.PutAllData(nam, Vlay)
         Exit Sub
 ErrorHandler:
+        If Erl() = 110 Then
+            Err.Raise(Err.Number, Err.Source, Err.Description)
+        End If
         If Erl() = 100 Then
             Resume Next
         End If
