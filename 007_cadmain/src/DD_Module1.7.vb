@@ -244,7 +244,7 @@ ErrorCheck:
         PutTextFile = True
         Exit Function
 ErrorCheck:
-        Resume Next
+        Exit Function
     End Function
 
     Function CheckAutoLay(ByRef ZK As Short) As Boolean
