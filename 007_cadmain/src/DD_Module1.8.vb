@@ -425,7 +425,7 @@ LSE:
         TFDT = TF_DT(CInt(p))
 
         'INDEXテーブルを用いない図形の除外
-        If TFDT.RID = 1 Then Exit Sub
+        If TFDT.RID = 1 Then GoTo PicDtGet_END
 
         '-----------------------------------------------------------
         '       終了点の代用決定
