@@ -131,12 +131,11 @@ Partial Module DD_Module1
         '788 
         '----------------------------------------------------------
         Common.Declare_Nclstd.GETFIELD_TFDT(BoadFileModule.TFDT, DD_Data_MODULE.WW1(0))
-        ' TYP is read before a zero ACT_SOU_NO is changed to 1, so in that case TYP comes from
-        ' entry 0.
-        TYP = BoadFileModule.TF_IX(FileLyoutModule.ACT_SOU_NO).L_ZOK        ' 輪郭の種類直線 OR 円弧
+        ' TYP is read after a zero ACT_SOU_NO has been changed to 1.
         If FileLyoutModule.ACT_SOU_NO = 0 Then        '無輪郭加工線 
             FileLyoutModule.ACT_SOU_NO = 1
         End If
+        TYP = BoadFileModule.TF_IX(FileLyoutModule.ACT_SOU_NO).L_ZOK        ' 輪郭の種類直線 OR 円弧
         ' Finds the first Pcnv point of the active outline. Its index i is kept for the ring walk
         ' below.
         For i = 1 To FileLyoutModule.Pcnv(0).PNo
@@ -446,8 +445,8 @@ STP_EXIT:
                 If SDfg(5) > 0 Then
                     GetLandLayer2 = 5
                     Exit Function
-                Else
-                    ' Side 6 is returned whenever side 5 is not marked, without checking SDfg(6).
+                ElseIf SDfg(6) > 0 Then
+                    ' Side 6 is returned when side 5 is not marked but side 6 is.
                     GetLandLayer2 = 6
                     Exit Function
                 End If
