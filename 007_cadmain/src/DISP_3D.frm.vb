@@ -86,11 +86,9 @@ Friend Class DISP_3D
         tbl = PL_TBL(0)
 
         CDD = tbl.PNo
-        ' With a single layer the method returns before the file is opened, so Writer and FL_PASS
-        ' keep whatever values they held before.
+        ' With a single layer that layer sits at height 0.
         If CDD = 1 Then
             D_Y(1) = 0
-            Exit Sub
         End If
 
         CK0 = 0.5 * D_BAI
@@ -398,7 +396,7 @@ NEXT_YS:
             CSZ = PL_TBL(0)
             ' Z is the position of the bottom layer in D_Y.
             Z = CSZ.PNo - 1
-            For PP = 0 To D3_PP
+            For PP = 0 To D3_PP - 1
                 SP = RP_TBL3(PP).p(1)
 NEXTT_TFDT:
                 TFDT = TF_DT(SP)
@@ -915,7 +913,7 @@ NEXT_PP:
                                                 TFDT.R(1) = TFDT.R(0) * Math.Sin(TRC) + TFDT.R(1) * Math.Cos(TRC) + BPY
                                                 TFDT.R(0) = RX
                                                 Call RAND_SET(RANK_SW, RSCD)
-                                                GoTo NEXTCRBB
+                                                Exit For
                                             End If
                                         Next
                                     End If
@@ -1090,7 +1088,7 @@ EXIT_T:
                             Call W_SET()
                         End If
                         Call D_XYSET()
-                        If HSW(0) = 1 Then Exit Sub
+                        If HSW(0) = 1 Then GoTo NEXT_BUHIN
 
                         If ty >= 1 And ty <= 4 Then
                             Writer.WriteLine("Transform {")
@@ -1319,7 +1317,7 @@ NEXT_BUHIN:
 
         Call D_XYSET()
 
-        If HSW(0) = 0 AndAlso HSW(0) = 1 Then
+        If HSW(0) = 1 Then
             Exit Sub
         End If
 
@@ -1462,8 +1460,8 @@ LsetZ:
         Else
             sa = sa & x1 & Ys & y1 & ","
             Writer.WriteLine(sa)
-            dx = x1 + Math.Sign(TFDT.R(2) + TFDT.R(0)) * 0.02
-            dy = y1 + Math.Sign(TFDT.R(3) + TFDT.R(1)) * 0.02
+            dx = x1 + Math.Sign(x2 - x1) * 0.02
+            dy = y1 + Math.Sign(y2 - y1) * 0.02
             sa = " " & dx & Ys & dy & ","
             Writer.WriteLine(sa)
         End If
