@@ -236,12 +236,14 @@ Public Class DRC1Layer
             sp_name = SplitGet(sp_name, ":")
             ' This preselects the entry whose number taken by SplitGet equals the stored error
             ' layer.
-            If CInt(sp_name) = DRCP(CInt(OpenUC.Controls(0).Text - 1)).ERR_Renamed Then
+            If CInt(Val(sp_name)) = DRCP(CInt(OpenUC.Controls(0).Text - 1)).ERR_Renamed Then
                 ListData.ListErr.SetSelected(i, True)
             End If
         Next
         ListData.ListErr.BringToFront()
         ListData.ListErr.Focus()
+        RemoveHandler ListData.ListErr.LostFocus, AddressOf VisibleChange
+        RemoveHandler ListData.ListErr.Click, AddressOf LstErrClick
         AddHandler ListData.ListErr.LostFocus, AddressOf VisibleChange
         AddHandler ListData.ListErr.Click, AddressOf LstErrClick
     End Sub
@@ -287,6 +289,8 @@ Public Class DRC1Layer
         Next
         ListData.ListLLay.BringToFront()
         ListData.ListLLay.Focus()
+        RemoveHandler ListData.ListLLay.LostFocus, AddressOf VisibleChange
+        RemoveHandler ListData.ListLLay.Click, AddressOf LstLLayClick
         AddHandler ListData.ListLLay.LostFocus, AddressOf VisibleChange
         AddHandler ListData.ListLLay.Click, AddressOf LstLLayClick
     End Sub
@@ -341,6 +345,8 @@ Public Class DRC1Layer
         OpenUC = OpenList.Parent
         ListData.ListPLay.BringToFront()
         ListData.ListPLay.Focus()
+        RemoveHandler ListData.ListPLay.LostFocus, AddressOf VisibleChange
+        RemoveHandler ListData.ListPLay.Click, AddressOf LstPlyClick
         AddHandler ListData.ListPLay.LostFocus, AddressOf VisibleChange
         AddHandler ListData.ListPLay.Click, AddressOf LstPlyClick
     End Sub
@@ -363,6 +369,8 @@ Public Class DRC1Layer
         OpenUC = OpenList.Parent
         ListData.ListStack.BringToFront()
         ListData.ListStack.Focus()
+        RemoveHandler ListData.ListStack.LostFocus, AddressOf VisibleChange
+        RemoveHandler ListData.ListStack.Click, AddressOf LstStackClick
         AddHandler ListData.ListStack.LostFocus, AddressOf VisibleChange
         AddHandler ListData.ListStack.Click, AddressOf LstStackClick
     End Sub
