@@ -134,13 +134,13 @@ Public Class DRC2Layer
             ' example, -7 shows " 7" followed by that text.
             Select Case FILE_LYOUT.DRC2(count - 1).exe(ListData.rsltyp(1))
                 Case -1
-                    crt(10).ForeColor = Color.Black
+                    crt(11).ForeColor = Color.Black
                     crtstr = ResourcesGetString(4974)
                 Case 0
-                    crt(10).ForeColor = Color.Green
+                    crt(11).ForeColor = Color.Green
                     crtstr = ResourcesGetString(6868)
                 Case Else
-                    crt(10).ForeColor = Color.Red
+                    crt(11).ForeColor = Color.Red
                     crtstr = Str(Math.Abs(FILE_LYOUT.DRC2(count - 1).exe(ListData.rsltyp(1))))
                     If FILE_LYOUT.DRC2(count - 1).exe(ListData.rsltyp(1)) < 0 Then crtstr = crtstr + ResourcesGetString(5985)
             End Select
@@ -264,6 +264,8 @@ Public Class DRC2Layer
         Next
         ListData.ListErr.BringToFront()
         ListData.ListErr.Focus()
+        RemoveHandler ListData.ListErr.LostFocus, AddressOf VisibleChange
+        RemoveHandler ListData.ListErr.Click, AddressOf LstErrClick
         AddHandler ListData.ListErr.LostFocus, AddressOf VisibleChange
         AddHandler ListData.ListErr.Click, AddressOf LstErrClick
 
@@ -311,6 +313,8 @@ Public Class DRC2Layer
         ListData.ListPLay.Name = CStr(par)
         ListData.ListPLay.BringToFront()
         ListData.ListPLay.Focus()
+        RemoveHandler ListData.ListPLay.LostFocus, AddressOf VisibleChange
+        RemoveHandler ListData.ListPLay.Click, AddressOf LstPlyClick
         AddHandler ListData.ListPLay.LostFocus, AddressOf VisibleChange
         AddHandler ListData.ListPLay.Click, AddressOf LstPlyClick
 
@@ -344,6 +348,8 @@ Public Class DRC2Layer
 
         ListData.ListStack.BringToFront()  '貼り付けひょーじ
         ListData.ListStack.Focus()         'ｼﾌﾄ（消えるように）
+        RemoveHandler ListData.ListStack.LostFocus, AddressOf VisibleChange
+        RemoveHandler ListData.ListStack.Click, AddressOf LstStackClick
         AddHandler ListData.ListStack.LostFocus, AddressOf VisibleChange '新規ｲﾍﾞﾝﾄでメニューを消す(ガイド.ドキュメント)
         AddHandler ListData.ListStack.Click, AddressOf LstStackClick
 
@@ -390,6 +396,8 @@ Public Class DRC2Layer
         ListData.ListLLay.Name = CStr(par)
         ListData.ListLLay.BringToFront()
         ListData.ListLLay.Focus()
+        RemoveHandler ListData.ListLLay.LostFocus, AddressOf VisibleChange
+        RemoveHandler ListData.ListLLay.Click, AddressOf LstLLayClick
         AddHandler ListData.ListLLay.LostFocus, AddressOf VisibleChange
         AddHandler ListData.ListLLay.Click, AddressOf LstLLayClick
     End Sub
@@ -444,6 +452,7 @@ Public Class DRC2Layer
                 td = CType(sender, TextBox).Text
             Catch ex As Exception
                 CType(sender, TextBox).Text = FILE_LYOUT.DRC2(CInt(OpenUC.Controls(0).Text) - 1).gap.ToString
+                Exit Sub
             End Try
         End If
         FILE_LYOUT.DRC2(CInt(OpenUC.Controls(0).Text) - 1).gap = td
