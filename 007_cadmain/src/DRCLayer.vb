@@ -429,11 +429,11 @@ Partial Public Class DRCLayer
         ' Setting the text raises TextChanged again, so the nested call stores 0 for an empty box.
         If CType(sender, TextBox).Text = "" Then CType(sender, TextBox).Text = "0.000"
         Try
-            DRC3(CInt(OpenUC.Controls(0).Text) - 1).value(0) = CSng(CType(sender, TextBox).Text)
+            DRC3(CInt(OpenUC.Name) - 1).value(0) = CSng(CType(sender, TextBox).Text)
         Catch ex As Exception
             ' Text that CSng cannot convert is replaced by the stored value, so the box never
             ' keeps unparsed input.
-            CType(sender, TextBox).Text = DRC3(CInt(OpenUC.Controls(0).Text) - 1).value(0).ToString
+            CType(sender, TextBox).Text = DRC3(CInt(OpenUC.Name) - 1).value(0).ToString
         End Try
         If Not IsInitialize Then Update()
     End Sub
@@ -441,9 +441,9 @@ Partial Public Class DRCLayer
         OpenUC = CType(CType(CType(sender, TextBox).Parent, Panel).Parent, UserControl)
         If CType(sender, TextBox).Text = "" Then CType(sender, TextBox).Text = "0.000"
         Try
-            DRC3(CInt(OpenUC.Controls(0).Text) - 1).value(1) = CSng(CType(sender, TextBox).Text)
+            DRC3(CInt(OpenUC.Name) - 1).value(1) = CSng(CType(sender, TextBox).Text)
         Catch ex As Exception
-            CType(sender, TextBox).Text = DRC3(CInt(OpenUC.Controls(0).Text) - 1).value(1).ToString
+            CType(sender, TextBox).Text = DRC3(CInt(OpenUC.Name) - 1).value(1).ToString
         End Try
         If Not IsInitialize Then Update()
     End Sub
@@ -587,6 +587,9 @@ Partial Public Class DRCLayer
         Next
         ListData.ListErr.BringToFront()
         ListData.ListErr.Focus()
+        RemoveHandler ListData.ListErr.LostFocus, AddressOf VisibleChange
+        RemoveHandler ListData.ListErr.Click, AddressOf LstErr1Click
+        RemoveHandler ListData.ListErr.Click, AddressOf LstErr3Click
         AddHandler ListData.ListErr.LostFocus, AddressOf VisibleChange
         AddHandler ListData.ListErr.Click, AddressOf LstErr1Click
     End Sub
@@ -630,6 +633,9 @@ Partial Public Class DRCLayer
         Next
         ListData.ListErr.BringToFront()
         ListData.ListErr.Focus()
+        RemoveHandler ListData.ListErr.LostFocus, AddressOf VisibleChange
+        RemoveHandler ListData.ListErr.Click, AddressOf LstErr1Click
+        RemoveHandler ListData.ListErr.Click, AddressOf LstErr3Click
         AddHandler ListData.ListErr.LostFocus, AddressOf VisibleChange
         AddHandler ListData.ListErr.Click, AddressOf LstErr3Click
     End Sub
