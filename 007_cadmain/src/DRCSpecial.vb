@@ -400,6 +400,8 @@ Public Class DRCSpecial
         Next
         ListData.ListErr.BringToFront()
         ListData.ListErr.Focus()
+        RemoveHandler ListData.ListErr.LostFocus, AddressOf VisibleChange
+        RemoveHandler ListData.ListErr.Click, AddressOf LstErrClick
         AddHandler ListData.ListErr.LostFocus, AddressOf VisibleChange
         AddHandler ListData.ListErr.Click, AddressOf LstErrClick
     End Sub
