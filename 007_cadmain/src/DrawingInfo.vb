@@ -17,7 +17,9 @@ Public Class DrawingInfo
         OptionData.PSDisp = CInt(IIf(_chk_pin_swap.Checked, 1, 0))
         OptionData.MrkSize = _track_pin_size.Value
         OptionData.ROffTyp = _cmb_ref_offset.SelectedIndex
-        OptionData.ROffLen = CDbl(_txt_ref_offset.Text)
+        If _txt_ref_offset.Text.Trim() <> "" Then
+            OptionData.ROffLen = CDbl(_txt_ref_offset.Text)
+        End If
         MyBase.OnHandleDestroyed(e)
     End Sub
 
