@@ -9,17 +9,17 @@ Public Class DrawingStyle
     Protected Overrides Sub OnHandleDestroyed(ByVal e As System.EventArgs)
 
         ' A zero spacing keeps the stored magnitude rather than saving zero.
-        If CInt(_txt_sys_in_2.Text) = 0 Then _txt_sys_in_2.Text = Math.Abs(OptionData.Hatching)
+        If Not CaseUtility.IsNumeric(_txt_sys_in_2.Text) OrElse CInt(_txt_sys_in_2.Text) = 0 Then _txt_sys_in_2.Text = Math.Abs(OptionData.Hatching)
         ' The sign carries the dotted-outline checkbox and the magnitude is the spacing; spacing 5
         ' with the box ticked is stored as -5.
         OptionData.Hatching = CInt(_txt_sys_in_2.Text) * CInt(IIf(_chk_sys_in2.Checked, -1, 1))
 
-        OptionData.GridUnderLimit = CInt(_txt_sys_in_3.Text)
+        If CaseUtility.IsNumeric(_txt_sys_in_3.Text) Then OptionData.GridUnderLimit = CInt(_txt_sys_in_3.Text)
 
         OptionData.GSelStyle = IIf(_opt_GridSel_0.Checked, 0, 1)
         OptionData.GridDraw = _chk_grid_draw.Checked
 
-        OptionData.SuctionArea = CInt(_txt_sys_in_5.Text)
+        If CaseUtility.IsNumeric(_txt_sys_in_5.Text) Then OptionData.SuctionArea = CInt(_txt_sys_in_5.Text)
         OptionData.Suction = _chk_suction.Checked
 
         ' DrawMode is 1-based, so list index 0 is stored as 1.
