@@ -91,16 +91,17 @@ Module EE_Module1
         For i = 1 To SEL_SP(0)
             If (SEL_SP(i) >= 0) Then
                 TI = SEL_SP(i)
-                Do While TF_DT(TI).IID = 9
-                    TI = TF_DT(TI).R(0)
-                Loop
+                Do
+                    Do While TF_DT(TI).IID = 9
+                        TI = TF_DT(TI).R(0)
+                    Loop
 
-                If (TF_DT(TI).flg = 0) Then
-                    RT = 2
-                    Exit Sub
-                End If
-                TI = TI + 1
-                If (TI > SEL_EP(i)) Then Exit Sub
+                    If (TF_DT(TI).flg = 0) Then
+                        RT = 2
+                        Exit Sub
+                    End If
+                    TI = TI + 1
+                Loop Until TI > SEL_EP(i)
             End If
         Next i
     End Sub
@@ -2610,10 +2611,11 @@ Again:
         If Math.Abs(MLINE(CInt(k - 1)).x1 - MLINE(CInt(k)).x1) < 0.0001 And Math.Abs(MLINE(CInt(k - 1)).y1 - MLINE(CInt(k)).y1) < 0.0001 Then
             x = k
             TUMERU(x)
+        Else
+            k = k + 1
         End If
 
-        k = k + 1
-        If k <= BB Then GoTo 10
+        If k <= BB And BB > 2 Then GoTo 10
 
         If BB = 2 And Math.Abs(MLINE(1).x1 - MLINE(2).x1) < 0.0001 And Math.Abs(MLINE(1).y1 - MLINE(2).y1) < 0.0001 Then
             BB = 0
@@ -2848,7 +2850,7 @@ SYS_PARA_ERR:
                 stw(0) = "X="
                 stw(1) = Format(tbl.R(0), "##0.0##")
                 stw(2) = " Y="
-                stw(3) = Format(tbl.R(3), "##0.0##")
+                stw(3) = Format(tbl.R(1), "##0.0##")
                 stw(4) = "("
                 stw(5) = Format(tbl.R(3), "##0.0##")
                 stw(6) = ")"
@@ -2918,7 +2920,7 @@ SYS_PARA_ERR:
                 stw(0) = "X="
                 stw(1) = Format(tbl.R(0), "##0.0##")
                 stw(2) = " Y="
-                stw(3) = Format(tbl.R(3), "##0.0##")
+                stw(3) = Format(tbl.R(1), "##0.0##")
                 stw(4) = "("
                 stw(5) = Format(tbl.R(3), "##0.0##")
                 stw(6) = "X"
@@ -3390,6 +3392,10 @@ MACRO_PUT:
         ' returns here.
         If MENU_code <> 181 AndAlso mode = 2 Then
             EnCodeModule.SetCrypt(name, 0)
+            ActiveBoardFile.Tfdt.BackDatas()
+            ActiveBoardFile.Tfix.BackDatas()
+            ActiveBoardFile.Bfdt.BackDatas()
+            ActiveBoardFile.Bfix.BackDatas()
             Return True
         End If
 
