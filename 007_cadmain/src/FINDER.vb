@@ -442,7 +442,7 @@ NEXT2:
 		If Not Common.FileUtility.GetFileExists(d0) Then d0 = d0 & "l"
 		On Error GoTo FER_Error
 		If Common.FileUtility.GetFileExists(d0) Then
-			d0 = "file://" & HTML_FOLDER & "\Index.Html"
+			d0 = "file://" & d0
 		End If
 		On Error GoTo 0
 
@@ -534,7 +534,7 @@ With_CANCEL:
 		If d0 = Common.UpgradeUtility.ResourcesGetString(5091) Or d0 = Common.UpgradeUtility.ResourcesGetString(6367) Or d0 = Common.UpgradeUtility.ResourcesGetString(4210) Or d0 = Common.UpgradeUtility.ResourcesGetString(1605) _
 			Or d0 = ("PELRANO Review：") Or d0 = Common.UpgradeUtility.ResourcesGetString(1531) Then Exit Sub
 		SW_LIST = False
-		CMD_SW.Text = Common.UpgradeUtility.ResourcesGetString(5707)
+		CMD_SW.Text = Common.UpgradeUtility.ResourcesGetString(5700)
 		List1.Visible = SW_LIST
 		n0 = VB6.GetItemData(List1, List1.SelectedIndex)
 
