@@ -630,10 +630,9 @@ DSW1GSW23_2:
         LBX = LX : LBY = LY
 
         Return 1
-' Any runtime error resumes at the next statement, so the block carries on instead of returning an
-' error.
+' Any runtime error ends the block and returns -1.
 Err_Renamed:
-        Resume Next
+        Return -1
     End Function
 
     ''' <summary>
@@ -686,7 +685,7 @@ Err_Renamed:
                             If BLOCK_BUNKAI2(X, Y, str1, ERR_RTN) = -1 Then
                                 Return -1
                             Else
-                                Continue For
+                                Exit For
                             End If
 
                         Else
@@ -702,15 +701,16 @@ Err_Renamed:
             ' KSW is reset to 8 before each block.
             KSW = 8
 
-            str1 = rec.Substring(j)
+            str1 = rec.Substring(j, k_s - j + 1)
 
             If BLOCK_BUNKAI2(X, Y, str1, ERR_RTN) = -1 Then
                 Return -1
             End If
 
-            ' Next adds one more, so the next scan starts two characters past the terminator; a
-            ' terminator at 11 gives 13.
-            j = k_s + 1
+            ' Next adds one, so the next scan starts just past the terminator; a terminator at 11
+            ' gives 12. A terminator at the end ends the loop, as no block follows it.
+            j = k_s
+            If j + 1 >= rec.Length Then Exit For
         Next
         ' A record ending in "*" leaves no partial block.
         If rec.Last = "*" Then
