@@ -19,7 +19,7 @@ Partial Friend Class GBER_PRC
         MIN_MAX_SET(0)
 
         If Sel_XY.x2 > 1000 Then
-            Sel_XY.x2 = 500
+            Sel_XY.x2 = 1000
         End If
 
         ' Pad the selection by 20 units on every side.
