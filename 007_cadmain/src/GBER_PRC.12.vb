@@ -247,6 +247,16 @@ Partial Friend Class GBER_PRC
             ' import is refused; for example, a highest code of 9801 stops here.
             If EX_MAXDC > 9800 Then
                 MsgBox(ResourcesGetString(9302), MsgBoxStyle.OkOnly, ResourcesGetString(1815))
+                System.Windows.Forms.Cursor.Current = oldCursor
+                CMD_END.Enabled = True
+                CMD_IN(0).Enabled = True
+                APT_READ.Enabled = True
+                DCode_READ.Enabled = True
+                For ZZcnt = 0 To 1
+                    CMD_L_S(ZZcnt).Enabled = True
+                Next ZZcnt
+                PROCESS_SW = 0
+                ErrorIO.Close()
                 Exit Sub
             Else
                 EX_MAXDC = EX_MAXDC + 1
@@ -478,7 +488,11 @@ BBBBB1:
                     If wk_byte = 1 Then
                         Call EBCDC_TO_ASC(R_BDT, BODY_FILE_SIZE_NOW, CC, JOSWX)
                         If JOSWX = 1 Then
-                            Exit Sub
+                            OUTFIL.Close()
+                            OUTFIL.Dispose()
+                            InFil2.Close()
+                            InFil2.Dispose()
+                            Exit For
                         End If
                     End If
 
