@@ -188,6 +188,7 @@ Partial Friend Class GBER_PRC
     End Sub
 
     Private Sub GBER_PRC_FormClosed(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        Dim entryCode As Short = MENU_code
         PutLayerColor()
         Call MENU_LOCK_OFF()
         Call LDL_Load(B_FILE_NAME)
@@ -197,7 +198,7 @@ Partial Friend Class GBER_PRC
         mini_win_ON(8) = ShowStatus.Hide
 
         If flgCan Then
-            If MENU_code = 5 Then
+            If entryCode = 5 Then
                 Call SetInitialize()
             Else
                 Call RestoreBoard()
@@ -321,7 +322,7 @@ Partial Friend Class GBER_PRC
         box(3).Items.AddRange(tmptc)
         Me.ListBox1.Items.Clear()
         ' Only round apertures sized above 0.009 and below 0.0501 are listed.
-        For i = 1 To DC_TBL(0).cd - 1
+        For i = 1 To DC_TBL(0).cd
             If DC_TBL(i).cd < 10000 And DC_TBL(i).typ = 0 _
                     And DC_TBL(i).R(0) > 0.009 And DC_TBL(i).R(0) < 0.0501 Then
                 Me.ListBox1.Items.Add(Format(DC_TBL(i).R(0), "0.####"))
