@@ -85,8 +85,8 @@ Partial Friend Class GBER_PRC
 
         If eventArgs.Button = System.Windows.Forms.MouseButtons.Right Then
 
-            If VB.Trim(S_NM(DISP_TOP + Index).Text) = "" Then Exit Sub
-            TSN = Val(SNO(DISP_TOP + Index).Text)
+            If VB.Trim(S_NM(Index).Text) = "" Then Exit Sub
+            TSN = Val(SNO(Index).Text)
             ' Layers with flg = 0 have nothing to delete.
             If TF_IX(TSN).flg = 0 Then Exit Sub
             c = MsgBox(Str(TSN) & "層データを削除しますか？", MsgBoxStyle.YesNo, "確　認")
@@ -315,10 +315,10 @@ Partial Friend Class GBER_PRC
                 S_DT(lk - 1).NO = S_DT(lk).NO
                 S_DT(lk - 1).ZOK = S_DT(lk).ZOK
                 S_DT(lk - 1).FIL = S_DT(lk).FIL
-                ' From entry DISP_TOP + 10 on, only the data shifts and those rows are not redrawn
+                ' Past entry DISP_TOP + 10, only the data shifts and those rows are not redrawn
                 ' here. A visible row's control index is lk - DISP_TOP - 2 because entry lk has
                 ' moved to lk - 1. For example, DISP_TOP = 0 and lk = 3 refill row 1.
-                If lk - 1 >= DISP_TOP + 10 Then Continue For
+                If lk - 1 > DISP_TOP + 10 Then Continue For
                 FIL_LEN_SET(lk)
                 FIL_NM(lk - DISP_TOP - 2).Text = ING_FIL.Text
                 ToolTip1.SetToolTip(FIL_NM(lk - DISP_TOP - 2), S_DT(lk).FIL)
