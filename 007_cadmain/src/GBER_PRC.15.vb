@@ -398,7 +398,7 @@ exit_Txt0_Leave:
 NEXT_END_KEY:
         Dim chkMode As Short = 2
         Call MOJI_CHECK(KeyAscii, chkMode)
-        If chkMode < 0 Then KeyAscii = 0
+        If chkMode < 0 Then KeyAscii = 0 : e.Handled = True
     End Sub
 
     Private Sub Txt0_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Txt0.Leave
