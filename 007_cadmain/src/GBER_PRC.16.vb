@@ -244,25 +244,25 @@ Partial Friend Class GBER_PRC
 				oldIdx = 0
 				If flg = 0 Then
 					oldIdx = 0
+					hit = 0
 					If BoadFileModule.DC_TBL(0).cd > 0 Then
-						hit = 0
 						For idx = 1 To BoadFileModule.DC_TBL(0).cd
 							If dCode = BoadFileModule.DC_TBL(idx).cd Then
 								hit = idx
 								Exit For
 							End If
 						Next
-						If hit = 0 Then
-							DataSetLibrary.DataSet.ActiveBoardFile().Apt.Add(New Common.DCAPT_MODULE.DCAPT)
-							hit = BoadFileModule.DC_TBL_MAX()
-						Else
-							oldIdx = hit
-							' Kept so the old entry can be restored if the macro below cannot be
-							' registered.
-							savedApt = DataSetLibrary.DataSet.ActiveBoardFile().Apt.GetAt(hit)
-						End If
-						newCode = dCode
 					End If
+					If hit = 0 Then
+						DataSetLibrary.DataSet.ActiveBoardFile().Apt.Add(New Common.DCAPT_MODULE.DCAPT)
+						hit = BoadFileModule.DC_TBL_MAX()
+					Else
+						oldIdx = hit
+						' Kept so the old entry can be restored if the macro below cannot be
+						' registered.
+						savedApt = DataSetLibrary.DataSet.ActiveBoardFile().Apt.GetAt(hit)
+					End If
+					newCode = dCode
 				Else
 					DataSetLibrary.DataSet.ActiveBoardFile().Apt.Add(New Common.DCAPT_MODULE.DCAPT)
 					hit = BoadFileModule.DC_TBL(0).cd
