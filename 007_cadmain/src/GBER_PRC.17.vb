@@ -28,6 +28,7 @@ Partial Friend Class GBER_PRC
         Dim CV, REGV As Single
         Dim ANGC As Boolean
         Dim LP As Boolean
+        Dim LPA As Boolean
         On Error GoTo Err_AMReg
         AMReg = 0.0#
         buf = rec
@@ -210,9 +211,9 @@ Partial Friend Class GBER_PRC
                                 ' REGV is CV minus twice the first size field of the 22 line, so
                                 ' 0.2 gives 0.6.
                                 REGV = CV - CSng(VB.Left(wk, InStr(wk, ",") - 1)) * 2
-                                wk = VB.Right(wk, InStrRev(wk, ",", -1, CompareMethod.Binary))
+                                wk = VB.Right(wk, Len(wk) - InStrRev(wk, ",", -1, CompareMethod.Binary))
 
-                                wk = VB.Left(wk, Len(wk) - 1)
+                                wk = Trim(wk)
                                 ' A trailing 90 swaps Val(0) and Val(1). For a rectangle hole
                                 ' (CODE \ 16 = 2) it also swaps the width and height.
                                 If wk = "90" Then
@@ -483,6 +484,7 @@ RP:
 
                 m = 0
                 T = 0
+                ANGC = True
 
                 While Len(wk) > 0
                     i = InStr(wk, ",")
@@ -640,8 +642,8 @@ RP1:
                         End If
 
                         ' Every field of an accepted primitive is stored after unit conversion.
-                        ' ANGC is never set back to True, so CODE is set once per reference, to
-                        ' the first slot written.
+                        ' ANGC is set back to True for each primitive, so CODE is the slot of
+                        ' that primitive's code.
                         CAPMacro(CAPMacroCnt) = CV
                         CAPMacroCnt += 1
 
@@ -656,7 +658,10 @@ RP1:
 
                 ' Adding 256 to the code at slot CODE marks an invalid primitive while its stride
                 ' stays readable.
-                If LP Then CAPMacro(CODE) += 256
+                If LP Then
+                    CAPMacro(CODE) += 256
+                    LPA = True
+                End If
 
                 If CODE = CAPTable(CAPTable(0).NameNo).MIndex Then GoTo RP4
 
@@ -668,9 +673,11 @@ RP1:
 
                             If CAPMacro(k + 2) <> CAPMacro(CODE + 2) Then
                                 T = CInt((CAPMacro(k + 2) + 1) * 2 + 4)
+                                k = k + T
                                 GoTo CONT
 
                             Else
+                                T = CInt((CAPMacro(k + 2) + 1) * 2 + 3)
                                 GoTo RP3
                             End If
                         End If
@@ -781,7 +788,7 @@ CONTBL:
 
         ' An invalid primitive, or a negative result from DRCMAP_CAPSET, makes the reference
         ' return -1.
-        If LP Then
+        If LP Or LPA Then
             AMReg = -1
 
         Else
