@@ -48,6 +48,7 @@ Partial Friend Class GBER_PRC
 						' A "$" operand is a 1-based parameter number, so "$3" reads ads(2).
 						TMPV(jt) = ads(CInt(st) - 1) * sign
 						ip = 0
+						sign = 1
 					Else
 						TMPV(jt) = CSng(st) * sign
 						sign = 1
@@ -102,7 +103,7 @@ Partial Friend Class GBER_PRC
 					If w0 = "X" Or w0 = "/" Then
 						If ip = 0 Then
 							' sign is reused here as the index of the operand to fold into.
-							sign = it - 1
+							sign = 0
 							''その前の数値
 						Else
 							sign = jpos(ip - 1)
