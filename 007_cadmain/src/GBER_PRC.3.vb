@@ -241,9 +241,9 @@ Partial Friend Class GBER_PRC
                 ' Gerber.pcb. Its number is the attribute + 51, so 12 becomes layer 63.
                 If (GOTIS = 0) And (GBR_NM <> 0) And (Global_Data_MODULE.BOARD_TYPE = 1) And (FileLyoutModule.B_FILE_NAME = PCB_DIR & "Gerber.pcb") Then
 
-                    S_DT(i).NO = GBR_NM + 51
-                    S_DT(i).ZOK = GBR_NM
-                    S_DT(i).ZOKNM = DataSetLibrary.DataSet.Instance.Atr.GetLayerNameFromZNo(GBR_NM)
+                    S_DT(nsu).NO = GBR_NM + 51
+                    S_DT(nsu).ZOK = GBR_NM
+                    S_DT(nsu).ZOKNM = DataSetLibrary.DataSet.Instance.Atr.GetLayerNameFromZNo(GBR_NM)
 
                     ActiveBoardFile.TFDT_SOU_set(CShort(GBR_NM + 51))
                     ActiveBoardFile.Tfix.SetLNO(GBR_NM + 51, CShort(GBR_NM + 51))
@@ -280,6 +280,7 @@ Partial Friend Class GBER_PRC
         Dim wg, n As Short
         Dim COM As String
         Dim kai, sen, sj As String
+        Dim rs As System.IO.StreamReader
         On Error GoTo L1
 
         COM = TX_IN(0).Text
@@ -292,7 +293,9 @@ Partial Friend Class GBER_PRC
             Glay(SA) = 99
 
             If Microsoft.VisualBasic.Right(kai, 4) = ".pdf" Or Microsoft.VisualBasic.Right(kai, 4) = ".PDF" Then Continue For
-            Dim rs As New System.IO.StreamReader(kai, Encode) '読み込むファイルのパス
+            rs = Nothing
+            rs = New System.IO.StreamReader(kai, Encode) '読み込むファイルのパス
+            If rs Is Nothing Then Continue For
             Do
                 sen = Trim(rs.ReadLine())
                 If Len(sen) > 1 Then
@@ -461,7 +464,7 @@ L1:
         Dim Zokusei_sen As String
         Dim IP As System.Collections.ArrayList
         FIL_PAS(0) = GetFilePath(OFD.FileName)
-        ReDim DDd(30)
+        ReDim DDd(OFD.FileNames.Length)
         ' Auto layering runs only while none of S_DT(1..10) has a layer number. Otherwise new
         ' files go through SET_ZOKU.
         If Auto_LAY.Checked Then
