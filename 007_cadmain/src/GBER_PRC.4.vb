@@ -55,7 +55,7 @@ Partial Friend Class GBER_PRC
 
         FIL_PAS(0) = folderDialog.SelectedPath.ToString()
         ' Zero-filled, so that without the auto pass every file counts as unassigned below.
-        ReDim wkAUTMD(30)
+        ReDim wkAUTMD(files.Length)
 
         If Auto_LAY.Checked Then
             ERR_SW = 1
@@ -293,7 +293,6 @@ Partial Friend Class GBER_PRC
 
         ' The header's NO is the number of file records, which follow from record 2 on.
         i = GP.NO
-        LP_SW.Checked = False
         For j = 1 To i                   'FILE DATA (APS, SRC...)
             sr.GetData(GP, j + 1)
             If GP.FILE.Length > 0 Then
@@ -468,7 +467,7 @@ Partial Friend Class GBER_PRC
             FileUtility.FileDelete(fn1)
             sw2 = New FileAccessor()
             sw2.Open(fn1, True, 0)
-            sw2.PutData(GP2, cnt + 1)
+            sw2.PutData(GP2, 1)
             cnt = 0
             For i = 1 To DISP_MAX
                 If S_DT(i).FIL.Length > 0 Then
