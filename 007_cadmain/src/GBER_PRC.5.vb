@@ -82,6 +82,7 @@ Partial Friend Class GBER_PRC
         Dim errF As Boolean
         errF = False
         Dim SR As New System.IO.StreamReader(DCN, FileUtility.Encode)
+        Try
         While SR.Peek <> -1
 
             Dim SBUF, jis As String
@@ -113,7 +114,7 @@ Partial Friend Class GBER_PRC
             ' fields "D10" and "C".
             inD = SBUF.Split(New Char() {CType(":", Char), CType(vDiv, Char)})
             Array.Clear(inS, 0, 20)
-            For i = 0 To inD.Count - 1
+            For i = 0 To Math.Min(inD.Count - 1, 20)
                 inS(i) = inD(i)
             Next
 
@@ -121,8 +122,8 @@ Partial Friend Class GBER_PRC
             If inS.Length = 1 Then GoTo STP
             ' Column positions are 1-based, so position 1 reads inS(0). The limit of 20 keeps
             ' every index inside the 21 slots of inS.
-            knk = inS(ppos(0) - 1)
-            If knk.Length < 2 Then
+            knk = Trim(inS(ppos(0) - 1))
+            If knk Is Nothing OrElse knk.Length < 2 Then
                 errF = True
                 rp.WriteLine("D CODE ERROR:: " + jis)
                 GoTo STP
@@ -143,7 +144,7 @@ Partial Friend Class GBER_PRC
             DC(DC.Length - 1).cd = Val(knk)
 
             '形状:
-            knk = inS(ppos(1) - 1)
+            knk = Trim(inS(ppos(1) - 1))
             ' If no shape name matches, the shape stays 0.
             DC(DC.Length - 1).typ = 0
             For i = 0 To 6
@@ -238,10 +239,12 @@ Partial Friend Class GBER_PRC
 
 STP:
         End While
+        Finally
         SR.Close()
         SR.Dispose()
         rp.Close()
         rp.Dispose()
+        End Try
         If errF = True Then
             MsgBox(UpgradeUtility.ResourcesGetString(2109), MsgBoxStyle.OkOnly, UpgradeUtility.ResourcesGetString(1562))
             ShellUtility.Wpad(PathUtility.TEMP_DIR & "Work.txt")
