@@ -142,8 +142,8 @@ Partial Friend Class GBER_PRC
         DataSetLibrary.DataSet.ActiveBoardFile.Tfix.SetEP_CNT(CType(FileLyoutModule.ACT_SOU_NO, Integer), CType(EP, Single), CType(CNT, Short), 0)
         Exit Sub
 Err_:
-        ' Any error skips just the failing statement, and the rest still runs.
-        Resume Next
+        ' Any error ends the routine, so the remaining writes do not run.
+        Exit Sub
 
     End Sub
 
