@@ -196,7 +196,6 @@ Partial Friend Class GBER_PRC
 				DCH = 1
 				If KIRIDASI_G00(37) = True Then
 					KIRIDASI = True
-					Exit Function
 				End If
 			End If
 		Else
@@ -225,7 +224,10 @@ LP_A:
 		
 		Select Case KSW
 			Case 1
-				If KIRIDASI_G00(CD) = False Then GoTo LP_A
+				If KIRIDASI_G00(CD) = False Then
+					DCH = 0
+					GoTo LP_A
+				End If
 				
 				KIRIDASI = True
 				Exit Function
