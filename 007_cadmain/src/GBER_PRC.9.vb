@@ -202,7 +202,7 @@ LP1:
                 S2 = S1.Split(New Char() {"A"c}) 'VBUPGRADE
                 If S2.Length > 1 Then
                     s0X = ""
-                    For i = 0 To S2(1).Length
+                    For i = 0 To S2(1).Length - 1
                         If S2(1).Chars(i) <> "." And _
                            S2(1).Chars(i) <> "-" And _
                            S2(1).Chars(i) <> "+" And _
@@ -245,7 +245,7 @@ LP1:
                 BAI2 = BAI.Split(New Char() {"B"c}) 'VBUPGRADE
                 ' The scale record is read as the A value, then the value after B.
                 BaiXY(0) = Val(BAI2(0))
-                BaiXY(1) = Val(BAI2(1))
+                If BAI2.Length > 1 Then BaiXY(1) = Val(BAI2(1))
             Case 6
                 Dim BF As String
                 BF = VB.Right(rec, rec.Length - 2)
@@ -362,7 +362,7 @@ NextT:
                 S2 = rec.Split(New Char() {"X"c}) 'VBUPGRADE
                 If S2.Length > 1 Then
                     s0X = ""
-                    For i = 0 To S2(1).Length
+                    For i = 0 To S2(1).Length - 1
                         If S2(1).Chars(i) < "0" Or _
                            S2(1).Chars(i) > "9" Then Exit For
                         s0X = s0X & S2(1).Chars(i)
@@ -377,7 +377,7 @@ NextT:
                 S2 = rec.Split(New Char() {"Y"c}) 'VBUPGRADE
                 If S2.Length > 1 Then
                     s0Y = ""
-                    For i = 0 To S2(1).Length
+                    For i = 0 To S2(1).Length - 1
                         If S2(1).Chars(i) < "0" Or _
                            S2(1).Chars(i) > "9" Then Exit For
                         s0Y = s0Y & S2(1).Chars(i)
