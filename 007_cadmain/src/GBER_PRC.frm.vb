@@ -205,6 +205,7 @@ Partial Friend Class GBER_PRC
 				For K3 As Integer = 1 To 255
 					If FileLyoutModule.Vlay(K2).LayOn(K3) = Lyno Then
 						If FileLyoutModule.Vlay(K2).LayOn.Count(Function(p) p = 1) = 1 Then
+							LSNL = K2
 							GoTo NEW_ADD
 						Else
 							Exit For
@@ -506,7 +507,7 @@ L1:
 		Dim FLag2 As Byte
 		Dim FLAG3 As Byte
 		Dim Msgst As String
-		If LFIL.Count > 2 Then
+		If LFIL.Count < 2 Then
 			Return False
 		End If
 		
