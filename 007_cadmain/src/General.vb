@@ -10,9 +10,11 @@ Public Class General
         Dim fn As New FolderBrowserDialog
         If fn.ShowDialog = Windows.Forms.DialogResult.OK Then
 
-            ' A trailing "\" is added so the stored folder always ends in a separator. The caret
-            ' then moves to the end so the folder name stays in view.
-            _txt_sys_in_7.Text = fn.SelectedPath & "\"
+            ' A trailing "\" is added when missing, so the stored folder ends in one separator. The
+            ' caret then moves to the end so the folder name stays in view.
+            Dim sel As String = fn.SelectedPath
+            If Not sel.EndsWith("\") Then sel &= "\"
+            _txt_sys_in_7.Text = sel
             _txt_sys_in_7.SelectionStart = _txt_sys_in_7.TextLength
             _txt_sys_in_7.SelectionLength = 0
             _txt_sys_in_7.ScrollToCaret()
