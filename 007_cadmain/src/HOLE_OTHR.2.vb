@@ -291,7 +291,7 @@ EX2:
                 wdx = (PData(0).X2 - PData(0).X1)
                 wdy = (PData(0).Y2 - PData(0).Y1)
                 If wdx = 0 Then
-                    If wdy <> 0 Then ANG = PI / 2 Else ANG = 3 * PI / 2
+                    If wdy > 0 Then ANG = PI / 2 Else ANG = 3 * PI / 2
                 Else
                     ANG = Atan(wdy / Abs(wdx)) : If wdx < 0 Then ANG = PI - ANG
                     If ANG < 0 Then ANG = PI * 2 + ANG
