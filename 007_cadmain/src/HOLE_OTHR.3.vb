@@ -66,12 +66,12 @@ Partial Friend Class HOLE_OTHR
     End Sub
     Private Sub CMD_END_KeyDownEvent(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles CMD_END.KeyDown
         Dim KeyCode As Short = eventArgs.KeyCode
-        Dim Shift As Short = eventArgs.Shift
+        Dim Shift As Short = eventArgs.KeyData \ &H10000
         key_in_proc(KeyCode, Shift)
     End Sub
     Private Sub CMD_GO_KeyDownEvent(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles CMD_GO.KeyDown
         Dim KeyCode As Short = eventArgs.KeyCode
-        Dim Shift As Short = eventArgs.Shift
+        Dim Shift As Short = eventArgs.KeyData \ &H10000
         key_in_proc(KeyCode, Shift)
     End Sub
     Private Sub CMD_NEXT_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CMD_NEXT.Click
