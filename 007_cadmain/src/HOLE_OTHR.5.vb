@@ -24,7 +24,7 @@ Partial Class HOLE_OTHR
     ''' describes PData(0) and pairs with (Spx, Spy).
     ''' </summary>
     Private Sub Timer2_Tick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Timer2.Tick
-        Dim dcode As Short
+        Dim dcode As Short = D_code
         Dim irc As Integer
         Dim dt As Single
         Dim ArcSA, ArcEA As Double
@@ -554,13 +554,13 @@ DNEXT1X:
                                     l1.y1 = ts(RPT2).R(1)
                                     l1.x2 = ts(RPT2).R(2)
                                     l1.y2 = ts(RPT2).R(3)
-                                    DSTA = COM_MinPtoL(p1, l1, l2)
                                     l3.x1 = l2.x1
                                     l3.y1 = l2.y1
                                     l3.x2 = l2.x2
                                     l3.y2 = l2.y2
+                                    DSTA = COM_MinPtoL(p1, l1, l2)
                                     DSTB = COM_MinPtoL(p1, l3, l2)
-                                    If DSTB > DSTA Then
+                                    If DSTB < DSTA Then
                                         ts(RPT2).R(0) = l3.x1
                                         ts(RPT2).R(1) = l3.y1
                                         ts(RPT2).R(2) = l3.x2
@@ -1029,8 +1029,8 @@ PREV_SEG:
                                     ts(RPT2).R(1) = BTFDT.R(1)
                                     GoTo DNEXT4
 TRYEN4:
-                                    ts(RPT2).R(0) = X1 / 100000
-                                    ts(RPT2).R(1) = Y1 / 100000
+                                    ts(RPT2).R(0) = X3 / 100000
+                                    ts(RPT2).R(1) = Y3 / 100000
                                     GoTo DNEXT4
 JOIN_ARC:
                                     GETFIELD_TFDT(BTFDT, WW1(0))
@@ -1181,7 +1181,7 @@ DNEXT4:
                                     DPR1 = PSCarcclc(WRAD, WW3, WW4, WW5, WW2, NW3, NW4, X1, Y1, X2, Y2, X3, Y3, ArcSA, ArcEA, irc)
                                     If DPR1 <> -1 Then Exit Do
                                     WRAD = WRAD - 100
-                                Loop
+                                Loop While WRAD > 0
                                 'ARCパターンも考慮
                                 If RPT2 = 0 Then
                                     p1.X = Fpx
@@ -1288,7 +1288,7 @@ DNEXT6:
                                         DPR1 = PSCarcclc(WRAD, WW3, WW4, WW5, WW2, NW3, NW4, X1, Y1, X2, Y2, X3, Y3, ArcSA, ArcEA, irc)
                                         If DPR1 <> -1 Then Exit Do
                                         WRAD = WRAD - 100
-                                    Loop
+                                    Loop While WRAD > 0
                                     If RPT2 = 0 Then
                                         p1.X = Fpx
                                         p1.Y = Fpy
@@ -1379,7 +1379,7 @@ DNEXT6:
                                     DPR1 = PSCarcclc(WRAD, WW3, WW4, WW5, WW2, NW3, NW4, X1, Y1, X2, Y2, X3, Y3, ArcSA, ArcEA, irc)
                                     If DPR1 <> -1 Then Exit Do
                                     WRAD = WRAD - 100
-                                Loop
+                                Loop While WRAD > 0
                                 If RPT2 = 0 Then
                                     p1.X = Fpx
                                     p1.Y = Fpy
@@ -1479,7 +1479,7 @@ DNEXT7:
                                         DPR1 = PSCarcclc(WRAD, WW3, WW4, WW5, WW2, NW3, NW4, X1, Y1, X2, Y2, X3, Y3, ArcSA, ArcEA, irc)
                                         If DPR1 <> -1 Then Exit Do
                                         WRAD = WRAD - 100
-                                    Loop
+                                    Loop While WRAD > 0
                                     If RPT2 = 0 Then
                                         p1.X = Fpx
                                         p1.Y = Fpy
@@ -2948,7 +2948,7 @@ NEXT_RPT:
                     ElseIf ts1(PNO(0)).TYP = 1 And ononen(PNO(1)).TYP = 1 Then
                         DIS2 = COM_MinRtoR(ts1(PNO(0)), ononen(PNO(1)), l5)
                     ElseIf ts1(PNO(0)).TYP = 0 And ononen(PNO(1)).TYP = 2 Or ts1(PNO(0)).TYP = 2 And ononen(PNO(1)).TYP = 0 Then
-                        If ts(0).TYP = 0 Then
+                        If ts1(PNO(0)).TYP = 0 Then
                             l1.x1 = ts1(PNO(0)).R(0)
                             l1.y1 = ts1(PNO(0)).R(1)
                             l1.x2 = ts1(PNO(0)).R(2)
@@ -2968,7 +2968,7 @@ NEXT_RPT:
                         DIS2 = COM_MinPtoL(p1, l1, l5) - DIS3
                         COM_LINECV(l5, DIS3, 0)
                     ElseIf ts1(PNO(0)).TYP = 1 And ononen(PNO(1)).TYP = 2 Or ts1(PNO(0)).TYP = 2 And ononen(PNO(1)).TYP = 1 Then
-                        If ts(0).TYP = 1 Then
+                        If ts1(PNO(0)).TYP = 1 Then
                             ts(0) = ts1(PNO(0))
                             CP(0).X = ononen(PNO(1)).R(0)
                             CP(0).Y = ononen(PNO(1)).R(1)
@@ -2994,7 +2994,7 @@ NEXT_RPT:
                             LPX = Spx
                             LPY = Spy
                         End If
-                        MJ = PSCcrsal(CLng(CP(0).X * 100000), CLng(CP(0).Y * 100000), CLng(ts(cdo).R(2) * 100000), 0, 0, PI * 2, CLng(CP(0).X * 100000), CLng(CP(0).Y * 100000), CLng(LPX * 100000), CLng(LPY * 100000), 0, X1, Y1, X2, Y2, ArcSA, ArcEA)
+                        MJ = PSCcrsal(CLng(CP(0).X * 100000), CLng(CP(0).Y * 100000), CLng(DIS3 * 100000), 0, 0, PI * 2, CLng(CP(0).X * 100000), CLng(CP(0).Y * 100000), CLng(LPX * 100000), CLng(LPY * 100000), 0, X1, Y1, X2, Y2, ArcSA, ArcEA)
                         If MJ > 0 Then
                             If Abs(LPX * 100000 - X1) + Abs(LPY * 100000 - Y1) < Abs(LPX * 100000 - X2) + Abs(LPY * 100000 - Y2) Then
                                 l5.x1 = X1 / 100000
@@ -3004,7 +3004,7 @@ NEXT_RPT:
                                 l5.y1 = Y2 / 100000
                             End If
                         End If
-                        MJ = PSCcrsal(CLng(ts(cdc).R(0) * 100000), CLng(ts(cdc).R(1) * 100000), CLng(ts(cdc).R(2) * 100000), 0, ts(cdc).R(3), ts(cdc).R(4), CLng(CP(0).X * 100000), CLng(CP(0).Y * 100000), CLng(LPX * 100000), CLng(LPY * 100000), 0, X1, Y1, X2, Y2, ArcSA, ArcEA)
+                        MJ = PSCcrsal(CLng(ts(0).R(0) * 100000), CLng(ts(0).R(1) * 100000), CLng(ts(0).R(2) * 100000), 0, ts(0).R(3), ts(0).R(4), CLng(CP(0).X * 100000), CLng(CP(0).Y * 100000), CLng(LPX * 100000), CLng(LPY * 100000), 0, X1, Y1, X2, Y2, ArcSA, ArcEA)
                         If MJ = 1 Then
                             l5.x2 = X1 / 100000
                             l5.y2 = Y1 / 100000
