@@ -41,9 +41,9 @@ EventExitSub:
 
     If CSng(updNo.Value) = ZOK_NO Then Exit Sub
     If bid(0) < 2 Then Exit Sub
-    ' Stepping down stops at element 1, and stepping up stops once ZOK_NO is past bid(0); bid(0)
+    ' Stepping down stops at element 1, and stepping up stops once ZOK_NO reaches bid(0); bid(0)
     ' below 2 leaves nothing to step to.
-    If IIf(CSng(updNo.Value) > ZOK_NO, ZOK_NO > bid(0), ZOK_NO <= 1) Then Exit Sub
+    If IIf(CSng(updNo.Value) > ZOK_NO, ZOK_NO >= bid(0), ZOK_NO <= 1) Then Exit Sub
 
     ' Only one element is moved per change, however far updNo.Value jumped; PIDX and ZIDX both
     ' move by exactly 1.
