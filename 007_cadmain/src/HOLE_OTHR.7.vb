@@ -324,7 +324,7 @@ Partial Class HOLE_OTHR
     ''' Collects the records linked to record id and picks the line nearest the first point (j = 0)
     ''' or the second point. Returns 0 when done, -1 only if it stops early.
     ''' </summary>
-    Private Function TPSet(ByVal j As Integer, ByVal Kind As Integer, ByVal id As Double, ByVal px As Double, ByVal py As Double, ByVal Pang As Double, ByVal LN As VecTblN) As Integer
+    Private Function TPSet(ByVal j As Integer, ByVal Kind As Integer, ByVal id As Double, ByVal px As Double, ByVal py As Double, ByVal Pang As Double, ByRef LN As VecTblN) As Integer
         Dim tf() As TFDATA
         Dim wc As Integer
         Dim No As Integer
