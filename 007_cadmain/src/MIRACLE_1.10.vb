@@ -190,7 +190,7 @@ Partial Friend Class MIRACLE_1
             Me.GRDframe.Top = APPS_MENU_POS
             ' With the toolbar hidden, the frame is aligned to the right edge, APPS_MENU_SIZE in
             ' from it.
-            Me.GRDframe.Left = Me.Right - Me.GRDframe.Width - APPS_MENU_SIZE '20100107 change
+            Me.GRDframe.Left = Me.ClientSize.Width - Me.GRDframe.Width - APPS_MENU_SIZE '20100107 change
         End If
         ' Called last, so whatever it changes overrides the visibility set above.
         RENUEWAL2019_MenuDell()
@@ -211,8 +211,8 @@ Partial Friend Class MIRACLE_1
     ''' </summary>
     Private Sub MIRACLE_1_FormClosed(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
-        ' Any runtime error in the steps below jumps to L0 and leaves the sub, so the steps after
-        ' the failing one are skipped.
+        ' Any runtime error in the steps below jumps to L0, which resumes at the next step, so the
+        ' steps after the failing one still run.
         On Error GoTo L0
 
         If FileLyoutModule.MENU_code = 181 Then
@@ -267,8 +267,8 @@ Partial Friend Class MIRACLE_1
 
 L0:
 
-        Exit Sub
         Resume Next
+        Exit Sub
     End Sub
 
     Private Sub MIRACLE_1_Resize(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Resize
@@ -512,11 +512,14 @@ L0:
                 ' The bitmap matches work_dw in size, is drawn from P1 and is copied to the
                 ' clipboard as an image.
                 Dim picSrc As New System.Drawing.Bitmap(work_dw.Width, work_dw.Height)
-                With work_dw.P1
-                    .DrawToBitmap(picSrc, New System.Drawing.Rectangle(0, 0, work_dw.Width, work_dw.Height))
-                End With
-                System.Windows.Forms.Clipboard.SetImage(picSrc)
-                picSrc.Dispose() '後片付け
+                Try
+                    With work_dw.P1
+                        .DrawToBitmap(picSrc, New System.Drawing.Rectangle(0, 0, work_dw.Width, work_dw.Height))
+                    End With
+                    System.Windows.Forms.Clipboard.SetImage(picSrc)
+                Finally
+                    picSrc.Dispose() '後片付け
+                End Try
 
             Case "Comparison" '2011/06/14 追加
                 _a5_comp_Click(_a5_comp, New System.EventArgs())
