@@ -184,6 +184,7 @@ Partial Friend Class MIRACLE_1
 					Call DirectoryAllClear(POST_DIR)
 					System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 					MsgBox(ResourcesGetString(1396), MsgBoxStyle.OkOnly, ResourcesGetString(5841))
+					Call MENU_LOCK_OFF()
 					Exit Sub
 				End If
 				SSS_FileName = POST_DIR & "NAME.NNN"
@@ -204,6 +205,7 @@ Partial Friend Class MIRACLE_1
 					Call DirectoryAllClear(POST_DIR)
 					System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 					MsgBox(ResourcesGetString(1396), MsgBoxStyle.OkOnly, ResourcesGetString(5841))
+					Call MENU_LOCK_OFF()
 					Exit Sub
 				End If
 				
@@ -218,12 +220,12 @@ Partial Friend Class MIRACLE_1
 							' FileInfo.Delete does nothing when the file is absent, so a first
 							' import still copies.
 							My.Computer.FileSystem.GetFileInfo(CPERM2).Delete()
-							My.Computer.FileSystem.CopyFile(D_Info.FullName, CPERM2, True)
+113:						My.Computer.FileSystem.CopyFile(D_Info.FullName, CPERM2, True)
 							
 						Else
 							CBFILE = PCB_DIR & BRD_FILE_NAME_WK & "\" & BRD_FILE_NAME_WK & D_Info.Extension
 							My.Computer.FileSystem.GetFileInfo(CBFILE).Delete()
-							My.Computer.FileSystem.CopyFile(D_Info.FullName, CBFILE, True)
+114:						My.Computer.FileSystem.CopyFile(D_Info.FullName, CBFILE, True)
 							
 						End If
 						
@@ -238,7 +240,7 @@ Partial Friend Class MIRACLE_1
 				
 				' If deleting the .TSK file fails, the handler resumes after label 119 and goes
 				' on.
-				CAD_FILE_NAME = ChangeExtention(SSS_FileName, "TSK")
+118:			CAD_FILE_NAME = ChangeExtention(SSS_FileName, "TSK")
 119:			Call FileDelete(CAD_FILE_NAME)
 				
 				B_FILE_NAME_WK = SSS_FileName
@@ -443,6 +445,15 @@ ERR_Renamed:
 		If Erl() = 95 Then
 			Resume 96
 		End If
+		If Erl() = 113 Or Erl() = 114 Then
+			Call DirectoryAllClear(POST_DIR)
+			System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+			MsgBox(Err.Description, MsgBoxStyle.OkOnly, ResourcesGetString(5841))
+			Call MENU_LOCK_OFF()
+			timer1_sw = -1
+			flgWait = 0
+			Exit Sub
+		End If
 		If Err.Number = 53 Then
 			SIMxx = 0
 			Resume Next
@@ -456,7 +467,7 @@ ERR_Renamed:
 	''' made only of dots and spaces such as "..".
 	''' </summary>
 	Private Shared Function IsPlainFileName(ByVal name As String) As Boolean
-		If name Is Nothing Then Return False
+		If String.IsNullOrEmpty(name) Then Return False
 		If name.IndexOfAny(Path.GetInvalidFileNameChars()) >= 0 Then Return False
 		If name.Length > 0 AndAlso name.Trim("."c, " "c).Length = 0 Then Return False
 		Return True
