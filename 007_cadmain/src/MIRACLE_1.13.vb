@@ -462,7 +462,7 @@ Partial Friend Class MIRACLE_1
                     Else
                         TF2 = TF_DT(ap)
                         BFIX = BF_IX(CInt(TF2.R(7)))
-                        k = IIf(TFDT.IID = 11, 0, 1)
+                        k = IIf(TF2.IID = 11, 0, 1)
                         For j = CInt(BFIX.SP(k)) To CInt(BFIX.EP(k) - 1)
                             BTFDT = BTF_DT(j)
                             If (BTFDT.flg <> 0) AndAlso (BTFDT.L <= 255) Then
