@@ -273,7 +273,7 @@ Partial Class MIRACLE_1
 
                                 Case MENU_PROP
 
-                                    System.Diagnostics.Debugger.Break()
+                                    If System.Diagnostics.Debugger.IsAttached Then System.Diagnostics.Debugger.Break()
 
                             End Select
 
@@ -420,6 +420,8 @@ Partial Class MIRACLE_1
         If MsgBox("現在選択されているリストを削除します。", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
 
             wint = cmb_ldllist.SelectedIndex
+
+            If wint = -1 Then Exit Sub
 
             ' LDLDatas and the combo items share one index and are removed together.
             LDLDatas.RemoveAt(wint)
@@ -593,7 +595,7 @@ Partial Class MIRACLE_1
 
                 If TFDT_UPDATE_SW(Surface) > 0 And License.PROTECT_K_SW > 0 And
                   USER_NO < 2 Then
-                    iy = MsgBox(ResourcesGetString(9901), MsgBoxStyle.Exclamation Or MsgBoxStyle.OkCancel, ResourcesGetString(2862))
+                    iy = MsgBox(ResourcesGetString(9901), MsgBoxStyle.Exclamation Or MsgBoxStyle.YesNo, ResourcesGetString(2862))
                     If iy = 6 Then
                         Call CF_TFDT_SET(0, iy)
                         Call PCB_SAVE(0, " ")
@@ -735,10 +737,14 @@ Partial Class MIRACLE_1
     Public Sub ExtensionMenu_View()
 
         Dim CS As New ContextMenuStrip
+        Dim OldCS As ContextMenuStrip = Me.ContextMenuStrip
+        Dim OldDD As ToolStripDropDown
 
         OTSItem = Me.ToolStripMenuItem_Extension
+        OldDD = OTSItem.DropDown
 
         Me.ContextMenuStrip = CS
+        If OldCS IsNot Nothing AndAlso OldCS IsNot OldDD Then OldCS.Dispose()
 
         ' With no drop-down items this creates an empty array, so AddRange adds nothing.
         ReDim TSItem(OTSItem.DropDownItems.Count - 1)
@@ -751,6 +757,7 @@ Partial Class MIRACLE_1
 
         ' The extension item now drops down the same strip, so it keeps its moved items.
         OTSItem.DropDown = Me.ContextMenuStrip
+        If OldDD IsNot Nothing AndAlso OldDD IsNot Me.ContextMenuStrip Then OldDD.Dispose()
 
         ' The form gets a fresh empty strip, so a later right-click on the form does not show the
         ' extension items.
