@@ -97,6 +97,19 @@ Partial Class MIRACLE_1
     End Sub
 
     ''' <summary>
+    ''' The layer-bar modes of the classic layer menu; an entry runs the item of the same text.
+    ''' </summary>
+    Private Sub LayListMenuSet()
+        RibbonMenuShow(AddressOf LayListMenu_Click, _lay_list.Text, _lay_list, _lay_normal.Text, _lay_normal, _lay_lay.Text, _lay_lay)
+    End Sub
+
+    Private Sub LayListMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        For Each Item As ToolStripMenuItem In New ToolStripMenuItem() {_lay_list, _lay_normal, _lay_lay}
+            If Item.Text = sender.Text Then _lay_Click(Item, e)
+        Next
+    End Sub
+
+    ''' <summary>
     ''' Items holds pairs of entry text and classic menu item. The list opens below the selected
     ''' ribbon button.
     ''' </summary>
@@ -142,6 +155,8 @@ Partial Class MIRACLE_1
             Case "Rbn_FullDisplay"
             Case "Rbn_DispLayChange"
                 a2_Click(a2(16), New System.EventArgs())
+            Case "Rbn_LayListChange"
+                LayListMenuSet()
             Case "Rbn_HoleSizDisp"
                 tbrButton_ButtonClick(HoleOnOff, New System.EventArgs())
             Case "Rbn_SurfaceChange"
