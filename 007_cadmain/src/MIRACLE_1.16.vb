@@ -388,7 +388,7 @@ Partial Friend Class MIRACLE_1
 		Dim CRFILE, TrName As String
 		Dim cdr As String
 
-		' The handler resumes at the next statement, so a failed step does not stop the job.
+		' A failed step stops the job with the failure message, after the cursor and folder are restored.
 		On Error GoTo ERR_TrCRjob
 		System.Windows.Forms.Application.DoEvents()
 		Sleep(100)
@@ -456,7 +456,9 @@ Partial Friend Class MIRACLE_1
 		Exit Sub
 
 ERR_TrCRjob:
-		Resume Next
+		If TrName <> "" Then ChDir(TrName)
+		System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+		MsgboxS((ResourcesGetString(4412)), vbExclamation + vbOKOnly, (ResourcesGetString(4413)))
 	End Sub
 
 
