@@ -135,7 +135,7 @@ OTYUU_SIM:
                 MsgBox(ResourcesGetString(8550), 0 + 0 + 0, ResourcesGetString(1562))
                 Exit Sub
             End If
-            STSS = FileLen(dsnfilen)
+            STSS = FileLen(ChangeExtention(dsnfilen, "dsn"))
             ' A design file shorter than 10 bytes is treated as a failed conversion.
             If STSS < 10 Then
                 MsgBox(ResourcesGetString(8437), 0 + 0 + 0, ResourcesGetString(1562))
@@ -249,7 +249,7 @@ ErrorHandler:
         End Select
 
         alllayr = SYS_DIR & "GBR"
-        dspath = POST_DIR & "\Post"
+        dspath = POST_DIR
 
         DirectoryClear(dspath, "*.*")
         For Each finfo As IO.FileInfo In InnerFiles(alllayr, "*.*")
