@@ -629,7 +629,7 @@ ErrHand:
         Call FileUtility.DirectoryClear(FileUtility.GetFilePath(FilePackage.FileLyoutModule.B_FILE_NAME), FileUtility.ChangeExtention(FileUtility.GetFileName(FilePackage.FileLyoutModule.B_FILE_NAME), "*"))
 
         For Each orgfile In FileUtility.InnerFiles(PathUtility.POST_DIR, "*.*")
-            If orgfile.Name <> " LAYER.SYS" Then
+            If UCase(orgfile.Name) <> "LAYER.SYS" Then
                 ' Each file keeps its own extension but takes the board's path and base name. For
                 ' example, POST_DIR\B.pid becomes the board path with .pid.
                 destfile = FileUtility.ChangeExtention(FilePackage.FileLyoutModule.B_FILE_NAME, FileUtility.GetFileExtention(orgfile.Name))
