@@ -134,6 +134,7 @@ Partial Friend Class MIRACLE_1
         FileDelete(delfile)
 64:
         FileCopy(COMP_FILE_NAME, delfile)
+65:
         ' FileCopy keeps the source attributes, and clearing them stops a read-only archive from
         ' leaving a read-only work copy.
         SetAttr(delfile, FileAttribute.Normal)
@@ -163,8 +164,9 @@ Partial Friend Class MIRACLE_1
 
 err_Renamed:
         ' Erl() holds the last label passed, so an error from label 55 up to label 57 ends the
-        ' routine with the normal cursor. Any error after label 57 is skipped by Resume Next.
-        If Erl() = 55 Then
+        ' routine with the normal cursor. An error in the copy at label 64 ends it the same way.
+        ' Other errors after label 57 are skipped by Resume Next.
+        If Erl() = 55 Or Erl() = 64 Then
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
             Exit Sub
         End If
@@ -427,7 +429,6 @@ err_Renamed:
         ' VS1_SKP_SW stays 1 for the whole scrollbar reset and goes back to 0 after it. Keep new
         ' scrollbar assignments inside that span.
         VS1_SKP_SW = 1
-        vs1.Value = vs1Value
         ' A WinForms scrollbar can only reach Maximum - LargeChange + 1, so adding LargeChange - 1
         ' makes the top reachable value SOU_NO_MAX - yoko_sw_maxno. Example: 20 layers,
         ' yoko_sw_maxno 7 and LargeChange 5 give Maximum 17 and a last value of 13.
@@ -437,6 +438,9 @@ err_Renamed:
             vs1.Maximum = 1
             vs1.Minimum = 1
             vs1.Value = 1
+        Else
+            ' A value past the new Maximum (the bar shrank) stops at Maximum.
+            vs1.Value = System.Math.Min(vs1Value, vs1.Maximum)
         End If
         VS1_SKP_SW = 0
 
