@@ -106,21 +106,28 @@ Partial Friend Class MIRACLE_1
                         ' The swatch colour for LINEDATAS is likewise refreshed from the OLE
                         ' colour in TF_IX each paint.
                         Data.Color = ColorTranslator.FromOle(TF_IX(CType(Data, LayerData).LayerNo).L_COL)
-                        e.Graphics.FillRectangle(New SolidBrush(Data.Color), Rect)
+                        Using Sb As New SolidBrush(Data.Color)
+                            e.Graphics.FillRectangle(Sb, Rect)
+                        End Using
                     Case LayerListData.LayerType.LDL_UNION
-                        e.Graphics.FillRectangle(New SolidBrush(Color.Gray), Rect)
+                        e.Graphics.FillRectangle(Brushes.Gray, Rect)
                     Case LayerListData.LayerType.LDL_CONNECT, LayerListData.LayerType.BAKA
                         Dim Br As New Drawing2D.LinearGradientBrush(Rect, Color.Lime, Color.Red, Drawing2D.LinearGradientMode.Horizontal)
                         Br.GammaCorrection = True
                         e.Graphics.FillRectangle(Br, Rect)
+                        Br.Dispose()
                     Case LayerListData.LayerType.COPY
                         ' A COPY row takes its colour from TF_IX at the layer of the TF_DT entry
                         ' named by its first rctb element.
                         Dim Sig As Integer = TF_DT(CType(Data, ItemData).rctb(0).p(1)).L
                         Data.Color = ColorTranslator.FromOle(TF_IX(Sig).L_COL)
-                        e.Graphics.FillRectangle(New SolidBrush(Data.Color), Rect)
+                        Using Sb As New SolidBrush(Data.Color)
+                            e.Graphics.FillRectangle(Sb, Rect)
+                        End Using
                     Case LayerListData.LayerType.CHECK_DRC, LayerListData.LayerType.SURF_DRC
-                        e.Graphics.FillRectangle(New SolidBrush(Data.Color), Rect)
+                        Using Sb As New SolidBrush(Data.Color)
+                            e.Graphics.FillRectangle(Sb, Rect)
+                        End Using
                 End Select
                 e.Graphics.DrawRectangle(Pens.Black, Rect)
         End Select
@@ -277,6 +284,8 @@ Partial Friend Class MIRACLE_1
         DragData.DragNow = True
         ' DoDragDrop does not return until the drop or cancel has finished.
         LayerList.DoDragDrop(DragData.DragItem, DragDropEffects.All)
+        DragData.DragNow = False
+        DragData.DragItem = Nothing
     End Sub
 
     Private Sub ListView1_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles LayerList.MouseUp
@@ -296,7 +305,7 @@ Partial Friend Class MIRACLE_1
         End If
         LayerDatas.Add(New LDLConnectData(Nm, RP_TBL))
         ' The "0" in the second column marks the new row as top-level.
-        LayerList.Items.Add(New System.Windows.Forms.ListViewItem(New String() {CStr(LayerList.Items.Count), CStr(0), "Color"}))
+        LayerList.Items.Add(New System.Windows.Forms.ListViewItem(New String() {CStr(LayerDatas.Count - 1), CStr(0), "Color"}))
         LL_to_LayerMode()             'LIST MODEに置き換える
     End Sub
 
@@ -313,17 +322,22 @@ Partial Friend Class MIRACLE_1
         ' Dm is read while the selected row still exists. Its own number equals Dm, so the loop
         ' below never renumbers it.
         Dim Dm As Integer = CInt(LayerList.SelectedItems(0).SubItems(0).Text)
+        For I As Integer = LayerList.Items.Count - 1 To 0 Step -1
+            If CInt(LayerList.Items(I).SubItems(0).Text) = Dm AndAlso Not LayerList.Items(I).Selected Then
+                LayerList.Items(I).Remove()
+            End If
+        Next
+        For II As Integer = 0 To LDLDatas.Count - 1 Step 1
+            For J As Integer = 0 To LDLDatas(II).List.Count - 1 Step 1
+                If LDLDatas(II).List(J) > Dm Then
+                    LDLDatas(II).List(J) = LDLDatas(II).List(J) - 1
+                End If
+            Next
+        Next
         For I As Integer = 0 To LayerList.Items.Count - 1 Step 1
-            Dim LCount As Integer
             ' After RemoveAt, every entry above Dm moves down one. Row numbers and LDLDatas
             ' references must follow, e.g. deleting 2 from 0..4 turns 3 and 4 into 2 and 3.
             If CInt(LayerList.Items(I).SubItems(0).Text) > Dm Then
-                For II As Integer = 0 To LDLDatas.Count - 1 Step 1
-                    LCount = LDLDatas(II).List.IndexOf(CInt(LayerList.Items(I).SubItems(0).Text))
-                    If LCount <> -1 Then
-                        LDLDatas(II).List(LCount) = CDbl(LayerList.Items(I).SubItems(0).Text) - 1
-                    End If
-                Next
                 LayerList.Items(I).SubItems(0).Text = CStr(CDbl(LayerList.Items(I).SubItems(0).Text) - 1)
             End If
         Next
@@ -410,7 +424,7 @@ Partial Friend Class MIRACLE_1
         ' keeps its current colour.
         If Index = -1 Then
             LayerDatas.Add(New CheckData(ListName, 1, SigType, -1, MinSize, MaxSize, TBS.ToArray, Color.White))
-            LayerList.Items.Add(New System.Windows.Forms.ListViewItem(New String() {CStr(LayerList.Items.Count), CStr(0), "Color"}))
+            LayerList.Items.Add(New System.Windows.Forms.ListViewItem(New String() {CStr(LayerDatas.Count - 1), CStr(0), "Color"}))
         Else
             LayerDatas(Index) = New CheckData(ListName, 1, SigType, -1, MinSize, MaxSize, TBS.ToArray, LayerDatas(Index).Color)
         End If
