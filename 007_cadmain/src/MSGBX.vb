@@ -137,8 +137,8 @@ Friend Class MSGBX
             Me.Left = (Screen.PrimaryScreen.Bounds.Width - Me.Width) / 2
             Me.Top = (Screen.PrimaryScreen.Bounds.Height - Me.Height) / 2
         Else
-            Me.Left = ((MIRACLE_1.Right - Me.Width)) / 2
-            Me.Top = ((MIRACLE_1.Bottom - Me.Height)) / 2
+            Me.Left = MIRACLE_1.Left + ((MIRACLE_1.Width - Me.Width)) / 2
+            Me.Top = MIRACLE_1.Top + ((MIRACLE_1.Height - Me.Height)) / 2
         End If
 	End Sub
 	
