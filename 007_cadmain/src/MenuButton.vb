@@ -112,6 +112,8 @@ Public Class MenuButton : Inherits System.Windows.Forms.UserControl
         Dim myPencilor As Color = Color.Gray
         Dim myPenL As Pen = New Pen(myPencilor, 1)
         e.Graphics.DrawRectangle(myPenL, 1, 1, Me.Width - 3, Me.Height - 3)
+        myPenL.Dispose()
+        myPen.Dispose()
 
         MyBase.OnPaint(e)
 
