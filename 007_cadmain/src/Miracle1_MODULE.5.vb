@@ -267,6 +267,8 @@ L3:
             Else
                 kx = (y1 - A * x1 - y3 + B * x3) / (B - A)
                 ky = A * kx - A * x1 + y1
+                If x1 = x2 Then kx = x1 : ky = B * kx - B * x3 + y3
+                If x3 = x4 Then kx = x3 : ky = A * kx - A * x1 + y1
                 Call KOUTEN_CHECK(kx, ky, x1, y1, x2, y2, x3, y3, x4, y4, ret)
                 If ret = 1 Then Exit Sub
 
