@@ -251,11 +251,13 @@ Partial Module Miracle1_Module
             Dim EndAngle As Single
             Dim SweepAngle As Single
 
-            StartAngle = CSng(System.Math.Acos((x0 - R01) / UnitUtility.ToDegree(System.Math.Sqrt((x0 - R01) * (x0 - R01) + (y0 - R01) * (y0 - R01)))))
-            EndAngle = CSng(System.Math.Acos((x0 + R01) / UnitUtility.ToDegree(System.Math.Sqrt((x0 + R01) * (x0 + R01) + (y0 + R01) * (y0 + R01)))))
-            SweepAngle = System.Math.Abs(StartAngle - EndAngle)
+            StartAngle = CSng(UnitUtility.ToDegree(T1))
+            EndAngle = CSng(UnitUtility.ToDegree(T2))
+            SweepAngle = EndAngle - StartAngle
+            If SweepAngle <= 0 Then SweepAngle = SweepAngle + 360
+            If typ = 3 Then SweepAngle = 360
 
-            StartAngle = 360 - StartAngle
+            StartAngle = 360 - StartAngle - SweepAngle
 
             Call work_dw.Disp.AfterDraw.AddArc("DLWD", _
                                              x0 - R01, y0 - R01, x0 + R01, y0 + R01, _
