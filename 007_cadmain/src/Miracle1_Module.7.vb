@@ -90,10 +90,10 @@ NX_SQ:
 		End If
 
 
-		' Same reflection about BRD_CTR as in BRD_Mirror. EX_FLG only holds the old X_MIN.
+		' Same reflection about 0 as the data above. EX_FLG only holds the old X_MIN.
 		EX_FLG = X_MIN
-		X_MIN = BRD_CTR + (BRD_CTR - X_MAX)
-		X_MAX = BRD_CTR + (BRD_CTR - EX_FLG)
+		X_MIN = 0 + (0 - X_MAX)
+		X_MAX = 0 + (0 - EX_FLG)
 
 		DataSet.ActiveBoardFile().Tfix.SetMINMAX(CSng(X_MIN), CSng(Y_MIN), CSng(X_MAX), CSng(Y_MAX))
 
@@ -252,7 +252,7 @@ NX_SQ:
 		' Conversion entries get the same reversal. Numbers at or above PL_TBL(0).PNo are left
 		' unchanged.
 		For AX = 1 To Pcnv(0).PNo
-			If Pcnv(AX).PNo < PL_TBL(0).PNo Then
+			If Pcnv(AX).PNo > 0 And Pcnv(AX).PNo < PL_TBL(0).PNo Then
 				Pcnv(AX).PNo = PL_TBL(0).PNo - Pcnv(AX).PNo
 			End If
 		Next
