@@ -19,6 +19,9 @@ Partial Module Miracle1_Module
 		Dim cnt As Integer
 		
 		' The side files are written only when the CAP table has a named first entry.
+		If CAPTable(0).NameNo = 0 Then
+			Call FileUtility.FileDelete(FileUtility.ChangeExtention([PASS], "CAR"))
+		End If
 		If CAPTable(0).NameNo > 0 Then
 			FLName = FileUtility.ChangeExtention([PASS], "CAR")
 			' Each file is deleted first, so a count of zero leaves no stale file behind.
@@ -27,12 +30,13 @@ Partial Module Miracle1_Module
 			FLName = FileUtility.ChangeExtention([PASS], "CAP")
 			Call FileUtility.FileDelete(FLName)
 			If CAPMacroCnt > 0 Then
-				If CAPMacroCnt <> CAPMacroMax Then
+				If CAPMacroCnt - 1 <> UBound(CAPMacro) Then
 					' Trim to CAPMacroCnt before the binary write. The upper bound is inclusive,
-					' so CAPMacroCnt+1 slots are written.
-					ReDim Preserve CAPMacro(CAPMacroCnt)
+					' so CAPMacroCnt slots are written.
+					ReDim Preserve CAPMacro(CAPMacroCnt - 1)
 				End If
 				Call FileUtility.BinaryPut(FLName, CAPMacro)
+				ReDim Preserve CAPMacro(CAPMacroMax)
 			End If
 			FLName = FileUtility.ChangeExtention([PASS], "CAL")
 			Call FileUtility.FileDelete(FLName)
@@ -85,6 +89,11 @@ Partial Module Miracle1_Module
 		' data.
 		ReDim CAPTable(0)
 		CAPTable(0).NameNo = 0
+		CAPMacroCnt = 0
+		CAPMSetCnt = 0
+		CAPDSetCnt = 0
+		ReDim CAPMDTable(0)
+		CAPMDTable(0).NameNo = 0
 		If FileUtility.GetFileExists(FLName) Then
 			Call FileUtility.BinaryGet(FLName, CAPTable)
 			' Without a named CAR table, the other side files are not read.
