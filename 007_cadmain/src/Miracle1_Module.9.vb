@@ -129,11 +129,15 @@ Partial Module Miracle1_Module
         End Select
         ' If an unflagged record of the same board already holds every merged item, k points to
         ' that data and the buffer is emptied, so nothing is appended.
+        ' Only the filled slots are searched.
+        For i = 0 To 1
+            ReDim Preserve MgPart(i)(Nep(i) - 1)
+        Next i
         For j As Integer = 1 To BF_IX(0).SP(0) - 1
             If BF_IX(j).flg = 1 Then Continue For
             If bRZN = BF_IX(j).B_NO Then
                 For i = 0 To 1
-                    If SearchPart(MgPart(i), BF_IX(j).SP(i), BF_IX(j).EP(i)) = True Then
+                    If MgPart(i).Length > 0 AndAlso SearchPart(MgPart(i), BF_IX(j).SP(i), BF_IX(j).EP(i)) = True Then
                         Nsp(i) = 0
                         Nep(i) = 0
                         ActiveBoardFile.Bfix.SetSP(k, i, BF_IX(j).SP(i))
