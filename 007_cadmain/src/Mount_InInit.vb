@@ -58,8 +58,8 @@ Partial Public Class Mount_In
 
     End Sub
     ''' <summary>
-    ''' FormClosed cannot cancel the close. Answering Cancel here only skips the save and the menu
-    ''' reset below. Saving passes Ovf 1, so ParaOut overwrites the MIN file without asking a second
+    ''' FormClosed cannot cancel the close. Answering Cancel here only skips the save. Saving
+    ''' passes Ovf 1, so ParaOut overwrites the MIN file without asking a second
     ''' time.
     ''' </summary>
     Private Sub Mount_In_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
@@ -67,8 +67,7 @@ Partial Public Class Mount_In
 
         If ParaUp > 0 Then
             mcon = MsgBox(Common.UpgradeUtility.ResourcesGetString(4885), MsgBoxStyle.OkCancel, Common.UpgradeUtility.ResourcesGetString(2273))
-            If mcon = MsgBoxResult.Cancel Then Return
-            ParaOut("", 1)
+            If mcon <> MsgBoxResult.Cancel Then ParaOut("", 1)
         End If
         MENU_code = 999
 
@@ -132,6 +131,7 @@ Partial Public Class Mount_In
         F2.Visible = False
         Width = F1.Width + 14
         Height = F0.Height + F1.Height + 40
+        Left = (MIRACLE_1.Width - Width) / 2
 
         Opt1(0).Checked = True
         Opt4(0).Checked = True
@@ -320,11 +320,10 @@ ERR_STP:
                     Fp = Trim(Fp)
                     i = InStr(1, Fp, Trm)
                     If i < 1 Then
-                        c(w3) = Fp
+                        If w3 <= 20 Then c(w3) = Fp
                         Exit Do
                     Else
-                        If w3 > 20 Then Exit Do
-                        c(w3) = Strings.Left(Fp, i - 1)
+                        If w3 <= 20 Then c(w3) = Strings.Left(Fp, i - 1)
                         w3 = w3 + 1
                         Fp = Strings.Right(Fp, Len(Fp) - i)
                     End If
