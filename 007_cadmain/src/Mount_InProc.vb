@@ -431,8 +431,11 @@ ERR_STP:
 
         If fnm = "" Then Exit Sub
         FileOpen(1, fnm, OpenMode.Input, OpenAccess.Default)
-        chr = LineInput(1)
-        FileClose(1)
+        Try
+            chr = LineInput(1)
+        Finally
+            FileClose(1)
+        End Try
         buf = Tabsp(chr)
         Head = buf
 
@@ -558,7 +561,7 @@ ERR_STP:
         ' Y is read from the X column plus one, so that column must be free. Example: X in 3 means
         ' no other field in 4.
         If Ktbl(2) <> 0 Then
-            For i = 0 To 4
+            For i = 0 To 5
                 If Ktbl(i) = Ktbl(2) + 1 Then Daburi = 1
             Next
         End If
@@ -626,6 +629,7 @@ LineOn2:
         If W2 = "" Then GoTo LineOff
 LineOff2:
         W2 = Tabsp(W2)
+        If InStr(W2, buf) < 1 Then GoTo LineOff
 
         pcnt = pcnt + 1
 
@@ -847,7 +851,7 @@ SORT_REF:
                 PrintLine(1, " ")
                 PrintLine(1, " " & W2)
                 FileClose(1)
-                Wpad(fnm)
+                Wpad(M_Ref)
                 Exit Sub
             End If
         End If
