@@ -131,6 +131,7 @@ pend:
         ' statement after the one that failed. Any other error shows a message box and leaves the
         ' sub.
         If Err.Number = 53 Then Bufend = 0 : Resume Next
+        FileClose(1)
         Pnt = MsgBox("MountPut3 " & Err.Number & ": " & ErrorToString(), MsgBoxStyle.OKOnly, Common.UpgradeUtility.ResourcesGetString(1562))
     End Sub
     Private Sub MountDumy2()
@@ -191,6 +192,7 @@ pend:
         Exit Sub
 pend:
         If Err.Number = 53 Then Bufend = 0 : Resume Next
+        FileClose(1)
         Pnt = MsgBox("MountPut2 " & Err.Number & ": " & ErrorToString(), MsgBoxStyle.OKOnly, Common.UpgradeUtility.ResourcesGetString(1562))
     End Sub
     Private Sub MountPrinoZo()
@@ -251,6 +253,7 @@ pend:
         Exit Sub
 pend:
         If Err.Number = 53 Then Bufend = 0 : Resume Next
+        FileClose(1)
         Pnt = MsgBox("MountPut2 " & Err.Number & ": " & ErrorToString(), MsgBoxStyle.OKOnly, Common.UpgradeUtility.ResourcesGetString(1562))
     End Sub
     Private Sub MountPut()
@@ -289,8 +292,8 @@ pend:
 ContExit:
         Next dcnt
         ' Drops the last character, which is the trailing comma added after each column. If no
-        ' slot is enabled, rtn is empty and the length passed is -1.
-        rtn = VB.Left(rtn, Len(rtn) - 1)
+        ' slot is enabled, rtn is empty and is written as it is.
+        If Len(rtn) > 0 Then rtn = VB.Left(rtn, Len(rtn) - 1)
         PrintLine(1, rtn)
         For Pnt = 0 To Parts2
             rtn = ""
@@ -329,7 +332,7 @@ ContExit:
 Contdate:
             Next dcnt
             ' Drops the last character of the row. For columns 0-4 this is their trailing comma.
-            rtn = VB.Left(rtn, Len(rtn) - 1)
+            If Len(rtn) > 0 Then rtn = VB.Left(rtn, Len(rtn) - 1)
             PrintLine(1, rtn)
         Next
         FileClose(1)
@@ -338,6 +341,7 @@ Contdate:
 pend:
         If Err.Number = 53 Then Bufend = 0 : Resume Next
         buf = "MountPut " & Err.Number & ": " & ErrorToString()
+        FileClose(1)
         Pnt = MsgBox(buf, MsgBoxStyle.OKOnly, Common.UpgradeUtility.ResourcesGetString(1562))
     End Sub
     Private Sub MountAlnerex()
@@ -414,6 +418,7 @@ pend:
         Exit Sub
 pend:
         If Err.Number = 53 Then Bufend = 0 : Resume Next
+        FileClose(1)
         Pnt = MsgBox("MountAlnerex " & Err.Number & ": " & ErrorToString(), MsgBoxStyle.OKOnly, Common.UpgradeUtility.ResourcesGetString(1562))
     End Sub
     ''' <summary>
@@ -468,6 +473,7 @@ pend:
         ' As in the exporters, error 53 resumes at the next statement. Any other error reaches the
         ' True return below, so a failure is reported the same way as over-long names.
         If Err.Number = 53 Then Bufend = 0 : Resume Next
+        FileClose(1)
         System.Windows.Forms.Cursor.Current = Cursors.Default
         cnt = MsgBox("PartsLenck " & Err.Number & ": " & ErrorToString(), MsgBoxStyle.OKOnly, Common.UpgradeUtility.ResourcesGetString(1562))
         PartsLenck = True
