@@ -393,7 +393,7 @@ L7:
         For i = kl To 1 Step -1
             ' Characters between "/" and ":" are 0 to 9. The scan stops at the first non-digit
             ' from the right.
-            If VB.Mid(st, i, 1) > "/" And VB.Mid(st, i, 1) < ":" Then
+            If VB.Mid(sig, i, 1) > "/" And VB.Mid(sig, i, 1) < ":" Then
                 kls = 1
                 rds = i
             Else
