@@ -455,6 +455,7 @@ ERR1:
 				CD1Save.Filter = pw
 				CD1Save.DefaultExt = "MNT"
 				pw = GBR_DIR
+				CD1Save.InitialDirectory = pw
 				CD1Save.FileName = Pname
 				CD1Save.CheckPathExists = True
 				CD1Save.OverwritePrompt = True
