@@ -547,6 +547,7 @@ ERR_Renamed:
             NewFileNm = """" & NewFile & """"
             ' Any existing file is deleted first, after the overwrite prompt, so the writer below
             ' starts from an empty file.
+            If List1.Text = UpgradeUtility.ResourcesGetString(4397) AndAlso PartsLenck(20) Then GoTo BYE
             Call FileUtility.FileDelete(NewFile)
             Select Case List1.Text
                 Case UpgradeUtility.ResourcesGetString(4990) ' タッチホール
@@ -554,7 +555,6 @@ ERR_Renamed:
                 Case UpgradeUtility.ResourcesGetString(4396) ' 当て駒
                     Call MountAlnerex()
                 Case UpgradeUtility.ResourcesGetString(4397) ' ダミー１
-                    If PartsLenck(20) Then Return
                     Call MountDumy1()
                 Case UpgradeUtility.ResourcesGetString(4398) ' ダミー２
                     Call MountDumy2()
