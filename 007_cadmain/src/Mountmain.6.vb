@@ -358,14 +358,13 @@ ex_:
 
         Exit Sub
 Err_Renamed:
-        ' Error 53 clears Bufend. Every error resumes at the next statement, so a failing row does
-        ' not stop the remaining rows from being written.
+        ' Error 53 clears Bufend. Any error stops the output and closes the file.
         If Err.Number = 53 Then
             Bufend = 0
-            Resume Next
+        Else
+            j2 = MsgBox("MountPutD " & CStr(Err.Number) & ": " & ErrorToString(), MsgBoxStyle.OkOnly, ResourcesGetString(1562))
         End If
-        j2 = MsgBox("MountPutD " & CStr(Err.Number) & ": " & ErrorToString(), MsgBoxStyle.OkOnly, ResourcesGetString(1562))
-        Resume Next
+        If Not RP Is Nothing Then RP.Close()
     End Sub
 
     Private Sub MountDumyE()
@@ -427,13 +426,13 @@ Err_Renamed:
         Exit Sub
 Err_Renamed:
         ' This handler behaves the same as the one in MountDumyD: Bufend is cleared on error 53,
-        ' and every error resumes at the next statement.
+        ' and any error stops the output and closes the file.
         If Err.Number = 53 Then
             Bufend = 0
-            Resume Next
+        Else
+            j2 = MsgBox("MountPutE " & CStr(Err.Number) & ": " & ErrorToString(), MsgBoxStyle.OkOnly, ResourcesGetString(1562))
         End If
-        j2 = MsgBox("MountPutE " & CStr(Err.Number) & ": " & ErrorToString(), MsgBoxStyle.OkOnly, ResourcesGetString(1562))
-        Resume Next
+        If Not RP Is Nothing Then RP.Close()
     End Sub
 
 
