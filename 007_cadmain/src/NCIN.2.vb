@@ -32,7 +32,8 @@ Partial Friend Class NCIN
 
             If GetDirectoryExists(FIL_PAS(0)) = False Then
                 FIL_PAS(0) = GBR_DIR
-            ElseIf GetDirectoryExists(FIL_PAS(1)) = False Then
+            End If
+            If GetDirectoryExists(FIL_PAS(1)) = False Then
                 FIL_PAS(1) = GBR_DIR
             End If
         End If
@@ -55,7 +56,7 @@ Partial Friend Class NCIN
         Cmd3(3) = Me._Cmd3_3
 
         Opt2(0) = Me._Opt2_0
-        Opt2(0) = Me._Opt2_0
+        Opt2(1) = Me._Opt2_1
 
         Cmd4(0) = Cmd4_0
         Cmd4(1) = Cmd4_1
@@ -127,9 +128,13 @@ Partial Friend Class NCIN
         Dim WORK As Short
         For i = 0 To 1
             ' Val gives 0 for empty or non-numeric text, so such input fails the range test below.
-            FR_TO2(i) = CShort(Val(Txt1(i).Text))
+            If System.Math.Abs(Val(Txt1(i).Text)) > Short.MaxValue Then
+                FR_TO2(i) = 0
+            Else
+                FR_TO2(i) = CShort(Val(Txt1(i).Text))
+            End If
             ' Accepted numbers run from 1 to PL_TBL(0).PNo - 1.
-            If FR_TO2(i) = 0 Or FR_TO2(i) > PL_TBL(0).PNo - 1 Then
+            If FR_TO2(i) < 1 Or FR_TO2(i) > PL_TBL(0).PNo - 1 Then
                 MsgBox(ResourcesGetString(7399), MsgBoxStyle.OkOnly, ResourcesGetString(1562))
                 Txt1(i).Focus()
                 FromTo_Check = True
@@ -174,7 +179,7 @@ Partial Friend Class NCIN
                 FR_TO2(i) = CInt(Val(Txt2_0.Text))
             End If
 
-            If FR_TO2(i) = 0 Or FR_TO2(i) > PL_TBL(0).PNo - 1 Then
+            If FR_TO2(i) < 1 Or FR_TO2(i) > PL_TBL(0).PNo - 1 Then
                 MsgBox(ResourcesGetString(7399), MsgBoxStyle.OkOnly, ResourcesGetString(1562))
                 If i <> 0 Then
                     Txt2_1.Focus()
