@@ -310,12 +310,8 @@ MAIN_L:
                     Tend = Tend + Tsiz
                     ReDim Preserve NW(Tend)
                 End If
-                xp = xp / NP.SC(0)
-                yp = yp / NP.SC(1)
-                xp = xp + NP.OF_Renamed(0)
-                yp = yp + NP.OF_Renamed(1)
-                NW(Max).NX = xp
-                NW(Max).NY = yp
+                NW(Max).NX = xp / NP.SC(0) + NP.OF_Renamed(0)
+                NW(Max).NY = yp / NP.SC(1) + NP.OF_Renamed(1)
                 NW(Max).t = sw
                 If Sz(sw) = 0 Then
                     NW(Max).SZ = GB
@@ -398,12 +394,8 @@ go_pol:
                     Tend = Tend + Tsiz
                     ReDim Preserve NW(Tend)
                 End If
-                xp = xp / NP.SC(0)
-                yp = yp / NP.SC(1)
-                xp = xp + NP.OF_Renamed(0)
-                yp = yp + NP.OF_Renamed(1)
-                NW(Max).NX = xp
-                NW(Max).NY = yp
+                NW(Max).NX = xp / NP.SC(0) + NP.OF_Renamed(0)
+                NW(Max).NY = yp / NP.SC(1) + NP.OF_Renamed(1)
                 NW(Max).t = sw
                 If Sz(sw) = 0 Then
                     NW(Max).SZ = GB
@@ -468,8 +460,13 @@ go_eee:
                 Tend = Tend + Tsiz
                 ReDim Preserve NW(Tend)
             End If
-            xp = x0 / ZS
-            yp = y0 / ZS
+            If T0 <> 0 Then
+                xp = x0
+                yp = y0
+            Else
+                xp = x0 / ZS
+                yp = y0 / ZS
+            End If
             xp = xp / NP.SC(0)
             yp = yp / NP.SC(1)
             xp = xp + NP.OF_Renamed(0)
@@ -543,6 +540,10 @@ DAT99_S:
                     GoTo DAT99_S
                 End If
                 For j = 1 To rep
+                    If Tend <= Max Then
+                        Tend = Tend + Tsiz
+                        ReDim Preserve NW(Tend)
+                    End If
                     NW(Max).NX = NW(Max - 1).NX + x1
                     NW(Max).NY = NW(Max - 1).NY + y1
                     NW(Max).t = sw
