@@ -190,6 +190,8 @@ LABEL_getrec:
 				FILE_LYOUT.NP.FMT = 0
 			Case "M05"
 				FILE_LYOUT.NP.FMT = 1
+			Case "G81"
+				FILE_LYOUT.NP.FMT = 2
 			Case Else
 				FILE_LYOUT.NP.FMT = 0
 		End Select
@@ -224,6 +226,7 @@ LABEL_Ncpset:
 
 		ReDim buf(Bufend)
 		buf = My.Computer.FileSystem.ReadAllBytes(fname)
+		Bufend = buf.Length
 		InType = 0
 		Bufp = 0
 		WorkName = PathUtility.TEMP_DIR & "Work.txt"
@@ -333,8 +336,8 @@ Lbl_Exit:
 
 				If Index = 3 Then 'LOAD PARA
 					FA.GetAllData(FileName, NCP)
-					If Trim(FILE_LYOUT.NP.FileNM(0)) <> "" Then
-						Lb1.Text = FILE_LYOUT.NP.FileNM(0)
+					If Trim(NCP.FileNM(0)) <> "" Then
+						Lb1.Text = NCP.FileNM(0)
 					End If
 				Else
 					FILE_LYOUT.NP.FileNM(0) = Trim(Lb1.Text)
