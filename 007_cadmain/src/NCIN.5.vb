@@ -90,7 +90,7 @@ LOOP0:
         Dim I1, I2 As Integer
         For I1 = 0 To Tmax
             ' Only round apertures (typ 0) whose size matches within 0.0001 are reused.
-            For I2 = 1 To DC_TBL(0).cd
+            For I2 = 1 To cd_cnt
                 If DC_TBL(I2).typ = 0 And _
                    Math.Abs(TL(I1).SZ - DC_TBL(I2).R(0)) < 0.0001 Then
                     TL(I1).DC = DC_TBL(I2).cd
