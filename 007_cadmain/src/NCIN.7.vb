@@ -307,6 +307,8 @@ EventExitSub:
 		Dim Bff(20) As String
 		Dim K As Integer
 		Dim bf_mm_code As String
+		Dim ErrNo As Integer
+		Dim ErrDs As String
 		On Error GoTo ErrorTool_in
 		Row = Val(Txt4.Text)
 		If Row < 1 Or Row > 20 Then
@@ -396,8 +398,11 @@ EventExitSub:
 L3: 
 		Loop 
 ErrorTool_in: 
+		ErrNo = Err.Number
+		ErrDs = Err.Description
 		FileClose(1)
 		VS1.Value = 0
+		vs1_Change(0)
 		' Only the 15 visible boxes are refilled here, for the view scrolled back to the top. The
 		' Tx1 TextChanged handler writes each value back into TL(J) only while Tflg is 1.
 		For J = 0 To Tmax
@@ -407,7 +412,9 @@ ErrorTool_in:
 		For J = 0 To 3
 			Cmd3(J).Enabled = True
 		Next J
-		If MAX = 0 Then
+		If ErrNo <> 0 Then
+			MsgBox(CStr(ErrNo) & ErrDs, , UpgradeUtility.ResourcesGetString(1562))
+		ElseIf MAX = 0 Then
 			MsgBox(UpgradeUtility.ResourcesGetString(2836), , UpgradeUtility.ResourcesGetString(5360))
 		Else
 			MsgBox(UpgradeUtility.ResourcesGetString(3569), , UpgradeUtility.ResourcesGetString(5360))
@@ -434,6 +441,7 @@ ErrorTool_in:
 		Dim KeyAscii As Short = Asc(e.KeyChar)
 
 		KeyAscii = 0
+		e.Handled = True
 	End Sub
 
 	Private Sub Txt2_0_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Txt2_0.Click, Txt2_1.Click
