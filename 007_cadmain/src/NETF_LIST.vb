@@ -244,8 +244,8 @@ Friend Class NETF_LIST
         X(1) = -&H1869F
         Y(1) = -&H1869F
         MAX_MIN(X, Y)
-        DRAG_SW = 1
         Call DISP01_MARK()
+        DRAG_SW = 1
     End Sub
 
     '-------------------------------------------------------------
@@ -764,7 +764,7 @@ ERR_CMD_Click:
             LV0 = LV1
             ReDim NET_Str(LV0.Items.Count), TANA(LV0.Items.Count)
             Cnt = 0
-            For i = 1 To LV0.Items.Count - 1
+            For i = 0 To LV0.Items.Count - 1
                 If LV0.Items.Item(i).Selected Then
                     SEL_ITEM = LV0.Items.Item(i)
                     j = 0
@@ -776,7 +776,7 @@ ERR_CMD_Click:
                     Next ii
                     If j = 0 Then
                         NET_Str(Cnt) = SEL_ITEM.Text
-                        TANA(Cnt) = Val(SEL_ITEM.SubItems.Item(4).ToString)
+                        TANA(Cnt) = Val(SEL_ITEM.SubItems.Item(4).Text)
                         Cnt = Cnt + 1
                     End If
                 End If
@@ -858,7 +858,7 @@ ERR_CMD_Click:
                     End If
                 Else
                     LV2.Items.Clear()
-                    For i = 1 To LV1.Items.Count
+                    For i = 0 To LV1.Items.Count - 1
                         If LV1.Items(i).Selected Then
                             ITEMX = LV1.Items(i)
                             x_str = ITEMX.SubItems(2).Text
