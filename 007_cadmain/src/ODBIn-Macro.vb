@@ -677,10 +677,10 @@ Partial Public Class ODBIn
                 Call CapReg(dw, 0)
                 Call CapReg(0, 0)
                 Call CapReg(0, 0)
-                ' The step here is a fixed 90 degrees per spoke, whatever kosu is; the branch
-                ' without corners divides 360 by kosu instead.
-                Call CapReg(Math.Cos(((x * 90) + ths) * Math.PI / 180) * ks, 0)
-                Call CapReg(Math.Sin(((x * 90) + ths) * Math.PI / 180) * ks, 0)
+                ' The step here is 360 divided by kosu per spoke, as in the branch without
+                ' corners.
+                Call CapReg(Math.Cos(((x * (360 / kosu)) + ths) * Math.PI / 180) * ks, 0)
+                Call CapReg(Math.Sin(((x * (360 / kosu)) + ths) * Math.PI / 180) * ks, 0)
                 Call CapReg(0, 1)
             Next x
         Else
@@ -897,8 +897,9 @@ Partial Public Class ODBIn
 		kb = kb / 1000
 		
         ArgNo = 3
-        ' th1 is used as read, unlike the other thermal routines, which use 360 minus the angle.
+        ' th1 becomes 360 minus the value read, as in the other thermal routines.
         th1 = CSng(StrSep(ArgStr, "x", ArgNo))
+		th1 = 360 - th1
 		
         ArgNo = 4
         cos = StrSep(ArgStr, "x", ArgNo)
