@@ -106,7 +106,7 @@ Partial Public Class ODBIn
         Else
             sitwid = CSng(Temp1Str)
             '外側のサイド板の穴無し指定があれば
-            Temp1Str = StrSep(Temp1Str, "x", 8)
+            Temp1Str = StrSep(ArgStr, "x", 8)
 			' A digit 1 to 4 anywhere in the flag text flags that side, so "13" flags sides 1 and
 			' 3. Without flag text all four sides are flagged.
 			If Temp1Str.Length > 0 Then
