@@ -90,6 +90,7 @@ Partial Public Class ODBIn
             CapReg(W - R * 2#, 0)
             CapReg(-(D - W) / 2#, 0)
             CapReg(0, 0)
+            CapReg(0, 1)
         Else
             ' D and W swap roles here. With D = 4 and W = 10, the outer set uses 4 and 6 with
             ' offsets of +3 and -3.
@@ -109,7 +110,7 @@ Partial Public Class ODBIn
             CapReg(0, 1)
             CapReg(1, 2)
             CapReg(1, 0)
-            CapReg(W, 0)
+            CapReg(D, 0)
             CapReg(0, 0)
             CapReg(-(W - D) / 2#, 0)
             CapReg(0, 1)
@@ -119,7 +120,7 @@ Partial Public Class ODBIn
             CapReg(D - R * 2#, 0)
             CapReg(W - D, 0)
             CapReg(0, 0)
-            CapReg((W - D) / 2#, 0)
+            CapReg(0, 0)
             CapReg(0, 0)
             CapReg(0, 1)
             CapReg(1, 2)
