@@ -224,7 +224,7 @@ Partial Public Class ODBIn
         NumCnv(Unit, p, StrSep(ArgStr, "x", 2))
         p = p / 1000
 
-        X2 = CSng(StrSep(ArgStr, "x", 3))
+        NumCnv(Unit, X2, StrSep(ArgStr, "x", 3))
         X2 = X2 / 1000
 
         capcut = 5
@@ -233,7 +233,7 @@ Partial Public Class ODBIn
             NumCnv(Unit, r, w)
             r = r / 1000
 
-            capcut += 1
+            capcut += 2
 
             w = StrSep(ArgStr, "x", 5)
             If w.Length > 0 Then
@@ -978,6 +978,7 @@ Partial Public Class ODBIn
             Call CapReg(0.0#, 0)
 
             Call CapReg(Y3 - Y1 / 2, 0)
+            Call CapReg(0.0#, 0)
             Call CapReg(0.0#, 1)
 
             Call CapReg(1.0#, 2)
@@ -1030,8 +1031,12 @@ Partial Public Class ODBIn
         '-------------------
         str_npn = GetStrN(1, str_npn)
         If str_npn.Length > 0 Then
+            NumCnv(Unit, cr, str_npn)
+            cr = cr / 1000
             ' Each corner block is emitted only when the gap between the bars and the outer edge
             ' is at least cr on both axes.
+            ' X3 and Y3 count from the left and bottom edges; less X1/2 and Y1/2 they are
+            ' centre-based, as for the bars.
             If X1 - X3 - Y2 / 2 >= cr And (Y1 - Y3 - X2 / 2 >= cr) Then         'X(r)が入る場合 (右奥）
 
                 Call CapReg(21.0!, 2)   '型
@@ -1039,16 +1044,16 @@ Partial Public Class ODBIn
 
                 Call CapReg(cr * 2, 0)
                 Call CapReg(cr * 2, 0)
-                Call CapReg(X3 + Y2 / 2, 0)
-                Call CapReg(Y3 + X2 / 2, 0)
+                Call CapReg(X3 - X1 / 2 + Y2 / 2, 0)
+                Call CapReg(Y3 - Y1 / 2 + X2 / 2, 0)
                 Call CapReg(0.0!, 0)
                 Call CapReg(0.0!, 1)
 
                 Call CapReg(1.0#, 2)
                 Call CapReg(0.0!, 0)
-                Call CapReg(R * 2, 0)
-                Call CapReg(X3 + Y2 / 2 + cr, 0)
-                Call CapReg(Y3 + X2 / 2 + cr, 0)
+                Call CapReg(cr * 2, 0)
+                Call CapReg(X3 - X1 / 2 + Y2 / 2 + cr, 0)
+                Call CapReg(Y3 - Y1 / 2 + X2 / 2 + cr, 0)
                 Call CapReg(0.0!, 1)
 
             End If
@@ -1060,16 +1065,16 @@ Partial Public Class ODBIn
 
                 Call CapReg(cr * 2, 0)
                 Call CapReg(cr * 2, 0)
-                Call CapReg(X3 - Y2 / 2, 0)
-                Call CapReg(Y3 + X2 / 2, 0)
+                Call CapReg(X3 - X1 / 2 - Y2 / 2, 0)
+                Call CapReg(Y3 - Y1 / 2 + X2 / 2, 0)
                 Call CapReg(0.0!, 0)
                 Call CapReg(0.0!, 1)
 
                 Call CapReg(1.0#, 2)
                 Call CapReg(0.0!, 0)
-                Call CapReg(R * 2, 0)
-                Call CapReg(X3 - Y2 / 2 - cr, 0)
-                Call CapReg(Y3 + X2 / 2 + cr, 0)
+                Call CapReg(cr * 2, 0)
+                Call CapReg(X3 - X1 / 2 - Y2 / 2 - cr, 0)
+                Call CapReg(Y3 - Y1 / 2 + X2 / 2 + cr, 0)
                 Call CapReg(0.0!, 1)
             End If
             If X3 - Y2 / 2 >= cr And (Y3 - X2 / 2 >= cr) Then         '左手前
@@ -1078,16 +1083,16 @@ Partial Public Class ODBIn
 
                 Call CapReg(cr * 2, 0)
                 Call CapReg(cr * 2, 0)
-                Call CapReg(X3 - Y2 / 2, 0)
-                Call CapReg(Y3 - X2 / 2, 0)
+                Call CapReg(X3 - X1 / 2 - Y2 / 2, 0)
+                Call CapReg(Y3 - Y1 / 2 - X2 / 2, 0)
                 Call CapReg(0.0!, 0)
                 Call CapReg(0.0!, 1)
 
                 Call CapReg(1.0#, 2)
                 Call CapReg(0.0!, 0)
-                Call CapReg(R * 2, 0)
-                Call CapReg(X3 - Y2 / 2 - cr, 0)
-                Call CapReg(Y3 - X2 / 2 - cr, 0)
+                Call CapReg(cr * 2, 0)
+                Call CapReg(X3 - X1 / 2 - Y2 / 2 - cr, 0)
+                Call CapReg(Y3 - Y1 / 2 - X2 / 2 - cr, 0)
                 Call CapReg(0.0!, 1)
 
             End If
@@ -1099,16 +1104,16 @@ Partial Public Class ODBIn
 
                 Call CapReg(cr * 2, 0)
                 Call CapReg(cr * 2, 0)
-                Call CapReg(X3 + Y2 / 2, 0)
-                Call CapReg(Y3 - X2 / 2, 0)
+                Call CapReg(X3 - X1 / 2 + Y2 / 2, 0)
+                Call CapReg(Y3 - Y1 / 2 - X2 / 2, 0)
                 Call CapReg(0.0!, 0)
                 Call CapReg(0.0!, 1)
 
                 Call CapReg(1.0#, 2)
                 Call CapReg(0.0!, 0)
-                Call CapReg(R * 2, 0)
-                Call CapReg(X3 + Y2 / 2 + cr, 0)
-                Call CapReg(Y3 - X2 / 2 - cr, 0)
+                Call CapReg(cr * 2, 0)
+                Call CapReg(X3 - X1 / 2 + Y2 / 2 + cr, 0)
+                Call CapReg(Y3 - Y1 / 2 - X2 / 2 - cr, 0)
                 Call CapReg(0.0!, 1)
             End If
         End If
