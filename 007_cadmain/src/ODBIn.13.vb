@@ -111,6 +111,8 @@ Partial Public Class ODBIn
 
         tmp = StrSep(ArgStr, "x", 7)
         If tmp.Length > 0 Then
+            NumCnv(U, HL, tmp)
+            HL = HL / 1000
             If (L3tmp - L1tmp / 2 >= HL) AndAlso (D1tmp - D2tmp * 2 >= HL * 2) Then
                 CapReg(21, 2)
                 CapReg(1, 0)
@@ -212,7 +214,7 @@ Partial Public Class ODBIn
         hind = CInt(CDbl(StrSep(ArgStr, "x", 5)))
         wind = CInt(CDbl(StrSep(ArgStr, "x", 6)))
 
-        L1tmp = (H - L * (hind - 1)) / wind
+        L1tmp = (H - L * (hind - 1)) / hind
         ' Cell width is W less wind - 1 gaps of B, shared over wind cells. With W = 10, B = 1 and
         ' wind = 3 this is 8 / 3 ≈ 2.667. wind = 0 gives Infinity, not an exception.
         L2tmp = (W - B * (wind - 1)) / wind
