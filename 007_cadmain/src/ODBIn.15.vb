@@ -16,6 +16,7 @@ Partial Public Class ODBIn
     Private Function SymbolRead(ByVal SName As String, ByRef SzTbl() As Single) As Integer
         Dim fname As String
         Dim rbuf, ans As String
+        Dim Reg As Boolean = False
 
         On Error GoTo ErrJmp
         If SName.Length = 0 Then GoTo ErrJmp
@@ -142,6 +143,7 @@ Partial Public Class ODBIn
         CAPMDTable(CAPMDTable(0).NameNo).DIndex = -1
         CAPMDTable(CAPMDTable(0).NameNo).MIndex = CAPMSetCnt
         CAPMDTable(CAPMDTable(0).NameNo).Unit = 0
+        Reg = True
 
         rds = New StreamReader(fname)
         While rds.EndOfStream = False
@@ -202,6 +204,7 @@ Partial Public Class ODBIn
         CAPMSet(0, CAPMSetCnt) = SName
         CAPMSet(1, CAPMSetCnt) = macrostr
         CAPMSetCnt += 1
+        Reg = False
         SzTbl(0) = CAPTable(0).NameNo
 
         Unit = SUnit
@@ -210,6 +213,12 @@ Partial Public Class ODBIn
 
 ErrJmp:
         If Err.Number = 0 Then Resume Next
+        If rds IsNot Nothing Then rds.Close()
+        If Reg Then
+            CAPMacroCnt = CAPTable(CAPTable(0).NameNo).MIndex
+            CAPTable(0).NameNo -= 1
+            CAPMDTable(0).NameNo -= 1
+        End If
         Return -1
     End Function
 
