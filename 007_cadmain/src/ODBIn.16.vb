@@ -62,11 +62,12 @@ Partial Public Class ODBIn
                         ''LOOP SET
                         xx(0) = .R(0)
                         ' At 90 degrees only the hole sides swap, so R(3) and R(4) trade places.
-                        ' The search here does not compare typ.
+                        ' The search here also compares typ.
                         xx(4) = .R(3)
                         xx(3) = .R(4)
                         For i = 1 To DC_TBL(0).cd
-                            If Math.Abs(DC_TBL(i).R(0) - xx(0)) < 0.0001 And _
+                            If DC_TBL(i).typ = .typ And _
+                               Math.Abs(DC_TBL(i).R(0) - xx(0)) < 0.0001 And _
                                Math.Abs(DC_TBL(i).R(3) - xx(3)) < 0.0001 And _
                                Math.Abs(DC_TBL(i).R(4) - xx(4)) < 0.0001 Then
 
@@ -117,6 +118,12 @@ Partial Public Class ODBIn
                         ' At 90 degrees the width and height swap. For example, a 2 x 1 rectangle
                         ' is matched against existing 1 x 2 apertures of the same typ.
                         xx(0) = .R(1)
+                        If .typ \ 16 = 1 Then
+                            xx(3) = .R(3)
+                        ElseIf .typ \ 16 = 2 Then
+                            xx(3) = .R(4)
+                            xx(4) = .R(3)
+                        End If
                         For i = 1 To DC_TBL(0).cd
                             If DC_TBL(i).typ = .typ Then
                                 If Math.Abs(DC_TBL(i).R(0) - xx(0)) < 0.0001 And _
@@ -195,9 +202,10 @@ Partial Public Class ODBIn
                                 If mr <> 0 Then
                                     wang = 360 - wang
                                     CapReg(wang, 0)
-                                    wang = ang
+                                    wang = wang + 90
                                 Else
                                     CapReg(wang, 0)
+                                    wang = wang + 90
                                 End If
                                 CapReg(0, 1)
 
@@ -294,7 +302,9 @@ Partial Public Class ODBIn
                             CapReg(.R(3), 0) : CapReg(.R(4), 0)
                             CapReg(0, 0) : CapReg(0, 0)
                             If mr <> 0 Then
-                                wang = 360 - wang
+                                wang = 360 - ang
+                            Else
+                                wang = ang
                             End If
                             CapReg(wang, 0) : CapReg(0, 1)
                         End If
@@ -354,9 +364,9 @@ Partial Public Class ODBIn
                         CapReg(.R(0), 0) : CapReg(.R(2), 0)
                         CapReg(0, 0) : CapReg(0, 0)
                         If mr <> 0 Then
-                            ' Each If mr flips wang again. With mr set, the three rotations
-                            ' written are 360 - ang, ang, then 360 - ang.
-                            wang = 360 - wang
+                            ' With mr set, each of the three rotations written is
+                            ' 360 - ang.
+                            wang = 360 - ang
                         End If
                         CapReg(wang, 0) : CapReg(0, 1)
 
@@ -364,7 +374,7 @@ Partial Public Class ODBIn
                         CapReg(.R(2), 0) : CapReg(.R(0), 0)
                         CapReg(0, 0) : CapReg(0, 0)
                         If mr <> 0 Then
-                            wang = 360 - wang
+                            wang = 360 - ang
                         End If
                         CapReg(wang, 0) : CapReg(0, 1)
 
@@ -436,9 +446,6 @@ Partial Public Class ODBIn
                         CapReg(21, 2) : CapReg(0, 0)
                         CapReg(.R(2), 0) : CapReg(.R(0), 0)
                         CapReg(0, 0) : CapReg(0, 0)
-                        If mr <> 0 Then
-                            wang = 360 - wang
-                        End If
                         CapReg(wang, 0) : CapReg(0, 1)
 
                         CapReg(-1, -1)
@@ -451,6 +458,12 @@ Partial Public Class ODBIn
                     ' sum is not reduced modulo 360: R(2) of 45 with ang 350 gives 395. R(1) is
                     ' matched only within 1.
                     xx(2) = .R(2) + ang
+                    If .typ \ 16 = 1 Then
+                        xx(3) = .R(3)
+                    ElseIf .typ \ 16 = 2 Then
+                        xx(3) = .R(3)
+                        xx(4) = .R(4)
+                    End If
                     For i = 1 To DC_TBL(0).cd
                         If DC_TBL(i).typ = .typ Then
                             If Math.Abs(DC_TBL(i).R(0) - xx(0)) < 0.0001 And _
@@ -524,6 +537,7 @@ Partial Public Class ODBIn
                                         End If
                                     End If
                                 Next shape
+                                shape = 15
                                 GoTo AddMacro
                             End If
                         Next cnt
