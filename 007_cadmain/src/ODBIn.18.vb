@@ -104,7 +104,7 @@ Partial Public Class ODBIn
             WW1(0).R(2) = Math.Sqrt((RinTbl(2, s) - RinTbl(2, si)) _
                         * (RinTbl(2, s) - RinTbl(2, si)) + (RinTbl(3, s) _
                         - RinTbl(3, si)) * (RinTbl(3, s) - RinTbl(3, si)))
-            WW1(0).L(1) = CInt(RinTbl(0, ix))
+            WW1(0).L(1) = CInt(RinTbl(0, s))
             PUTFIELD_TFDT(TFDT, WW1(0))
             ' MAX is the highest index stored without growing. When CNT passes it, storage grows
             ' by 1000 before the store. CNT rises by one per store, so one step always suffices.
@@ -237,10 +237,9 @@ Partial Public Class ODBIn
                             Select Case ix1
                                 Case 0 '最初
                                     ss2 = ss1
-                                    ' The first piece starts at the point stored just before the
-                                    ' arc center.
-                                    ss3 = RinTbl(2, (sp - 1))
-                                    ss4 = RinTbl(3, (sp - 1))
+                                    ' The first piece starts at the arc start point E.
+                                    ss3 = RinTbl(2, E)
+                                    ss4 = RinTbl(3, E)
                                     If RinTbl(1, sp) = 1 Then
                                         P1 = ss1 + SANG
                                         If P1 > 6.283185307179586 Then
@@ -286,8 +285,10 @@ Partial Public Class ODBIn
                                             f = True
                                         End If
                                         If P1 < cs Or Math.Abs(P1 - cs) < 0.0017453292519943296 Then
-                                            P1 = cs
-                                            chg = True
+                                            If f Then
+                                                P1 = cs
+                                                chg = True
+                                            End If
                                         End If
                                     End If
                                     p2 = RinTbl(2, sp) + (ss * Math.Cos(P1) / DLN)
@@ -458,6 +459,7 @@ Partial Public Class ODBIn
                             CNT = CNT + 1
                         ElseIf (TFDT.RID = 3) And (flg And (ix = ei)) Then
                             TFDT.RID = 4          '最後
+                            CNT = CNT - 1
                             If CNT > MAX Then
                                 MAX = MAX + 1000
                                 ActiveBoardFile.Bfdt.ReDimDatas(True, MAX)
@@ -503,7 +505,7 @@ Err_:
                 If (s - EN) > 0 Then    ' i when Last Point
                     ' A run followed by a row numbered above 0 is sent with flg 1 and True, and
                     ' EPS is then reset from EP. Otherwise the run is sent with flg 0 and False.
-                    If RinTbl(0, (s + 1)) > 0 Then '2012.4.3
+                    If s + 1 < RinCnt AndAlso RinTbl(0, (s + 1)) > 0 Then '2012.4.3
                         SurfaceSPut(Lno, EP, CNT, EN, s - 1, 1, True) '2012.4.3
                         EPS = EP
                     Else
