@@ -231,9 +231,9 @@ ERR_:
                 RinTbl(3, RinCnt) = y
                 RinCnt = RinCnt + 1
             Case 4
-                For i = RinCnt - 1 To 0 Step -1
-                    If RinTbl(0, i) >= 0 Then
-                        If RinTbl(0, i) <> RinID Then
+                For i = RinCnt - 1 To -1 Step -1
+                    If i < 0 OrElse RinTbl(0, i) >= 0 Then
+                        If i < 0 OrElse RinTbl(0, i) <> RinTbl(0, RinCnt - 1) Then
                             ' Only a contour of exactly three entries (start point, arc centre,
                             ' and an end point back on the start within 0.001) is marked -999, so
                             ' it is later drawn as a full circle.
@@ -246,7 +246,7 @@ ERR_:
                         End If
                     Else
                         '' HOLE
-                        If RinTbl(0, i) <> RinHID Then
+                        If RinTbl(0, i) <> RinTbl(0, RinCnt - 1) Then
                             If (RinCnt - i - 1) = 3 AndAlso ((Math.Abs(RinTbl(2, RinCnt - 3) - RinTbl(2, RinCnt - 1)) < 0.001) And _
                                         (Math.Abs(RinTbl(3, RinCnt - 3) - RinTbl(3, RinCnt - 1)) < 0.001) And _
                                         (RinTbl(1, RinCnt - 2) = 1 Or RinTbl(1, RinCnt - 2) = 2)) Then
@@ -335,7 +335,7 @@ ERR_:
                         ' followed by the holes found inside it.
                         io = 0
                         For i = 0 To ni - 1
-                            If idr(1, i) = ni - 1 Then
+                            If idr(1, i) = RinIdxCnt - 1 Then
                                 mm = RinCnt
                             Else
                                 mm = RinIdx(idr(1, i) + 1)
