@@ -190,12 +190,14 @@ Partial Public Class ODBIn
                     End If
                 End If
             End If
-            If Math.Abs(angle) > 0.001 Then
+            If Math.Abs(angle) > 0.001 Or mirror <> 0 Then
                 ' The file angle becomes 360 minus itself, reversing the turn direction: 90
                 ' becomes 270, and a legacy code 5 (450) becomes -90 and is then wrapped to 270.
-                angle = 360 - angle
-                If angle < 0 Then
-                    angle += 360
+                If Math.Abs(angle) > 0.001 Then
+                    angle = 360 - angle
+                    If angle < 0 Then
+                        angle += 360
+                    End If
                 End If
                 apno = RotateApt(CShort(apno), angle, mirror)
             End If
@@ -361,8 +363,8 @@ ErrTrap:
             GoTo ErrTrap
         End If
 
-        ' "U" lines change Unit while reading. The caller's unit is saved here and restored after
-        ' a completed read.
+        ' "U" lines change Unit while reading. The caller's unit is saved here and restored once
+        ' the file is open, whether the read completes or fails.
         Dim co As Short = Unit
 
         '' アパチャー保持用配列初期化
@@ -463,6 +465,10 @@ ErrTrap:
 
 Jmp:
 ErrTrap:
+        If rr IsNot Nothing Then
+            rr.Close()
+            Unit = co
+        End If
         If Err.Number = 0 Then
             Resume Next
         End If
