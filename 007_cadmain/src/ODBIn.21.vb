@@ -229,9 +229,9 @@ ODBBReadERR:
         BoardCB.Enabled = False
         BoardCB.Checked = False
         GaikeiSouNameCmb.Enabled = False
-        CompCB.Enabled = True
+        CompCB.Enabled = False
         CompCB.Checked = False
-        CompPlnCmb.Enabled = True
+        CompPlnCmb.Enabled = False
         LayerCB.Enabled = False
         LayerCB.Checked = False
         For lno = 0 To 5 Step 1
