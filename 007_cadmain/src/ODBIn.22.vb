@@ -383,6 +383,7 @@ RET:
                             ' If the pin's component is not among the placed components, the
                             ' search for this point stops.
                             If n > CmpData(0).ID Then
+                                pxFlag = 0
                                 Exit For
                             End If
                             S.X = PointData(I).X
@@ -423,6 +424,7 @@ RET:
                                 End If
                             Next n
                             If n > CmpData2(0).ID Then
+                                pxFlag = 0
                                 Exit For
                             End If
                             S.X = PointData(I).X
