@@ -498,6 +498,9 @@ Partial Public Class ODBIn
 
         ' Every used slot with a non-empty attribute name is listed as "slot:name", with the same
         ' text in all three lists.
+        GaikeiSouNameCmb.Items.Clear()
+        SouNameCmb.Items.Clear()
+        SouNameCmb2.Items.Clear()
         For n = 1 To 255
             If TF_IX(n).flg <> 0 Then
                 S = Trim(Str(n))
