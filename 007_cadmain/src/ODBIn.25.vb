@@ -30,6 +30,7 @@ Partial Public Class ODBIn
 
         If StepRead(SelectStep) < 0 Then
             Me.Close()
+            Exit Sub
         End If
 
         ParamOnOff(True)
