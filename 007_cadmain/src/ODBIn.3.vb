@@ -233,6 +233,7 @@ L0:
 
         Return (0)
 L0:
+        If FPtr IsNot Nothing Then FPtr.Dispose()
         Return (-1)
     End Function
 
