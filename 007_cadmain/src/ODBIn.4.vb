@@ -362,7 +362,7 @@ Partial Public Class ODBIn
                                                     ' and routing, so they fill this range in file order
                                                     ' without reusing an entry.
                                                     If Pcnv(i).L_ZOK > 140 And Pcnv(i).L_ZOK < 321 And i > LP Then
-                                                        If i = 20 Or i = 30 Then Continue For 'てきとー
+                                                        If Pcnv(i).LNO = 20 Or Pcnv(i).LNO = 30 Then Continue For 'てきとー
                                                         LayerData(LayerCnt).Lno = Pcnv(i).LNO
                                                         LP = i
                                                         Exit For
@@ -388,7 +388,7 @@ Partial Public Class ODBIn
                                                     End If
                                                 Else
                                                     If Pcnv(i).L_ZOK > 140 And Pcnv(i).L_ZOK < 321 And i > LP Then
-                                                        If i = 20 Or i = 30 Then Continue For 'てきとー
+                                                        If Pcnv(i).LNO = 20 Or Pcnv(i).LNO = 30 Then Continue For 'てきとー
                                                         LayerData(LayerCnt).Lno = Pcnv(i).LNO
                                                         LP = i
                                                         Exit For
@@ -410,7 +410,7 @@ Partial Public Class ODBIn
                                                     End If
                                                 Else
                                                     If Pcnv(i).L_ZOK > 140 And Pcnv(i).L_ZOK < 321 And i > LP Then
-                                                        If i = 20 Or i = 30 Then Continue For 'てきとー
+                                                        If Pcnv(i).LNO = 20 Or Pcnv(i).LNO = 30 Then Continue For 'てきとー
                                                         LayerData(LayerCnt).Lno = Pcnv(i).LNO
                                                         LP = i
                                                         Exit For
@@ -461,7 +461,7 @@ Partial Public Class ODBIn
                                                     End If
                                                 Else
                                                     If Pcnv(i).L_ZOK > 140 And Pcnv(i).L_ZOK < 321 And i > LP Then
-                                                        If i = 20 Or i = 30 Then Continue For 'てきとー
+                                                        If Pcnv(i).LNO = 20 Or Pcnv(i).LNO = 30 Then Continue For 'てきとー
                                                         LayerData(LayerCnt).Lno = Pcnv(i).LNO
                                                         LP = i
                                                         Exit For
@@ -562,6 +562,7 @@ Partial Public Class ODBIn
 
         Return 0
 ERR_:
+        If sr IsNot Nothing Then sr.Dispose()
         Return -1
     End Function
 
