@@ -15,11 +15,12 @@ Partial Public Class ODBIn
 		Dim BU() As Common.BFIndex_MODULE.BFIndex
 		Dim BF() As Common.TFDATA_MODULE.TFDATA
 
-		TU = CType(DataSetLibrary.DataSet.ActiveBoardFile(), BaseFile).Tfix.ToArray
-		TF = CType(DataSetLibrary.DataSet.ActiveBoardFile(), BaseFile).Tfdt.ToArray
+		'写しで作業し、エラー時は元の表を変えない
+		TU = CType(DataSetLibrary.DataSet.ActiveBoardFile(), BaseFile).Tfix.ToArray.Clone
+		TF = CType(DataSetLibrary.DataSet.ActiveBoardFile(), BaseFile).Tfdt.ToArray.Clone
 
-		BU = CType(DataSetLibrary.DataSet.ActiveBoardFile(), BaseFile).Bfix.ToArray
-		BF = CType(DataSetLibrary.DataSet.ActiveBoardFile(), BaseFile).Bfdt.ToArray
+		BU = CType(DataSetLibrary.DataSet.ActiveBoardFile(), BaseFile).Bfix.ToArray.Clone
+		BF = CType(DataSetLibrary.DataSet.ActiveBoardFile(), BaseFile).Bfdt.ToArray.Clone
 
 
 		If CmpPadCnt > 0 Then
@@ -85,7 +86,7 @@ Partial Public Class ODBIn
 								ly = TFDT.R(1)
 							End If
 							dmy = -1
-							For Zok1 = 1 To Pcnv(0).PNo - 1
+							For Zok1 = 1 To Pcnv(0).PNo
 								If Pcnv(Zok1).LNO = TFDT.L Then
 									dmy = Pcnv(Zok1).L_ZOK
 									Exit For
@@ -344,6 +345,12 @@ Pkg1:
 									Next
 							End Select
 							'Zok=3
+							If cd = 0 Then
+								lx = BU(0).EP(0)
+								ly = lx
+							Else
+								lx = ly
+							End If
 							For loop1 = BU(PPin).SP(cd) To BU(PPin).EP(cd) - 1
 								If loop1 = BU(PPin).SP(cd) Then
 									If cd = 0 Then
@@ -523,7 +530,7 @@ Pkg1:
 
 		Exit Sub
 ErrorHandler:
-		Resume Next
+		Exit Sub
 
 
 	End Sub
