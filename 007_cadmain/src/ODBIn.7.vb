@@ -514,14 +514,13 @@ Partial Public Class ODBIn
                                         SN = 0
                                         Exit For
                                     Else
-                                        Exit For
+                                        Continue For
                                     End If
                                 End If
                                 If ST_TABL(sno).DC(ip) <> 0 Then
                                     SN = 0
                                     Exit For
                                 End If
-                                Exit For
                             Next ip
                             If SN <> 0 Then DcdO = ST_TABL(sno).SCD
                         Next sno
@@ -621,6 +620,10 @@ Partial Public Class ODBIn
                 Next
                 PUTFIELD_TFDT(TFDT, WW1(0))
             End If
+            If i > j2 Then
+                j2 = j2 + 1000
+                ActiveBoardFile.Bfdt.ReDimDatas(True, j2)
+            End If
             ActiveBoardFile.Bfdt.SetAt(i, TFDT)
             i = i + 1
 NextPin:
@@ -688,9 +691,9 @@ NextPin:
 Exit_Renamed:
         ' Error 13 is a type mismatch, such as a non-numeric field met by a conversion. Resume
         ' Next skips the failing statement, so its target keeps its previous value and the import
-        ' goes on. Any other error ends the function with 0.
+        ' goes on. Any other error ends the function with -1.
         If Err.Number = 13 Then Resume Next
-        Return PkgReg
+        Return -1
     End Function
 #End Region
 
