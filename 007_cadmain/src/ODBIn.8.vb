@@ -70,7 +70,7 @@ Partial Public Class ODBIn
                         Next
                     ElseIf InStr(UCase(S2), "NET") = 1 Then           'Net Name»
                         If InStr(UCase(S2), ";") > 0 Then
-                            S1 = Trim(Mid(S2, 4, InStr(UCase(S2), ";") - 1))
+                            S1 = Trim(Mid(S2, 4, InStr(UCase(S2), ";") - 4))
                         Else
                             S1 = Trim(Mid(S2, 4, S2.Length))
                         End If
@@ -148,7 +148,7 @@ Partial Public Class ODBIn
                                 If PkgReg(STmp, PinPnt, PntCnt, BodyData, BodyCnt, ROMtext, ROMcnt) < 0 Then GoTo ErrJmp
                             End If
                             If InStr(UCase(S2), ";") > 0 Then
-                                STmp = Trim(Mid(S2, 4, InStr(UCase(S2), ";") - 1))
+                                STmp = Trim(Mid(S2, 4, InStr(UCase(S2), ";") - 4))
                             Else
                                 STmp = Trim(Mid(S2, 4, S2.Length))
                             End If
@@ -307,6 +307,10 @@ Partial Public Class ODBIn
         Unit = MagFact
         Return 0
 ErrJmp:
+        If SR IsNot Nothing Then
+            SR.Close()
+            Unit = MagFact
+        End If
         BodyData = Nothing : PinPnt = Nothing
         Return -1
     End Function
@@ -421,6 +425,8 @@ ErrJmp:
         Return 0
 
 ErrJmp:
+        If SR IsNot Nothing Then SR.Close()
+        Unit = MagFact
         Return -1
     End Function
 
