@@ -42,9 +42,9 @@ Partial Public Class ODBIn
 
         k = Unit
 
-        ' The test looks at the whole path, including folder names, so "top" anywhere in it, in
-        ' any case, sends the data to CmpData/TopData. Everything else goes to CmpData2/TopData2.
-        If InStr(UCase(sFName), "TOP") > 0 Then
+        ' The test looks only at the last folder name of FName, so "top" anywhere in it, in any
+        ' case, sends the data to CmpData/TopData. Everything else goes to CmpData2/TopData2.
+        If InStr(UCase(System.IO.Path.GetFileName(FName.TrimEnd("\"c, "/"c))), "TOP") > 0 Then
             bFile2 = 0
         Else
             bFile2 = 1
@@ -138,6 +138,7 @@ Partial Public Class ODBIn
                         ' .comp_height declaration, so that line must come before the CMP lines.
                         ' The text after ";" is a comma list of index=value pairs, e.g.
                         ' "0=5,2=0.8" with comp_hgt_no 2 gives 0.8, times 25.4 unless Unit is 1.
+                        CmpWk.Hgt = 0
                         If (comp_hgt_no >= 0) And (InStr(tmp, ";") > 0) Then
                             i = 1
                             v = ";"
@@ -296,6 +297,7 @@ ErrExit:
         If Err.Number = 0 Then
             Resume Next
         End If
+        If hReadStream IsNot Nothing Then hReadStream.Close()
         ComponentsRead = -1
     End Function
 
@@ -742,14 +744,14 @@ ErrExit:
                     CapReg(CSng((x1) - r))
                     CapReg(CSng((y1)))
                 ElseIf (i = 2) Then
-                    CapReg(CSng((x1) - r))
+                    CapReg(CSng((x1) + r))
                     CapReg(CSng((y1)))
                     CapReg(CSng((x1)))
                     CapReg(CSng((y1 - r)))
                 ElseIf (i = 3) Then
                     CapReg(CSng((x1)))
                     CapReg(CSng((y1 + r)))
-                    CapReg(CSng((x1) - r))
+                    CapReg(CSng((x1) + r))
                     CapReg(CSng((y1)))
                 Else
                     CapReg(CSng((x1 - r)))
@@ -800,9 +802,9 @@ ErrExit:
             End If
         Next
 
-        ' The inner corner size is r less the full outer-minus-inner difference, e.g. r 0.5, outer
-        ' 2, inner 1.6 gives 0.1.
-        r = r - ((oph) - (opw))
+        ' The inner corner size is r less half the outer-minus-inner difference, e.g. r 0.5, outer
+        ' 2, inner 1.6 gives 0.3.
+        r = r - ((oph) - (opw)) / 2
 
 
         CapReg(4, 2)
@@ -840,14 +842,14 @@ ErrExit:
                     CapReg(CSng((x1) - r))
                     CapReg(CSng((y1)))
                 ElseIf (i = 2) Then
-                    CapReg(CSng((x1) - r))
+                    CapReg(CSng((x1) + r))
                     CapReg(CSng((y1)))
                     CapReg(CSng((x1)))
                     CapReg(CSng((y1 - r)))
                 ElseIf (i = 3) Then
                     CapReg(CSng((x1)))
                     CapReg(CSng((y1 + r)))
-                    CapReg(CSng((x1) - r))
+                    CapReg(CSng((x1) + r))
                     CapReg(CSng((y1)))
                 Else
                     CapReg(CSng((x1 - r)))
@@ -1005,14 +1007,14 @@ ErrExit:
                     CapReg(CSng((x1) - r))
                     CapReg(CSng((y1)))
                 ElseIf (i = 2) Then
-                    CapReg(CSng((x1 - r)))
+                    CapReg(CSng((x1 + r)))
                     CapReg(CSng((y1)))
                     CapReg(CSng((x1)))
                     CapReg(CSng((y1 - r)))
                 ElseIf (i = 3) Then
                     CapReg(CSng((x1)))
                     CapReg(CSng((y1 + r)))
-                    CapReg(CSng((x1 - r)))
+                    CapReg(CSng((x1 + r)))
                     CapReg(CSng((y1)))
                 Else
                     CapReg(CSng((x1 - r)))
@@ -1036,7 +1038,7 @@ ErrExit:
         CapReg(0)
         CapReg(0, 1)
 
-        If InStr(strx, "xr") > 0 Then
+        If InStr(ArgStr, "xr") > 0 Then
             For i = 1 To 4
                 If sel(i) <> 0 Then
                     CapReg(1, 2)
@@ -1106,14 +1108,14 @@ ErrExit:
                     CapReg(CSng((x1) - r))
                     CapReg(CSng((y1)))
                 ElseIf (i = 2) Then
-                    CapReg(CSng((x1 - r)))
+                    CapReg(CSng((x1 + r)))
                     CapReg(CSng((y1)))
                     CapReg(CSng((x1)))
                     CapReg(CSng((y1 - r)))
                 ElseIf (i = 3) Then
                     CapReg(CSng((x1)))
                     CapReg(CSng((y1 + r)))
-                    CapReg(CSng((x1 - r)))
+                    CapReg(CSng((x1 + r)))
                     CapReg(CSng((y1)))
                 Else
                     CapReg(CSng((x1 - r)))
