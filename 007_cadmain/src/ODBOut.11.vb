@@ -42,7 +42,7 @@ Partial Public Class ODBOut
         If flg = 0 Then
             wdt = "OB " & xy & " I"
         Else
-            wdt = "OB " & xy & " I"
+            wdt = "OB " & xy & " H"
         End If
         PutData.Add(wdt)
         '**************************************************
@@ -462,7 +462,7 @@ Partial Public Class ODBOut
     Private Sub SymLinePut(ByVal flg As Integer, ByVal x1 As Double, ByVal y1 As Double, ByVal x2 As Double, ByVal y2 As Double, _
                            ByVal ang As Double, ByVal width As Double, ByRef PutData As ArrayList)
 
-        Dim pdata(2, 4) As Double
+        Dim pdata(4, 1) As Double
 
         ' A zero or negative width writes nothing.
         If width <= 0 Then
@@ -471,21 +471,21 @@ Partial Public Class ODBOut
         '********************************************
         'バッファ(Pdata)に座標セット
         pdata(0, 0) = x1
-        pdata(1, 0) = y1
-        pdata(0, 1) = x2
+        pdata(0, 1) = y1
+        pdata(1, 0) = x2
         pdata(1, 1) = y2
-        Call Declare_Nclstd.PSCmvline(pdata(0, 0), pdata(1, 0), pdata(0, 1), pdata(1, 1), width / 2, -1)
+        Call Declare_Nclstd.PSCmvline(pdata(0, 0), pdata(0, 1), pdata(1, 0), pdata(1, 1), width / 2, -1)
         '********************************************
         'バッファ(Pdata)に座標セット
-        pdata(0, 2) = x2
-        pdata(1, 2) = y2
-        pdata(0, 3) = x1
-        pdata(1, 3) = y1
-        Call Declare_Nclstd.PSCmvline(pdata(0, 2), pdata(1, 2), pdata(0, 3), pdata(1, 3), width / 2, +1)
+        pdata(2, 0) = x2
+        pdata(2, 1) = y2
+        pdata(3, 0) = x1
+        pdata(3, 1) = y1
+        Call Declare_Nclstd.PSCmvline(pdata(2, 0), pdata(2, 1), pdata(3, 0), pdata(3, 1), width / 2, +1)
         '********************************************
         '始点に戻して閉じる
-        pdata(0, 4) = pdata(0, 0)
-        pdata(1, 4) = pdata(1, 0)
+        pdata(4, 0) = pdata(0, 0)
+        pdata(4, 1) = pdata(0, 1)
         Call SymOutlinePut(flg, pdata, 4, ang, PutData)
 
     End Sub
@@ -547,8 +547,8 @@ Partial Public Class ODBOut
         '*******************
         ' ラインの描画
         '*******************
-        Call SymLinePut(0, x1, y1 + ll / 2, x1, y1 - ll / 2, ang, lw, PutData)
-        Call SymLinePut(0, x1 - ll / 2, y1, x1 + ll / 2, y1, ang, lw, PutData)
+        Call SymLinePut(1, cx, cy + ll / 2, cx, cy - ll / 2, ang, lw, PutData)
+        Call SymLinePut(1, cx - ll / 2, cy, cx + ll / 2, cy, ang, lw, PutData)
 
     End Sub
 
@@ -604,8 +604,8 @@ Partial Public Class ODBOut
         '********************************************
         '十字部の作成
         If gp > 0.0 Then
-            Call SymLinePut(1, x1, y1 + cr / 2, x1, y1 - cr, ang, gp, PutData)
-            Call SymLinePut(1, x1 + cr / 2, y1, x1 - cr, y1, ang, gp, PutData)
+            Call SymLinePut(0, cx, cy + cr / 2, cx, cy - cr / 2, ang, gp, PutData)
+            Call SymLinePut(0, cx + cr / 2, cy, cx - cr / 2, cy, ang, gp, PutData)
         End If
 
     End Sub
@@ -713,7 +713,7 @@ Partial Public Class ODBOut
                         Call SymCirclePut(1, 0, 0, a / 2, PutData)
                     Else
                         h = DC_TBL(c).R(4)
-                        Call SymRectPut(1, 0, 0, h, h2, PutData)
+                        Call SymRectPut(1, 0, 0, DC_TBL(c).R(3), h, PutData)
                     End If
                     PutData.Add("SE")
                     '************************************
@@ -733,10 +733,11 @@ Partial Public Class ODBOut
                     PutData.Add("S P 0")
                     Call SymOvalPut(w, h, PutData)
                     If SymStr = "c_oval_r" Then
+                        a = DC_TBL(c).R(3)
                         Call SymCirclePut(1, 0, 0, a / 2, PutData)
                     Else
                         h = DC_TBL(c).R(4)
-                        Call SymRectPut(1, 0, 0, h, h2, PutData)
+                        Call SymRectPut(1, 0, 0, DC_TBL(c).R(3), h, PutData)
                     End If
                     PutData.Add("SE")
                     '************************************
@@ -756,10 +757,11 @@ Partial Public Class ODBOut
                     PutData.Add("S P 0")
                     Call SymCutPut(w, h, PutData)
                     If SymStr = "c_cut_r" Then
+                        a = DC_TBL(c).R(3)
                         Call SymCirclePut(1, 0, 0, a / 2, PutData)
                     ElseIf SymStr = "c_cut_s" Then
                         h = DC_TBL(c).R(4)
-                        Call SymRectPut(1, 0, 0, h, h2, PutData)
+                        Call SymRectPut(1, 0, 0, DC_TBL(c).R(3), h, PutData)
                     End If
                     PutData.Add("SE")
                     '************************************
@@ -778,10 +780,11 @@ Partial Public Class ODBOut
                     PutData.Add("S P 0")
                     Call SymPolygonPut(0, 0, 0, w, DC_TBL(c).R(1), 0, PutData, False)
                     If SymStr = "c_rpolygon_r" Then
+                        a = DC_TBL(c).R(3)
                         Call SymCirclePut(1, 0, 0, a / 2, PutData)
                     ElseIf SymStr = "c_rpolygon_s" Then
                         h = DC_TBL(c).R(4)
-                        Call SymRectPut(1, 0, 0, h, h2, PutData)
+                        Call SymRectPut(1, 0, 0, DC_TBL(c).R(3), h, PutData)
                     End If
                     PutData.Add("SE")
                     '************************************
@@ -931,7 +934,7 @@ Partial Public Class ODBOut
                                     lg = CAPMacro(c + 7)
                                     d1 = CAPMacro(c + 8)
                                     a = CAPMacro(c + 9)
-                                    Call SymMoirePut(x1, y1, w / 2, h, t, J, lg, d1, a, PutData)
+                                    Call SymMoirePut(x1, y1, w, h, t, J, lg, d1, a, PutData)
                                     '************************************
                                     'マクロタイプ:外形線
                                 Case 4
@@ -956,7 +959,7 @@ Partial Public Class ODBOut
                                         End If
                                         c = c + 1
                                     Loop
-                                    Call SymOutlinePut(Drcode, pdata, J, a, PutData)
+                                    Call SymOutlinePut(Drcode, pdata, J - 1, a, PutData)
                             End Select
                         End If
                         '登録マクロ位置設定
@@ -973,10 +976,10 @@ Partial Public Class ODBOut
                 '************************************
                 'スッケルトンファイル作成
                 Call MkDir(DirStr)
-                DirStr = DirStr & "\features"
-                Call FileUtility.ReportWriter(DirStr, PutData)
-                Exit Function
             End If
+            DirStr = DirStr & "\features"
+            Call FileUtility.ReportWriter(DirStr, PutData)
+            Exit Function
         '************************************
         '異常終了
 SymOutErr:
