@@ -334,9 +334,8 @@ ERR_:
         Dim sa_, ea_ As Double
         On Error GoTo ERR_
         clr = 0
-        ' Here ep is inclusive, so ep - pp of 0 or 1 means one or two entries, and both cases are
-        ' written as a circle.
-        If (((ep - pp) = 1) Or ((ep - pp) = 0)) Then
+        ' Here ep is inclusive, so ep - pp of 0 means one entry, which is written as a circle.
+        If ((ep - pp) = 0) Then
             clr = 1
         Else
             clr = 1
