@@ -54,6 +54,7 @@ Partial Public Class ODBOut
                     Exit For
                 End If
             Next
+            If ij > ST_TABL(0).SCD Then Exit Function
             If LyNo = 2 Then   'for 30 - REG
                 fl = ST_TABL(ij).DC(2) '60
             ElseIf LyNo = 4 Then   'for 60 - REG
