@@ -421,8 +421,8 @@ L1:         n = n + 1
         Return 0
 
 L3:
-        ' Any runtime error ends the conversion here, returning whatever k held at that moment.
-        Return k
+        ' Any runtime error ends the conversion here and is reported as a failure.
+        Return -1
 
     End Function
 
