@@ -266,11 +266,14 @@ Partial Public Class ODBOut
                                                 If BoadFileModule.TFDT.typ = 10 And (BoadFileModule.TFDT.DCD > 0) Then
                                                     BoadFileModule.TFDT.typ = 3
                                                     l = DataCnv(fnm, drl, com, 0)
+                                                    If l < 0 Then
+                                                        MsgBox(ResourcesGetString(3591), MsgBoxStyle.OkOnly, ResourcesGetString(8205))
+                                                        Exit Sub
+                                                    End If
                                                     If l > 0 Then
                                                         FidData(FidCnt - 1).Eid = FidId
+                                                        FidId = FidId + 1
                                                     End If
-                                                    FidData(FidCnt - 1).Eid = FidId
-                                                    FidId = FidId + 1
                                                 End If
                                             End If
                                         End If
@@ -604,7 +607,8 @@ Partial Public Class ODBOut
         '----- V3.5 Start -----'
 DataErr:
         '----- V3.5 End -----'
-        Resume Next
+        MsgBox(ResourcesGetString(3591), MsgBoxStyle.OkOnly, ResourcesGetString(8205))
+        Exit Sub
     End Sub
 
 
