@@ -117,7 +117,7 @@ Partial Public Class ODBOut
                                 rtn = DrlCnv(rtn, X, Y, PutData, tht, DCd)
                                 If rtn < 0 Then
                                     MsgBox(ResourcesGetString(3591), , ResourcesGetString(8205))
-                                    Return CmpDrlCnv
+                                    Return -1
                                 End If
                                 ' ReDim FidData(FidMax) allows indices 0 to FidMax. Growing only
                                 ' once FidCnt exceeds FidMax therefore still leaves room for the
@@ -138,7 +138,7 @@ Partial Public Class ODBOut
                                 FidId = FidId + 1
                             Else
                                 MsgBox(ResourcesGetString(3591), , ResourcesGetString(8205))
-                                Return CmpDrlCnv
+                                Return -1
                             End If
                         End If
                     End If
@@ -382,7 +382,8 @@ NEXTLYR3:
         Exit Sub
 
 ExitSub:
-        Resume Next
+        MsgBox(ResourcesGetString(3591), , ResourcesGetString(8205))
+        Exit Sub
     End Sub
 
     ''' <summary>
@@ -659,6 +660,10 @@ ExitFunction:
                         Next
                         LayerData(i).SouSet(0) = j - 1
                         LayerData(i).Flg = ODBRec.HSET(0)
+                        If LayerData(i).Attr = 5 Then
+                            LayerData(i).RTSE(0) = ODBRec.SPXY(1) \ 100
+                            LayerData(i).RTSE(1) = CInt(ODBRec.SPXY(1)) Mod 100
+                        End If
                         ' A layer left with no valid sources is switched off.
                         If j - 1 = 0 Then
                             LayerData(i).Flg = 0
@@ -682,7 +687,7 @@ ExitFunction:
                 LayerData(w).SouSet(0) = j - 1
             End If
 
-            If LayerData(w).Attr = 5 Then
+            If Not flg AndAlso LayerData(w).Attr = 5 Then
                 ' Reverses the packing done in ParaWrite, so 307 gives 3 and 7.
                 LayerData(w).RTSE(0) = ODBRec.SPXY(1) \ 100
                 LayerData(w).RTSE(1) = CInt(ODBRec.SPXY(1)) Mod 100
