@@ -125,7 +125,7 @@ Partial Public Class Print_Proc
                 K = TF_DT(Lno).R(2)
                 BCNM = TF_DT(Lno).R(7)
 
-                ' Cyan is used when the board name matches no colour-table entry.
+                ' Cyan is the starting colour; a part whose name matches no colour-table entry is not printed.
                 CountryID = RGB(0, 255, 255)
 
                 msg = FilePackage.BoadFileModule.BF_IX(BCNM).B_NM_String
@@ -138,6 +138,7 @@ Partial Public Class Print_Proc
                         Exit For
                     End If
                 Next i
+                If i > DD_Data_MODULE.PcolTbl(0).col Then GoTo Skiptf
                 '(必要ならば)除外チェック
                 If Mount_Men <> 0 Then
                     If Mount_Men = 1 And DD_Data_MODULE.PcolTbl(i).PSYU = 0 Then GoTo Skiptf
