@@ -189,6 +189,16 @@ Public Class CadInputTests
     End Sub
 
     <Fact>
+    Public Sub DamagedLayerListFileGivesTheDefaultLayerLists()
+        GerberInput()
+        ' A layer-list side file (.LLL) that cannot be read: the lists are made again, one for each
+        ' view group, as when the file is missing.
+        File.WriteAllBytes(Common.FileUtility.ChangeExtention(FileLyoutModule.B_FILE_NAME, "LLL"), {1, 2, 3, 4})
+        DD_Data_MODULE.LDL_Load(FileLyoutModule.B_FILE_NAME)
+        Assert.Equal({"TOP", "BOTTOM"}, Main.cmb_ldllist.Items.Cast(Of String))
+    End Sub
+
+    <Fact>
     Public Sub BoardSavedAsCompressedArchiveOpensAgain()
         GerberInput()
         Dim name = "IN" & Guid.NewGuid().ToString("N").Substring(0, 6).ToUpper()
