@@ -267,7 +267,7 @@ ERROR_Renamed:
 
 400:    If FilePackage.BoadFileModule.TFDT.typ = 13 Then
             ' A type-13 code goes through STAC_TO_DCODE2 only when it differs from the last raw
-            ' code seen. A repeat reuses the mapped code held in DEF_DC.
+            ' code seen. A repeat reuses the mapped code held in SDC.
             If SDC0 <> FilePackage.BoadFileModule.TFDT.DCD Then
                 SDC0 = FilePackage.BoadFileModule.TFDT.DCD
                 SDC = FilePackage.BoadFileModule.TFDT.DCD
@@ -275,7 +275,7 @@ ERROR_Renamed:
                 STAC_TO_DCODE2(SDC)
                 FilePackage.BoadFileModule.TFDT.DCD = SDC
             Else
-                FilePackage.BoadFileModule.TFDT.DCD = DEF_DC
+                FilePackage.BoadFileModule.TFDT.DCD = SDC
             End If
         End If
 
@@ -515,12 +515,12 @@ ERROR_Renamed:
 
             Case 1   'Str(mm)   -> Num(mm)
                 If Str.Length <= 0 Then Return -1
-                Num = CDbl(Str)
+                Num = CDbl(Str) / 10
 
             Case 2   'Num(mm)   -> Str(inch)
                 Str = Format(Num * 10 / 25.4, "#####0.0##")
             Case 3   'Num(mm)   -> Str(mm)
-                Str = Format(Num, "#####0.0##")
+                Str = Format(Num * 10, "#####0.0##")
         End Select
 
         Return 0
@@ -553,7 +553,7 @@ ERROR_Renamed:
                 End If
                 ' The text after the separator is trimmed, so spaces after a separator are
                 ' dropped.
-                C_Str = Trim(Mid(C_Str, InStr(C_Str, Sep) + 1, C_Str.Length - InStr(C_Str, Sep)))
+                C_Str = Trim(Mid(C_Str, InStr(C_Str, Sep) + Sep.Length, C_Str.Length - InStr(C_Str, Sep) - Sep.Length + 1))
                 If C_Str.Length = 0 Then Str = "" : Exit Do
                 Flg += 1
             ElseIf Flg = num - 1 Then
