@@ -232,6 +232,7 @@ Module FILE_LYOUT
             If ret > 0 Then
                 fileName = tempName
             End If
+100:
             fileSize = GetFileSize(fileName, -1)
             ' The file size picks the record layout. A size that divides evenly by the current
             ' record length is read as current data, even if it also divides by the old length.
@@ -245,7 +246,10 @@ Module FILE_LYOUT
                 For i = 0 To BETAP_OLD.Length - 1
                     BETAP(i) = BETAP_OLD(i).VerUpData()
                 Next
+            Else
+                GoTo 200
             End If
+110:
             nBETAP = BETAP.Length
             For j = 0 To nBETAP - 1
                 ' An afg of zero is filled from oct_Renamed plus one, e.g. oct_Renamed 2 gives afg
@@ -261,14 +265,15 @@ Module FILE_LYOUT
             Exit Sub
         End If
 200:
+        ' A converted temporary file left by a failed read goes too.
+        FileDelete(tempName)
         InitBeta()
         Exit Sub
 ErrorHandler:
         If Erl() = 100 Then
             Resume 200
         End If
-        ' Any other error resumes at the next statement, so a failed read does not stop the
-        ' routine.
+        ' Any other error resumes at the next statement.
         Resume Next
     End Sub
 
@@ -437,8 +442,8 @@ ErrorHandler:
         If Not GetFileExists(fileName) Then
             Exit Sub
         End If
-        ' CInt rounds the quotient to a whole number, e.g. a size of 2.6 records gives 3.
-        count = CInt(GetFileSize(fileName, -1) / Len(NPTPIN(0)))
+        ' A partial record at the end is dropped, e.g. a size of 2.6 records gives 2.
+        count = CInt(GetFileSize(fileName, -1) \ Len(NPTPIN(0)))
         If count = 0 Then
             Exit Sub
         End If
