@@ -108,6 +108,25 @@ Public Class CadDrcTests
     End Sub
 
     <Fact>
+    Public Sub SpecialCheckLimitIsStoredForItsOwnRow()
+        Dim tm = Answering()
+        OpenBoard()
+        Ribbon("Rbn_DesignRuleCheck")
+        Dim f = Forms.formDRC2
+        Dim rows As Control = f.Pnl_CheckList.Controls.OfType(Of GenericDRCTabpage).First().Controls(0)
+        ' row 3 is the first special check, after the two plane rules; its Min box
+        Dim third = FILE_LYOUT.DRC3(2).value(0)
+        rows.Controls(3).Controls(2).Controls(0).Text = "0.25"
+        Assert.Equal(0.25F, FILE_LYOUT.DRC3(0).value(0))
+        Assert.Equal(third, FILE_LYOUT.DRC3(2).value(0))
+        Answer = "No"
+        f.Close()
+        WaitFor(Function() Not f.Visible)
+        Answer = "Yes"
+        tm.Stop()
+    End Sub
+
+    <Fact>
     Public Sub DrcReportWritesItsSheets()
         Dim tm = Answering()
         OpenBoard()
