@@ -581,7 +581,7 @@ Partial Public Class DRCLayer
             st = SplitGet(st, ":")
             ' This preselects the entry whose number before ":" matches the stored error layer.
             ' ACT_SOU_NAME is read from index 1.
-            If st = DRCP(OpenUC.Controls(0).Text - 1).ERR_Renamed Then
+            If Val(st) = DRCP(OpenUC.Controls(0).Text - 1).ERR_Renamed Then
                 ListData.ListErr.SetSelected(j, True)
             End If
         Next
