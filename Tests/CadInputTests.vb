@@ -119,11 +119,13 @@ Public Class CadInputTests
         Return String.Join("|", s)
     End Function
 
-    ''' <summary>The Gerber input of the main window (a1(60)) given the two files of the test board.</summary>
-    Friend Shared Sub GerberInput()
+    ''' <summary>The Gerber input of the main window (a1(60)) given the two files of the test board,
+    ''' or the files named.</summary>
+    Friend Shared Sub GerberInput(ByVal ParamArray files() As String)
+        If files.Length = 0 Then files = {DataFile("gerber/TOP.GTL"), DataFile("gerber/BOTTOM.GBL")}
         Main.Show()
         Application.DoEvents()
-        Answers.Enqueue("""" & DataFile("gerber/TOP.GTL") & """ """ & DataFile("gerber/BOTTOM.GBL") & """")
+        Answers.Enqueue(String.Join(" ", files.Select(Function(f) """" & f & """")))
         Main.a1_Click(Main.a1(60), EventArgs.Empty)
         Application.DoEvents()
     End Sub
@@ -140,6 +142,31 @@ Public Class CadInputTests
         Pump(Function() cad_main有償版.My.MyProject.Forms.Breport.Visible)
         Assert.Equal("3", cad_main有償版.My.MyProject.Forms.Breport.Lbl2(7).Text)
         cad_main有償版.My.MyProject.Forms.Breport._Cmd1_1.PerformClick()
+    End Sub
+
+    ''' <summary>Offset and scale records may give the A value alone, without B.</summary>
+    <Fact>
+    Public Sub GerberInputReadsOffsetAndScaleWithoutB()
+        Dim dir = Path.Combine(Path.GetTempPath(), "gbr" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(dir)
+        Dim gbr = Path.Combine(dir, "TOP.GTL")
+        File.WriteAllText(gbr, String.Join(vbCrLf, "%FSLAX24Y24*%", "%MOMM*%", "%OFA1.0*%", "%SFA1.0*%",
+            "%ADD10C,0.2540*%", "D10*", "X0Y0D02*", "X100000Y0D01*", "X50000Y25000D03*", "M02*") & vbCrLf)
+        GerberInput(gbr)
+        Assert.Equal("1:L1 A0 F1", Records())
+    End Sub
+
+    ''' <summary>More than 30 files picked at once each become a layer.</summary>
+    <Fact>
+    Public Sub GerberInputReadsMoreThanThirtyFiles()
+        Dim dir = Path.Combine(Path.GetTempPath(), "gbr" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(dir)
+        Dim files = Enumerable.Range(1, 32).Select(Function(i) Path.Combine(dir, "L" & i.ToString("00") & ".GBR")).ToArray()
+        For Each f In files
+            File.Copy(DataFile("gerber/BOTTOM.GBL"), f)
+        Next
+        GerberInput(files)
+        Assert.Equal(String.Join("|", Enumerable.Range(1, 32).Select(Function(i) i & ":L1 A0 F0")), Records())
     End Sub
 
     ' A path in the board folder, with the platform's separators as a dialog takes it.
