@@ -178,6 +178,20 @@ Public Class CadInputTests
         Return p.Replace("\", "/")
     End Function
 
+    ''' <summary>
+    ''' The data check a save runs first gives a line whose aperture code is above 9999 the board's
+    ''' first code, in the line's own record.
+    ''' </summary>
+    <Fact>
+    Public Sub DataCheckBeforeASaveGivesALineAboveCode9999TheFirstCode()
+        CadMainTests.OpenBoard()
+        Dim board = DataSet.ActiveBoardFile
+        Dim sp = CInt(board.Tfix.GetAt(1).SP)
+        board.Tfdt.SetDCD(sp, 10000)
+        Assert.True(CHECK_PCB_MODULE.Check_Pcb(0))
+        Assert.Equal(10S, board.Tfdt.GetAt(sp).DCD)
+    End Sub
+
     <Fact>
     Public Sub BoardSavedIntoTheBoardFolderOpensAgain()
         GerberInput()
