@@ -345,6 +345,29 @@ Public Class CadInputTests
     End Sub
 
     ''' <summary>
+    ''' An MDF list (chosen by hand) names the part of every component header, not of the first
+    ''' alone; its parts are matched by the board's part names.
+    ''' </summary>
+    <Fact>
+    Public Sub PartsListInputNamesEveryComponentOfAnMdfList()
+        CadInfoTests.OpenBoardWithParts()
+        Dim list = Common.PathUtility.NET_DIR & "Parts_" & Guid.NewGuid().ToString("N").Substring(0, 6) & ".mdf"
+        File.WriteAllText(list, "$MDF" & vbCrLf & "CMP_HEADR R100: 1" & vbCrLf & "CMP_ATTRIBUTE ""RES-1K"" 0" & vbCrLf &
+                          "CMP_HEADR C220: 1" & vbCrLf & "CMP_ATTRIBUTE ""CAP-1U"" 0" & vbCrLf)
+        Main.a5_Click(Main.a5(28), EventArgs.Empty)
+        Dim f = cad_main有償版.My.MyProject.Forms.BuhinH_IN
+        f._Opt3_19.Checked = True
+        Answers.Enqueue(list)
+        CadMainTests.Raise(f.LbFile3, "OnClick", EventArgs.Empty)
+        f._Cmd8_0.PerformClick()
+        Dim parts = Viewer_Datas.PKAIRO_T.Skip(1).ToDictionary(Function(p) p.prt, Function(p) p.KAIRO)
+        f.Close()
+        File.Delete(list)
+        Assert.Equal("RES-1K", parts("R100"))
+        Assert.Equal("CAP-1U", parts("C220"))
+    End Sub
+
+    ''' <summary>
     ''' Without the protect key the paid inputs stay out of the viewer: their menu items are hidden
     ''' (NC, design file, mount, DXF) and their commands stop at the key check (NC, design file).
     ''' </summary>
