@@ -96,6 +96,30 @@ Public Class CadSettingsTests
     End Sub
 
     ''' <summary>
+    ''' Cancel on a code being edited, after the table was scrolled and with the code field cleared,
+    ''' closes the edit panel and brings the buttons back.
+    ''' </summary>
+    <Fact>
+    Public Sub ApertureTableCancelAfterAScrollClosesTheEditPanel()
+        Dim tm = CadDrcTests.Answering()
+        Try
+            CadMainTests.OpenBoard()
+            Ribbon("Rbn_DcodeSetting")
+            Dim f = Forms.AP_TBL
+            CadMainTests.Raise(f._D_COD_0, "OnClick", EventArgs.Empty)
+            Assert.True(f.TOROKU.Visible)
+            CadMainTests.Raise(f.VS1, "OnScroll", New ScrollEventArgs(ScrollEventType.ThumbPosition, 0))
+            f._KYIN_0.Text = ""
+            f.DC_CAN.PerformClick()
+            Assert.False(f.TOROKU.Visible)
+            Assert.True(f.FM_cmd(1).Visible)
+            f.FM_cmd(1).PerformClick()
+        Finally
+            tm.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Runs a job that changes the user's settings (SYSTEM.PAR, App.Config), then puts the files
     ''' back and the settings as they were before it.
     ''' </summary>
