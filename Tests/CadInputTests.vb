@@ -240,6 +240,33 @@ Public Class CadInputTests
     End Sub
 
     <Fact>
+    Public Sub BoardMacrosSavedAndOpenedAgainKeepTheirValues()
+        Dim dir = Path.Combine(Path.GetTempPath(), "cap_" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(dir)
+        Dim name = Path.Combine(dir, "CAP.PCB")
+        ' One macro of three values, added to the cleared tables as ODB++ input adds it.
+        CAP_INI()
+        ReDim DD_Data_MODULE.CAPTable(1)
+        DD_Data_MODULE.CAPTable(0).NameNo = 1 : DD_Data_MODULE.CAPTable(1).NameNo = 1
+        DD_Data_MODULE.CAPMacroMax = 3
+        DD_Data_MODULE.CAPMacro = New Single() {1.5F, 2.5F, 3.5F, 0}
+        DD_Data_MODULE.CAPMacroCnt = 3
+        ' Board save writes the side files, and board open reads them back.
+        Cap_Save(name)
+        Cap_Load(name)
+        Assert.Equal(3L, DD_Data_MODULE.CAPMacroCnt)
+        Assert.Equal({1.5F, 2.5F, 3.5F}, DD_Data_MODULE.CAPMacro.Take(3))
+        ' A board opened next without side files has no macros.
+        Cap_Load(Path.Combine(dir, "NONE.PCB"))
+        Assert.Equal(0L, DD_Data_MODULE.CAPMacroCnt)
+        ' The macros removed and the board saved again: it opens with none.
+        CAP_INI()
+        Cap_Save(name)
+        Cap_Load(name)
+        Assert.Equal(0.0F, DD_Data_MODULE.CAPTable(0).NameNo)
+    End Sub
+
+    <Fact>
     Public Sub BoardSavedAsCompressedArchiveOpensAgain()
         GerberInput()
         Dim name = "IN" & Guid.NewGuid().ToString("N").Substring(0, 6).ToUpper()
