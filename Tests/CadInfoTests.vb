@@ -252,6 +252,31 @@ Public Class CadInfoTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' The net list in part mode: the first row picked with the right button, after another row,
+    ''' puts its own point in the mark list.
+    ''' </summary>
+    <Fact>
+    Public Sub NetListRightClickOnTheFirstRowMarksItsPoint()
+        Using Answering()
+            OpenBoardWithParts()
+            CadMainTests.Main.a3(2).PerformClick()
+            Dim f = Forms.NETF_LIST
+            Assert.Equal(2, f.LV1.Items.Count)
+            ' the second row picked first with the left button, then the first with the right
+            CadMainTests.Raise(f.LV1, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
+            f.LV1.Items(1).Selected = True
+            Application.DoEvents()
+            CadMainTests.Raise(f.LV1, "OnMouseDown", New MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0))
+            f.LV1.Items(0).Selected = True
+            Application.DoEvents()
+            Dim row = f.LV1.Items(0)
+            Assert.Equal({row.SubItems(2).Text & "," & row.SubItems(3).Text},
+                         f.LV2.Items.Cast(Of ListViewItem).Select(Function(i) i.Text & "," & i.SubItems(1).Text).ToArray())
+            f._CMD_2.PerformClick()
+        End Using
+    End Sub
+
     <Fact>
     Public Sub NetViewShowsThePickedPointAndClosesOnRightClick()
         Using Answering()
