@@ -301,6 +301,28 @@ Public Class CadInputTests
     End Sub
 
     ''' <summary>
+    ''' ODB++ input of a pad whose symbol is a half plate with rounded corners (rhplate, 2 by 1 mm,
+    ''' radius 0.1 mm): the outline of its macro has as many points as its count says.
+    ''' </summary>
+    <Fact>
+    Public Sub OdbInputCountsTheOutlinePointsOfARoundedHalfPlate()
+        Dim tree = Path.Combine(Path.GetTempPath(), "odb" & Guid.NewGuid().ToString("N"), "testbrd")
+        For Each f In Directory.GetFiles(DataFile("odb/testbrd"), "*", SearchOption.AllDirectories)
+            Dim dest = tree & f.Substring(DataFile("odb/testbrd").Length)
+            Directory.CreateDirectory(Path.GetDirectoryName(dest))
+            File.Copy(f, dest)
+        Next
+        Dim features = Path.Combine(tree, "steps", "1", "layers", "top", "features")
+        File.WriteAllText(features, File.ReadAllText(features).Replace("$1 rect1500x1000", "$1 rect1500x1000" & vbLf & "$2 rhplate2000x1000x300x100") & "P 5 5 2 P 0 0" & vbLf)
+        OdbInput(tree)
+        Dim k = Enumerable.Range(0, DD_Data_MODULE.CAPMSetCnt).Last(Function(i) DD_Data_MODULE.CAPMSet(0, i) = "rhplate2000x1000x300x100")
+        ' 4, exposure, point count n, then n + 1 points (the first repeated to close) and the rotation
+        Dim v = DD_Data_MODULE.CAPMSet(1, k).Split("*"c)(0).Split(","c)
+        Assert.Equal("4", v(0))
+        Assert.Equal(3 + 2 * (CInt(v(2)) + 1) + 1, v.Length)
+    End Sub
+
+    ''' <summary>
     ''' ODB++ input (Input menu) of the tree: Check reads it and makes the board named after it, the
     ''' first step is chosen, and Read converts the layers.
     ''' </summary>
