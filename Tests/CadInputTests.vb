@@ -370,6 +370,37 @@ Public Class CadInputTests
         Assert.Equal("1:L1 A0 F0|2:L1 A0 F0", Records())
     End Sub
 
+    ''' <summary>A pad turned by 30 degrees is read as a macro aperture (a centre-line rectangle), and
+    ''' ODB++ output writes that macro as a symbol of its own holding the rectangle as an island.</summary>
+    <Fact>
+    Public Sub OdbOutputWritesTheSymbolOfATurnedPad()
+        Dim tree = Path.Combine(Path.GetTempPath(), "odb" & Guid.NewGuid().ToString("N"), "turnbrd")
+        For Each f In Directory.GetFiles(DataFile("odb/testbrd"), "*", SearchOption.AllDirectories)
+            Dim dest = tree & f.Substring(DataFile("odb/testbrd").Length)
+            Directory.CreateDirectory(Path.GetDirectoryName(dest))
+            File.Copy(f, dest)
+        Next
+        ' The rectangle symbol $1 flashed with orientation code 8 and a free angle of 30.
+        File.AppendAllText(Path.Combine(tree, "steps", "1", "layers", "top", "features"), "P 5 5 1 P 0 8 30" & vbLf)
+        OdbInput(tree)
+        Dim outDir = Path.Combine(Path.GetTempPath(), "odbout" & Guid.NewGuid().ToString("N"))
+        Dim product As String = Nothing
+        OnForm("ODBOut") = Sub(f)
+                               Dim o = CType(f, ODBOut)
+                               product = o.PdctName.Text
+                               o.OutFld.Text = outDir
+                               o.ExecBtn.PerformClick()
+                               o.Close()
+                           End Sub
+        Main.OutputMenu_Click(New ToolStripMenuItem("ODB++"), EventArgs.Empty)
+        Dim symbols = Path.Combine(outDir, product, "symbols")
+        Assert.True(Directory.Exists(symbols))
+        Dim macro = Directory.GetDirectories(symbols, "c_*").Single()
+        Dim outline = File.ReadAllLines(Path.Combine(macro, "features")).Where(Function(l) l.StartsWith("OB ")).ToList()
+        Assert.Single(outline)
+        Assert.EndsWith(" I", outline(0))
+    End Sub
+
     ''' <summary>
     ''' The parts-list input (Aux menu, a5(28)) on a board with parts reads a list chosen in the NET
     ''' folder under its own mixed-case name: the format is detected and the list parsed, which the error
