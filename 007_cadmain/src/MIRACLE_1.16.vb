@@ -223,8 +223,7 @@ Partial Friend Class MIRACLE_1
 
     Private Sub DISP_OFF_KeyDownEvent(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles DISP_OFF.KeyDown
         Dim KeyCode As Short = eventArgs.KeyCode
-        ' eventArgs.Shift is Boolean, so Shift becomes -1 when held and 0 otherwise.
-        Dim Shift As Short = eventArgs.Shift
+        Dim Shift As Short = eventArgs.KeyData \ &H10000
         DD_Module1.key_in_proc(KeyCode, Shift)
     End Sub
 
@@ -234,7 +233,7 @@ Partial Friend Class MIRACLE_1
 
     Private Sub DISP_ON_KeyDownEvent(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles DISP_ON.KeyDown
         Dim KeyCode As Short = eventArgs.KeyCode
-        Dim Shift As Short = eventArgs.Shift
+        Dim Shift As Short = eventArgs.KeyData \ &H10000
         DD_Module1.key_in_proc(KeyCode, Shift)
     End Sub
 
