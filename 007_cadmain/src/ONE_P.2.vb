@@ -364,7 +364,7 @@ ERR_EXIT:
     Private Sub CMD_OK_KeyDownEvent(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles _CMD_OK_0.KeyDown, _CMD_OK_1.KeyDown
         Dim Index As Short = CollectionUtility.GetSelectedIndex(Of System.Windows.Forms.Button)(eventSender, CMD_OK)
         Dim KeyCode As Short = eventArgs.KeyCode
-        Dim Shift As Short = eventArgs.Shift
+        Dim Shift As Short = eventArgs.KeyData \ &H10000
         Call key_in_proc(KeyCode, Shift)
     End Sub
 

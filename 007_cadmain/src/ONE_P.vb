@@ -253,7 +253,7 @@ ER1:
 	
     Private Sub BUHIN_GET_KeyDownEvent(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles BUHIN_GET.KeyDown
         Dim KeyCode As Short = eventArgs.KeyCode
-        Dim Shift As Short = eventArgs.Shift
+        Dim Shift As Short = eventArgs.KeyData \ &H10000
         key_in_proc(KeyCode, Shift)
     End Sub
 	Private Sub CAN_CMD_ClickEvent(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CAN_CMD.Click
@@ -262,7 +262,7 @@ ER1:
 	
     Private Sub CAN_CMD_KeyDownEvent(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles CAN_CMD.KeyDown
         Dim KeyCode As Short = eventArgs.KeyCode
-        Dim Shift As Short = eventArgs.Shift
+        Dim Shift As Short = eventArgs.KeyData \ &H10000
         key_in_proc(KeyCode, Shift)
     End Sub
 	Private Sub Check1_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Check1.CheckStateChanged
@@ -340,7 +340,7 @@ ER1:
     Private Sub CMD_GET_KeyDownEvent(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles _CMD_GET_0.KeyDown, _CMD_GET_1.KeyDown
         Dim Index As Short = GetSelectedIndex(eventSender, CMD_GET)
         Dim KeyCode As Short = eventArgs.KeyCode
-        Dim Shift As Short = eventArgs.Shift
+        Dim Shift As Short = eventArgs.KeyData \ &H10000
         key_in_proc(KeyCode, Shift)
     End Sub
 	Private Sub CMD_GO_ClickEvent(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CMD_GO.Click
@@ -415,7 +415,7 @@ ER1:
 	
     Private Sub CMD_GO_KeyDownEvent(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles CMD_GO.KeyDown
         Dim KeyCode As Short = eventArgs.KeyCode
-        Dim Shift As Short = eventArgs.Shift
+        Dim Shift As Short = eventArgs.KeyData \ &H10000
         key_in_proc(KeyCode, Shift)
     End Sub
 	
