@@ -290,10 +290,9 @@ Partial Class MIRACLE_1
 
             LayerDatas.Add(New CheckData(ListName, LayerListData.LayerType.レイヤー, SigType, TargetLay(0), MinSize, MaxSize, CheckTbl.ToArray, Color.White))
 
-            ' The first column holds the count before the add, which is the index of the new
-            ' LayerDatas entry. LayerList_SelectedIndexChanged reads it back as that index, so the
-            ' two lists must stay in step.
-            LayerList.Items.Add(New ListViewItem(New String() {LayerList.Items.Count, 0, "Color"}))
+            ' The first column holds the index of the new LayerDatas entry, not the row count,
+            ' which expanded connect groups raise. LayerList_SelectedIndexChanged reads it back.
+            LayerList.Items.Add(New ListViewItem(New String() {LayerDatas.Count - 1, 0, "Color"}))
 
         Else
 

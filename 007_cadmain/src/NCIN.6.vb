@@ -248,7 +248,7 @@ SK_CONT:
 
 		DD_Data_MODULE.LayerDatas.Add(New DataSetLibrary.FilePackage.HoleData("Hole " & CStr(FR_TO(0)) & "-" & CStr(FR_TO(1)), FR_TO(0), FR_TO(1)))
 
-		MIRACLE_1.LayerList.Items.Add(New System.Windows.Forms.ListViewItem(New String() {CStr(MIRACLE_1.LayerList.Items.Count), "0", "Color"}))
+		MIRACLE_1.LayerList.Items.Add(New System.Windows.Forms.ListViewItem(New String() {CStr(DD_Data_MODULE.LayerDatas.Count - 1), "0", "Color"}))
 		If MIRACLE_1._lay_lay.Checked = True Then
 			MIRACLE_1.LL_to_LayerMode()
 		End If

@@ -430,7 +430,7 @@ ErrorHandler:
         LayerDatas.Add(New LayerData(DataSetLibrary.DataSet.Instance().Atr.GetLayerNameFromNo(LNoGai, FILE_LYOUT.LAY_Zno), LNoGai, System.Drawing.ColorTranslator.FromOle(TF_IX(LNoGai).L_COL)))
         ''レイヤマネージャー表示用リスト追加
 
-        MIRACLE_1.LayerList.Items.Add(New System.Windows.Forms.ListViewItem(New String() {MIRACLE_1.LayerList.Items.Count, 0, "Color"}))
+        MIRACLE_1.LayerList.Items.Add(New System.Windows.Forms.ListViewItem(New String() {LayerDatas.Count - 1, 0, "Color"}))
         If MIRACLE_1._lay_lay.Checked Then
             MIRACLE_1.LL_to_LayerMode()
         End If
