@@ -168,6 +168,29 @@ Public Class CadMainTests
     End Sub
 
     <Fact>
+    Public Sub LayerBarScrollsAfterItsRangeCollapsed()
+        OpenBoard()
+        ' The layer buttons' panel, as the layer-button mode shows it (an earlier layer-list
+        ' switch may have hidden it).
+        Dim shown = Main.yoko.Visible
+        Main.yoko.Visible = True
+        Try
+            ' All layers fit: the bar's range collapses to 1..1.
+            FileLyoutModule.SOU_NO_MAX = 0
+            Main.YOKO_BTN_SET(1)
+            Assert.Equal(1, Main.vs1.Maximum)
+            ' Then more layers than rows: the range widens and the bar takes the value asked for.
+            FileLyoutModule.SOU_NO_MAX = 60
+            Main.YOKO_BTN_SET(3)
+            Assert.Equal(3, Main.vs1.Value)
+        Finally
+            LAY_COL_NAME_SET(0)
+            Main.YOKO_BTN_SET(1)
+            Main.yoko.Visible = shown
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub LayerListDrawsItsRows()
         OpenBoard()
         Dim list = Main.LayerList
