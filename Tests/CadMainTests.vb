@@ -211,6 +211,25 @@ Public Class CadMainTests
     End Sub
 
     <Fact>
+    Public Sub CheckAddedWhileAGroupIsOpenNamesItsEntry()
+        OpenBoard()
+        Dim list = Main.LayerList
+        ' A same-net group on the top line, as the same-net save adds one, shown opened: its
+        ' child row carries the group's number and item number 1, as a click on the glyph adds it.
+        Dim tou = FileLyoutModule.SOU_NO_TOU(FileLyoutModule.TOP_SOU_NO)
+        Dim sp = CInt(BoadFileModule.TF_IX(tou).SP)
+        Dim group As New LDLConnectData("NET", New RP0_TBL_MODULE.RP0_TBL(0, sp, sp, -1, -1, 0, -1))
+        DD_Data_MODULE.LayerDatas.Add(group)
+        Dim num = DD_Data_MODULE.LayerDatas.Count - 1
+        list.Items.Add(New ListViewItem(New String() {CStr(num), CStr(0), "Color"}))
+        group.State = True
+        list.Items.Add(New ListViewItem(New String() {CStr(num), CStr(1), "u", "e", "o"}))
+        ' A check run from the check window appends an entry and its row.
+        Main.HW_Check("CHECK", -1, 0, 999, 0)
+        Assert.Equal(DD_Data_MODULE.LayerDatas.Count - 1, CInt(list.Items(list.Items.Count - 1).Text))
+    End Sub
+
+    <Fact>
     Public Sub LayerColourComesFromThePalette()
         OpenBoard()
         Dim tou = FileLyoutModule.SOU_NO_TOU(FileLyoutModule.TOP_SOU_NO)
