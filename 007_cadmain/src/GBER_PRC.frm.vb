@@ -246,7 +246,7 @@ Partial Friend Class GBER_PRC
 ' Every file reaches this point, whether a view was made or an existing one was reused.
 NEW_ADD: 
 			LayerDatas.Add(New LayerData(GetFileName(S_DT(K1).FIL), Lyno, ColorTranslator.FromOle(TF_IX(Lyno).L_COL)))
-			MIRACLE_1.LayerList.Items.Add(New ListViewItem(New String() {CStr(MIRACLE_1.LayerList.Items.Count), CStr(0), "Color"}))
+			MIRACLE_1.LayerList.Items.Add(New ListViewItem(New String() {CStr(LayerDatas.Count - 1), CStr(0), "Color"}))
 			MIRACLE_1.lstViewLay.Items.Add(FileLyoutModule.Vlay(LSNL).Pname)
 		Next 
 		' Bit 6, value 64, of PayViewer.

@@ -263,11 +263,11 @@ LOOP8:
         ' named after fname.
         If Not LDL_Check("PinName/Size") Then
             LayerDatas.Add(New HoleData("PinName/Size", 0, 0))
-            MIRACLE_1.LayerList.Items.Add(New System.Windows.Forms.ListViewItem(New String() {MIRACLE_1.LayerList.Items.Count, 0, "Color"}))
+            MIRACLE_1.LayerList.Items.Add(New System.Windows.Forms.ListViewItem(New String() {LayerDatas.Count - 1, 0, "Color"}))
         End If
 
         LayerDatas.Add(New HoleData(FileUtility.GetFileNameNoExt(fname), FR_TO(0), FR_TO(1)))
-        MIRACLE_1.LayerList.Items.Add(New System.Windows.Forms.ListViewItem(New String() {MIRACLE_1.LayerList.Items.Count, 0, "Color"}))
+        MIRACLE_1.LayerList.Items.Add(New System.Windows.Forms.ListViewItem(New String() {LayerDatas.Count - 1, 0, "Color"}))
 
         If MIRACLE_1._lay_lay.Checked = True Then MIRACLE_1.LL_to_LayerMode()
 
