@@ -143,6 +143,8 @@ Partial Public Class DBDisplay
     Private Sub DispHole(ByVal Graphics As System.Drawing.Graphics, ByVal cx As Single, ByVal cy As Single, ByVal a As Single, ByVal c As Color, ByVal d As Short, Optional SubD As Boolean = False)
 
         Dim rgn As New Region()
+        ' SubD draws on the zoom view.
+        Dim PG As PanelGraphics = If(SubD, work_dw.ZOOM.P1Graphics, work_dw.P1Graphics)
 
         Select Case d
             Case 0
@@ -153,14 +155,8 @@ Partial Public Class DBDisplay
                 Dim tmpPts() As PointF = {New PointF(cx, cy)}
                 ' ps2 is half the pixel size. The base sits ps2/2 below the centre and the apex
                 ' ps2 above it. Screen Y grows downward, so this triangle points up.
-                Dim ps2 As Double
-                If Not SubD Then
-                    work_dw.P1Graphics.ToPixelsPoints(tmpPts)
-                    ps2 = Work_dw.P1Graphics.ToPixelsRadius(a) / 2
-                Else
-                    work_dw.ZOOM.P1Graphics.ToPixelsPoints(tmpPts)
-                    ps2 = work_dw.ZOOM.P1Graphics.ToPixelsRadius(a) / 2
-                End If
+                PG.ToPixelsPoints(tmpPts)
+                Dim ps2 As Double = PG.ToPixelsRadius(a) / 2
                 path.StartFigure()
                 path.AddLine(New PointF(tmpPts(0).X - ps2, tmpPts(0).Y + ps2 / 2), New PointF(tmpPts(0).X + ps2, tmpPts(0).Y + ps2 / 2))
                 path.AddLine(New PointF(tmpPts(0).X + ps2, tmpPts(0).Y + ps2 / 2), New PointF(tmpPts(0).X, tmpPts(0).Y - ps2))
@@ -171,14 +167,8 @@ Partial Public Class DBDisplay
                 '逆三角形
                 Dim path As New GraphicsPath
                 Dim tmpPts() As PointF = {New PointF(cx, cy)}
-                Dim ps2 As Double
-                If Not SubD Then
-                    work_dw.P1Graphics.ToPixelsPoints(tmpPts)
-                    ps2 = Work_dw.P1Graphics.ToPixelsRadius(a) / 2
-                Else
-                    work_dw.ZOOM.P1Graphics.ToPixelsPoints(tmpPts)
-                    ps2 = work_dw.ZOOM.P1Graphics.ToPixelsRadius(a) / 2
-                End If
+                PG.ToPixelsPoints(tmpPts)
+                Dim ps2 As Double = PG.ToPixelsRadius(a) / 2
                 path.StartFigure()
                 path.AddLine(New PointF(tmpPts(0).X - ps2, tmpPts(0).Y - ps2 / 2), New PointF(tmpPts(0).X + ps2, tmpPts(0).Y - ps2 / 2))
                 path.AddLine(New PointF(tmpPts(0).X + ps2, tmpPts(0).Y - ps2 / 2), New PointF(tmpPts(0).X, tmpPts(0).Y + ps2))
@@ -189,14 +179,8 @@ Partial Public Class DBDisplay
                 '正方形
                 Dim path As New GraphicsPath
                 Dim tmpPts() As PointF = {New PointF(cx, cy)}
-                Dim ps2 As Double
-                If Not SubD Then
-                    work_dw.P1Graphics.ToPixelsPoints(tmpPts)
-                    ps2 = Work_dw.P1Graphics.ToPixelsRadius(a) / 2
-                Else
-                    work_dw.ZOOM.P1Graphics.ToPixelsPoints(tmpPts)
-                    ps2 = work_dw.ZOOM.P1Graphics.ToPixelsRadius(a) / 2
-                End If
+                PG.ToPixelsPoints(tmpPts)
+                Dim ps2 As Double = PG.ToPixelsRadius(a) / 2
                 path.StartFigure()
                 path.AddLine(New PointF(tmpPts(0).X - ps2, tmpPts(0).Y - ps2), New PointF(tmpPts(0).X + ps2, tmpPts(0).Y - ps2))
                 path.AddLine(New PointF(tmpPts(0).X + ps2, tmpPts(0).Y - ps2), New PointF(tmpPts(0).X + ps2, tmpPts(0).Y + ps2))
@@ -208,14 +192,8 @@ Partial Public Class DBDisplay
                 'ひし形
                 Dim path As New GraphicsPath
                 Dim tmpPts() As PointF = {New PointF(cx, cy)}
-                Dim ps2 As Double
-                If Not SubD Then
-                    work_dw.P1Graphics.ToPixelsPoints(tmpPts)
-                    ps2 = Work_dw.P1Graphics.ToPixelsRadius(a) / 2
-                Else
-                    work_dw.ZOOM.P1Graphics.ToPixelsPoints(tmpPts)
-                    ps2 = work_dw.ZOOM.P1Graphics.ToPixelsRadius(a) / 2
-                End If
+                PG.ToPixelsPoints(tmpPts)
+                Dim ps2 As Double = PG.ToPixelsRadius(a) / 2
                 path.StartFigure()
                 path.AddLine(New PointF(tmpPts(0).X, tmpPts(0).Y - ps2), New PointF(tmpPts(0).X + ps2, tmpPts(0).Y))
                 path.AddLine(New PointF(tmpPts(0).X + ps2, tmpPts(0).Y), New PointF(tmpPts(0).X, tmpPts(0).Y + ps2))
