@@ -290,11 +290,7 @@ Public Class CadInputTests
         ' The job lower-cases the paths of the step's layers, so the tree is read from a
         ' lower-case folder.
         Dim tree = Path.Combine(Path.GetTempPath(), "odb" & Guid.NewGuid().ToString("N"), "testbrd")
-        For Each f In Directory.GetFiles(DataFile("odb/testbrd"), "*", SearchOption.AllDirectories)
-            Dim dest = tree & f.Substring(DataFile("odb/testbrd").Length)
-            Directory.CreateDirectory(Path.GetDirectoryName(dest))
-            File.Copy(f, dest)
-        Next
+        CopyOdbTree(tree)
         OdbInput(tree)
         Assert.Equal(Same(Path.Combine(PathUtility_PCB("testbrd"), "testbrd.PCB")), Same(FileLyoutModule.B_FILE_NAME))
         Assert.Equal("1:L2 A0 F2|2:L1 A0 F0", Records())
@@ -307,11 +303,7 @@ Public Class CadInputTests
     <Fact>
     Public Sub OdbInputCountsTheOutlinePointsOfARoundedHalfPlate()
         Dim tree = Path.Combine(Path.GetTempPath(), "odb" & Guid.NewGuid().ToString("N"), "testbrd")
-        For Each f In Directory.GetFiles(DataFile("odb/testbrd"), "*", SearchOption.AllDirectories)
-            Dim dest = tree & f.Substring(DataFile("odb/testbrd").Length)
-            Directory.CreateDirectory(Path.GetDirectoryName(dest))
-            File.Copy(f, dest)
-        Next
+        CopyOdbTree(tree)
         Dim features = Path.Combine(tree, "steps", "1", "layers", "top", "features")
         File.WriteAllText(features, File.ReadAllText(features).Replace("$1 rect1500x1000", "$1 rect1500x1000" & vbLf & "$2 rhplate2000x1000x300x100") & "P 5 5 2 P 0 0" & vbLf)
         OdbInput(tree)
@@ -321,6 +313,30 @@ Public Class CadInputTests
         Assert.Equal("4", v(0))
         Assert.Equal(3 + 2 * (CInt(v(2)) + 1) + 1, v.Length)
     End Sub
+
+    ''' <summary>The test board's ODB++ tree copied to the folder given.</summary>
+    Private Shared Sub CopyOdbTree(ByVal tree As String)
+        For Each f In Directory.GetFiles(DataFile("odb/testbrd"), "*", SearchOption.AllDirectories)
+            Dim dest = tree & f.Substring(DataFile("odb/testbrd").Length)
+            Directory.CreateDirectory(Path.GetDirectoryName(dest))
+            File.Copy(f, dest)
+        Next
+    End Sub
+
+    ''' <summary>ODB++ output (Output menu) of the loaded board into a new folder; gives the tree written.</summary>
+    Private Shared Function OdbOutput() As String
+        Dim outDir = Path.Combine(Path.GetTempPath(), "odbout" & Guid.NewGuid().ToString("N"))
+        Dim product As String = Nothing
+        OnForm("ODBOut") = Sub(f)
+                               Dim o = CType(f, ODBOut)
+                               product = o.PdctName.Text
+                               o.OutFld.Text = outDir
+                               o.ExecBtn.PerformClick()
+                               o.Close()
+                           End Sub
+        Main.OutputMenu_Click(New ToolStripMenuItem("ODB++"), EventArgs.Empty)
+        Return Path.Combine(outDir, product)
+    End Function
 
     ''' <summary>
     ''' ODB++ input (Input menu) of the tree: Check reads it and makes the board named after it, the
@@ -353,19 +369,10 @@ Public Class CadInputTests
         ' The physical layer one past the copper layers is the board outline, as in a board the
         ' program writes (the Gerber scratch board's table).
         DataSet.ActiveBoardFile().PLayer.Add(New Common.P_TBL_MODULE.P_TBL With {.PNo = 3, .P_ZOK = 0})
-        Dim outDir = Path.Combine(Path.GetTempPath(), "odbout" & Guid.NewGuid().ToString("N"))
-        Dim product As String = Nothing
-        OnForm("ODBOut") = Sub(f)
-                               Dim o = CType(f, ODBOut)
-                               product = o.PdctName.Text
-                               o.OutFld.Text = outDir
-                               o.ExecBtn.PerformClick()
-                               o.Close()
-                           End Sub
-        Main.OutputMenu_Click(New ToolStripMenuItem("ODB++"), EventArgs.Empty)
-        Dim tree = Path.Combine(outDir, product)
+        Dim tree = OdbOutput()
         Assert.True(File.Exists(Path.Combine(tree, "matrix", "matrix")))
         OdbInput(tree)
+        Dim product = Path.GetFileName(tree)
         Assert.Equal(Same(Path.Combine(PathUtility_PCB(product), product & ".PCB")), Same(FileLyoutModule.B_FILE_NAME))
         Assert.Equal("1:L1 A0 F0|2:L1 A0 F0", Records())
     End Sub
@@ -375,25 +382,11 @@ Public Class CadInputTests
     <Fact>
     Public Sub OdbOutputWritesTheSymbolOfATurnedPad()
         Dim tree = Path.Combine(Path.GetTempPath(), "odb" & Guid.NewGuid().ToString("N"), "turnbrd")
-        For Each f In Directory.GetFiles(DataFile("odb/testbrd"), "*", SearchOption.AllDirectories)
-            Dim dest = tree & f.Substring(DataFile("odb/testbrd").Length)
-            Directory.CreateDirectory(Path.GetDirectoryName(dest))
-            File.Copy(f, dest)
-        Next
+        CopyOdbTree(tree)
         ' The rectangle symbol $1 flashed with orientation code 8 and a free angle of 30.
         File.AppendAllText(Path.Combine(tree, "steps", "1", "layers", "top", "features"), "P 5 5 1 P 0 8 30" & vbLf)
         OdbInput(tree)
-        Dim outDir = Path.Combine(Path.GetTempPath(), "odbout" & Guid.NewGuid().ToString("N"))
-        Dim product As String = Nothing
-        OnForm("ODBOut") = Sub(f)
-                               Dim o = CType(f, ODBOut)
-                               product = o.PdctName.Text
-                               o.OutFld.Text = outDir
-                               o.ExecBtn.PerformClick()
-                               o.Close()
-                           End Sub
-        Main.OutputMenu_Click(New ToolStripMenuItem("ODB++"), EventArgs.Empty)
-        Dim symbols = Path.Combine(outDir, product, "symbols")
+        Dim symbols = Path.Combine(OdbOutput(), "symbols")
         Assert.True(Directory.Exists(symbols))
         Dim macro = Directory.GetDirectories(symbols, "c_*").Single()
         Dim outline = File.ReadAllLines(Path.Combine(macro, "features")).Where(Function(l) l.StartsWith("OB ")).ToList()
