@@ -19,12 +19,16 @@ Public Class CadDrcTests
 
     Friend Shared OpenPath As String = ""
     Friend Shared Answer As String = "Yes"
-    ''' <summary>Answers the message boxes a job shows (OK, or Answer) and its file dialog (OpenPath).</summary>
-    Friend Shared Function Answering() As Timer
+    ''' <summary>
+    ''' Answers the message boxes a job shows (OK, or Answer), each handed to noted first, and its
+    ''' file dialog (OpenPath).
+    ''' </summary>
+    Friend Shared Function Answering(Optional ByVal noted As Action(Of Form) = Nothing) As Timer
         Dim tm As New Timer With {.Interval = 300}
         AddHandler tm.Tick, Sub()
                                 For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
                                     If f.GetType().Name.Contains("MessageBox") Then
+                                        If noted IsNot Nothing Then noted(f)
                                         Dim ok = f.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = "OK" OrElse b.Text.Replace("&", "") = Answer)
                                         If ok IsNot Nothing Then ok.PerformClick() Else f.Close()
                                     ElseIf f.GetType().Name = "DialogForm" AndAlso OpenPath <> "" Then

@@ -22,15 +22,13 @@ Public Class CadInfoTests
         End Get
     End Property
 
-    ''' <summary>The dialog answerer, and a quicker timer noting each message box's text.</summary>
+    ''' <summary>The dialog answerer, noting each message box's text before it answers it, and a timer for the save dialog.</summary>
     Private Shared Function Answering() As IDisposable
         Messages.Clear()
         Dim note As New Timer With {.Interval = 50}
         AddHandler note.Tick, Sub()
                                   For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
-                                      If f.GetType().Name.Contains("MessageBox") AndAlso Seen.Add(f) Then
-                                          Messages.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(f)))
-                                      ElseIf f.GetType().Name = "DialogForm" AndAlso SaveAs <> "" Then
+                                      If f.GetType().Name = "DialogForm" AndAlso SaveAs <> "" Then
                                           f.Controls.OfType(Of ComboBox).Last(Function(c) c.GetType() Is GetType(ComboBox)).Text = SaveAs
                                           SaveAs = ""
                                           f.Controls.OfType(Of Button).First(Function(b) b.Text = "Save").PerformClick()
@@ -38,8 +36,9 @@ Public Class CadInfoTests
                                   Next
                               End Sub
         note.Start()
-        ' started after the noting timer, so that a box both find due is noted before it is answered
-        Dim answer = CadDrcTests.Answering()
+        Dim answer = CadDrcTests.Answering(Sub(f)
+                                               If Seen.Add(f) Then Messages.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(f)))
+                                           End Sub)
         Return New CompositeTimers(answer, note)
     End Function
 
