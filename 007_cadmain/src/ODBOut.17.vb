@@ -1040,7 +1040,7 @@ obtErr:
 
         ' EdLNo is set back to -1 when it lies outside this window, so LayerSet_Click has no old
         ' row to clear.
-        If EdLNo < st + 1 Or EdLNo > st + 6 Then
+        If EdLNo < st Or EdLNo > st + 5 Then
             EdLNo = -1
         End If
 
@@ -1131,6 +1131,7 @@ obtErr:
                 ' The scroll bar is only set up when there are more than six layers, since six
                 ' rows are shown at once. Value is reset to 0 so the list starts from the first
                 ' layer.
+                LayerVS.Value = 0
                 If LayerData(0).Flg > 6 Then
                     LayerVS.Maximum = LayerData(0).Flg - 7
                     LayerVS.Value = 0
@@ -1142,6 +1143,7 @@ obtErr:
                     DrillCB.Checked = False
                 End If
                 ' Same rule for drill layers: the scroll bar is only needed beyond six entries.
+                DLayerVS.Value = 0
                 If DrillData(0).Flg > 6 Then
                     DLayerVS.Maximum = DrillData(0).Flg - 7
                     DLayerVS.Value = 0
@@ -1149,6 +1151,7 @@ obtErr:
                 End If
 
                 LayerListDsp()
+                DrillListDsp()
             End If
         End With
     End Sub
