@@ -327,8 +327,10 @@ ErrorHandler:
         Return (0)
 
 ErrorHandler:
-        sw.Flush()
-        sw.Close()
+        If sw IsNot Nothing AndAlso sw.BaseStream IsNot Nothing Then
+            sw.Flush()
+            sw.Close()
+        End If
         Return (-1)
     End Function
 
@@ -533,8 +535,10 @@ ErrorHandler:
         Return (0)
 
 ErrorHandler:
-        sw.Flush()
-        sw.Close()
+        If sw IsNot Nothing Then
+            sw.Flush()
+            sw.Close()
+        End If
         Return (-1)
     End Function
 
