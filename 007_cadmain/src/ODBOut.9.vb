@@ -29,7 +29,7 @@ Partial Public Class ODBOut
         Dim linelst As New ArrayList 'netlist 座標
         Dim pinlst As New ArrayList
 
-        Dim buf As Integer
+        Dim buf As Integer = Unit
         Dim netplt As String
         Dim i, j As Integer
         Dim y, sw1 As Integer
@@ -43,10 +43,8 @@ Partial Public Class ODBOut
         Dim sx As Double, sy As Double, ex As Double, ey As Double 'パッドのPAD座標
         Dim radian As Double
 
-        ' Any runtime error jumps to EndSub, whose Resume Next carries on at the statement after
-        ' the one that failed. A bad index or failed lookup never stops the export: the variable
-        ' it should have set keeps its earlier value, such as str1 or netplt from a previous
-        ' point, and the file is still written.
+        ' Any runtime error jumps to EndSub, which puts back the saved Unit, shows the error and
+        ' ends the netlist output. A file is not written from a netlist whose build failed.
         On Error GoTo EndSub
         MOUT.Clear()
         siglst.Clear()
@@ -326,7 +324,7 @@ Partial Public Class ODBOut
 
                                                                     dtyp = 0
                                                                     For sw1 = 1 To ST_TABL(0).SCD
-                                                                        If ST_TABL(sw1).SCD = TFDT.DCD Then
+                                                                        If ST_TABL(sw1).SCD = .DCD Then
                                                                             dtyp = ST_TABL(sw1).DC7
                                                                             Exit For
                                                                         End If
@@ -594,8 +592,8 @@ pass:
 
             'データ書き出し
             ReportWriter(FileName, MOUT)
-            ' Puts back the Unit saved in buf at the header. Because the error handler resumes,
-            ' this line is reached even when writing the file raises an error.
+            ' Puts back the Unit saved in buf at the header. If writing the file raises an error,
+            ' the error handler puts it back instead.
             If VersNo = 7 Then
                 Unit = buf
             End If
@@ -603,7 +601,10 @@ pass:
 
         Exit Sub
 EndSub:
-        Resume Next
+        If VersNo = 7 Then
+            Unit = buf
+        End If
+        MsgBox(Err.Description)
 
     End Sub
 
