@@ -169,6 +169,15 @@ Partial Public Class ODBOut
             ProfileSou = -1
         End If
     End Sub
+    ' True while SpCoord_LostFocus runs the full check on the text left in the box.
+    Private SpCoordLeaving As Boolean
+
+    Private Sub SpCoord_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles SpCoord.LostFocus
+        SpCoordLeaving = True
+        SpCoord_TextChanged(sender, e)
+        SpCoordLeaving = False
+    End Sub
+
     Private Sub SpCoord_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SpCoord.TextChanged
         ' Any CDbl failure jumps to NOT_NUMERIC. Text with no comma also falls through to it.
         ' There the box is rewritten from PS, and that rewrite raises TextChanged again.
@@ -178,6 +187,8 @@ Partial Public Class ODBOut
         ' An empty box asks before resetting to 0,0. On cancel the box stays empty and PS keeps
         ' its old values.
         If SpCoord.Text.Length = 0 Then
+            ' While the user is still typing, the question waits until focus leaves.
+            If SpCoord.Focused AndAlso Not SpCoordLeaving Then Exit Sub
             If MsgBox(ResourcesGetString(9771), MsgBoxStyle.OkCancel, ResourcesGetString(8205)) = vbOK Then
                 PS(0) = 0.0#
                 PS(1) = 0.0#
@@ -206,6 +217,8 @@ Partial Public Class ODBOut
             Exit Sub
         End If
 NOT_NUMERIC:
+        ' Partial text typed so far keeps PS as it was; the message waits until focus leaves.
+        If SpCoord.Focused AndAlso Not SpCoordLeaving Then Exit Sub
         MsgBox(ResourcesGetString(9772), , ResourcesGetString(8205))
         SpCoord.Text = Format(PS(0), "####.0##") & " , " & Format(PS(1), "####.0##")
         Exit Sub
