@@ -288,6 +288,10 @@ MJP105:
 									' row count the loops below read.
 									ReDim tbl(7 * ((flg * 2) + 1))
 									siu = PGetRLine2(flg, Vect, tbl)
+									If (ww + 2 * siu + 1) >= mm Then
+										mm = ww + 2 * siu + 1 + 100
+										ReDim Preserve plp(3, mm)
+									End If
 
 									Select Case Linetbl(1, j)
 										Case 0, 1
