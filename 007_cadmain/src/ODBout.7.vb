@@ -112,22 +112,22 @@ Partial Public Class ODBOut
             For L = BFIX.SP(flg) To (BFIX.EP(flg) - 1)
                 BTFDT = BTF_DT(L)
                 If BTFDT.flg = 0 Then Continue For 'Me???O
-                ' Pad stack: the width is the larger of the two side-specific codes, DC(1)/DC(3)
-                ' for side 0 and DC(2)/DC(4) for side 1. A pad at (10,5) with width 1.6 spans x
+                ' Pad stack: the width is the larger of the two side-specific codes, DC(0)/DC(2)
+                ' for side 0 and DC(1)/DC(3) for side 1. A pad at (10,5) with width 1.6 spans x
                 ' 9.2..10.8 and y 4.2..5.8.
                 If BTFDT.typ = 13 Then
                     For L1 = 1 To ST_TABL(0).SCD
 
                         If ST_TABL(L1).SCD = BTFDT.DCD Then
                             If flg = 0 Then
+                                Call D_CD_SET(ST_TABL(L1).DC(0), 1, JJ, T, D1, D2)
+                                PadW = T
+                                Call D_CD_SET(ST_TABL(L1).DC(2), 1, JJ, T, D1, D2)
+                                If PadW < T Then PadW = T
+                            Else
                                 Call D_CD_SET(ST_TABL(L1).DC(1), 1, JJ, T, D1, D2)
                                 PadW = T
                                 Call D_CD_SET(ST_TABL(L1).DC(3), 1, JJ, T, D1, D2)
-                                If PadW < T Then PadW = T
-                            Else
-                                Call D_CD_SET(ST_TABL(L1).DC(2), 1, JJ, T, D1, D2)
-                                PadW = T
-                                Call D_CD_SET(ST_TABL(L1).DC(4), 1, JJ, T, D1, D2)
                                 If PadW < T Then PadW = T
                             End If
                             If pminx > BTFDT.R(0) - PadW / 2 Then pminx = BTFDT.R(0) - PadW / 2
@@ -217,7 +217,7 @@ Partial Public Class ODBOut
         PkgData(0).PID = 1
         ' If more than one layer has L_ZOK 2 or 12, the last match wins. These layers are the only
         ' ones whose type 2/14 pins are written.
-        For i1 = 1 To Pcnv(0).PNo - 1
+        For i1 = 1 To Pcnv(0).PNo
             If Pcnv(i1).L_ZOK = 2 Then f0zok = Pcnv(i1).LNO
             If Pcnv(i1).L_ZOK = 12 Then f1zok = Pcnv(i1).LNO
         Next i1
