@@ -212,8 +212,8 @@ Partial Friend Class ONE_P
 				If MENU_code < 3 Or MENU_code = 32 Or MENU_code = 40 Then
 					i = Index - 1
 					If i = 6 Then i = 9
-					If MENU_code = 1 And i = 14 Then i = 19
-					If Not (MENU_code = 1) And i = 9 Then i = 19
+					If MENU_code = 1 And Index = 14 Then i = 19
+					If Not (MENU_code = 1) And Index = 10 Then i = 19
 					If i < 0 Then i = 3
 					zh(i).Focus()
 					first_sw = 0
@@ -298,7 +298,7 @@ Partial Friend Class ONE_P
 			End If
 			If MENU_code = 38 And Index = 5 Then MODE_F = 2
 			
-			If Index > 7 Then
+			If Index >= 7 Then
 				Select Case Index
 					Case 7
 						MODE_F = 0
