@@ -335,6 +335,9 @@ ER1:
         If Err.Number = 53 Then
             Resume Next
         End If
+        TORI.Visible = False
+        P_ID.Enabled = True
+        MsgBox(Err.Description)
 	End Sub
 	
     Private Sub CMD_GET_KeyDownEvent(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles _CMD_GET_0.KeyDown, _CMD_GET_1.KeyDown
