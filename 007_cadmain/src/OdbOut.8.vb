@@ -179,7 +179,7 @@ Partial Public Class ODBOut
                     ' The pin angle is flipped like the component angle. Then 0.4 is added before
                     ' Int truncates, so an angle just under a whole degree still lands on it. For
                     ' example, 269.7 becomes 270.1, which gives 270.
-                    If rd > 0 And rd < 360 Then rd = 360 - rd
+                    If TFDT.IID = 11 And rd > 0 And rd < 360 Then rd = 360 - rd
                     If rd > 0 Then
                         rd = rd + 0.4
                     ElseIf rd < 0 Then
@@ -204,6 +204,7 @@ Partial Public Class ODBOut
                                         End If
                                     End With
                                 Next
+                                If fst >= CSNTCnt Then UNITName = UNITName & "0 "
                                 Exit For
                             End If
                         Next
@@ -333,6 +334,10 @@ Partial Public Class ODBOut
         End If
         Exit Sub
 ERR_:
+        If VersNo = 7 Then
+            Unit = OLDver
+        End If
+        MsgBox(Err.Description)
     End Sub
 #End Region
 End Class
