@@ -172,7 +172,10 @@ Partial Public Class ODBOut
 			If Me.EdLNo + 1 < LayerData(0).Flg Then
 				For i = Me.EdLNo + 1 To LayerData(0).Flg - 1
 					' Rows after the deleted one shift down one to close the gap.
-					LayerData(i) = LayerData(i + 1)
+					Call LayerDataCopy(i, i + 1)
+					' LayerDataCopy leaves out the rout range, so it is moved here.
+					LayerData(i).RTSE(0) = LayerData(i + 1).RTSE(0)
+					LayerData(i).RTSE(1) = LayerData(i + 1).RTSE(1)
 				Next 
 			End If
 			LayerData(0).Flg = LayerData(0).Flg - 1
@@ -248,10 +251,10 @@ Partial Public Class ODBOut
                         End If
                     End If
                 Next i
-                ' The range needs exactly one hyphen that is not the last character. For example,
-                ' "2-5" gives start 2 and end 5, and "5-2" is rejected because the start exceeds
-                ' the end.
-                If InStr(Me.RTSE.Text, "-") > 0 And InStr(Me.RTSE.Text, "-") < Len(Me.RTSE.Text) And ress = 1 Then
+                ' The range needs exactly one hyphen that is neither the first nor the last
+                ' character. For example, "2-5" gives start 2 and end 5, and "5-2" is rejected
+                ' because the start exceeds the end.
+                If InStr(Me.RTSE.Text, "-") > 1 And InStr(Me.RTSE.Text, "-") < Len(Me.RTSE.Text) And ress = 1 Then
                     etmp = CInt(Trim(Mid(Me.RTSE.Text, 1, InStr(Me.RTSE.Text, "-") - 1)))
                     ' ntmp first holds the position after the hyphen, then is reused for the end
                     ' value.
@@ -295,7 +298,7 @@ Partial Public Class ODBOut
                 Index = Me.EdLNo + 1
             End If
 
-            For i = LayerData(0).Flg - 1 To Me.EdLNo Step -1
+            For i = LayerData(0).Flg - 1 To Index Step -1
                 Call LayerDataCopy(i + 1, i)
             Next i
         Else    ''レイヤ修正
@@ -558,7 +561,7 @@ IRERR:
 		Else
 			' After Exit For, i still holds the position of the matching source, which this check
 			' uses.
-			If Me.EdSouindex <> (i - Me.SouVS.Value) Then
+			If Me.EdSouindex <> (i - Me.SouVS.Value - 1) Then
 				MsgBox(UpgradeUtility.ResourcesGetString(9780),  , UpgradeUtility.ResourcesGetString(8205))
 				Exit Sub
 			End If
@@ -608,7 +611,7 @@ IRERR:
 				Call Layer_Name_Dsp(CShort(Me.EdLNo - Me.LayerVS.Value), 0)
 			End If
 			Me.EdLNo = lno
-			Call Layer_Name_Dsp(lno, 1)
+			Call Layer_Name_Dsp(CShort(lno - Me.LayerVS.Value), 1)
 			Me.EdlFlg = -1 ''レイヤセットボックス表示
 			Call LayerEditDisp(1)
 		End With
@@ -681,7 +684,7 @@ IRERR:
 			Dim lno As Integer
 			
 			If Me.DLayerVS.Visible Then
-				lno = CInt(Me.DLayerVS.Visible)
+				lno = Me.DLayerVS.Value
 			Else
 				lno = 0
 			End If
@@ -712,7 +715,7 @@ IRERR:
                 Call Layer_Name_Dsp(CShort(Me.EdLNo - Me.LayerVS.Value), 0)
             End If
             Me.EdLNo = lno
-            Call Layer_Name_Dsp(lno, 1)
+            Call Layer_Name_Dsp(CShort(lno - Me.LayerVS.Value), 1)
             Me.EdlFlg = -1 ''レイヤセットボックス表示
             Call LayerEditDisp(1)
         End With
@@ -727,7 +730,7 @@ IRERR:
                 Call Layer_Name_Dsp(CShort(Me.EdLNo - Me.LayerVS.Value), 0)
             End If
             Me.EdLNo = lno
-            Call Layer_Name_Dsp(lno, 1)
+            Call Layer_Name_Dsp(CShort(lno - Me.LayerVS.Value), 1)
             Me.EdlFlg = -1 ''レイヤセットボックス表示
             Call LayerEditDisp(1)
         End With
