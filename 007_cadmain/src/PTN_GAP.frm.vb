@@ -93,7 +93,9 @@ Partial Friend Class frmPTN_Gap
 				.DefaultExt = "GAP"
 				.Title = ResourcesGetString(1836) ' GAP_opn
 				.Filter = ResourcesGetFilter(1833)
-				.ShowDialog()
+				If (.ShowDialog() = System.Windows.Forms.DialogResult.Cancel) Then
+					Exit Sub
+				End If
 			End If
 			
 			' Load overwrites the board's DRCG and ArDRC. They were copied into buff and Abuff
@@ -470,6 +472,7 @@ ErrHND:
 		Next L
 		' Items are added from highest to lowest. With notara = 3 the list is "3","2","1", and
 		' index 2 selects "1", which matches nara = 0.
+		updAno.Items.Clear()
 		For L = notara To 1 Step -1
 			updAno.Items.Add((L).ToString)
 		Next L
