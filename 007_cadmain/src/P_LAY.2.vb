@@ -164,6 +164,7 @@ Partial Friend Class P_LAY
                 If W_ZOK = 1 Or (W_ZOK >= 22 And W_ZOK <= 30) Or W_ZOK > 120 Then
                 Else
                     MsgBox(ResourcesGetString(7363), MsgBoxStyle.OkOnly, ResourcesGetString(5360))
+                    DATA_CHCK = -1
                     Exit Function
                 End If
             Case 1, 3   'DH
@@ -203,6 +204,12 @@ Partial Friend Class P_LAY
 
         ' Pcnv(0).PNo holds the row count; with an empty table the entry becomes row 1 directly.
         If Pcnv(0).PNo = 0 Then
+            If L_PRC_SW = 1 Then GoTo PCNV_SET_END
+            YES_NO = DATA_CHCK()
+            If YES_NO = -1 Then
+                MsgboxS(ResourcesGetString(5143), 0, ResourcesGetString(6026))
+                Exit Sub
+            End If
             Pcnv(0).PNo = 1
             Pcnv(1).PNo = W_PNO
             Pcnv(1).LNO = W_LNO
@@ -472,6 +479,7 @@ err_:
         If Err.Number = 53 Then
             Resume Next
         End If
+        FileClose(1)
         i = MsgBox(ResourcesGetString(5133) & Err.Number & ": " & ErrorToString(), MsgBoxStyle.OkOnly, ResourcesGetString(1562))
     End Sub
     Private Sub col_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles col.Click
