@@ -308,6 +308,8 @@ Err_P_SOU:
 		
 		'### 10/16 追加 ###
 		
+		TP_BT(1).Items.Clear()
+		P_SOU.Items.Clear()
 		TP_BT(1).Items.Add((ResourcesGetString(7921)))
 		TP_BT(1).Items.Add((ResourcesGetString(7922)))
 		'############################
