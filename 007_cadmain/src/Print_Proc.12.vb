@@ -399,6 +399,7 @@ UP_CHECK:
             '全層数をレイヤー名にいれる（ここ）
             If DXF_init(fName, TF_IX(idx).x1, TF_IX(idx).y1, TF_IX(idx).x2, TF_IX(idx).y2, tflsq(0), Pcnv(0), dummy) < 0 Then
                 MsgBox(ResourcesGetString(2557), MsgBoxStyle.OkOnly, (ResourcesGetString(8806)))
+                If LandSuppress = True Then Call SuppressLand(2)
                 Exit Sub
             End If
 
@@ -555,6 +556,7 @@ UP_CHECK:
                             '出力レイヤーをセットする
                             If DXF_init(fName, TF_IX(idx).x1, TF_IX(idx).y1, TF_IX(idx).x2, TF_IX(idx).y2, tflsq(0), Pcnv(0), dummy) < 0 Then
                                 MsgBox(ResourcesGetString(2557), MsgBoxStyle.OkOnly, (ResourcesGetString(8806)))
+                                If LandSuppress = True Then Call SuppressLand(2)
                                 Exit Sub
                             End If
                         End If
@@ -566,6 +568,8 @@ UP_CHECK:
                     '全層数をレイヤー名にいれる
                     If DXF_LayerNameSet(NameGet(WS_LAYER(Jiku))) < 0 Then
                         MsgBox(ResourcesGetString(8800) & ResourcesGetString(1562), MsgBoxStyle.OkOnly, (ResourcesGetString(8806)))
+                        Call DXF_out()
+                        If LandSuppress = True Then Call SuppressLand(2)
                         Exit Sub
                     End If
                 End If
@@ -755,7 +759,7 @@ UP_CHECK:
                     End If
                     ' In combined output the comment is written only for the first sheet. With
                     ' separate files EndChk stays False, so every sheet gets one.
-                    If chkLayout.CheckState = CheckState.Checked Or EndChk = False Then
+                    If chkLayout.CheckState = CheckState.Unchecked Or EndChk = False Then
                         HPGLComm(WNAME(Jiku) & ResourcesGetString(76) & dummy, Sv, HPGL_Pen(259))
                         If chkLayout.CheckState = CheckState.Checked Then
                             EndChk = True
