@@ -543,8 +543,7 @@ Partial Public Class Print_Proc
     Private Sub ParaIO_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _ParaIO_1.Click, _ParaIO_0.Click
 
         Dim Index As Integer = CollectionUtility.GetSelectedIndex(Of System.Windows.Forms.Button)(eventSender, ParaIO)
-        ' Any run-time error continues at the next statement, so a failed read or write shows no
-        ' message.
+        ' Any run-time error shows a message and leaves without copying pens.
         On Error GoTo DisErrHdl
 
 
@@ -598,7 +597,8 @@ Partial Public Class Print_Proc
         Exit Sub
 
 DisErrHdl:
-        Resume Next
+        Call MsgBox(Err.Description, MsgBoxStyle.OkOnly, ResourcesGetString(966))
+        Exit Sub
     End Sub
     Private Sub cmdOne_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdOne.Click
         Dim NewIndex As Integer
