@@ -71,9 +71,10 @@ Partial Public Class Print_Proc
             Else
                 ' Layer output requires MIRACLE_1.a1(71) to be enabled; otherwise the choice falls
                 ' back to 0. Setting SelectedIndex re-enters this handler, which applies the
-                ' printer settings before this call continues.
+                ' printer settings, so this call then ends.
                 PutTarget.SelectedIndex = 0
                 LayerNameAdd.Visible = False
+                Exit Sub
             End If
             If Not SouAsLayer.Checked Then
                 Layer_TXT.Enabled = True
@@ -214,9 +215,9 @@ Partial Public Class Print_Proc
         End If
         If ZumenCnt > 0 Then '図面が一枚でも有る場合
             For i = 1 To ZumenCnt
-                If i <> TNO Then
-                    ' The drawing at TNO is skipped so it can keep its own name; every other
-                    ' drawing's name must differ.
+                If i <> TNO Or EdtKind <> 4 Then
+                    ' When editing, the drawing at TNO is skipped so it can keep its own name; every
+                    ' other drawing's name must differ.
                     If Name_TXT.Text = WNAME(i) Then
                         Beep()
                         MsgBox(ResourcesGetString(3898))
@@ -232,6 +233,15 @@ Partial Public Class Print_Proc
             MsgBox(ResourcesGetString(3644))
             Exit Sub
         End If
+        If BaiCombo.SelectedIndex < 0 Then
+            r = Val(BaiCombo.Text)
+            If r < 0.1 Or r > 10 Then
+                Beep()
+                MsgBox(ResourcesGetString(4958))
+                BaiCombo.SelectedIndex = 1
+                Exit Sub
+            End If
+        End If
         j = 0
         ' EdtKind 0–3 come from CMD_New_MouseDown (left or right button, with or without a
         ' selected row). EdtKind 4 comes from CMD_Edit_Click and rewrites TNO in place.
@@ -241,7 +251,7 @@ Partial Public Class Print_Proc
             Case 1
                 j = ZumenCnt
             Case 2
-                j = TNO - 2
+                j = TNO - 1
             Case 3
                 j = 0
             Case 4
@@ -249,8 +259,8 @@ Partial Public Class Print_Proc
         End Select
         ' Every EdtKind except 4 inserts a slot. ZumenCnt grows by one, slots j+1 up to the old
         ' end move up one, and the new drawing lands in slot j+1. EdtKind 0 puts it after TNO, 1
-        ' at the end, 2 at TNO - 1 and 3 at slot 1. For example, EdtKind 2 with TNO 5 gives j = 3,
-        ' shifts slots 4 onward and writes slot 4.
+        ' at the end, 2 at TNO and 3 at slot 1. For example, EdtKind 2 with TNO 5 gives j = 4,
+        ' shifts slots 5 onward and writes slot 5.
         If j <> -1 Then
             ZumenCnt = ZumenCnt + 1
             ' Copies run from the top slot down so each slot is moved up before the copy below
@@ -269,6 +279,7 @@ Partial Public Class Print_Proc
                 Next k
                 WSCnt(i) = WSCnt(i - 1)
                 WS_LAYER(i) = WS_LAYER(i - 1)
+                Mount_Men(i) = Mount_Men(i - 1)
             Next
             TNO = CShort(j + 1)
         End If
