@@ -234,8 +234,8 @@ NEXT_L0:
                             End If                                                      'ADD FOR VER400A 2011/09/09
 
                             MK_Z = BoadFileModule.TFDT.DCD
-                            ' This search starts at row 0, so ST_TABL(0) can also match.
-                            For RW1 = 0 To CInt(BoadFileModule.ST_TABL(0).SCD)
+                            ' This search starts at row 1, as the other walks do.
+                            For RW1 = 1 To CInt(BoadFileModule.ST_TABL(0).SCD)
                                 If MK_Z = BoadFileModule.ST_TABL(RW1).SCD Then
                                     MK_Z = RW1
                                     Exit For
@@ -393,12 +393,12 @@ NEXT_L2:
         Board_MarkDraw(Kind, Flg, MBai, 0, 0, 0)
         BoardPath = DataSet.ActiveBoardFile.Name
         If BoadFileModule.TF_IX(274).flg <> 0 Then
-            For RW = CInt(BoadFileModule.TF_IX(274).SP) To CInt(BoadFileModule.TF_IX(274).EP)
+            For RW = CInt(BoadFileModule.TF_IX(274).SP) To CInt(BoadFileModule.TF_IX(274).EP) - 1
                 BoadFileModule.TFDT = BoadFileModule.TF_DT(RW)
                 If BoadFileModule.TFDT.flg <> 0 Then
                     If BoadFileModule.TFDT.IID = 9 Then
                         ' R(0) minus one, because Next adds one before the jump target is read.
-                        ' Unlike the other walks, this range includes EP.
+                        ' Like the other walks, this range stops before EP.
                         RW = CInt(BoadFileModule.TFDT.R(0) - 1)
                     Else
                         If BoadFileModule.TFDT.IID = 13 Then
