@@ -42,6 +42,11 @@ Partial Public Class Print_Proc
         ' HoleSetTbl index.
         For BFH = 1 To HoleSetTbl(0).DCD
             If HoleThr(0, ThrList.SelectedIndex + 1) = HoleSetTbl(BFH).ft(0) And HoleThr(1, ThrList.SelectedIndex + 1) = HoleSetTbl(BFH).ft(1) Then
+                If BFH > 1 And HoleSetTbl(BFH).Size(0) = HoleSetTbl(BFH - 1).Size(0) And HoleSetTbl(BFH).Size(1) = HoleSetTbl(BFH - 1).Size(1) Then
+                    thr += 1
+                Else
+                    thr = 0
+                End If
                 If j >= newScrollValue And j < newScrollValue + 5 Then
                     ' The double-click and comment handlers read HoleList(i) to find the row's
                     ' hole.
@@ -61,11 +66,8 @@ Partial Public Class Print_Proc
                     ' Holes of equal size that sit next to each other in the table get "(1)",
                     ' "(2)", and so on, to tell them apart. For example, three 0.8 holes in a row
                     ' show "0.8", "0.8(1)", "0.8(2)".
-                    If BFH > 1 And HoleSetTbl(BFH).Size(0) = HoleSetTbl(BFH - 1).Size(0) And HoleSetTbl(BFH).Size(1) = HoleSetTbl(BFH - 1).Size(1) Then
-                        thr += 1
+                    If thr > 0 Then
                         KEI0(i).Text = KEI0(i).Text & "(" & thr & ")"
-                    Else
-                        thr = 0
                     End If
 
                     SUU0(i).Text = HoleSetTbl(BFH).CNT
@@ -82,9 +84,9 @@ Partial Public Class Print_Proc
                         NTH(i).Visible = False
                     End If
 
-                    ' The comment is keyed by j, the position among matching holes, not by BFH.
+                    ' The comment is keyed by BFH, the row's table index.
                     ' _Comment2_0_Keyup writes it back to the same index.
-                    Comment66(i).Text = HoleSetTbl(j).Comnt
+                    Comment66(i).Text = HoleSetTbl(BFH).Comnt
 
                     i = i + 1
                 End If
@@ -118,6 +120,11 @@ Partial Public Class Print_Proc
             If wx(10) = 8 Then
                 'QBColor(0) = 黒   QBColor(8) = 濃い灰色 
                 If HoleThr(0, ThrList.SelectedIndex + 1) = HoleSetTbl(BFH).ft(0) And HoleThr(1, ThrList.SelectedIndex + 1) = HoleSetTbl(BFH).ft(1) Then
+                    If BFH > 1 And HoleSetTbl(BFH).Size(0) = HoleSetTbl(BFH - 1).Size(0) And HoleSetTbl(BFH).Size(1) = HoleSetTbl(BFH - 1).Size(1) Then
+                        thr += 1
+                    Else
+                        thr = 0
+                    End If
                     ' Shows j from fx + 1 to fx + 7, which fills the seven KEI rows. A scroll
                     ' value of 0 shows holes 1 to 7.
                     If j > fx And j < fx + 8 Then
@@ -127,11 +134,8 @@ Partial Public Class Print_Proc
                             KEI(S).Text = KEI(S).Text & "X" & GDS(HoleSetTbl(BFH).Size(1))
                         End If
 
-                        If BFH > 1 And HoleSetTbl(BFH).Size(0) = HoleSetTbl(BFH - 1).Size(0) And HoleSetTbl(BFH).Size(1) = HoleSetTbl(BFH - 1).Size(1) Then
-                            thr += 1
+                        If thr > 0 Then
                             KEI(S).Text = KEI(S).Text & "(" & thr & ")"
-                        Else
-                            thr = 0
                         End If
 
                         SUU(S).Text = HoleSetTbl(BFH).CNT
@@ -150,9 +154,9 @@ Partial Public Class Print_Proc
                             NTHM(S).Visible = False
                         End If
 
-                        ' Keyed by j, which equals v2.Value + S + 1. _Comment_0_Keyup writes the
-                        ' text back to that same index.
-                        Comment6(S).Text = HoleSetTbl(j).Comnt
+                        ' Keyed by BFH, the row's table index. _Comment_0_Keyup writes the text
+                        ' back to that same index.
+                        Comment6(S).Text = HoleSetTbl(BFH).Comnt
 
                         ' Each row is 302 units below the one before it, starting at 151.
                         X = X + 302
@@ -729,8 +733,8 @@ ExitSub:
         Dim index As Integer = GetSelectedIndex(eventSender, Comment6)
         Dim Index2 As Integer = index
 
-        ' v2.Value + row + 1 is the j that v2_Change used to fill this row.
-        HoleSetTbl(v2.Value + Index2 + 1).Comnt = Comment6(Index2).Text
+        ' HoleList(row) is the BFH that v2_Change used to fill this row.
+        HoleSetTbl(HoleList(Index2)).Comnt = Comment6(Index2).Text
     End Sub
 
 
@@ -738,8 +742,8 @@ ExitSub:
         Dim index As Integer = GetSelectedIndex(eventSender, Comment66)
         Dim Index2 As Integer = index
 
-        ' V0.Value + row is the j that V0_Change used to fill this row.
-        HoleSetTbl(V0.Value + Index2).Comnt = Comment66(Index2).Text
+        ' HoleList(row) is the BFH that V0_Change used to fill this row.
+        HoleSetTbl(HoleList(Index2)).Comnt = Comment66(Index2).Text
 
     End Sub
 
@@ -800,6 +804,12 @@ ExitSub:
         WS_TRS2 = WSCnt(numt)
         WSCnt(numt) = WSCnt(numf)
         WSCnt(numf) = WS_TRS2
+        DUM = WS_LAYER(numt)
+        WS_LAYER(numt) = WS_LAYER(numf)
+        WS_LAYER(numf) = DUM
+        WS_TRS2 = Mount_Men(numt)
+        Mount_Men(numt) = Mount_Men(numf)
+        Mount_Men(numf) = WS_TRS2
     End Sub
 
 
