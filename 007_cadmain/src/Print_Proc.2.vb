@@ -495,7 +495,7 @@ Partial Public Class Print_Proc
         'A2
         HPGLPaperWork(2).RawKind = CType(66, System.Drawing.Printing.PaperKind)
         HPGLPaperWork(2).Width = 420
-        HPGLPaperWork(2).Height = 597
+        HPGLPaperWork(2).Height = 594
         HPGLPaperWork(2).PaperName = "A2"
 
         '標準A3(HPGL2-Option)
@@ -572,7 +572,7 @@ Partial Public Class Print_Proc
         SetHPGLPaperSizes()
 
         '通常印刷の場合
-        If DD_Data_MODULE.wx(10) = 0 Or _
+        If (DD_Data_MODULE.wx(10) <> 2 And DD_Data_MODULE.wx(10) <> 8 And DD_Data_MODULE.wx(10) <> 9) Or _
            (DD_Data_MODULE.wx(10) = 2 And PutTarget.SelectedIndex = 0) Or _
            ((DD_Data_MODULE.wx(10) = 8 Or DD_Data_MODULE.wx(10) = 9) And chkHPGL.Checked = False) Then '-V22.0L55
 
