@@ -99,7 +99,7 @@ Partial Public Class Print_Proc
             'bug
             Exit Sub
         End If
-        If TF_IX(kk(i2)).KASI <> 0 Then
+        If TF_IX(PL1).KASI <> 0 Then
             'bug
             Exit Sub
         End If
