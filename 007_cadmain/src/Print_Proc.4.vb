@@ -214,7 +214,7 @@ Partial Public Class Print_Proc
             ' A failure in the extents calculation does not stop the load; the dialog still opens.
             CalcMinMax()
         Catch ex As Exception
-            MsgBox("")
+            MsgBox(ex.Message)
         End Try
 
 
