@@ -79,7 +79,7 @@ Partial Public Class Print_Proc
             ' 4. V01_Change shows entries Value to Value + 4, so with 8 parts Value 4 shows parts
             ' 4 to 8.
             V01.Maximum = BP_TBL(0) - 4 + V01.LargeChange - 1
-            V01.Value = 2
+            V01.Value = 1
             V01_SKIP_SW = 0
             V01.Visible = True
         Else
