@@ -190,9 +190,9 @@ Partial Public Class Print_Proc
 						Dim FNM As String
 						' The old MNT file is deleted first, and it is rewritten only when
 						' PcolTbl(0).col is above 0.
+						FNM = FileUtility.ChangeExtention(FileLyoutModule.B_FILE_NAME, "MNT")
+						FileUtility.FileDelete(FNM)
 						If PcolTbl(0).col > 0 Then
-							FNM = FileUtility.ChangeExtention(FileLyoutModule.B_FILE_NAME, "MNT")
-							FileUtility.FileDelete(FNM)
 							fa.PutAllData(FNM, PcolTbl)
 						End If
 					End If
