@@ -168,7 +168,10 @@ Partial Public Class Print_Proc
                     End If
                 Next
             Else
-                If ColorGet(Common.FileUtility.ChangeExtention(FileName, "PPR")) < 0 Then Exit Sub
+                If ColorGet(Common.FileUtility.ChangeExtention(FileName, "PPR")) < 0 Then
+                    acc.Close()
+                    Exit Sub
+                End If
             End If
             ' The last FLAG character is the comment flag; Val gives 0 for a non-digit.
             chkComment.CheckState = Val(VB.Right(PRIREC.FLAG, 1))
@@ -188,7 +191,7 @@ Partial Public Class Print_Proc
 
                 ' NUL characters become spaces so Trim can strip the record's padding from the
                 ' name.
-                For ek_P = 1 To PRIREC.Name.Length - 1
+                For ek_P = 1 To PRIREC.Name.Length
                     If Asc(Mid(PRIREC.Name, ek_P, 1)) = 0 Then
                         Mid(PRIREC.Name, ek_P, 1) = " "
                     End If
@@ -373,8 +376,11 @@ Partial Public Class Print_Proc
                 Loop
                 SLayerList.Items.Add("").SubItems.Add("")
             End If
+        ElseIf Kind <> 0 Then
+            ' With no file the layer list holds only the blank row that adds a layer.
+            SLayerList.Items.Clear()
+            SLayerList.Items.Add("").SubItems.Add("")
         End If
-        SLayerList.Items.Add("").SubItems.Add("")
         Call DispLayout()
 
         Exit Sub
