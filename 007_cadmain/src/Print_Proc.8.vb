@@ -109,9 +109,13 @@ Partial Public Class Print_Proc
                 End Select
             End If
         Catch ex As System.Exception
-            ' Other exceptions end printing with only the cursor reset.
+            ' Other exceptions are shown and leave the form open.
             If Err.Number = 482 Then
                 Call MsgboxS(ResourcesGetString(2415), 0, ResourcesGetString(2417))
+            Else
+                System.Windows.Forms.Cursor.Current = Windows.Forms.Cursors.Default
+                MsgBox(ex.Message)
+                Exit Sub
             End If
             System.Windows.Forms.Cursor.Current = Windows.Forms.Cursors.Default
         End Try
@@ -350,7 +354,7 @@ Partial Public Class Print_Proc
     Public Sub PenRead(ByRef FileName As String)
         Dim FileInf As New IO.FileInfo(FileName)
         If FileInf.Exists Then
-            Dim SR As New IO.StreamReader(FileInf.FullName)
+            Using SR As New IO.StreamReader(FileInf.FullName)
             Dim w As Short
             Dim i As Integer
             Dim j As Integer
@@ -371,6 +375,7 @@ Partial Public Class Print_Proc
                 Next
                 i = i + 1
             End While
+            End Using
         End If
     End Sub
 #End Region
@@ -521,7 +526,7 @@ Partial Public Class Print_Proc
                 If xx < 0 Then xx = 0
             End If
         End If
-        yy = ((Printer.ScaleHeight - sz.Width) / B) - ofsy
+        yy = ((Printer.ScaleHeight - (sz.Height * 25.4 / 100)) / B) - ofsy
 
         ' coment is ByRef, so the caller's string also gets the date appended.
         coment = coment & "   " & FormatDateTime(Now, DateFormat.GeneralDate)
@@ -576,6 +581,7 @@ Partial Public Class Print_Proc
                         MSG = {ResourcesGetString(7656), " ", CStr(i + 1), ResourcesGetString(5269), ":", ResourcesGetString(7311)}
                         MsgBox(String.Concat(MSG))
                         System.Windows.Forms.Cursor.Current = Windows.Forms.Cursors.Default
+                        Printer.CurrentPage = -1
                         Exit Sub
                     End If
                 End If
@@ -587,6 +593,7 @@ Partial Public Class Print_Proc
             If HCount = 0 Then
                 MsgBox(ResourcesGetString(7311))
                 System.Windows.Forms.Cursor.Current = Windows.Forms.Cursors.Default
+                Printer.CurrentPage = -1
                 Exit Sub
             End If
         End If
