@@ -372,6 +372,7 @@ Jump:
                         MsgBox(UpgradeUtility.ResourcesGetString(2548), MsgBoxStyle.OkOnly, UpgradeUtility.ResourcesGetString(966))
                         Exit Sub
                     End If
+                    fileCOM = ""
                 End If
             End If
         End If
@@ -388,7 +389,7 @@ ExitIT:
         ' With PPACflg set, the call returns before the parameter write and the final hp_out.
         If PPACflg Then Exit Sub
         Call ParaWrite(ChangeExtention(B_FILE_NAME, "HPR"), 1)
-        ' An empty fileCOM means printer output, with no plot file to finish.
+        ' An empty fileCOM means no plot file is left to finish.
         If fileCOM = "" Then Exit Sub
         If hp_out() < 0 Then
             MsgBox(UpgradeUtility.ResourcesGetString(2548), MsgBoxStyle.OkOnly, UpgradeUtility.ResourcesGetString(966))
