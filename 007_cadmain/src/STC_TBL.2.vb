@@ -457,7 +457,8 @@ Partial Friend Class STC_TBL
         ' is hidden.
         If mini_win_ON(10) <> DD_Data_MODULE.ShowStatus.Show Then
             C_BUF = fr
-            Array.Resize(R_BUF, num_buf + 1)
+            Array.Resize(R_BUF, 1)
+            R_BUF(0) = num_buf
             DataSetLibrary.DataSet.ActiveBoardFile().Apt.Add(fr, DataSetLibrary.FilePackage.ShapeType.Circle, R_BUF)
             ' Slot 0's cd is the entry count (DIN_Enter loops 1 To DC_TBL(0).cd), so it is
             ' refreshed after Add.
