@@ -355,6 +355,10 @@ qq:
                     Exit Sub
                 End If
                 Dim point_sw As Short, point_count As Short
+                For i = 1 To ST_TABL(0).SCD
+                    If ST_TABL(i).SCD = epoint Then Exit For
+                Next i
+                If i > ST_TABL(0).SCD Then Exit Sub
                 ' Copy: each SCD from DIN(11) to DIN(12) that is not in the table yet gets a copy
                 ' of the DIN(10) entry's data. With source 3, range 5 to 7 and 6 already present,
                 ' only 5 and 7 are created.
