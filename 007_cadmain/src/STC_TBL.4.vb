@@ -37,11 +37,11 @@ Partial Friend Class STC_TBL
 		Dim Init_N, Init_R As Integer
 		
 		For Init_N = 0 To DC_CD_ARRAY_NEW.GetLength(0) - 1
-			DC_CD_ARRAY_NEW(Index).Initialize()
+			DC_CD_ARRAY_NEW(Init_N).Initialize()
 		Next 
 		APT_WRK.Initialize()
 		For Init_R = 0 To DC_CD_ARRAY_RAM.GetLength(0) - 1
-			DC_CD_ARRAY_RAM(Index).Initialize()
+			DC_CD_ARRAY_RAM(Init_R).Initialize()
 		Next 
 		
 		On Error GoTo ERR_PCMD_Click
