@@ -86,7 +86,7 @@ Partial Friend Class STC_TBL
 99:     Call FileDelete(L_FILE)
         ' Any previous report at L_FILE was removed just before this, so the file holds only this
         ' run.
-        F = New ReportOut(L_FILE, False)
+100:    F = New ReportOut(L_FILE, False)
 
         F.WriteLine(ResourcesGetString(778))
         F.WriteLine("     ")
