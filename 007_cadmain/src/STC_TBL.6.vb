@@ -77,7 +77,9 @@ Partial Friend Class STC_TBL
 		If wx(19) = 84 Then
 			' Val gives 0 for blank or non-numeric text, so such input leaves the dialog open
 			' without jumping.
-			S = Val(DIN(13).Text)
+			Dim V As Double = Val(DIN(13).Text)
+			If V < Short.MinValue Or V > Short.MaxValue Then Exit Sub
+			S = V
 			If S = 0 Then Exit Sub
 			stack_cd = S
 			jj = 1
