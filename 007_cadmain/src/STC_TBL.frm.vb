@@ -10,6 +10,8 @@ Partial Friend Class STC_TBL
     'NxtMenu----
     'STC_TBL.frm(入力)-----------------------------------
 
+    Private DATA_SET_REFUSED As Boolean
+
     ''' <summary>
     ''' Fills the size fields from the shape coded at the picked position. It reads the board table
     ''' when mini window 10 is hidden and TBL_EX otherwise.
@@ -17,6 +19,7 @@ Partial Friend Class STC_TBL
     Private Sub DATA_SET(ByRef Index As Short)
         Dim AP_K_TYP, PTR As Short
         Dim K, I As Short
+        DATA_SET_REFUSED = False
 
         '-----追加(97/10/14)-----------------------------------------------------------------------------------------------------
         If DIN(Index).Text = "未定義" Then
@@ -49,6 +52,7 @@ Partial Friend Class STC_TBL
                     ' been switched by the time the message shows.
                     If (K > 4 Or K = 2) And N_TYP_SW = 1 Then
                         MsgBox(ResourcesGetString(19300), , ResourcesGetString(1562))
+                        DATA_SET_REFUSED = True
                         Exit Sub
                     ElseIf K = 2 Or K = 5 Or K = 6 Then
                         For AP_K_TYP = 1 To IN_MAX
@@ -87,6 +91,7 @@ Partial Friend Class STC_TBL
 
                     If (K > 4 Or K = 2) And N_TYP_SW = 1 Then
                         MsgBox(ResourcesGetString(19300), , ResourcesGetString(1562))
+                        DATA_SET_REFUSED = True
                         Exit Sub
                     ElseIf K = 2 Or K = 5 Or K = 6 Then
                         For AP_K_TYP = 1 To IN_MAX
@@ -149,6 +154,10 @@ Partial Friend Class STC_TBL
             mini_win_ON(10) = ShowStatus.Hide
             DATA_SET(Index)
             mini_win_ON(10) = tmp_mini_win_flag
+        End If
+        If DATA_SET_REFUSED Then
+            GF_SW = 0
+            Exit Sub
         End If
 
         If N_TYP_SW = 1 Then
@@ -295,9 +304,8 @@ NEXT_DC1:
             ' count.
             TYPE = FILE_LYOUT.TBL_EX(0).cd
 
-            ' Codes in TBL_EX are numbered from 11000 on their own, without regard to the board
-            ' table.
-            C_NO = 11000
+            ' Codes in TBL_EX continue from C_NO, past the highest board table code and 11000 at
+            ' least.
 
             For PTR = 1 To TYPE
                 With FILE_LYOUT.TBL_EX(PTR)
@@ -653,7 +661,12 @@ CONTINUE1:
         Dim S As Short
         Dim KN As Short
 
-        KN = Val(DIN(13).Text) '----追加(97/10/27)
+        Dim V As Double = Val(DIN(13).Text)
+        If V < Short.MinValue Or V > Short.MaxValue Then
+            DIN(13).Text = " "
+            Exit Sub
+        End If
+        KN = V '----追加(97/10/27)
 
         S = 0
 
