@@ -92,7 +92,7 @@ Partial Friend Class STC_TBL
 					part = part & "X" & StringUtility.GDS_Z3(BoadFileModule.DC_TBL(idx).R(4))
 				End If
 				head = head & "(" & part & ")"
-				ms1 = ms1 & head
+				ms1 = head
 				Exit Sub
 			End If
 			If BoadFileModule.DC_TBL(idx).R(1) = 0 Then
