@@ -143,10 +143,10 @@ Friend Class SmoothScroll
             Dim offX As Double
             Dim offY As Double
             IsScrolled = True
-            ' Speed grows with distance: dx 50 with XDis 20 gives an offset of 1000 before
-            ' clamping.
-            offX = dx * Scroll_XDis
-            offY = dy * Scroll_YDis
+            ' Speed grows with distance: the offset is 2% of the distance, so dx 50 gives an
+            ' offset of 1 before clamping.
+            offX = dx * Scroll_Dis
+            offY = dy * Scroll_Dis
             offsetX = offX
             offsetY = offY
             Call Scroll.CorrectOffset(myForm, offsetX, offsetY)
