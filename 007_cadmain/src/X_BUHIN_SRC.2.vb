@@ -34,7 +34,7 @@ Partial Friend Class X_BUHIN_SRC
         CMD(0) = _CMD_0
         CMD(1) = _CMD_1
         CMD(2) = _CMD_2
-        CMD(3) = _CMD_4
+        CMD(3) = _CMD_3
         CMD(4) = _CMD_4
 
         CMD_PRE(0) = _CMD_PRE_0
@@ -579,8 +579,8 @@ CONTINUE_For_20:
                 End If
                 RN = -(RN = -1) 'for 2 ;min
 
-                N1 = N1 + 1
             End If
+            N1 = N1 + 1
         Loop
 
         ' Going back to cell 0,0 with SW still 1 makes the next SUB01 call open a new page, so
@@ -599,8 +599,8 @@ CONTINUE_For_20:
                 End If
                 RN = RN - 1 'for 2 ;min
 
-                N2 = N2 + 1
             End If
+            N2 = N2 + 1
         Loop
 
         ptr = 2
@@ -617,8 +617,8 @@ CONTINUE_For_20:
                 End If
                 RN = RN - 1 'for 2 ;min
 
-                N3 = N3 + 1
             End If
+            N3 = N3 + 1
         Loop
 
         Exit Sub
