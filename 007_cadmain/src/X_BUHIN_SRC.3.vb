@@ -426,7 +426,7 @@ ESC_BtoS:
 
             MN_DOT_SIZE = (bx2 - bx1) / (VB6.PixelsToTwipsX(p1.Width) / p_twip)
             MN_POL_ZXC = (VB6.PixelsToTwipsX(p1.Width) * 1 / p_twip - 1) / (bx2 - bx1)
-            MN_POL_ZYC = (VB6.PixelsToTwipsX(p1.Height) * 1 / p_twip - 1) / (by2 - by1)
+            MN_POL_ZYC = (VB6.PixelsToTwipsY(p1.Height) * 1 / p_twip - 1) / (by2 - by1)
 
             Call BUHIN_DATA_SET()
             p1.Refresh()
@@ -446,6 +446,7 @@ ESC_BtoS:
 
 49:
         FileDelete(MM)
+50:
         FileOpen(10, MM, OpenMode.Output, OpenAccess.[Default], OpenShare.[Default], -1)
         If Viewer_Datas.action_no = 1 Then
             PrintLine(10, ResourcesGetString(781))
@@ -473,7 +474,7 @@ ESC_BtoS:
             MP = CStr(BGCNT) & Space(6 - Len(CStr(BGCNT)))
 
 
-            MP = MP & LV1.Items(K).Text & Space(20 - Len(LV1.Items(K).Text)) '[ 7] - [20] 変更 2001.1.11 着手 
+            MP = MP & LV1.Items(K).Text & Space(Math.Max(0, 20 - Len(LV1.Items(K).Text))) '[ 7] - [20] 変更 2001.1.11 着手 
             MP = MP & Space(5 - Len(Trim(ITEMX.SubItems(1).Text))) & Trim(ITEMX.SubItems(1).Text)
 
             MOJI = Trim(ITEMX.SubItems(2).Text)
@@ -501,6 +502,8 @@ ESC_BUHIN_ICHIRAN_PRINT:
         If Erl() = 49 Then
             Resume Next
         End If
+        FileClose(10)
+        MsgBox(Err.Number & ErrorToString(), , "BUHIN_ICHIRAN_PRINT ERROR")
     End Sub
 
     Private Sub PartsList_CSV()
@@ -541,11 +544,15 @@ ESC_BUHIN_ICHIRAN_PRINT:
         InFile.Close()
         Exit Sub
 ESC_PartsList_CSV:
-        ' Error 2 ends the export; other errors are resumed.
+        ' Error 2 ends the export; other errors are reported and also end it.
         If Err.Number = 2 Then
             Exit Sub
         End If
-        Resume Next
+        MsgBox(Err.Number & ErrorToString(), , "PartsList_CSV ERROR")
+        Resume CLOSE_PartsList_CSV
+CLOSE_PartsList_CSV:
+        On Error Resume Next
+        If InFile IsNot Nothing Then InFile.Close()
     End Sub
 
     Private Sub p1_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles p1.Paint
