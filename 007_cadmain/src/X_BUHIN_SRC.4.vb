@@ -72,6 +72,7 @@ Partial Friend Class X_BUHIN_SRC
         fn = PathUtility.PUT_DIR & "TEST.txt"
         ' File number 3 must be free while this runs.
         FileSystem.FileOpen(3, fn, OpenMode.Input)
+        Try
         Do While Not EOF(3)
             ' Each record has five fields. The last is read only to advance the file and is not
             ' shown.
@@ -94,7 +95,9 @@ Partial Friend Class X_BUHIN_SRC
                 End If
             Next
         Loop
-        FileSystem.FileClose(3)
+        Finally
+            FileSystem.FileClose(3)
+        End Try
         ' The file must hold at least one record, or Item(0) fails.
         ITEMX = LV1.Items.Item(0)
     End Sub
@@ -158,7 +161,7 @@ Partial Friend Class X_BUHIN_SRC
         ' below.
         MN_DOT_SIZE = (bx2 - bx1) / (VB6.PixelsToTwipsX(p1.Width) / p_twip)
         MN_POL_ZXC = (VB6.PixelsToTwipsX(p1.Width) * 1 / p_twip - 1) / (bx2 - bx1)
-        MN_POL_ZYC = (VB6.PixelsToTwipsX(p1.Height) * 1 / p_twip - 1) / (by2 - by1)
+        MN_POL_ZYC = (VB6.PixelsToTwipsY(p1.Height) * 1 / p_twip - 1) / (by2 - by1)
         Call BUHIN_DATA_SET()
         p1.Refresh()
         RP_TBL_CNT = -1
@@ -374,9 +377,9 @@ TO_NXT:
             '**************************************
             '     ヒンジュン ニ ソウチ
             '**************************************
-            If PTN16(0).TBL_No > 2 Then srt16()
-            If PTN24(0).TBL_No > 2 Then srt24()
-            If PTN36(0).TBL_No > 2 Then srt36()
+            If PTN16(0).TBL_No > 1 Then srt16()
+            If PTN24(0).TBL_No > 1 Then srt24()
+            If PTN36(0).TBL_No > 1 Then srt36()
 
             Dim pd As New Printing.PrintDocument
             pd.PrinterSettings = Printer.PrinterSettings
