@@ -258,9 +258,9 @@ ERR_SUB:
         my = (by2 - by1) / zax
         Select Case Index
             Case 2 : bx1 = bx1 - mx : bx2 = bx2 - mx
-            Case 3 : by1 = by1 + mx : by2 = by2 + mx
+            Case 3 : by1 = by1 + my : by2 = by2 + my
             Case 4 : bx1 = bx1 + mx : bx2 = bx2 + mx
-            Case 5 : by1 = by1 - mx : by2 = by2 - mx
+            Case 5 : by1 = by1 - my : by2 = by2 - my
         End Select
 
         ' The scales are rebuilt from the new window before BUHIN_DATA_SET and Refresh, so the
@@ -268,7 +268,7 @@ ERR_SUB:
         ' width of 10, the scale is 40 per unit.
         MN_DOT_SIZE = (bx2 - bx1) / (VB6.PixelsToTwipsX(p1.Width) / DataSetLibrary.FilePackage.FileLyoutModule.p_twip)
         MN_POL_ZXC = ((VB6.PixelsToTwipsX(p1.Width) * 1 / DataSetLibrary.FilePackage.FileLyoutModule.p_twip) - 1) / (bx2 - bx1)
-        MN_POL_ZYC = ((VB6.PixelsToTwipsX(p1.Height) * 1 / DataSetLibrary.FilePackage.FileLyoutModule.p_twip) - 1) / (by2 - by1)
+        MN_POL_ZYC = ((VB6.PixelsToTwipsY(p1.Height) * 1 / DataSetLibrary.FilePackage.FileLyoutModule.p_twip) - 1) / (by2 - by1)
         Call BUHIN_DATA_SET()
         p1.Refresh()
         RP_TBL_CNT = -1
