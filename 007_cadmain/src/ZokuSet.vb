@@ -58,7 +58,7 @@ Friend Class ZokuSet
         Next j
 
         For j = 1 To cnt
-            DataSet.ActiveBoardFile.Tfix.SetPNo(j, j)
+            DataSet.ActiveBoardFile.PLayer.SetPNo(j, j)
             Select Case j
                 ' The case order matters. With cnt = 3, layers 1 and 2 get 1 and layer 3 gets 0.
                 Case 1, cnt - 1
@@ -75,7 +75,7 @@ Friend Class ZokuSet
 
 
         ' Entry 0 holds the physical layer count.
-        DataSet.ActiveBoardFile.Tfix.SetPNo(0, cnt)
+        DataSet.ActiveBoardFile.PLayer.SetPNo(0, cnt)
         PCB_ID.s(1) = PL_TBL(0).PNo - 1
         ' Pcnv(0).PNo is the entry count. Each entry takes the PNo of the layer named by its LNO.
         For j = 1 To Pcnv(0).PNo
