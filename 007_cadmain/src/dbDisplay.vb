@@ -226,10 +226,12 @@ Partial Public Class DBDisplay
         Call RubberRefresh()
 
         '20011.09.15 à»â∫í«â¡
-        For i As Integer = 0 To 21
-            ' Restores the register values saved before WW(0) was rebuilt.
-            WW(0).R(i) = wkPUB.R(i)
-        Next
+        If tp <> 2 Then
+            For i As Integer = 0 To 21
+                ' Restores the register values saved before WW(0) was rebuilt.
+                WW(0).R(i) = wkPUB.R(i)
+            Next
+        End If
         ' The work area is drawn before WIN_MODE_BACK(1) and Render, so it sits inside the same
         ' buffered frame.
         If ParaFlg = True Then
@@ -249,8 +251,8 @@ Partial Public Class DBDisplay
     Private Sub DrawImage()
         For Each item As ImageParam In Image_Datas
             If item.View Then
-                ' A visible item without an image ends the loop, so later items are not drawn.
-                If item.Image Is Nothing Then Exit Sub
+                ' A visible item without an image is skipped; later items are still drawn.
+                If item.Image Is Nothing Then Continue For
 
                 'Gray
                 Dim colormat As New Imaging.ColorMatrix
@@ -432,7 +434,7 @@ Partial Public Class DBDisplay
         ''2019/11/27Ç±Ç±Ç≆
         If Mask_View Then
             If Mask_Draw Then
-                Dim reg As New Region()
+                Dim reg As Region
                 ' Starts from the whole buffer and cuts out each mask polygon. The fill then
                 ' shades everything outside the masks.
                 reg = New Region(New Rectangle(0, 0, MainGraphics.BufferGraphics.ClipBounds.Width, MainGraphics.BufferGraphics.ClipBounds.Height))
@@ -448,10 +450,14 @@ Partial Public Class DBDisplay
                     path.AddLines(Temp)
                     path.CloseFigure()
                     reg.Exclude(path)
+                    path.Dispose()
                 Next
 
                 ' Alpha 200 of 255 keeps the board faintly visible through the gray.
-                MainGraphics.BufferGraphics.FillRegion(New System.Drawing.SolidBrush(System.Drawing.Color.FromArgb(200, 128, 128, 128)), reg)
+                Using fillBrush As New System.Drawing.SolidBrush(System.Drawing.Color.FromArgb(200, 128, 128, 128))
+                    MainGraphics.BufferGraphics.FillRegion(fillBrush, reg)
+                End Using
+                reg.Dispose()
             Else
                 ' Starts from an empty region and adds each polygon, so only the inside of the
                 ' masks is shaded.
@@ -466,9 +472,13 @@ Partial Public Class DBDisplay
                     path.AddLines(Temp)
                     path.CloseFigure()
                     reg.Union(path)
+                    path.Dispose()
                 Next
 
-                MainGraphics.BufferGraphics.FillRegion(New System.Drawing.SolidBrush(System.Drawing.Color.FromArgb(200, 128, 128, 128)), reg)
+                Using fillBrush As New System.Drawing.SolidBrush(System.Drawing.Color.FromArgb(200, 128, 128, 128))
+                    MainGraphics.BufferGraphics.FillRegion(fillBrush, reg)
+                End Using
+                reg.Dispose()
             End If
         End If
         '-------------------------------------------------------------
