@@ -107,7 +107,7 @@ Partial Public Class formDRC
       DoReDim(DREED, CInt(DPP(0).R(10)), False)
       DoReDim(DREPD, CInt(DPP(0).R(10)), False)
       DRCPD = DRCCHK_FREE(DREED, DREPD)
-      If DRCPD <> l Then DRCPD = l
+      If DRCPD <> l And l >= 0 Then DRCPD = l
       ReDim Preserve DREPD(DRCPD - 1)
 
       If CShort(CLng(DPP(0).R(8)) And &HFFF0) / 16 = 1 Then GoTo STP4
@@ -270,8 +270,8 @@ STP0:
           DoReDim(wEED, CInt(DPP(0).R(10)), False)
           DoReDim(wEPD, CInt(DPP(0).R(10)), False)
           nd = DRCCHK_FREE(wEED, wEPD)
-          ' The engine's return value decides how many positions are kept.
-          If nd <> rc Then nd = rc
+          ' The engine's return value can lower how many positions are kept.
+          If nd > rc And rc >= 0 Then nd = rc
           If CShort(CLng(DPP(0).R(8)) And &HFFF0) / 256 = ArDRC(s1(j)).NO Then GoTo STP4
 
           '割付ができない場合の誤差
@@ -421,7 +421,7 @@ STP1:
       Next j
 
       ' Each limit zone is checked alone, so ar2 is reused as a single entry.
-      d1 = 2 : ReDim ar2(0)
+      d1 = 2 : DoReDim(ar2, 0, False)
       '2010-02-03 LIMITチェック追加
       For j = 0 To nArDRC - 1
         'allowanceに含まれた距離チェック
@@ -591,7 +591,7 @@ STP2:
 
           p2.R(10) = ErrBuf - id2
           ' nsig and sc1 still hold the last boundary set, or 0 entries when there are none.
-          rc = DataSetLibrary.DataSet.Instance().CppFacade.CppDrcChkBatch(p2, dcg, dp, md2, 1, ar2, nsig, sc1, 0)
+          rc = DataSetLibrary.DataSet.Instance().CppFacade.CppDrcChkBatch(p2, dcg3, dp3, md2, 1, ar2, nsig, sc1, 0)
           DoReDim(wEED, CInt(p2.R(10)), False) : DoReDim(wEPD, CInt(p2.R(10)), False)
           nd = DRCCHK_FREE(wEED, wEPD)
 
