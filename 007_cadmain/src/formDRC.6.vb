@@ -780,8 +780,8 @@ Exec3End:
         For j = 0 To Me.GetGDTPanel(layer).Controls.Count - 2
             lbl = PnlIX.Controls.Item(j + 1).Controls.Item(lblNo)
 
-            ' Rows beyond the type-1 entry count are not redrawn, whatever the tab.
-            If j >= prno(1) Then Exit For
+            ' Rows beyond the entry count of the tab's check type are not redrawn.
+            If j >= prno(layer + 1) Then Exit For
 
             Call DispDRC_Item_Sel(j, j, layer)
 
