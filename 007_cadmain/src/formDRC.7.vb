@@ -121,6 +121,7 @@ Partial Public Class formDRC
                 ReDim_UTILITY.DoReDim(Of DRCPARA)(cnf_p, prno(1) - 1, False)
                 For i = 0 To prno(1) - 1
                     cnf_p(i) = DRCP(i)
+                    cnf_p(i).exe = DRCP(i).exe.Clone()
                     DRCP(i).flg = CONTROL_PARA_EXE.FirstPass
                     DRCP(i).exe(0) = -1
                     DRCP(i).exe(1) = -1
@@ -128,6 +129,7 @@ Partial Public Class formDRC
                 ReDim_UTILITY.DoReDim(Of DRCPARA2)(cnf_p2, prno(2) - 1, False)
                 For i = 0 To prno(2) - 1
                     cnf_p2(i) = DRC2(i)
+                    cnf_p2(i).exe = DRC2(i).exe.Clone()
                     DRC2(i).flg = CONTROL_PARA_EXE.FirstPass
                     DRC2(i).exe(0) = -1
                     DRC2(i).exe(1) = -1
@@ -135,6 +137,8 @@ Partial Public Class formDRC
                 ReDim_UTILITY.DoReDim(Of DRCPARA3)(cnf_p3, prno(3) - 1, False)
                 For i = 0 To prno(3) - 1
                     cnf_p3(i) = DRC3(i)
+                    cnf_p3(i).exe = DRC3(i).exe.Clone()
+                    cnf_p3(i).flg = DRC3(i).flg.Clone()
                     SettingFlg(i, CONTROL_PARA_EXE.FirstPass)
                     For j = 0 To 3
                         DRC3(i).exe(0, j) = -1
@@ -704,7 +708,9 @@ Partial Public Class formDRC
 
     Private Sub bgWorker_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bgWorker.RunWorkerCompleted
         lbl_item.Text = ""
-        WorKRt = CType(e.Result, Integer)
+        If e.Error Is Nothing AndAlso Not e.Cancelled Then
+            WorKRt = CType(e.Result, Integer)
+        End If
         ViewProgressBar()
         ' Reset here and also on Disposed, so drawing does not stay in SafeDraw mode after a run.
         work_dw.Disp.SafeDraw = False
