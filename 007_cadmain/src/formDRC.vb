@@ -354,9 +354,11 @@ Partial Public Class formDRC
         Dim oldDRC3 As New OldArray(Of DRCPARA3, DRCPARA3_OLD)
         fileName = FileUtility.ChangeExtention(B_FILE_NAME, "DR3")
         If FileUtility.GetFileExists(fileName) Then
-            ' Converts only when the file size is exactly one DRCPARA3 record; otherwise nothing
-            ' is written to fn.
-            If FileUtility.GetFileSize(fileName, -1) = Len(New DRCPARA3) Then
+            ' Converts only when the file size is a whole, non-zero number of DRCPARA3 records;
+            ' otherwise nothing is written to fn.
+            Dim recLen As Integer = Len(New DRCPARA3)
+            Dim fileSize = FileUtility.GetFileSize(fileName, -1)
+            If fileSize > 0 AndAlso fileSize Mod recLen = 0 Then
                 FileUtility.BinaryGet(fileName, FILE_LYOUT.DRC3)
                 oldDRC3.Save(FileUtility.ChangeExtention(fn, "dr3"), FILE_LYOUT.DRC3)
             End If
