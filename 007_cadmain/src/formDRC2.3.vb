@@ -211,7 +211,11 @@ Partial Public Class formDRC2
     Private Sub bgWorker_RunWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs) Handles bgWorker.RunWorkerCompleted
 
         lbl_item.Text = ""
-        WorKRt = CInt(e.Result)
+        If e.Error Is Nothing AndAlso Not e.Cancelled Then
+            WorKRt = CInt(e.Result)
+        Else
+            WorKRt = -1
+        End If
         Call ViewProgressBar()
 
         '描画する
