@@ -299,9 +299,7 @@ GoTo_1:
                     DoReDim(ERRD1, DPP(0).R(10), False)
                     DoReDim(ERRD2, DPP(0).R(10), False)
                     ecnt = DRCCHK_FREE(ERRD1, ERRD2)
-                    ' Only in this branch does the number of pair records copied follow RC rather
-                    ' than the count DRCCHK_FREE returned.
-                    If ecnt <> RC Then ecnt = RC
+                    ' The number of pair records copied follows the count DRCCHK_FREE returned.
                     ' This is a debug stop after this region's check. The / is floating division,
                     ' so the test holds only when the masked bits are exactly NO * 256. If R(8)
                     ' still holds 1 + dbg * 16, dbg = 32 gives 513, which masks to 512 and stops
@@ -603,7 +601,7 @@ SKIP2:
                         Next K2
                     Next K
                     DRCR.R(10) = ErrBuf - Erd
-                    RC = DataSetLibrary.DataSet.Instance().CppFacade.CppDrcChkBatch(DRCR, GAP1, DCD1, ClipR, 1, Area2, Nsig, Sig, 0)
+                    RC = DataSetLibrary.DataSet.Instance().CppFacade.CppDrcChkBatch(DRCR, Covr1, Covd1, ClipR, 1, Area2, Nsig, Sig, 0)
 
                     DoReDim(ERRD1, DRCR.R(10), False)
                     DoReDim(ERRD2, DRCR.R(10), False)
