@@ -393,7 +393,7 @@ Partial Public Class formDRC2
     Private Function ExecDRC3(ByRef id As Short, ByRef F As Integer) As Integer
 
         ReDim_UTILITY.DoReDim(DREED, ErrBuf, False)
-        Dim i As Short
+        Dim i As Integer
         Dim wk3 As XY00
         Dim cresult As Integer
 
