@@ -30,7 +30,7 @@ Partial Public Class formDRC2
         Dim CPC As Short
         Dim prg As Integer
         Dim DL(35, 10) As Single, DC(35, 10) As Short
-        Dim cl As Short
+        Dim cl As Integer
 
         Dim AreaTb() As VecTbl = {}             '対象エリアテーブル
         Dim SigTb() As RecTbl = {}               '信号(配線)テーブル
@@ -605,7 +605,7 @@ GUIDRAW:
 
         With Me.GetGDTPanel
             With .Controls.Item(0).Controls.Item(4)
-                If rsltyp(layer + 1) = 0 Then
+                If rsltyp(3) = 0 Then
                     .Text = ResourcesGetString(5515)
                 Else
                     .Text = ResourcesGetString(3731)
