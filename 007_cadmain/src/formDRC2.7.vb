@@ -153,7 +153,7 @@ Partial Public Class formDRC2
             GetPrmFile(.FileName)
         End With
         Dim i As Integer
-        For i = 0 To 2
+        For i = 0 To 3
             rsltyp(i) = 0
         Next i
         GetGDRCTab.ListRefresh()
@@ -195,6 +195,7 @@ Partial Public Class formDRC2
                 Dim ii As Integer
                 For i = 0 To prno(1) - 1
                     ak(i) = FILE_LYOUT.DRCP(i)
+                    FILE_LYOUT.DRCP(i).exe = ak(i).exe.Clone()
                     FILE_LYOUT.DRCP(i).flg = 1
                     FILE_LYOUT.DRCP(i).exe(0) = -1
                     FILE_LYOUT.DRCP(i).exe(1) = -1
@@ -202,6 +203,7 @@ Partial Public Class formDRC2
                 ReDim_UTILITY.DoReDim(Of Common.DRCPARA2)(al, prno(2) - 1)
                 For i = 0 To prno(2) - 1
                     al(i) = FILE_LYOUT.DRC2(i)
+                    FILE_LYOUT.DRC2(i).exe = al(i).exe.Clone()
                     FILE_LYOUT.DRC2(i).flg = 1
                     FILE_LYOUT.DRC2(i).exe(0) = -1
                     FILE_LYOUT.DRC2(i).exe(1) = -1
@@ -210,6 +212,8 @@ Partial Public Class formDRC2
                 ReDim_UTILITY.DoReDim(Of Common.DRCPARA3)(ah, prno(3) - 1)
                 For i = 0 To prno(3) - 1
                     ah(i) = FILE_LYOUT.DRC3(i)
+                    FILE_LYOUT.DRC3(i).exe = ah(i).exe.Clone()
+                    FILE_LYOUT.DRC3(i).flg = ah(i).flg.Clone()
                     Call SettingFlg(i, 1)
                     For ii = 0 To 3
                         FILE_LYOUT.DRC3(i).exe(0, ii) = -1
