@@ -21,7 +21,7 @@ Friend Class frmArtLay
         title = UpgradeUtility.ResourcesGetString(7466)
         ' Nothing is done unless the user answers Yes.
         If MsgBox(path_name, vbQuestion + vbYesNo, title) = vbNo Then Exit Sub
-        ConvertTBtoArtlayr(PathUtility.SYS_DIR, cr_file)
+        If Not ConvertTBtoArtlayr(PathUtility.SYS_DIR, cr_file) Then MsgBox(ErrorToString(75), MsgBoxStyle.Exclamation, title)
     End Sub
 
     Private Sub cmdGet_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdGet.Click
@@ -44,15 +44,17 @@ Friend Class frmArtLay
             If .ShowDialog() = DialogResult.Cancel Then Exit Sub
 
             CutPath(.FileName, pat_nam, fil_nam)
-            ConvertArtlayrtoTB(pat_nam, fil_nam)
+            If Not ConvertArtlayrtoTB(pat_nam, fil_nam) Then MsgBox(ErrorToString(75), MsgBoxStyle.Exclamation, UpgradeUtility.ResourcesGetString(7466))
         End With
         ' Redraws from page 1 so the loaded table is shown.
         lblPage_Click(lblPage.Item(1), New System.EventArgs())
         Exit Sub
-' Any error, including from the dialog or the load, ends here and is ignored.
+' Any error raised here, such as from the dialog, ends here and is reported; a failed load
+' is reported above.
 GETCANCEL:
         If Err.Number = 2 Then
         Else
+            MsgBox(Err.Description, MsgBoxStyle.Exclamation, UpgradeUtility.ResourcesGetString(7466))
         End If
     End Sub
     Private Sub cmdNG_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdNG.Click
@@ -91,12 +93,13 @@ GETCANCEL:
             If .ShowDialog() = DialogResult.Cancel Then Exit Sub
 
             CutPath(.FileName, pat_nam, fil_nam)
-            ConvertTBtoArtlayr(pat_nam, fil_nam)
+            If Not ConvertTBtoArtlayr(pat_nam, fil_nam) Then MsgBox(ErrorToString(75), MsgBoxStyle.Exclamation, UpgradeUtility.ResourcesGetString(7466))
         End With
         Exit Sub
 PUTCANCEL:
         If Err.Number = 2 Then
         Else
+            MsgBox(Err.Description, MsgBoxStyle.Exclamation, UpgradeUtility.ResourcesGetString(7466))
         End If
     End Sub
 
