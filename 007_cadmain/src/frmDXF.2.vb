@@ -26,7 +26,7 @@ Partial Friend Class frmDXF
                         , MsgBoxStyle.YesNoCancel, ResourcesGetString(2273))
 
             If ii = MsgBoxResult.Cancel Then Exit Sub
-            ' Cleared before saving, so after a failed write the next Close no longer asks.
+            ' Cleared before saving; a failed write sets it again, so the next Close still asks.
             UpFlg = 0
 
             If ii = MsgBoxResult.Yes Then
@@ -39,6 +39,7 @@ Partial Friend Class frmDXF
                 Dim fileName As String = FileUtility.ChangeExtention(FileLyoutModule.B_FILE_NAME, "DGP")
                 If GParaWrite(fileName) Then
                     MsgBox(ResourcesGetString(3060), MsgBoxStyle.OkOnly, ResourcesGetString(1562))
+                    UpFlg = 1
                     Exit Sub
                 End If
             End If
