@@ -43,7 +43,9 @@ Partial Friend Class frmDXF
         If Len(GetName) > 0 Then
             If GParaRead(GetName) = 0 Then
                 i = 0
-                GasouCmb.Items.Add((ResourcesGetString(8299)))
+                If Not GasouCmb.Items.Contains(ResourcesGetString(8299)) Then
+                    GasouCmb.Items.Add((ResourcesGetString(8299)))
+                End If
                 If GasouCmb.Items.Count > 0 Then
                     For j = 0 To GasouCmb.Items.Count - 1
                         ' The saved layer name must match an item exactly. If none matches, it is
@@ -117,6 +119,7 @@ End Sub
 		Dim wc As Byte
 		Dim i As Integer
 		Dim [Cstr] As String
+		Dim lineBytes As New System.Collections.Generic.List(Of Byte)
 		'' DXFファイルを１行読み込む。
 		'オンエラー&H0でファイルの終わりに達したことを確認
 		
@@ -142,12 +145,13 @@ End Sub
                 'データ部の空白対応
                 If i = 0 AndAlso ((&H30S > wc) Or (wc > &H39S)) Then
                 Else
-                    [Cstr] = [Cstr] & Chr(wc)
+                    lineBytes.Add(wc)
                 End If
 			Else
-				' CR ends a line and LF is skipped without ending one, so a CR LF pair counts as a
+				' CR ends a line, and LF ends one unless it follows a CR, so a CR LF pair counts as a
 				' single line break.
-				If wc <> &HA Then
+				If wc <> &HA OrElse DXFCnt < 2 OrElse DXFData(DXFCnt - 2) <> &HD Then
+					[Cstr] = System.Text.Encoding.Default.GetString(lineBytes.ToArray())
 					' SBuff keeps the text before trimming and upper-casing. After a full call it
 					' holds the raw value line.
 					SBuff = [Cstr]
@@ -157,6 +161,7 @@ End Sub
 					Buff(i) = [Cstr]
 					i = i + 1
 					[Cstr] = ""
+					lineBytes.Clear()
 				End If
 			End If
 		Loop 
@@ -319,6 +324,8 @@ ErrorHandler:
 		
 		Dim i As Integer
 		
+		SecId = 0
+		DataId = 0
 		SunStrCnt = 0
 		SunStrMax = 100
 		
