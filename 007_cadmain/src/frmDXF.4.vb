@@ -584,9 +584,9 @@ ERR_DxfSolid:
             Case "21" '文字方向（加算値）２
                 If Len(SunName) = 0 Then
                     If System.Math.Abs(TxAgl) > 0 Then
-                        ' Atan(y / x) gives the angle; for x = 1, y = 1 that is PI/4. When x is 0,
+                        ' Atan2(y, x) gives the angle; for x = 1, y = 1 that is PI/4. When x is 0,
                         ' y > 0 gives PI/2, and any other y, including 0, gives 3*PI/2.
-                        TxAgl = System.Math.Atan(CDbl(Buff(1)) / TxAgl)
+                        TxAgl = System.Math.Atan2(CDbl(Buff(1)), TxAgl)
                     ElseIf CSng(Buff(1)) > 0 Then
                         TxAgl = System.Math.PI / 2
                     Else
@@ -594,7 +594,7 @@ ERR_DxfSolid:
                     End If
                 Else
                     If System.Math.Abs(TxAgl) > 0 Then
-                        BlkTxtPos(2, BlkTxtCnt) = System.Math.Atan(CDbl(Buff(1)) / TxAgl)
+                        BlkTxtPos(2, BlkTxtCnt) = System.Math.Atan2(CDbl(Buff(1)), TxAgl)
                     ElseIf CSng(Buff(1)) > 0 Then
                         BlkTxtPos(2, BlkTxtCnt) = System.Math.PI / 2
                     Else
