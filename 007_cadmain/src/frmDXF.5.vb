@@ -242,8 +242,9 @@ DxfVertex_Err:
     Private Sub DxfLeader()
         On Error GoTo DxfLeader_Err
 
-        ' Unlike the other readers, this one has no SkipId check at entry, so a skipped leader
-        ' still collects points.
+        ' Like the other readers, a skipped leader collects no points.
+        If SkipId > 0 Then Exit Sub
+
         Select Case Buff(0)
             Case "8"
                 If SecId = 4 Then
@@ -369,9 +370,9 @@ DxfLeader_Err:
                 ' differ only by 128, which maps both forms to one DimFlg. Any other value gives
                 ' 0.
                 Select Case Buff(1)
-                    Case "32"
+                    Case "32", "160"
                         DimFlg = 1
-                    Case "33"
+                    Case "33", "161"
                         DimFlg = 2
                     Case "34", "162"
                         DimFlg = 3
