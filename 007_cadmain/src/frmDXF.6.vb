@@ -219,13 +219,14 @@ Partial Friend Class frmDXF
                             PolyLineSet(1, strCol) = PolyLineSet(1, strCol + 2) And _
                             PolyLineSet(2, strCol) > 0 And _
                             PolyLineSet(2, strCol + 1) > 0 Then
+                            BlockDtChk()
                             SunData(0, SunDtCnt) = 1
                             LWnum = DxfTPos(PolyLineSet(0, strCol), PolyLineSet(1, strCol), _
                                 PolyLineSet(0, strCol + 1), PolyLineSet(1, strCol + 1), _
                                 PolyLineSet(2, strCol), ary1, ary2, BlkTx, BlkTy, BlkTr, BlkTl, BlkTs)
                             ' A negative result from DxfTPos is recorded as a parse failure with
                             ' ModId 212.
-                            If LWnum < 0 Then GoTo SkipPoint
+                            If LWnum < 0 Then ErrId = -1 : ModId = 212 : GoTo SkipCircle
                             SunData(1, SunDtCnt) = BlkTx
                             SunData(2, SunDtCnt) = BlkTy
                             If BlkId = 0 Then
@@ -234,6 +235,7 @@ Partial Friend Class frmDXF
                             End If
                             SunData(3, SunDtCnt) = BlkTr
                             SunDtCnt = SunDtCnt + 1
+SkipCircle:
                         End If
                     Else
                         If PolyLineCnt = 1 Then
@@ -243,7 +245,7 @@ Partial Friend Class frmDXF
                                     PolyLineSet(0, strCol + 1), PolyLineSet(1, strCol + 1), _
                                     PolyLineSet(2, strCol), ary1, ary2, BlkTx, BlkTy, BlkTr, BlkTl, BlkTs)
                                 If LWnum < 0 Then
-                                    GoTo SkipPoint
+                                    ErrId = -1 : ModId = 212 : GoTo SkipArc
                                 End If
                                 SunData(0, SunDtCnt) = 2
                                 SunData(1, SunDtCnt) = BlkTx
@@ -263,7 +265,7 @@ Partial Friend Class frmDXF
                                     SunData(5, SunDtCnt) = BlkTl
                                 End If
                                 SunDtCnt = SunDtCnt + 1
-
+SkipArc:
                             End If
 
                         Else
@@ -308,14 +310,14 @@ Partial Friend Class frmDXF
                                         For A = 0 To 1
                                             SunData(0, SunDtCnt) = 6
                                             SunData(4, SunDtCnt) = 1
-                                            SunData(1, SunDtCnt) = ary1(0)
-                                            SunData(2, SunDtCnt) = ary2(0)
+                                            SunData(1, SunDtCnt) = ary1(A)
+                                            SunData(2, SunDtCnt) = ary2(A)
                                             SunData(3, SunDtCnt) = BlkTr
                                             SunDtCnt = SunDtCnt + 1
                                             If A = 0 Then BlockDtChk()
                                         Next
                                     ElseIf LWnum < 0 Then
-                                        GoTo SkipPoint
+                                        ErrId = -1 : ModId = 212
                                     End If
                                 End If
                             Next
