@@ -386,8 +386,8 @@ Partial Friend Class frmDXF
                             ' direction, with half the height across it. Example: 5 characters,
                             ' MWidth 2, MGap 0.5 give a length of 12, so at angle 0 R(0) =
                             ' TxPos(0) - 6 and R(1) = TxPos(1) - MHeight/2.
-                            WW1(0).R(1 - 1) = TxPos(0) - (Len(TextSet) * (MWidth + MGap) - MGap) / 2 * System.Math.Cos(TxAng) + MHeight / 2 * System.Math.Sin(TxAng)
-                            WW1(0).R(2 - 1) = TxPos(1) - MHeight / 2 * System.Math.Cos(TxAng) + (Len(TextSet) * (MWidth + MGap) - MGap) / 2 * System.Math.Sin(TxAng)
+                            WW1(0).R(1 - 1) = TxPos(0) - (Len(TextSet) * (MWidth + MGap) - MGap) / 2 * System.Math.Cos(TxAgl) + MHeight / 2 * System.Math.Sin(TxAgl)
+                            WW1(0).R(2 - 1) = TxPos(1) - MHeight / 2 * System.Math.Cos(TxAgl) + (Len(TextSet) * (MWidth + MGap) - MGap) / 2 * System.Math.Sin(TxAgl)
                             WW1(0).R(3 - 1) = TxAgl
                             ' MHaba is taken off the height and width and added to the gap.
                             WW1(0).R(4 - 1) = MHeight - MHaba
@@ -677,10 +677,10 @@ Partial Friend Class frmDXF
                                     .R(0) = DimPos(0, 4)
                                     .R(1) = DimPos(1, 4)
                                 End If
-                                SttP(0) = SunData(0, i) + SunData(2, i) * System.Math.Cos(SunData(3, i) * System.Math.PI / 180) + SX
-                                RctP(0) = SunData(1, i) + SunData(2, i) * System.Math.Sin(SunData(3, i) * System.Math.PI / 180) + SY
-                                SttP(1) = SunData(0, i) + SunData(2, i) * System.Math.Cos(SunData(4, i) * System.Math.PI / 180) + SX
-                                RctP(1) = SunData(1, i) + SunData(2, i) * System.Math.Sin(SunData(4, i) * System.Math.PI / 180) + SY
+                                SttP(0) = .R(0) + .R(2) * System.Math.Cos(.R(3))
+                                RctP(0) = .R(1) + .R(2) * System.Math.Sin(.R(3))
+                                SttP(1) = .R(0) + .R(2) * System.Math.Cos(.R(4))
+                                RctP(1) = .R(1) + .R(2) * System.Math.Sin(.R(4))
 
                                 If LimitCheck(SttP(0), RctP(0)) Then
                                     LimitErrFlg = 1
@@ -702,10 +702,10 @@ Partial Friend Class frmDXF
 
                                     'dxf仕様では、半径、開始角、終了角の順 (16)(17)(18)
                                     'TFDTでは、開始角、終了角、半径の順につけたい(3,4序,5)
-                                    .R(0) = SunData(0, i) + SunData(2, i) * System.Math.Cos(SunData(3, i) * System.Math.PI / 180) + SX
-                                    .R(1) = SunData(1, i) + SunData(2, i) * System.Math.Sin(SunData(3, i) * System.Math.PI / 180) + SY
-                                    .R(2) = SunData(0, i) + SunData(2, i) * System.Math.Cos(SunData(4, i) * System.Math.PI / 180) + SX
-                                    .R(3) = SunData(1, i) + SunData(2, i) * System.Math.Sin(SunData(4, i) * System.Math.PI / 180) + SY
+                                    .R(0) = SttP(0)
+                                    .R(1) = RctP(0)
+                                    .R(2) = SttP(1)
+                                    .R(3) = RctP(1)
 
                                     TFDT_set(GETID, Fno, 0)
                                 End If
@@ -760,7 +760,7 @@ Partial Friend Class frmDXF
 
                                     .RID = 4
                                     .typ = 7
-                                    For k = 1 To Len(TextSet)
+                                    For k = 1 To System.Math.Min(Len(TextSet), 63)
                                         WW1(0).C(k - 1) = Asc(Mid(TextSet, k, 1))
                                     Next k
                                     WW1(0).C(k - 1) = 0
@@ -813,6 +813,7 @@ Partial Friend Class frmDXF
                     ' equal to the first is dropped, because the final segment below always
                     ' returns to point 0.
                     For i = 0 To (SDcnt - 1)
+                        If i >= SDcnt Then Exit For
                         If i < SDcnt - 1 Then
                             If SdPos(0, i) = SdPos(0, i + 1) And SdPos(1, i) = SdPos(1, i + 1) Then
                                 For PL = i To SDcnt - 2
