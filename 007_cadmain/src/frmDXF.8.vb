@@ -94,9 +94,9 @@ Partial Friend Class frmDXF
                                     ElseIf lx = 1 Then
                                         TFDT.R(lx) = CDbl(SunData(lx + 1, i) * SclY)
                                     ElseIf SclX > SclY Then
-                                        TFDT.R(lx) = CDbl(SunData(lx + 1, i) * SclX)
+                                        TFDT.R(lx) = CDbl(SunData(lx + 1, i) * Math.Abs(SclX))
                                     Else
-                                        TFDT.R(lx) = CDbl(SunData(lx + 1, i) * SclY)
+                                        TFDT.R(lx) = CDbl(SunData(lx + 1, i) * Math.Abs(SclY))
                                     End If
                                 Next lx
 
@@ -128,9 +128,9 @@ Partial Friend Class frmDXF
                                         ElseIf m = 1 Then
                                             TFDT.R(m) = CDbl(SunData(m + 1, i) * SclY)
                                         ElseIf SclX > SclY Then
-                                            TFDT.R(m) = CDbl(SunData(m + 1, i) * SclX)
+                                            TFDT.R(m) = CDbl(SunData(m + 1, i) * Math.Abs(SclX))
                                         Else
-                                            TFDT.R(m) = CDbl(SunData(m + 1, i) * SclY)
+                                            TFDT.R(m) = CDbl(SunData(m + 1, i) * Math.Abs(SclY))
                                         End If
                                     Else
                                         ' Start and end angles are in degrees and are not scaled.
@@ -244,8 +244,8 @@ Partial Friend Class frmDXF
                                     ' n*(W+G)-G, so 3 characters with W=2 and G=1 span 8, and the
                                     ' start moves back 4 along the baseline and half the height
                                     ' down.
-                                    WW1(0).R(0) = SunData(1, i) - ((Len(TextSet) * (MWidth + MGap) - MGap) / 2.0!) * Math.Cos(ang2) + (MHeight / 2.0!) * Math.Sin(ang2)
-                                    WW1(0).R(1) = SunData(2, i) - (MHeight / 2.0!) * Math.Cos(ang2) + ((Len(TextSet) * (MWidth + MGap) - MGap) / 2.0!) * Math.Sin(ang2)
+                                    WW1(0).R(0) = SunData(1, i) * SclX - ((Len(TextSet) * (MWidth + MGap) - MGap) / 2.0!) * Math.Cos(SunData(3, i)) + (MHeight / 2.0!) * Math.Sin(SunData(3, i))
+                                    WW1(0).R(1) = SunData(2, i) * SclY - (MHeight / 2.0!) * Math.Cos(SunData(3, i)) + ((Len(TextSet) * (MWidth + MGap) - MGap) / 2.0!) * Math.Sin(SunData(3, i))
                                     xx = WW1(0).R(0)
                                     yy = WW1(0).R(1)
                                     ' With df nonzero the start point is kept in symbol
@@ -272,7 +272,7 @@ Partial Friend Class frmDXF
                                     For lx = 1 To m
                                         WW1(0).c(lx - 1) = Asc(Mid$(TextSet, lx, 1))
                                     Next lx
-                                    WW1(0).c(m - 1) = 0
+                                    WW1(0).c(m) = 0
                                     Call PUTFIELD_TFDT(TFDT, WW1(0))
                                     Call TFDT_set(EP, CNT, 0)
                                 End If
@@ -286,7 +286,7 @@ Partial Friend Class frmDXF
                             ' For a nested symbol, its offset is scaled and rotated here, the
                             ' scales multiply and the angles add. A negative result from the
                             ' nested call ends this call with -1.
-                            If DXF_IST_PUT(SunData(1, i), CSng(ang2 + sx), CSng(ang1 + sy), SunData(4, i) + ang, SunData(5, i) * SclX, SunData(6, i) * SclY, SunData(7, i), SunData(8, i), CSng(SunData(9, i) * SclX), CSng(SunData(10, i) * SclY), EP, CNT) < 0 Then GoTo 1
+                            If DXF_IST_PUT(SunData(1, i), CSng(ang2 + sx), CSng(ang1 + sy), SunData(4, i) + ang, SunData(5, i) * SclX, SunData(6, i) * SclY, SunData(7, i), SunData(8, i), CSng(SunData(9, i)), CSng(SunData(10, i)), EP, CNT) < 0 Then GoTo 1
                         Case 6
                             If InChk0.Checked Then
                                 If SunData(4, i) = 0 Then
