@@ -75,6 +75,7 @@ Partial Friend Class frmDXF
 						' closing semicolon.
 						l_lP = l_lP + 1
 						l_lP = InStr(l_lP, str, ";") + 1
+						If l_lP = 1 Then l_lP = Len(str) + 1
 					End If
 				End If
 			Else
@@ -142,6 +143,7 @@ ERR_検査:
 					ElseIf Mid(str, l_lP, 1) = "C" Or Mid(str, l_lP, 1) = "f" Or Mid(str, l_lP, 1) = "H" Or Mid(str, l_lP, 1) = "S" Or Mid(str, l_lP, 1) = "T" Or Mid(str, l_lP, 1) = "Q" Or Mid(str, l_lP, 1) = "W" Or Mid(str, l_lP, 1) = "A" Then 
 						l_lP = l_lP + 1
 						l_lP = InStr(l_lP, str, ";") + 1
+						If l_lP = 1 Then l_lP = Len(str) + 1
 					End If
 				End If
 			Else
@@ -539,7 +541,7 @@ ERR_SET:
 							wy = a2e / DLN
 						End If
 					Else
-						If a1s > a1e Then
+						If a1s < a1e Then
 							wx = a1s / DLN
 							wy = a2s / DLN
 						Else
