@@ -118,6 +118,9 @@ Friend Class frmDifBMP
             If (cPUB.myMX2 - cPUB.myMX1) > (cPUB.myMY2 - cPUB.myMY1) Then
                 f_width = FixPicSize
                 f_height = FixPicSize * (cPUB.myMY2 - cPUB.myMY1) / (cPUB.myMX2 - cPUB.myMX1)
+                If f_height = 0 Then
+                    f_height = FixPicSize
+                End If
             Else
                 f_height = FixPicSize
                 f_width = FixPicSize * (cPUB.myMX2 - cPUB.myMX1) / (cPUB.myMY2 - cPUB.myMY1)
