@@ -262,7 +262,7 @@ FileOpenERR:
         Select Case Err.Number
             Case 2              '指定されたファイル名が無効
             Case Else
-
+                MsgBox(Err.Description, MsgBoxStyle.Exclamation, ResourcesGetString(5741))
         End Select
     End Sub
 
@@ -512,6 +512,7 @@ FileOpenERR:
 
             If t = "," Or t = "-" Then
                 If Len(Wk) = 0 Then Exit Function
+                If Val(Wk) > 255 Then Exit Function
                 Num = Val(Wk)
                 If Num < 1 Or Num > 255 Then Exit Function
                 If t = "," Then
