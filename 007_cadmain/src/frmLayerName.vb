@@ -78,7 +78,7 @@ Partial Friend Class frmLayerName
             End If
 
             'READ
-            DataSet.Instance.Atr.Load(.FileName)
+            If Not DataSet.Instance.Atr.Load(.FileName) Then Err.Raise(75)
         End With
 
         ' Redraws page 1 so the boxes show the loaded names; ATbl is not refreshed, so names that
@@ -89,6 +89,7 @@ FServErrH:
         If Err.Number = MsgBoxResult.Cancel Then
             '処理しない
         Else
+            MsgBox(Err.Description, MsgBoxStyle.Exclamation, ResourcesGetString(ResID.String7577))
         End If
         Exit Sub
     End Sub
@@ -167,9 +168,11 @@ FServErrH:
 		
 		j = 1
 		For i = fStrO To tStrO Step k
-			txtLName(i).Text = SelStr(j)
+			If Val(lblNo(i).Text) <> 0 Then
+				txtLName(i).Text = SelStr(j)
             ' The registration number shown in the row, not the box index, picks the Attr entry.
-            DataSet.Instance.Atr.Attr(CInt(Val(lblNo(i).Text))).znm = SelStr(j)
+				DataSet.Instance.Atr.Attr(CInt(Val(lblNo(i).Text))).znm = SelStr(j)
+			End If
 			j = j + 1
 		Next 
 		
