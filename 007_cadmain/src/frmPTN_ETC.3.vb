@@ -186,6 +186,7 @@ ResourcesGetString(8758)
         If KeyAscii = 13 Then
             cmdLineCut.Focus()
             KeyAscii = 0
+            eventArgs.Handled = True
         End If
     End Sub
     Private Sub cmbOLay_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmbOLay.SelectedIndexChanged
