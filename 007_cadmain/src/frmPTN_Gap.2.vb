@@ -284,10 +284,10 @@ Partial Friend Class frmPTN_Gap
 			Me.updAno.Items.Add(tara(i).NO.ToString())
 		Next i
 
-		' Going through -1 makes index 0 a real change, even when 0 was already selected.
+		' Going through -1 makes the new index a real change, even when it was already selected.
 		Me.updAno.SelectedIndex = -1
 
-		Me.updAno.SelectedIndex = 0
+		Me.updAno.SelectedIndex = Me.updAno.Items.Count - 1 - nara
 
 		Me.lblAno.Text = notara
 
