@@ -395,18 +395,18 @@ Skip40:
         Call DispGap(-1)
 
 
-        ' Scrolls so the parameter's layer falls on a panel, then relabels and recolours all nine
-        ' panels from the new scroll value.
-        If curlay > 9 Then
+        ' Scrolls so the parameter's layer falls on a panel, then relabels and recolours the eight
+        ' layer panels from the new scroll value; panel 0 stays all layers.
+        If curlay > 8 Then
             Me.vscPLay.Value = curlay - 7
         Else
             Me.vscPLay.Value = 1
         End If
 
 
-        For i = 0 To 8
-            Me.pnlPLay(i).Text = "Ｐ" & Str(i + Me.vscPLay.Value)
-            If i + Me.vscPLay.Value = curlay Then
+        For i = 1 To 8
+            Me.pnlPLay(i).Text = "Ｐ" & Str(i + Me.vscPLay.Value - 1)
+            If i + Me.vscPLay.Value - 1 = curlay Then
                 Me.pnlPLay(i).BackColor = System.Drawing.ColorTranslator.FromOle(&HFFFF)
             Else
                 Me.pnlPLay(i).BackColor = System.Drawing.ColorTranslator.FromOle(&HC0C0C0)
