@@ -169,6 +169,7 @@ Partial Friend Class frmPTN_Gap
 		' selection handler, this path does not copy the value to the other axis when GSync is
 		' checked.
 		If KeyCode = System.Windows.Forms.Keys.Return Then
+			If Len(Trim(RtGCmb(Index).Text)) = 0 Then Exit Sub
 			If Index = 0 Then
 				AutoPara.AutoGX = CInt(RtGCmb(Index).Text * 100000.0#)
 			Else
