@@ -59,10 +59,10 @@ Partial Friend Class frmPTN_Gap
 
     Private Sub ViaCntTxt_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ViaCntTxt.Leave
         ' Values over 999 restore the text saved on Enter.
-        If CShort(ViaCntTxt.Text) > 999 Then
+        If Trim(ViaCntTxt.Text) = "" OrElse Val(ViaCntTxt.Text) > 999 Then
             ViaCntTxt.Text = sv_txt
         Else
-            AutoPara.ViaLimit = CShort(ViaCntTxt.Text)
+            AutoPara.ViaLimit = CShort(Val(ViaCntTxt.Text))
             AutoUp = 1
         End If
     End Sub
