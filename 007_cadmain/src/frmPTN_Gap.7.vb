@@ -161,7 +161,7 @@ Partial Friend Class frmPTN_Gap
 		
 		PtnDCmb.SelectedIndex = -1
 		
-		ReDim P(1, nST_TBL)
+		ReDim P(1, nST_TBL + 1)
         ' Only pad stacks with SIZ > 0 are listed, sorted by SCD with the same insertion scheme as
         ' the layers.
         For I = 0 To nST_TBL - 1
@@ -172,14 +172,14 @@ Partial Friend Class frmPTN_Gap
                 If P(0, 0) > 1 Then
                     For J = 1 To P(0, 0) - 1
                         If P(0, J) > P(0, P(0, 0)) Then
-                            P(0, nST_TBL) = P(0, P(0, 0))
-                            P(1, nST_TBL) = P(1, P(0, 0))
+                            P(0, nST_TBL + 1) = P(0, P(0, 0))
+                            P(1, nST_TBL + 1) = P(1, P(0, 0))
                             For K = P(0, 0) To J + 1 Step -1
                                 P(0, K) = P(0, K - 1)
                                 P(1, K) = P(1, K - 1)
                             Next 
-                            P(0, J) = P(0, nST_TBL)
-                            P(1, J) = P(1, nST_TBL)
+                            P(0, J) = P(0, nST_TBL + 1)
+                            P(1, J) = P(1, nST_TBL + 1)
                         End If
                     Next 
                 End If
@@ -244,7 +244,7 @@ Partial Friend Class frmPTN_Gap
                 Exit For
             End If
 		Next 
-        If AutoPara.Level <> 3 Then LevelCmb.SelectedIndex = 2
+        If AutoPara.Level = 0 Or LevelCmb.SelectedIndex = -1 Then LevelCmb.SelectedIndex = 2
 		
 		' 通過穴に使用するグリッド値
 		For I = 0 To ViaGrdCmb.Items.Count - 1
@@ -355,13 +355,13 @@ Partial Friend Class frmPTN_Gap
                     If WD_TBL(0, K).DCD = VB6.GetItemData(PtnDCmb, I) Then Exit For
                 Next 
                 If J >= 0 Then
-                    If System.Math.Abs(WD_TBL(1, K).wdt - 0.35) < SB Then
+                    If System.Math.Abs(WD_TBL(0, K).wdt - 0.35) < SB Then
                         J = I
-                        SB = System.Math.Abs(WD_TBL(1, K).wdt - 0.35)
+                        SB = System.Math.Abs(WD_TBL(0, K).wdt - 0.35)
                     End If
                 Else
                     J = I
-                    SB = System.Math.Abs(WD_TBL(1, K).wdt - 0.35)
+                    SB = System.Math.Abs(WD_TBL(0, K).wdt - 0.35)
                 End If
             Next 
 			PtnDCmb.SelectedIndex = J
