@@ -356,8 +356,8 @@ Friend Class frmPaintBeta
         Call SetCharset(Me)
 
         ' This centres the dialog on MIRACLE_1.
-        Left = (MIRACLE_1.Width - Width) / 2
-        Top = (MIRACLE_1.Height - Height) / 2
+        Left = MIRACLE_1.Left + (MIRACLE_1.Width - Width) / 2
+        Top = MIRACLE_1.Top + (MIRACLE_1.Height - Height) / 2
 
         cmbHatch.Items.Clear()
         cmbHatch.Items.Add(ResourcesGetString(7543))
@@ -553,12 +553,12 @@ Friend Class frmPaintBeta
     End Sub
 
     Private Sub txtHatch_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtHatch.Leave
-        Dim Dat As Short
+        Dim Dat As Double
 
         Dat = Int(Val(txtHatch.Text))
-        ' A zero, negative or unreadable spacing beeps and restores the text saved on Enter.
+        ' A zero, negative, unreadable or over-999 spacing beeps and restores the text saved on Enter.
         ' GetPrm still runs afterwards.
-        If Dat <= 0 Then
+        If Dat <= 0 Or Dat > 999 Then
             Call Beep()
             txtHatch.Text = Prst
         End If
