@@ -782,7 +782,7 @@ xyzzy4:
             ' search on the text before it.
             If Len(bufftxt) <> 1 And (Strings.Right(bufftxt, 1) = "%" Or Strings.Right(bufftxt, 1) = "*") Then
                 sav = txtRef.Text
-                KeyAscii = Asc(Strings.Right(bufftxt, 1))
+                If Strings.Right(bufftxt, 1) = "*" Then KeyAscii = 106 Else KeyAscii = Asc(Strings.Right(bufftxt, 1))
                 bufftxt = Strings.Left(bufftxt, Len(bufftxt) - 1)
                 Call Wild_Set(KeyAscii, bufftxt, sav)
             End If
@@ -922,7 +922,7 @@ xyzzy7:
             Case 13, 32
                 bufftxt = txtRef.Text
                 If Len(bufftxt) <> 1 And (Strings.Right(bufftxt, 1) = "%" Or Strings.Right(bufftxt, 1) = "*") Then
-                    KeyAscii = Asc(Strings.Right(bufftxt, 1))
+                    If Strings.Right(bufftxt, 1) = "*" Then KeyAscii = 106 Else KeyAscii = Asc(Strings.Right(bufftxt, 1))
                     bufftxt = Strings.Left(bufftxt, Len(bufftxt) - 1)
                     txtRef.Text = bufftxt
                     Call Wild_SetR(KeyAscii, bufftxt)
