@@ -332,7 +332,7 @@ KeyPress_Exit:
     Private Function CheckSelItem() As Integer
         Dim I As Integer
         '  チェック（’LIST表示されている場合、’選択されているItemを選択する）
-        If lvwSig.Items.Count < 1 Then Exit Function
+        If lvwSig.Items.Count < 1 Then Return -1
 
         For I = 0 To lvwSig.Items.Count - 1
             If lvwSig.Items.Item(I).Selected Then
