@@ -132,7 +132,7 @@ Friend Class frmSigCol
 		' again from this form instead of reused.
 		If ColWinT = 999999 Then
 			frmPalette.Top = Me.Top + Label1.Top + Me.Height - Me.ClientRectangle.Height - frmPalette.Height - 4
-			frmPalette.Left = ((Me.Left + lvwSel.Left) + (Me.Width - Me.ClientRectangle.Width)) / 2
+			frmPalette.Left = Me.Left + lvwSel.Left + (Me.Width - Me.ClientRectangle.Width) / 2
 			
 			ColWinT = frmPalette.Top
 			ColWinL = frmPalette.Left
@@ -140,7 +140,7 @@ Friend Class frmSigCol
 			' A saved position outside the main window is pulled back to the main window's top
 			' edge.
 			If ColWinT < 0 Or ColWinT > MIRACLE_1.Bottom - 13 Then ColWinT = MIRACLE_1.Top
-			If ColWinL < 0 Or ColWinL > MIRACLE_1.Right - Me.Width / 5 Then MniWinL = MIRACLE_1.Left
+			If ColWinL < 0 Or ColWinL > MIRACLE_1.Right - Me.Width / 5 Then ColWinL = MIRACLE_1.Left
 			frmPalette.Top = ColWinT
 			frmPalette.Left = ColWinL
 		End If
@@ -599,7 +599,7 @@ debug333:
                 ColWinT = frmPalette.Top : ColWinL = frmPalette.Left
             Else
                 If ColWinT < 0 Or ColWinT > MIRACLE_1.Top + MIRACLE_1.Height - 200 Then ColWinT = MIRACLE_1.Top
-                If ColWinL < 0 Or ColWinL > MIRACLE_1.Left + MIRACLE_1.Width - Me.Width / 5 Then MniWinL = MIRACLE_1.Left
+                If ColWinL < 0 Or ColWinL > MIRACLE_1.Left + MIRACLE_1.Width - Me.Width / 5 Then ColWinL = MIRACLE_1.Left
                 frmPalette.Top = ColWinT : frmPalette.Left = ColWinL
             End If
             Me.Left = ((MIRACLE_1.Width - Me.Width) / 2) '位置
@@ -1095,8 +1095,8 @@ debug333:
             End If
             If Opt1(0).Checked Then li.SubItems(4).Text = "○" Else li.SubItems(4).Text = "" '面実
 
-            li.SubItems(7).Text = Txt1(0).Text
-            li.SubItems(8).Text = Txt1(1).Text
+            li.SubItems(7).Text = Trim(Format(x(0), "0.0##"))
+            li.SubItems(8).Text = Trim(Format(y(0), "0.0##"))
             ' The right-top corner is the left-bottom corner plus the size. In the example above
             ' it becomes (2, 1.5).
             li.SubItems(9).Text = Trim(Format(x(0) + x(1), "0.0##"))
@@ -1452,6 +1452,7 @@ debug333:
             ' An existing file with a bad header is treated as empty, so its entries are
             ' overwritten by the appended ones.
             If MntTbl(0).PSYU <> 1 Then
+                MntTbl(0).PSYU = 1
                 MntTbl(0).col = 0
             End If
         End If
