@@ -8,6 +8,7 @@ Public Class frm_3D
     ''' during setup.
     ''' </summary>
     Private IsInitialize As Boolean = True
+    Private IsHDCSet As Boolean = False
 
     Private _tfdt As TFDATA_MODULE.TFDATA()
     Private _bfdt As TFDATA_MODULE.TFDATA()
@@ -111,6 +112,7 @@ Public Class frm_3D
         Call Set_LandColor()
 
         Call SetHDC(Me.Panel1.Handle)
+        IsHDCSet = True
 
         _tfdt = DataSet.ActiveBoardFile.Tfdt.ToArray
         _bfdt = DataSet.ActiveBoardFile.Bfdt.ToArray
@@ -262,7 +264,7 @@ Public Class frm_3D
                 Dim Z, D As Double
                 ' With 4 layers (OneThickness 0.4), L(0) = 1 and L(1) = 4, the drill spans Z = 1.7
                 ' down to D = 0.3.
-                Z = Thickness + (WW1(0).L(0) - 1) * OneThickness + 0.1
+                Z = Thickness - (WW1(0).L(0) - 1) * OneThickness + 0.1
                 D = Thickness - (WW1(0).L(1) - 1) * OneThickness - 0.1
                 For k As Integer = WW1(0).L(0) - 1 To WW1(0).L(1) - 1
                     c_r = 0
@@ -297,7 +299,7 @@ Public Class frm_3D
 
                     ' Pad codes of 10 or below are not drawn.
                     If LNO > 10 Then
-                        AddDC(LNO, dt.R0, dt.R1, angle, 1, ColorTbl(k + 1).R, ColorTbl(k + 1).G, ColorTbl(k + 1).B, t, t, 3)
+                        AddDC(LNO, dt.R0, dt.R1, angle, 1, ColorTbl(k + 1).R / 255, ColorTbl(k + 1).G / 255, ColorTbl(k + 1).B / 255, t, t, 3)
                     End If
                 Next
 
@@ -447,16 +449,16 @@ Public Class frm_3D
                         c_Width = 3
                         XX = Thickness - 0.1
                         YY = Thickness - 0.1
-                        color_R = ColorTbl(1).R
-                        color_G = ColorTbl(1).G
-                        color_B = ColorTbl(1).B
+                        color_R = ColorTbl(1).R / 255
+                        color_G = ColorTbl(1).G / 255
+                        color_B = ColorTbl(1).B / 255
                     Case LNO2
                         c_Width = 3
                         XX = 0.1
                         YY = 0.1
-                        color_R = ColorTbl(LayNo + 1).R
-                        color_G = ColorTbl(LayNo + 1).G
-                        color_B = ColorTbl(LayNo + 1).B
+                        color_R = ColorTbl(LayNo + 1).R / 255
+                        color_G = ColorTbl(LayNo + 1).G / 255
+                        color_B = ColorTbl(LayNo + 1).B / 255
                     Case S_Wire
                         c_Width = 5
                         XX = Thickness + 0.1
@@ -830,9 +832,9 @@ Public Class frm_3D
             If tp.Count <> 0 Then
                 ' Each piece must continue from where the last one ended. If the arc's first point
                 ' is within 0.001 of lst's last end it is appended as is; otherwise its segments
-                ' are reversed in order and direction. This relies on lst already holding a
-                ' segment, since Last throws on an empty list.
-                If Math.Abs(lst.Last.EndX - tp.First.StartX) < 0.001 And Math.Abs(lst.Last.EndY - tp.First.StartY) < 0.001 Then
+                ' are reversed in order and direction. When lst is still empty the arc is
+                ' appended as is.
+                If lst.Count = 0 OrElse (Math.Abs(lst.Last.EndX - tp.First.StartX) < 0.001 And Math.Abs(lst.Last.EndY - tp.First.StartY) < 0.001) Then
                     lst.AddRange(tp)
                 Else
                     Dim lstRevers As New List(Of line)
@@ -979,14 +981,17 @@ Public Class frm_3D
                         Case 4, 5
                         Case Else
                     End Select
-                    ' Here only RID 2 starts a chain and only RID 4 ends one.
-                    If dt.RID = 2 Then
+                    ' RID 1 or 2 starts a chain and RID 1 or 4 ends it. Only straight records add a
+                    ' segment.
+                    If dt.RID = 1 Or dt.RID = 2 Then
                         lstL.Clear()
                         lstL2.Clear()
                     End If
-                    lstL.Add(bvl)
-                    lstL2.Add(bvl2)
-                    If dt.RID = 4 Then
+                    If dt.typ = 1 Then
+                        lstL.Add(bvl)
+                        lstL2.Add(bvl2)
+                    End If
+                    If (dt.RID = 1 Or dt.RID = 4) AndAlso lstL.Count > 0 Then
                         Call AddLines(lstL.ToArray, "", lstL.Count, 0.5, 1, 0, 0, 7)
                     End If
                 End If
@@ -997,7 +1002,7 @@ Public Class frm_3D
 
     Private Sub GLPanel_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Panel1.Disposed
         If Me.DesignMode Then Exit Sub
-        If IsInitialize Then Exit Sub
+        If IsInitialize AndAlso Not IsHDCSet Then Exit Sub
 
         Call ReleaseHDC()
     End Sub
