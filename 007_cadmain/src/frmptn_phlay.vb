@@ -635,7 +635,7 @@ Form_Load_Err:
 
         ' lblNo under the stack appears only when F is False.
         If F = True Then Exit Sub
-        lblNo.Top = ntop + (kheight * PL_TBL(0).PNo) - 1 - 2
+        lblNo.Top = ntop + (kheight * (PL_TBL(0).PNo - 1)) - 2
         lblNo.Left = kleft - lblNo.Width - 4
 
         lblNo.Visible = True
