@@ -225,7 +225,7 @@ ERR_DRC_DISP:
         Resume Next
     End Sub
 
-    Private Sub GetVal(ByVal ch As String)
+    Private Sub GetVal(ByRef ch As String)
 
         Dim lp As Long
         On Error Resume Next
@@ -234,7 +234,7 @@ ERR_DRC_DISP:
             ch = Left(ch, lp - 1)
         End If
     End Sub
-    Private Sub GetComma(ByVal ch As String, ByVal co As String)
+    Private Sub GetComma(ByRef ch As String, ByRef co As String)
         Dim lp As Long
         On Error Resume Next
         lp = InStr(ch, ",")
@@ -271,7 +271,7 @@ ERR_DRC_DISP:
         ' ArImply2 holds only the valid rectangles packed from index 0, so COM_CheckImply gets NAI
         ' entries with no gaps.
         ReDim ArImply(nArDRC)
-        ReDim ArImply2(nArDRC)
+        ReDim_UTILITY.DoReDim(ArImply2, nArDRC, False)
 
         NAI = 0
         For i = 0 To nArDRC - 1
