@@ -83,6 +83,7 @@ Partial Module mdlPTN_Input
 		
 		Dim InputFile_Renamed As String = FileUtility.ChangeExtention(fn, "PTN")
 		
+110:
 		Dim objReader As New StreamReader(InputFile_Renamed, FileUtility.Encode)
 		i = 0
 		Dim pltbl2 As P_TBL_MODULE.P_TBL = FilePackage.BoadFileModule.PL_TBL(0)
@@ -157,8 +158,10 @@ Partial Module mdlPTN_Input
                             Select Case k
                                 Case Is <= FilePackage.BoadFileModule.DC_TBL(0).cd
                                     For n = 1 To FilePackage.BoadFileModule.PL_TBL(0).PNo - 1 'layer=0
-                                        DCAPT2(n, 0).cd = DCAPT2(n, 0).cd + 1
-                                        DCAPT2(n, DCAPT2(n, 0).cd) = FilePackage.BoadFileModule.DC_TBL(k)
+                                        If DCAPT2(n, 0).cd < UBound(DCAPT2, 2) Then
+                                            DCAPT2(n, 0).cd = DCAPT2(n, 0).cd + 1
+                                            DCAPT2(n, DCAPT2(n, 0).cd) = FilePackage.BoadFileModule.DC_TBL(k)
+                                        End If
                                     Next 
                             End Select
                         ElseIf Left(ln, 5) = "dcode" Then
@@ -187,8 +190,10 @@ Partial Module mdlPTN_Input
                             'k=絞りこんだNoの位置
                             Select Case k
                                 Case Is <= FilePackage.BoadFileModule.DC_TBL(0).cd
-                                    DCAPT2(lp, 0).cd = DCAPT2(lp, 0).cd + 1
-                                    DCAPT2(lp, DCAPT2(lp, 0).cd) = FilePackage.BoadFileModule.DC_TBL(k)
+                                    If DCAPT2(lp, 0).cd < UBound(DCAPT2, 2) Then
+                                        DCAPT2(lp, 0).cd = DCAPT2(lp, 0).cd + 1
+                                        DCAPT2(lp, DCAPT2(lp, 0).cd) = FilePackage.BoadFileModule.DC_TBL(k)
+                                    End If
                             End Select
                         Else
                             GoTo 120
@@ -303,6 +308,7 @@ Partial Module mdlPTN_Input
                             ' The row is written at nVI_TBL and the count is bumped only after
                             ' every check passes, so a rejected via leaves no entry.
                             ReDim Preserve VI_TBL(nVI_TBL)
+                            Call VI_TBL(nVI_TBL).Initialize()
                             VI_TBL(nVI_TBL).rf(0) = p(0)
                             VI_TBL(nVI_TBL).RT(0) = p(1)
                             VI_TBL(nVI_TBL).rf(1) = p(3)
@@ -429,6 +435,7 @@ Partial Module mdlPTN_Input
                             ' unused. The next accepted area overwrites it, because nArDRC only
                             ' advances at the end.
                             ReDim Preserve ArDRC(nArDRC)
+                            Call ArDRC(nArDRC).Initialize()
                             wrd = Right(ln, Len(ln) - 5)
                             Call GetVal(wrd)
                             Call GetComma(wrd, fn)
@@ -526,14 +533,14 @@ Partial Module mdlPTN_Input
         Exit Sub
 ErrorHandle:
         ' Erl gives the most recent line label. When it equals DispNo, the load ends without a
-        ' message. Erl 110 resumes at 130, which closes the reader and still builds the tables
-        ' from what was read. Other errors show a message and continue with the next statement, so
-        ' one failing statement does not abort the load.
+        ' message. Erl 110 marks the opening of the PTN file; when that fails the load ends quietly
+        ' and the reset above still stands. Other errors show a message and continue with the next
+        ' statement, so one failing statement does not abort the load.
         If Erl = DispNo Then
             Exit Sub
         End If
         If Erl = 110 Then
-            Resume 130
+            Exit Sub
         End If
         MsgBox("mdlPTN_Input!GetPtnFile Error (" & ErrorToString() & ")")
         Resume Next
