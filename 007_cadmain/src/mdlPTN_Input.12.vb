@@ -33,6 +33,7 @@ Partial Module mdlPTN_Input
         Dim str As String
         Dim fn As String
         Dim bn As String
+        Dim ro As Common.FileUtility.ReportOut = Nothing
 
         On Error GoTo ERR_
 
@@ -46,7 +47,8 @@ Partial Module mdlPTN_Input
         fn = Common.FileUtility.ChangeExtention(fn, "PTN")
         ' bn is the file name without its folder, shown in the header line.
         bn = Right(fn, Len(fn) - StrRev(fn, "\"))
-        With New Common.FileUtility.ReportOut(fn, False)
+        ro = New Common.FileUtility.ReportOut(fn, False)
+        With ro
 
             '直接書込
             If cn <> "" Then
@@ -104,11 +106,11 @@ Partial Module mdlPTN_Input
                     ' Only the first via with cd 0 and the first with cd -1 get the note, padded
                     ' to column 32.
                     If VI_TBL(i).cd = 0 And f = 0 Then
-                        str2 = str2 & Space(32 - Len(str2)) & ControlChars.Tab & UpgradeUtility.ResourcesGetString(769)
+                        str2 = str2 & Space(Math.Max(0, 32 - Len(str2))) & ControlChars.Tab & UpgradeUtility.ResourcesGetString(769)
                         f = 1
                     End If
                     If VI_TBL(i).cd = -1 And fo1 = 0 Then
-                        str2 = str2 & Space(32 - Len(str2)) & ControlChars.Tab & UpgradeUtility.ResourcesGetString(766)
+                        str2 = str2 & Space(Math.Max(0, 32 - Len(str2))) & ControlChars.Tab & UpgradeUtility.ResourcesGetString(766)
                         fo1 = 1
                     End If
                     .WriteLine(str2)
@@ -145,6 +147,7 @@ Partial Module mdlPTN_Input
 
         Exit Sub
 ERR_:
+        If ro IsNot Nothing Then ro.Close()
 
     End Sub
 #End Region
@@ -172,6 +175,7 @@ ERR_:
                                 WD_TBL(0, l + 1) = WD_TBL(0, l)
                             Next l
                             WD_TBL(0, k) = WD_TBL(i, j)
+                            WD_TBL(0, 0).DCD = WD_TBL(0, 0).DCD + 1
                             Exit For
                         End If
                     ElseIf WD_TBL(i, j).wdt < WD_TBL(0, k).wdt Then
@@ -179,6 +183,7 @@ ERR_:
                             WD_TBL(0, l + 1) = WD_TBL(0, l)
                         Next l
                         WD_TBL(0, k) = WD_TBL(i, j)
+                        WD_TBL(0, 0).DCD = WD_TBL(0, 0).DCD + 1
                         Exit For
                     End If
                 Next k
@@ -565,9 +570,7 @@ ERR_:
                         Case 0 'キーワード[IOSTR.VAL]
                             If Left(bf1, 8) = "negamen=" Then    '負表示か否か
                                 flg = Right(bf1, Len(bf1) - 8)
-                                ' The extra parentheses pass flg as an expression, so GetVal
-                                ' cannot write back into flg.
-                                GetVal((flg))
+                                GetVal(flg)
                                 vl = Val(flg)
                                 ' The state is only changed when it differs, and the menu check is
                                 ' kept in step with it.
@@ -578,7 +581,7 @@ ERR_:
                                 End If
                             ElseIf Left(bf1, 14) = "referencesize=" Then    '表示比（１～５）
                                 flg = Right(bf1, Len(bf1) - 14)
-                                GetVal((flg))
+                                GetVal(flg)
                                 vl = Val(flg)
                                 ' RefSZNo drives both REF_SIZE and the slider position.
                                 RefSZNo = CShort(vl)
