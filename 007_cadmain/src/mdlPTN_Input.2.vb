@@ -206,6 +206,7 @@ Module mdlPTN_Input
 	Private Sub DispMRubber()
 		Dim clr, i As Integer
 		Dim WD As Integer
+		Dim x1, y1, x2, y2 As Double
 
 		If f_refresh Then
 			f_refresh = False
@@ -216,8 +217,10 @@ Module mdlPTN_Input
 		WD = 1
 		work_dw.P1Graphics.DrawWidth = WD
 		work_dw.P1Graphics.DrawMode = CType(7, Common.Vb6Enum_MODULE.Vb6DrawMode)
+		DPtoLP(psecond.X, psecond.Y, x1, y1)
 		For i = 0 To cmulti - 1
-			work_dw.P1Graphics.Line(CType(psecond.X, Single), CType(psecond.Y, Single), CType(pmulti(i).X, Single), CType(pmulti(i).Y, Single), clr, "")
+			DPtoLP(pmulti(i).X, pmulti(i).Y, x2, y2)
+			work_dw.P1Graphics.Line(CType(x1, Single), CType(y1, Single), CType(x2, Single), CType(y2, Single), clr, "")
 		Next i
 		' pfirst.X = 99999 means there is no single rubber line to draw.
 		If pfirst.X <> 99999 Then
