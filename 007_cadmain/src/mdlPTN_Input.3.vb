@@ -32,7 +32,8 @@ Partial Module mdlPTN_Input
             For pl = 1 To FileLyoutModule.SigTbl(0).col
                 ActiveBoardFile().Signal.SetCNT(pl, 0)
                 sigs = FileLyoutModule.SigTbl(pl)
-                ReDim_UTILITY.DoReDim((sigs.rpt), 0, False)
+                sigs.ReDimRpt(0, False)
+                ActiveBoardFile().Signal.SetAt(pl, sigs)
             Next pl
         Else
             '選択された機能を持つすべてのパターンのすべてのレコードを対象とする
