@@ -85,7 +85,7 @@ Partial Module mdlPTN_Input
         Exit Sub
 
 Exit_UpdatePshData:
-        Resume
+        Resume Next
 
     End Sub
 
@@ -160,7 +160,7 @@ Exit_UpdatePshData:
         Exit Sub
 
 Exit_DuplicatePshData:
-        Resume
+        Resume Next
 
     End Sub
 
