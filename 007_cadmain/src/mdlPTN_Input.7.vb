@@ -594,8 +594,8 @@ BypassError: '2007/06/19 スタックオーバーフロー
 
         '内部テーブルのクリア
         rcx = DataSetLibrary.DataSet.Instance().CppFacade.CppPickInitialize()
-        ' Only codes below -1 show a message; the code is returned to the caller either way.
-        If (rcx < -1) Then
+        ' Only negative codes show a message; the code is returned to the caller either way.
+        If (rcx < 0) Then
             Select Case rcx
 
                 Case -1
