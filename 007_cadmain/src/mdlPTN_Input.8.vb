@@ -205,9 +205,9 @@ Partial Module mdlPTN_Input
                     ' record's INO(0) and INO(1).
                     If d(0) = "0" Then Continue For
                     If fld.INO(0) = CDbl(d(1)) And fld.INO(1) = CDbl(d(2)) Then
-                        ' Color.FromArgb takes alpha first, so d(4) is alpha and d(5) to d(7) are
-                        ' red, green and blue. d(8) and d(3) are passed as the last two arguments.
-                        work_dw.Disp.AfterDraw.AddHole(Color.FromArgb(d(4), d(5), d(6), d(7)).ToArgb, TFDT.R0, TFDT.R1, d(8), d(3))
+                        ' Color.FromArgb takes alpha first, so d(7) is passed as alpha and d(4) to d(6)
+                        ' as red, green and blue. d(8) and d(3) are passed as the last two arguments.
+                        work_dw.Disp.AfterDraw.AddHole(Color.FromArgb(d(7), d(4), d(5), d(6)).ToArgb, TFDT.R0, TFDT.R1, d(8), d(3))
                     End If
                 Next
             End If
@@ -621,7 +621,7 @@ L0:
         ' Label 100 is the FileLen line, so a failed length read resumes with leng at 0 and leaves
         ' without copying. An error on the FileDelete line (label 200) resumes into the copy, so a
         ' missing target is not an error.
-        If Erl() = DispNo Then
+        If Erl() = 100 Then
             leng = 0
             Resume Next
         ElseIf Erl() = 200 Then
