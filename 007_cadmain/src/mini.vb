@@ -196,7 +196,7 @@ Partial Friend Class mini
 			Try
 				' Throws ObjectDisposedException when the form is already disposed, and that case
 				' returns without drawing.
-				Me.CreateGraphics()
+				Me.CreateGraphics().Dispose()
 			Catch ex As ObjectDisposedException
 				Exit Sub
 			End Try
