@@ -987,8 +987,11 @@ P1_LOAD_ERR:
 
         ' A new background bitmap matches the new size, and P1CG draws into it. The flag forces a
         ' full redraw on the next refresh.
+        Dim oldImage As System.Drawing.Image = P1.BackgroundImage
+        If P1CG IsNot Nothing Then P1CG.Dispose()
         P1.BackgroundImage = New Bitmap(Me.Size.Width, Me.Size.Height)
         P1CG = System.Drawing.Graphics.FromImage(P1.BackgroundImage)
+        If oldImage IsNot Nothing Then oldImage.Dispose()
 
 
         RP_SourceReDraw = True
@@ -997,8 +1000,11 @@ P1_LOAD_ERR:
     Public Sub P1Refresh()
 
         ' Same as the resize handler, but the scroll buttons are not moved.
+        Dim oldImage As System.Drawing.Image = P1.BackgroundImage
+        If P1CG IsNot Nothing Then P1CG.Dispose()
         P1.BackgroundImage = New Bitmap(Me.Size.Width, Me.Size.Height)
         P1CG = System.Drawing.Graphics.FromImage(P1.BackgroundImage)
+        If oldImage IsNot Nothing Then oldImage.Dispose()
 
         RP_SourceReDraw = True
 
