@@ -394,6 +394,29 @@ Public Class CadInputTests
         Assert.EndsWith(" I", outline(0))
     End Sub
 
+    ''' <summary>In the ODB++ output dialog the first of the board's two layers is deleted and a layer
+    ''' is added with source 1: the remaining layer keeps its own source list (2).</summary>
+    <Fact>
+    Public Sub OdbOutputLayerAddedAfterADeleteLeavesTheOtherLayersSources()
+        CadMainTests.OpenBoard()
+        Dim sources As String() = Nothing
+        OnForm("ODBOut") = Sub(f)
+                               Dim o = CType(f, ODBOut)
+                               CadMainTests.Raise(o.Layer_Name_0, "OnClick", EventArgs.Empty)
+                               o.DelBtn.PerformClick()
+                               CadMainTests.Raise(o.AddBtn, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+                               o.LayerName.Text = "added"
+                               o.LayerAttrCmb.SelectedIndex = 0
+                               o.AddSouBtn.PerformClick()
+                               o.SouNameCmb.SelectedIndex = 0
+                               o.LayerOK.PerformClick()
+                               sources = {o.Layer_No_0.Text, o.Layer_No_1.Text}
+                               o.Close()
+                           End Sub
+        Main.OutputMenu_Click(New ToolStripMenuItem("ODB++"), EventArgs.Empty)
+        Assert.Equal({"2", "1"}, sources)
+    End Sub
+
     ''' <summary>
     ''' The parts-list input (Aux menu, a5(28)) on a board with parts reads a list chosen in the NET
     ''' folder under its own mixed-case name: the format is detected and the list parsed, which the error
