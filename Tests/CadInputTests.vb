@@ -417,6 +417,26 @@ Public Class CadInputTests
         Assert.Equal({"2", "1"}, sources)
     End Sub
 
+    ''' <summary>The spec coordinate of the ODB++ output dialog typed key by key: each partial text
+    ''' ("1", "12 ,", "12 , -" ...) stays in the box as typed.</summary>
+    <Fact>
+    Public Sub OdbOutputSpecCoordinateTypedKeyByKeyStaysAsTyped()
+        CadMainTests.OpenBoard()
+        Dim typed = {"1", "12", "12 ,", "12 , -", "12 , -3"}
+        Dim shown As New List(Of String)
+        OnForm("ODBOut") = Sub(f)
+                               Dim o = CType(f, ODBOut)
+                               o.SpCoord.Focus()
+                               For Each t In typed
+                                   o.SpCoord.Text = t
+                                   shown.Add(o.SpCoord.Text)
+                               Next
+                               o.Close()
+                           End Sub
+        Main.OutputMenu_Click(New ToolStripMenuItem("ODB++"), EventArgs.Empty)
+        Assert.Equal(typed, shown)
+    End Sub
+
     ''' <summary>
     ''' The parts-list input (Aux menu, a5(28)) on a board with parts reads a list chosen in the NET
     ''' folder under its own mixed-case name: the format is detected and the list parsed, which the error
