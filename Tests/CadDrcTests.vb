@@ -197,6 +197,28 @@ Public Class CadDrcTests
     End Sub
 
     <Fact>
+    Public Sub GapWindowReloadedForAnotherRuleMarksItsLayer()
+        Dim tm = Answering()
+        OpenBoard()
+        Forms.MIRACLE_1.a5_Click(Forms.MIRACLE_1.a5(11), EventArgs.Empty)
+        Dim f = Forms.formDRC
+        Dim rows As Control = f.TabControl1.TabPages(0).Controls.OfType(Of GenericDRCTabpage).First().Controls(0)
+        ' the window opened for the second rule, then reloaded for the first
+        CadMainTests.Raise(rows.Controls(2).Controls(6), "OnClick", EventArgs.Empty)
+        CadMainTests.Raise(rows.Controls(1).Controls(6), "OnClick", EventArgs.Empty)
+        Dim g = Forms.frmPTN_Gap
+        Dim ply = FILE_LYOUT.DRCP(0).ply
+        Assert.Equal("Ｐ" & Str(ply), g.pnlPLay(ply).Text)
+        Assert.Equal(ColorTranslator.FromOle(&HFFFF), g.pnlPLay(ply).BackColor)
+        g.Close()
+        Answer = "No"
+        f.Close()
+        WaitFor(Function() Not f.Visible)
+        Answer = "Yes"
+        tm.Stop()
+    End Sub
+
+    <Fact>
     Public Sub BoardComparisonPlacesBothBoards()
         Dim tm = Answering()
         Dim second = CadMainTests.NewBoard()
