@@ -47,18 +47,19 @@ Public Class CadOutputTests
     End Sub
 
     ''' <summary>
-    ''' A drawing named TOP with the first layer, made in the drawing list of the open Print_Proc
-    ''' (New: left button, its question answered OK, then a layer row and Set), and ticked.
+    ''' A drawing named name (TOP unless given) with the first layer, made in the drawing list of
+    ''' the open Print_Proc (New by button, left unless given, its question answered OK, then a
+    ''' layer row and Set), and ticked.
     ''' </summary>
-    Private Shared Sub NewDrawing()
-        CadMainTests.Raise(Proc.CMD_New, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0))
-        Proc.Name_TXT.Text = "TOP"
+    Private Shared Sub NewDrawing(Optional ByVal name As String = "TOP", Optional ByVal button As MouseButtons = MouseButtons.Left)
+        CadMainTests.Raise(Proc.CMD_New, "OnMouseDown", New MouseEventArgs(button, 1, 1, 1, 0))
+        Proc.Name_TXT.Text = name
         Proc.CMD_LayAdd.PerformClick()
         Application.DoEvents()
         Proc.LayerCombo.SelectedIndex = 0
         Proc.CMD_Set.PerformClick()
         Application.DoEvents()
-        Proc.ZumenList.Items(0).Checked = True
+        Proc.ZumenList.Items.Cast(Of ListViewItem).First(Function(i) i.Text = name).Checked = True
     End Sub
 
     ''' <summary>Prints with Print_Proc's print button and waits for the new page file of the PDF printer.</summary>
@@ -94,6 +95,20 @@ Public Class CadOutputTests
         Assert.Equal(0, Proc.PutTarget.SelectedIndex)
         NewDrawing()
         Assert.Equal(1, PrintedPages())
+        Proc.Close()
+    End Sub
+
+    <Fact>
+    Public Sub NewByTheRightButtonGoesBeforeTheSelectedDrawing()
+        CadMainTests.OpenBoard()
+        CadMainTests.Main.PrintMenu_Click(New ToolStripMenuItem("連続印刷"), EventArgs.Empty)
+        Application.DoEvents()
+        NewDrawing()
+        ' with the first drawing selected, the right button inserts the new one in its place
+        Proc.ZumenList.Items(0).Selected = True
+        Application.DoEvents()
+        NewDrawing("BOT", MouseButtons.Right)
+        Assert.Equal({"BOT", "TOP"}, Proc.ZumenList.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
         Proc.Close()
     End Sub
 
