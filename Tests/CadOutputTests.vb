@@ -134,6 +134,23 @@ Public Class CadOutputTests
     End Sub
 
     <Fact>
+    Public Sub FailedDxfOutputGivesTheSuppressedLandsBack()
+        CadMainTests.OpenBoard()
+        CadMainTests.Main.OutputMenu_Click(New ToolStripMenuItem("DXF"), EventArgs.Empty)
+        Application.DoEvents()
+        NewDrawing()
+        Proc.chkLayout.Checked = True
+        Proc.chkSuppress.Checked = True
+        Dim before = Global_Data_MODULE.InnerData
+        ' a file that cannot be made stops the output with its message
+        SaveAs = Path.Combine("/proc", "dxf" & Guid.NewGuid().ToString("N") & ".DXF")
+        Proc.CMD_PRI.PerformClick()
+        Application.DoEvents()
+        Proc.Close()
+        Assert.Equal(before, Global_Data_MODULE.InnerData)
+    End Sub
+
+    <Fact>
     Public Sub HpglOutputWritesThePlotterFile()
         CadMainTests.OpenBoard()
         CadMainTests.Main.PrintMenu_Click(New ToolStripMenuItem("連続印刷"), EventArgs.Empty)
