@@ -292,6 +292,26 @@ Public Class CadSettingsTests
     End Sub
 
     <Fact>
+    Public Sub LayerAttributeOffCopperTakesTheLastPhysicalNumber()
+        Dim tm = CadDrcTests.Answering()
+        Try
+            CadMainTests.OpenBoard()
+            Dim layer = FileLyoutModule.ACT_SOU_NO
+            CadMainTests.Raise(CadMainTests.Main.sou(0), "OnMouseDown", New MouseEventArgs(MouseButtons.Right, 1, 2, 2, 0))
+            Dim f = Forms.ZokuSet
+            ' the active layer made a non-copper layer (attribute 3): it takes the number after the
+            ' copper layers, 3 at least, and the physical table is numbered up to it
+            f.Zok_Lay.SelectedIndex = 2
+            f.Cmd1.PerformClick()
+            CadDrcTests.WaitFor(Function() Not f.Visible)
+            Assert.Equal(3S, BoadFileModule.TF_IX(layer).PNo)
+            Assert.Equal(CByte(3), BoadFileModule.PL_TBL(3).PNo)
+        Finally
+            tm.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub PaletteColoursTheLayerClicked()
         Dim tm = CadDrcTests.Answering()
         Try
