@@ -382,4 +382,27 @@ Public Class CadSettingsTests
             tm.Dispose()
         End Try
     End Sub
+
+    <Fact>
+    Public Sub StackTableSizeEntryAddsARoundApertureOfThatSize()
+        Dim tm = CadDrcTests.Answering()
+        Try
+            CadMainTests.OpenBoard()
+            Ribbon("Rbn_STcodeSetting")
+            Dim f = Forms.STC_TBL
+            f.DIN(8).Text = "3"
+            f.DIN(9).Text = "1.2"
+            f._OK_0.PerformClick()
+            ' size entry: a drill size in field 7 makes a new round aperture from code 10000
+            CadMainTests.Raise(f._N_TYP_1, "OnClick", EventArgs.Empty)
+            f.DIN(7).Text = "0.3"
+            CadMainTests.Raise(f.DIN(7), "OnLeave", EventArgs.Empty)
+            Dim apt = BoadFileModule.DC_TBL(BoadFileModule.DC_TBL_MAX())
+            Assert.Equal(10000S, apt.cd)
+            Assert.Equal(0.3F, apt.R(0))
+            f.Close()
+        Finally
+            tm.Dispose()
+        End Try
+    End Sub
 End Class
