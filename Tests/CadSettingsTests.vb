@@ -405,4 +405,24 @@ Public Class CadSettingsTests
             tm.Dispose()
         End Try
     End Sub
+
+    <Fact>
+    Public Sub StackTableCopiesNothingFromACodeNotInTheTable()
+        Dim tm = CadDrcTests.Answering()
+        Try
+            CadMainTests.OpenBoard()
+            Ribbon("Rbn_STcodeSetting")
+            Dim f = Forms.STC_TBL
+            ' copy code 3, which the empty table lacks, to codes 5 to 6
+            f._PCMD_2.PerformClick()
+            f.DIN(10).Text = "3"
+            f.DIN(11).Text = "5"
+            f.DIN(12).Text = "6"
+            f._OK_1.PerformClick()
+            Assert.Equal(0S, BoadFileModule.ST_TABL(0).SCD)
+            f.Close()
+        Finally
+            tm.Dispose()
+        End Try
+    End Sub
 End Class
