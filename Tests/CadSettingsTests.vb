@@ -425,4 +425,21 @@ Public Class CadSettingsTests
             tm.Dispose()
         End Try
     End Sub
+
+    <Fact>
+    Public Sub StackTableJumpBoxClearsACodeBeyondItsRange()
+        Dim tm = CadDrcTests.Answering()
+        Try
+            CadMainTests.OpenBoard()
+            Ribbon("Rbn_STcodeSetting")
+            Dim f = Forms.STC_TBL
+            ' Enter in the jump box with a number no stack code can take
+            f.DIN(13).Text = "40000"
+            CadMainTests.Raise(f.DIN(13), "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
+            Assert.Equal("", f.DIN(13).Text.Trim())
+            f.Close()
+        Finally
+            tm.Dispose()
+        End Try
+    End Sub
 End Class
