@@ -232,6 +232,28 @@ Public Class CadInfoTests
     End Sub
 
     <Fact>
+    Public Sub UsedPartsReportListsALongPartName()
+        Using Answering()
+            ' a part name of 26 characters, past the report's 20-character column
+            OpenBoardWithParts()
+            Dim bf = DataSet.ActiveBoardFile.Bfix.GetAt(1)
+            bf.B_NM_String = "RESISTOR_NETWORK_0603_4X1K"
+            DataSet.ActiveBoardFile.Bfix.SetAt(1, bf)
+            CadMainTests.Main.a3(7).PerformClick()
+            Dim f = Forms.X_BUHIN_SRC
+            Dim report = PathUtility.PUT_DIR & Str(1119)
+            Dim since = Date.Now
+            f._CMD_1.PerformClick()
+            CadPatternTests.CloseViewer(PathUtility.PUT_DIR, since)
+            Dim text = IO.File.ReadAllText(report)
+            Assert.Contains("RESISTOR_NETWORK_0603_4X1K", text)
+            Assert.Contains("C220", text)
+            Assert.Empty(Messages)
+            f._CMD_2.PerformClick()
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub NetSearchSaysWhenNoPinMatches()
         Using Answering()
             OpenBoardWithParts()
