@@ -21,7 +21,7 @@ Public Class CadDrcTests
     Friend Shared Answer As String = "Yes"
     ''' <summary>
     ''' Answers the message boxes a job shows (OK, or Answer), each handed to noted first, and its
-    ''' file dialog (OpenPath).
+    ''' file dialog, open or save (OpenPath).
     ''' </summary>
     Friend Shared Function Answering(Optional ByVal noted As Action(Of Form) = Nothing) As Timer
         Dim tm As New Timer With {.Interval = 300}
@@ -34,7 +34,7 @@ Public Class CadDrcTests
                                     ElseIf f.GetType().Name = "DialogForm" AndAlso OpenPath <> "" Then
                                         f.Controls.OfType(Of ComboBox).Last(Function(c) c.GetType() Is GetType(ComboBox)).Text = OpenPath
                                         OpenPath = ""
-                                        f.Controls.OfType(Of Button).First(Function(b) b.Text = "Open").PerformClick()
+                                        f.Controls.OfType(Of Button).First(Function(b) b.Text = "Open" OrElse b.Text = "Save").PerformClick()
                                     End If
                                 Next
                             End Sub
@@ -168,6 +168,28 @@ Public Class CadDrcTests
         SetErrorLayers(f.TabControl1.TabPages(0), 9, 2)
         f.cmdExec.PerformClick()
         WaitFor(Function() FILE_LYOUT.DRCP(1).exe(0) <> -1)
+        Assert.Equal(0S, FILE_LYOUT.DRCP(0).exe(0))
+        Assert.Equal(0S, FILE_LYOUT.DRCP(1).exe(0))
+        f.Close()
+        WaitFor(Function() Not f.Visible)
+        tm.Stop()
+    End Sub
+
+    <Fact>
+    Public Sub PaidDesignRuleCheckKeepsItsResultsWhenTheRulesAreSaved()
+        Dim tm = Answering()
+        OpenBoard()
+        Forms.MIRACLE_1.a5_Click(Forms.MIRACLE_1.a5(11), EventArgs.Empty)
+        Dim f = Forms.formDRC
+        SetErrorLayers(f.TabControl1.TabPages(0), 9, 2)
+        f.cmdExec.PerformClick()
+        WaitFor(Function() FILE_LYOUT.DRCP(1).exe(0) <> -1)
+        ' the rules saved to a file of their own, written with the results cleared
+        Dim saved = IO.Path.Combine(IO.Path.GetTempPath(), "rules_" & Guid.NewGuid().ToString("N") & ".DRC")
+        OpenPath = saved
+        f.cmdPut.PerformClick()
+        Assert.True(IO.File.Exists(saved))
+        ' while the results of the run stay
         Assert.Equal(0S, FILE_LYOUT.DRCP(0).exe(0))
         Assert.Equal(0S, FILE_LYOUT.DRCP(1).exe(0))
         f.Close()
