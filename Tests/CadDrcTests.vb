@@ -111,6 +111,28 @@ Public Class CadDrcTests
         tm.Stop()
     End Sub
 
+    ''' <summary>Writing the rules to a file keeps the results of the run and the special checks' ticks.</summary>
+    <Fact>
+    Public Sub WritingTheRulesKeepsTheResults()
+        Dim tm = Answering()
+        OpenBoard()
+        Ribbon("Rbn_DesignRuleCheck")
+        Dim f = Forms.formDRC2
+        SetErrorLayers(f.Pnl_CheckList, 4, 2)
+        f.cmdExec.PerformClick()
+        WaitFor(Function() FILE_LYOUT.DRCP(1).exe(0) <> -1)
+        Dim ticks = FILE_LYOUT.DRC3.Select(Function(d) d.flg(0)).ToArray()
+        Dim rules = IO.Path.Combine(IO.Path.GetTempPath(), "rules" & Guid.NewGuid().ToString("N") & ".DRC")
+        OpenPath = rules
+        f.cmdPut.PerformClick()
+        Assert.True(IO.File.Exists(rules))
+        Assert.Equal(0S, FILE_LYOUT.DRCP(1).exe(0))
+        Assert.Equal(ticks, FILE_LYOUT.DRC3.Select(Function(d) d.flg(0)).ToArray())
+        f.Close()
+        WaitFor(Function() Not f.Visible)
+        tm.Stop()
+    End Sub
+
     <Fact>
     Public Sub SpecialCheckLimitIsStoredForItsOwnRow()
         Dim tm = Answering()
