@@ -358,6 +358,19 @@ Public Class CadInfoTests
     End Sub
 
     <Fact>
+    Public Sub SignalDownKeyOnAnEmptyListMovesNothing()
+        Using Answering()
+            OpenBoardWithParts()
+            CadMainTests.Main.a3(5).PerformClick()
+            Dim f = Forms.frmSig
+            Assert.Equal(0, f.lvwSig.Items.Count)
+            Key(f.txtSig, Keys.Down)
+            Assert.True(f.Visible)
+            f.cmdClose.PerformClick()
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub VersionShowsTheProgramsVersion()
         Using Answering()
             CadMainTests.OpenBoard()
