@@ -244,6 +244,29 @@ Public Class CadSettingsTests
         End Try
     End Sub
 
+    ''' <summary>A names file cut short is not loaded, and the user is told so.</summary>
+    <Fact>
+    Public Sub LayerNamesFromAShortFileAreRefusedWithAMessage()
+        Dim told As New List(Of Form)
+        Dim tm = CadDrcTests.Answering(Sub(m) told.Add(m))
+        Dim atr = IO.Path.Combine(IO.Path.GetTempPath(), "short" & Guid.NewGuid().ToString("N") & ".atr")
+        Try
+            IO.File.WriteAllBytes(atr, New Byte(99) {})
+            CadMainTests.OpenBoard()
+            CadMainTests.Main.a1(90).PerformClick()
+            Dim f = Forms.frmLayerName
+            Dim name = f.txtLName(1).Text
+            CadDrcTests.OpenPath = atr
+            f.cmdGet.PerformClick()
+            Assert.NotEmpty(told)
+            Assert.Equal(name, f.txtLName(1).Text)
+            f.Close()
+            CadDrcTests.WaitFor(Function() Not f.Visible)
+        Finally
+            tm.Dispose()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub MeasureWindowShowsTheDistanceOfTwoClicks()
         Dim tm = CadDrcTests.Answering()
