@@ -195,6 +195,24 @@ Public Class CadInfoTests
         End Using
     End Sub
 
+    ''' <summary>A part name ending in * matches any tail, letters too: C* and Enter find the part CN1.</summary>
+    <Fact>
+    Public Sub PartNameSearchWithAsteriskTakesAnyTail()
+        Using Answering()
+            OpenBoardWithParts()
+            Dim bf = DataSet.ActiveBoardFile.Bfix.GetAt(2)
+            bf.B_NM_String = "CN1"
+            DataSet.ActiveBoardFile.Bfix.SetAt(2, bf)
+            CadMainTests.Main.a3(21).PerformClick()
+            Dim f = Forms.frmRef
+            f.txtRef.Text = "C*"
+            Key(f.txtRef, Keys.Enter)
+            Assert.Equal(60, FileLyoutModule.ViewPoint.X, 3)
+            Assert.Equal(40, FileLyoutModule.ViewPoint.Y, 3)
+            f.cmdClose.PerformClick()
+        End Using
+    End Sub
+
     <Fact>
     Public Sub UsedPartsListShowsSavesAndPrintsTheParts()
         Using Answering()
