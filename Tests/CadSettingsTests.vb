@@ -267,6 +267,34 @@ Public Class CadSettingsTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The pattern file beside the board: none there is no error, and its via and area rows are
+    ''' read field by field.
+    ''' </summary>
+    <Fact>
+    Public Sub PatternFileIsReadWithItsViasAndAreas()
+        Dim shown = 0
+        Dim tm = CadDrcTests.Answering(Sub(f) shown += 1)
+        Try
+            CadMainTests.OpenBoard()
+            mdlPTN_Input.GetPtnFile()
+            Assert.Equal(0, shown)
+            IO.File.WriteAllLines(IO.Path.ChangeExtension(FileLyoutModule.B_FILE_NAME, "PTN"),
+                                  {"[PatternVia]", "Via = 1,2,0,1,2,3,3", "[PatternAreaDRC]", "Area = 1,10,20,30,40,1,2,3,0,1,0"})
+            mdlPTN_Input.GetPtnFile()
+            Assert.Equal(0, shown)
+            Assert.Equal(1S, mdlPTN_Input.nVI_TBL)
+            Assert.Equal({1S, 1S, 3S}, mdlPTN_Input.VI_TBL(0).rf)
+            Assert.Equal({2S, 2S, 3S}, mdlPTN_Input.VI_TBL(0).RT)
+            Assert.Equal(1S, mdlPTN_Input.nArDRC)
+            Dim area = mdlPTN_Input.ArDRC(0)
+            Assert.Equal({10.0, 20.0, 30.0, 40.0}, {area.pt(0).X, area.pt(0).Y, area.pt(1).X, area.pt(1).Y})
+            Assert.Equal({1S, 2S, 3S, 1S}, {area.PNo, area.CL, area.wdt, area.fg})
+        Finally
+            tm.Dispose()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub MeasureWindowShowsTheDistanceOfTwoClicks()
         Dim tm = CadDrcTests.Answering()
