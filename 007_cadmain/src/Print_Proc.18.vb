@@ -272,7 +272,7 @@ Partial Class Print_Proc
                     End If
 
                     If MarkTmp = True Then
-                        LW = LW & "   " & Trim(HoleSetTbl(bp).Comnt)
+                        LW = LW & "   " & Trim(HoleSetTbl(i1).Comnt)
                     End If
 
                     Printer.CurrentX = mx
@@ -434,7 +434,7 @@ Partial Class Print_Proc
                     'コメント出力
                     ''----- 2002/12/25 -----
                     If MarkTmp = True Then
-                        LW = Trim(HoleSetTbl(bp).Comnt)
+                        LW = Trim(HoleSetTbl(i1).Comnt)
                         If Len(LW) > 0 Then
                             If Declare_Nclstd.hp_text(LW, (TmpLeng + MTHR * 7.5 + 3 / 10), Y) < 0 Then
                                 MsgBox(UpgradeUtility.ResourcesGetString(DestID.msg_m70), MsgBoxStyle.OkOnly, UpgradeUtility.ResourcesGetString(DestID.msg_m66))
