@@ -199,7 +199,7 @@ SKIP:
     Private Function CLD_CHECK_LPT(ByVal lpt As Integer) As Boolean
         Dim i As Integer
 
-        For i = TF_IX(274).SP To TF_IX(274).EP
+        For i = TF_IX(274).SP To TF_IX(274).EP - 1
             TFDT = TF_DT(i)
             If (TFDT.IID = 9) Then
                 i = CInt(TFDT.R0) - 1
@@ -221,7 +221,7 @@ SKIP:
     Private Sub CLD_CHANGE_LPT(ByVal _old As Integer, ByVal _new As Integer)
         Dim i As Integer
 
-        For i = TF_IX(274).SP To TF_IX(274).EP
+        For i = TF_IX(274).SP To TF_IX(274).EP - 1
             TFDT = TF_DT(i)
             If (TFDT.IID = 9) Then
                 i = CInt(TFDT.R0) - 1
@@ -242,7 +242,7 @@ SKIP:
     Private Sub CLD_DELETE_LPT(ByVal lpt As Integer)
         Dim i As Integer
 
-        For i = TF_IX(274).SP To TF_IX(274).EP
+        For i = TF_IX(274).SP To TF_IX(274).EP - 1
             TFDT = TF_DT(i)
             If (TFDT.IID = 9) Then
                 i = CInt(TFDT.R0) - 1
