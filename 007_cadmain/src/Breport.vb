@@ -1272,8 +1272,8 @@ A:
 		Call SetCharset(Me)
 		
 		' Places the dialog at the bottom of MIRACLE_1, centred horizontally.
-		Me.Top = MIRACLE_1.Height - Me.Height
-		Me.Left = (MIRACLE_1.Width - Me.Width) / 2
+		Me.Top = MIRACLE_1.Top + MIRACLE_1.Height - Me.Height
+		Me.Left = MIRACLE_1.Left + (MIRACLE_1.Width - Me.Width) / 2
 		
 		' Swaps the last three characters of the board file name for PID; without that file PCB_ID
 		' keeps its current values.

@@ -116,7 +116,7 @@ Partial Public Class Mount_In
         Next
 
         Top = MIRACLE_1.Top
-        Left = (MIRACLE_1.Width - Width) / 2
+        Left = MIRACLE_1.Left + (MIRACLE_1.Width - Width) / 2
 
         F4.Left = 0
         F4.Top = 0
@@ -131,7 +131,7 @@ Partial Public Class Mount_In
         F2.Visible = False
         Width = F1.Width + 14
         Height = F0.Height + F1.Height + 40
-        Left = (MIRACLE_1.Width - Width) / 2
+        Left = MIRACLE_1.Left + (MIRACLE_1.Width - Width) / 2
 
         Opt1(0).Checked = True
         Opt4(0).Checked = True

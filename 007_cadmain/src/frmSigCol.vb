@@ -602,8 +602,8 @@ debug333:
                 If ColWinL < 0 Or ColWinL > MIRACLE_1.Left + MIRACLE_1.Width - Me.Width / 5 Then ColWinL = MIRACLE_1.Left
                 frmPalette.Top = ColWinT : frmPalette.Left = ColWinL
             End If
-            Me.Left = ((MIRACLE_1.Width - Me.Width) / 2) '位置
-            Me.Top = ((MIRACLE_1.Height - Me.Height) / 2) '位置
+            Me.Left = MIRACLE_1.Left + ((MIRACLE_1.Width - Me.Width) / 2) '位置
+            Me.Top = MIRACLE_1.Top + ((MIRACLE_1.Height - Me.Height) / 2) '位置
 
             lvwSig.Visible = False : lvwSel.Visible = False
             Label1.Visible = False : Label2.Visible = False
@@ -707,8 +707,8 @@ debug333:
         SigOdr = 0
         SelOdr = 0
 
-        Me.Left = ((MIRACLE_1.Width - Me.Width) / 2)
-        Me.Top = ((MIRACLE_1.Height - Me.Height) / 2)
+        Me.Left = MIRACLE_1.Left + ((MIRACLE_1.Width - Me.Width) / 2)
+        Me.Top = MIRACLE_1.Top + ((MIRACLE_1.Height - Me.Height) / 2)
 
         Call ShowPLT()
     End Sub
