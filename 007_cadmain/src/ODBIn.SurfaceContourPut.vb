@@ -323,7 +323,7 @@ SHR1:
                         WW1(0).L(2) = 0 '直線
                         WW1(0).R(4) = 0
                         PUTFIELD_TFDT(TFDT, WW1(0))
-                        TFDT.RID = CShort(rc)
+                        TFDT.RID = rc
                         TFDT_set(EP, CNT, Lno)
                         Exit For
                     End If
