@@ -136,7 +136,7 @@ Partial Friend Class GBER_PRC
         If sw = 1 Then
             ' For example, 4 becomes 5, while 5 stays 5.
             If (PdKind Mod 2) = 0 Then PdKind += 1  '幅を１種増やす(偶数なら奇数へ)
-            PD_Tbl.Add(1, CSng(PdW), MenFlg)
+            PD_Tbl.Add(1, PdW, MenFlg)
         End If
 
         DataSetLibrary.DataSet.ActiveBoardFile.Tfix.SetEP_CNT(CType(FileLyoutModule.ACT_SOU_NO, Integer), CType(EP, Single), CType(CNT, Short), 0)

@@ -308,7 +308,7 @@ Partial Friend Class GBER_PRC
                                 ' shifted and the rows of a second call are written forward, all
                                 ' as one chain in WK_SOU_NO.
                                 If TFDT.typ = 4 Then
-                                    i1 = RinMake(CSng(X), 1)
+                                    i1 = RinMake(X, 1)
                                     ' A -1 from RinMake ends the whole run through L1.
                                     If i1 = -1 Then GoTo L1
 
