@@ -157,7 +157,7 @@ SORTSTART:
                 TU = TC + Cnt
                 IPINW = pin.Item(TC)
                 If IPINW.Sig > pin.Item(TU).Sig Then
-                    PINW = CType(pin.Item(TC), PINLIST)
+                    PINW = pin.Item(TC)
                     pin.Item(TC) = pin.Item(TU)
                     pin.Item(TU) = PINW
                     TE += 1
@@ -165,7 +165,7 @@ SORTSTART:
                     Refx = Refcnv(pin.Item(TC).Ref)
                     Refy = Refcnv(pin.Item(TU).Ref)
                     If Refx > Refy Then
-                        PINW = CType(pin.Item(TC), PINLIST)
+                        PINW = pin.Item(TC)
                         pin.Item(TC) = pin.Item(TU)
                         pin.Item(TU) = PINW
                         TE += 1
@@ -173,7 +173,7 @@ SORTSTART:
                         Refx = Refcnv(pin.Item(TC).Tan)
                         Refy = Refcnv(pin.Item(TU).Tan)
                         If Refx > Refy Then
-                            PINW = CType(pin.Item(TC), PINLIST)
+                            PINW = pin.Item(TC)
                             pin.Item(TC) = pin.Item(TU)
                             pin.Item(TU) = PINW
                             TE += 1
