@@ -1121,8 +1121,8 @@ obtErr:
                 VersCmb.SelectedIndex = VersNo - 7
                 UnitCmb.SelectedIndex = CInt(Unit)
                 SpCoord.Text = Format(PS(0), "####.0##") & " , " & Format(PS(1), "####.0##")
-                CompPlnCmb.SelectedIndex = CShort(CompPln)
-                CompSPCmb.SelectedIndex = CShort(CompSP)
+                CompPlnCmb.SelectedIndex = CompPln
+                CompSPCmb.SelectedIndex = CompSP
                 If LayerFlg <> 0 Then
                     LayerCB.Checked = True
                 Else
