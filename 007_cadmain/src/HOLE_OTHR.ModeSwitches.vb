@@ -186,9 +186,8 @@ Partial Friend Class HOLE_OTHR
 			h2.Height = 27
 			wx(5) = 1
 		End If
-		Dim w_NAME As String = Me.Text
 		' The window is activated again by its caption.
-		AppActivate(w_NAME)
+		AppActivate(Me.Text)
 		
 	End Sub
 	
