@@ -4,7 +4,7 @@
 Public Module GlobalData
 
     ''' <summary>
-    ''' ツールの動作モード。CLIP.4.vb の _tool_CheckedChanged が選ぶ。
+    ''' ツールの動作モード。CLIP.ToolbarPaletteAndLabels.vb の _tool_CheckedChanged が選ぶ。
     ''' </summary>
     Public Enum MENU_MODE
         None
