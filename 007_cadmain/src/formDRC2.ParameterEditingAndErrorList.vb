@@ -254,7 +254,7 @@ Partial Public Class formDRC2
             ' of range.
             If FILE_LYOUT.DRCP(i).flg <> 0 Then
                 If Common.CaseUtility.Range(FILE_LYOUT.DRCP(i).ply, 0, BoadFileModule.PL_TBL(0).PNo) Then
-                    If FILE_LYOUT.DRCP(i).ERR_Renamed <> 0 And BoadFileModule.TF_IX(CShort(FILE_LYOUT.DRCP(i).ERR_Renamed)).flg <> 0 Then
+                    If FILE_LYOUT.DRCP(i).ERR_Renamed <> 0 And BoadFileModule.TF_IX(FILE_LYOUT.DRCP(i).ERR_Renamed).flg <> 0 Then
                     Else
                         If FILE_LYOUT.DRCP(i).ERR_Renamed = 0 Then
                             ERRNo = 20019
