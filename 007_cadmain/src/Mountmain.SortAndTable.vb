@@ -56,7 +56,7 @@ Partial Friend Class Mountmain
                             End If
                         End If
                     Next
-                Loop Until CBool(cod = 0 And j = 1)
+                Loop Until cod = 0 And j = 1
             Case 1 ' REF(Sig)+座標 順昇順2
                 Lbl1(0).BackColor = System.Drawing.ColorTranslator.FromOle(&HFFFF80) '水色
                 Lbl1(1).BackColor = System.Drawing.ColorTranslator.FromOle(&HFF) '赤
@@ -84,7 +84,7 @@ Partial Friend Class Mountmain
                             End If
                         End If
                     Next
-                Loop Until CBool(cod = 0 And j = 1)
+                Loop Until cod = 0 And j = 1
             Case 2 ' 座標ソート (部品記号(REF＋座標) 逆昇順)
                 Lbl1(0).BackColor = System.Drawing.ColorTranslator.FromOle(&HFFFF80) '水色
                 Lbl1(1).BackColor = System.Drawing.ColorTranslator.FromOle(&HFFFF80) '水色
@@ -119,7 +119,7 @@ Partial Friend Class Mountmain
                             End If
                         End If
                     Next
-                Loop Until CBool(cod = 0 And j = 1)
+                Loop Until cod = 0 And j = 1
             Case 3 'サイクル順  (部品記号(REF＋座標) 逆昇順)
                 Lbl1(0).BackColor = System.Drawing.ColorTranslator.FromOle(&HFFFF80) '水色
                 Lbl1(1).BackColor = System.Drawing.ColorTranslator.FromOle(&HFFFF80) '水色
@@ -154,7 +154,7 @@ Partial Friend Class Mountmain
                             End If
                         End If
                     Next
-                Loop Until CBool(cod = 0 And j = 1)
+                Loop Until cod = 0 And j = 1
         End Select
         Exit Sub
 L0:
@@ -274,7 +274,7 @@ SPL0: '********* ↑
                     kk += 1
                 End If
             Next j
-        Loop Until CBool(kk = 0 And pit = 1)
+        Loop Until kk = 0 And pit = 1
         Exit Sub
 L7:
         If Err.Number = 53 Then
