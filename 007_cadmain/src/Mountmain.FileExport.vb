@@ -29,11 +29,9 @@ Partial Friend Class Mountmain
 	End Sub
 #End Region
     Public Function GetDate() As String
-        Dim Rtn As String
         ' The time is the OLE Automation fraction of a day, so noon gives 0.5. Str adds a leading
         ' space for positive values.
-        Rtn = VB6.Format(Today(), "Long Date") & "    " & Str(TimeOfDay.ToOADate)
-        GetDate = Rtn
+        GetDate = VB6.Format(Today(), "Long Date") & "    " & Str(TimeOfDay.ToOADate)
     End Function
     Private Sub MountDumy1()
         On Error GoTo pend
