@@ -129,7 +129,7 @@ Partial Public Class Print_Proc
 				j = TF_IX(CInt(i)).SP
 				' EP is exclusive: records SP to EP - 1 are scanned.
 				Do While j < TF_IX(CInt(i)).EP
-					TFDT = TF_DT(CInt(j))
+					TFDT = TF_DT(j)
 					If TFDT.flg = 1 Then
 						If TFDT.IID <> 9 Then
 							' Each point adds a 2 x 2 box around itself; for example, a point at
