@@ -540,7 +540,7 @@ L1:
                     MsgBox(ResourcesGetString(4958), 0 + 0, ResourcesGetString(3797))
                     Exit Sub
                 End If
-                WBAI(TNO) = CSng(a)
+                WBAI(TNO) = a
             End If
             If LOFX.Text <> "" Then WOFXY(0, CInt(TNO)) = CSng(Val(LOFX.Text))
             If LOFY.Text <> "" Then WOFXY(1, CInt(TNO)) = CSng(Val(LOFY.Text))
