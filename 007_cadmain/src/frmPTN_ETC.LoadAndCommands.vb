@@ -343,8 +343,8 @@ Partial Friend Class frmPTN_ETC
 			Exit Sub
 		End If
         ' The position is set before the repeat check so both paths write the new coordinates.
-        lnddt.R(0) = CDbl(cx)
-        lnddt.R(1) = CDbl(cy)
+        lnddt.R(0) = cx
+        lnddt.R(1) = cy
 
 		' The same code as the previous call reuses the stack number already in lnddt.DCD, so only
 		' a record with the new position is appended.
