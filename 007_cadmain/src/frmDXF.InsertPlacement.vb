@@ -340,8 +340,8 @@ Partial Friend Class frmDXF
                                     TFDT.POJ = 1
                                     TFDT.SGN = 99
                                     TFDT.DCD = CInt(DnoGai)
-                                    TFDT.R(0) = CDbl(xx)
-                                    TFDT.R(1) = CDbl(yy)
+                                    TFDT.R(0) = xx
+                                    TFDT.R(1) = yy
                                 Else
                                     ' The end vertex completes the record left open by the
                                     ' previous start or middle vertex, without clearing it first.
