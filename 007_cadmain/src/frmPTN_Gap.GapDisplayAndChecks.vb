@@ -564,7 +564,7 @@ NextDeck:
         ' DC_TBL(0).cd holds the entry count; 0 is returned when the code is not found.
         For i = 1 To DC_TBL(0).cd
             If DC_TBL(i).cd = cd Then
-                GetDcdTbID = CShort(i)
+                GetDcdTbID = i
                 Exit For
             End If
         Next i
