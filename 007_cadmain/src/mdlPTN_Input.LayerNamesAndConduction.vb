@@ -502,7 +502,7 @@ L0:
 		For i = 0 To RP_TBL_CNT
 			mdlPTN_Input.ConTb(CInt(mdlPTN_Input.ConCt)).RTbl(i) = RP_TBL(i)
 		Next i
-		mdlPTN_Input.ConTb(CInt(mdlPTN_Input.ConCt)).BCNT = CInt(mdlPTN_Input.BranchCnt)
+		mdlPTN_Input.ConTb(CInt(mdlPTN_Input.ConCt)).BCNT = mdlPTN_Input.BranchCnt
 		'UPGRADE_WARNING: 配列の上限を mdlPTN_Input.BranchCnt 1 引くとしてアップグレードしました。
 		ReDim mdlPTN_Input.ConTb(CInt(mdlPTN_Input.ConCt)).BTbl(mdlPTN_Input.BranchCnt - 1)
 		' BInx gets the same List object as BranchInx, not a copy, so later Add, RemoveAt or Clear
