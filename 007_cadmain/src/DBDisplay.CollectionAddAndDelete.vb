@@ -340,7 +340,7 @@ Partial Public Class DBDisplay
             If itemVcc Is Nothing Then
                 itemVcc = New DispVCC
             End If
-            itemVcc.Add(x, y, cr, CInt(col), N)
+            itemVcc.Add(x, y, cr, col, N)
 
         End Sub
         Public Sub AddGnd(ByVal col As Integer, ByVal x1 As Double, ByVal y1 As Double, ByVal x2 As Double, ByVal y2 As Double, ByVal N As Integer)
@@ -348,7 +348,7 @@ Partial Public Class DBDisplay
             If itemGnd Is Nothing Then
                 itemGnd = New DispGnd
             End If
-            itemGnd.Add(x1, y1, x2, y2, CInt(col), N)
+            itemGnd.Add(x1, y1, x2, y2, col, N)
 
 
         End Sub
@@ -358,7 +358,7 @@ Partial Public Class DBDisplay
             If itemNC Is Nothing Then
                 itemNC = New DispNC
             End If
-            itemNC.Add(x1, y1, x2, y2, CInt(col), N)
+            itemNC.Add(x1, y1, x2, y2, col, N)
         End Sub
         Public Sub AddHole(ByVal col As Integer, ByVal x As Double, ByVal y As Double, ByVal w As Double, ByVal tp As Integer)
             ' col is read as packed ARGB, unlike the OLE colours used by the other Add methods. A
