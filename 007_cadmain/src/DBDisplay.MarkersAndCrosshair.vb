@@ -181,7 +181,7 @@ HERE:
 HERE2:
 		' D_code is restored on the only normal way out, because the label loop changes it through
 		' the aperture lookups.
-		If KK = 272 Then D_code = CShort(D_code_save) : Exit Sub
+		If KK = 272 Then D_code = D_code_save : Exit Sub
 		KK = KK + 1
 		' Entries 256 to 271 are never read: after 255 the scan jumps straight to 272, and 272 is
 		' the last entry handled.
