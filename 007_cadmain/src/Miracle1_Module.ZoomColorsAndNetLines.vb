@@ -246,7 +246,7 @@ Partial Module Miracle1_Module
         End If
 
 
-        DISP_COLOR(dis, CShort(c1), CShort(ahs))
+        DISP_COLOR(dis, CShort(c1), ahs)
     End Sub
     ''' <summary>
     ''' Flattens the rpt rows of every selected signal into SigRPTbl, five fields per row, and
