@@ -106,7 +106,7 @@ Module DD_Data_MODULE
     Public Sub Pct_Load(ByVal fn As String)
         Image_Datas.Clear()
         If FileUtility.GetFileExists(FileUtility.ChangeExtention(fn, "PCT")) Then
-            Dim f As New BinaryFormatter
+            Dim f As New BinaryFormatter With {.Binder = New SideFileBinder(GetType(ImageParam))}
             Dim ioFile As New FileStream(FileUtility.ChangeExtention(fn, "PCT"), FileMode.Open)
             Try
                 'ファイルから読み込み逆シリアル化する
@@ -151,7 +151,7 @@ Module DD_Data_MODULE
             My.Forms.MIRACLE_1.VLP_SubPanel.Height = 58
         End If
         If FileUtility.GetFileExists(FileUtility.ChangeExtention(fn, "LDL")) Then
-            Dim f As New BinaryFormatter
+            Dim f As New BinaryFormatter With {.Binder = New SideFileBinder(GetType(FilePackage.LayerListData))}
             Dim ioFile As New FileStream(FileUtility.ChangeExtention(fn, "LDL"), FileMode.Open)
             Try
                 'ファイルから読み込み逆シリアル化する
@@ -222,7 +222,7 @@ Module DD_Data_MODULE
         LDLDatas.Clear()
         err_flg = False
         If FileUtility.GetFileExists(FileUtility.ChangeExtention(fn, "LLL")) Then
-            Dim f As New BinaryFormatter
+            Dim f As New BinaryFormatter With {.Binder = New SideFileBinder(GetType(FilePackage.LDL_List))}
             Dim ioFile As New FileStream(FileUtility.ChangeExtention(fn, "LLL"), FileMode.Open)
             Try
                 LDLDatas = CType(f.Deserialize(ioFile), List(Of FilePackage.LDL_List))

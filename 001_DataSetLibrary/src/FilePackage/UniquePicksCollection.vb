@@ -53,7 +53,7 @@ Namespace FilePackage
 
         Try
             'BinaryFormatterを作成
-            bf = New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
+            bf = New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter With {.Binder = New Common.SideFileBinder()}
             '逆シリアル化して読み込む
             Me._SigNameList = DirectCast(bf.Deserialize(fs), List(Of String))
             Me._SignalList = DirectCast(bf.Deserialize(fs), Dictionary(Of String, PicksSignal))

@@ -215,7 +215,7 @@ Namespace FilePackage
         If Not GetFileExists(f_name) OrElse GetFileSize(f_name, -1) = 0 Then Return False
         Dim fs As New System.IO.FileStream(f_name, System.IO.FileMode.Open)
         Try
-            Dim formatter As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
+            Dim formatter As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter With {.Binder = New SideFileBinder()}
             _datas = DirectCast(formatter.Deserialize(fs), SigInf())
             Return True
         Catch ex As System.Runtime.Serialization.SerializationException
