@@ -4,15 +4,15 @@ Friend Class GenericCFileAccessBase(Of ItemType As {Structure, IFixedArrayInterf
     Inherits GenericFileAccessBase(Of ItemType)
 
     ''' <summary>
-    ''' Locks the VB file number before opening, and Close unlocks after closing.
+    ''' Locks the VB file number once the file is open, and Close unlocks it before closing.
     ''' </summary>
     Public Overloads Sub Open(ByRef FileName As String, ByRef Value As ItemType)
-        Lock(Number)
         MyBase.Open(FileName, Value)
+        Lock(Number)
     End Sub
     Public Overloads Overrides Sub Close()
-        MyBase.Close()
         Unlock(Number)
+        MyBase.Close()
     End Sub
 End Class
 
