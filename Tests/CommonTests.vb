@@ -168,6 +168,35 @@ Public Class RecordFileTests
         Assert.Equal(164, Runtime.InteropServices.Marshal.SizeOf(GetType(CirclesData)))
         Assert.Equal(108, Runtime.InteropServices.Marshal.OffsetOf(GetType(RectsData), "siz").ToInt32())
     End Sub
+
+    ''' <summary>
+    ''' The locking accessor locks the file number once the file is open and unlocks it before
+    ''' closing; the pin table keeps all eight pin bytes through its flat form.
+    ''' </summary>
+    <Fact>
+    Public Sub LockingAccessorOpensAndClosesAndPinTableKeepsEightPinBytes()
+        Dim path = TempFile("PDT")
+        Dim recs(0) As TFIndex
+        recs(0).Initialize() : recs(0).LNO = 7
+        FileUtility.BinaryPut(path, recs)
+        Try
+            Dim acc As Object = Activator.CreateInstance(GetType(FileAccessor).Assembly.GetType("Common.GenericCFileAccessBase`1").MakeGenericType(GetType(TFIndex)))
+            Dim rec As New TFIndex
+            acc.Open(path, rec)
+            acc.GetData(rec, 1)
+            acc.Close()
+            Assert.Equal(CShort(7), rec.LNO)
+        Finally
+            IO.File.Delete(path)
+        End Try
+        Dim pt, back As Npttbl_MODULE.Npttbl
+        pt.Initialize() : back.Initialize()
+        pt.pin = Text.Encoding.ASCII.GetBytes("ABCDEFGH")
+        Dim flat As Object = Activator.CreateInstance(GetType(Npttbl_MODULE).Assembly.GetType("Common.Npttbl_MODULE+Npttbl_Declare"))
+        flat.FromManagedData(pt)
+        flat.ToManagedData(back)
+        Assert.Equal("ABCDEFGH", StringUtility.GetStr(back.pin))
+    End Sub
 End Class
 
 ''' <summary>

@@ -79,8 +79,8 @@ Public Module Npttbl_MODULE
         End Sub
     End Structure
     ''' <summary>
-    ''' Flat form of Npttbl with one field per byte: pnm0 to pnm50 (51 fields) and pin0 to pin6 (7
-    ''' fields), which is one fewer than each array holds.
+    ''' Flat form of Npttbl with one field per byte: pnm0 to pnm50 (51 fields, one fewer than the
+    ''' array holds) and pin0 to pin7 (8 fields).
     ''' </summary>
     Friend Structure Npttbl_Declare
         Implements Declare_UTILITY.IDeclareInterface(Of Npttbl)
@@ -367,9 +367,9 @@ Public Module Npttbl_MODULE
         Public pin4 As Byte
         Public pin5 As Byte
         Public pin6 As Byte
+        Public pin7 As Byte
         ''' <summary>
-        ''' Any index outside 0 to 6 returns Nothing, which is read as 0, so pin index 7 always
-        ''' comes back as 0.
+        ''' Any index outside 0 to 7 returns Nothing, which is read as 0.
         ''' </summary>
         Private Function pin(ByVal index As Object) As Byte
             Select Case index
@@ -387,12 +387,14 @@ Public Module Npttbl_MODULE
                     Return pin5
                 Case 6
                     Return pin6
+                Case 7
+                    Return pin7
                 Case Else
                     Return Nothing
             End Select
         End Function
         ''' <summary>
-        ''' An index outside 0 to 6 is dropped, so pin index 7 is never stored.
+        ''' An index outside 0 to 7 is dropped.
         ''' </summary>
         Private Sub pin(ByVal index As Integer, ByRef value As Byte)
             Select Case index
@@ -410,6 +412,8 @@ Public Module Npttbl_MODULE
                     pin5 = value
                 Case 6
                     pin6 = value
+                Case 7
+                    pin7 = value
             End Select
         End Sub
 
@@ -417,8 +421,8 @@ Public Module Npttbl_MODULE
         Public npr As Integer
 
         ''' <summary>
-        ''' The bounds come from fromData, so it must be initialized. Its last pnm and pin elements,
-        ''' indexes 51 and 7, have no field and are lost.
+        ''' The bounds come from fromData, so it must be initialized. Its last pnm element, index 51,
+        ''' has no field and is lost.
         ''' </summary>
         Public Sub FromManagedData(ByRef fromData As Npttbl) Implements Declare_UTILITY.IDeclareInterface(Of Npttbl).FromManagedData
             For i As Integer = 0 To fromData.pnm.GetLength(0) - 1
@@ -431,8 +435,8 @@ Public Module Npttbl_MODULE
         End Sub
 
         ''' <summary>
-        ''' toData must be initialized. After a round trip, pnm index 51 and pin index 7 are 0, all
-        ''' other bytes keep their values, and npr is copied unchanged.
+        ''' toData must be initialized. After a round trip, pnm index 51 is 0, all other bytes keep
+        ''' their values, and npr is copied unchanged.
         ''' </summary>
         Public Sub ToManagedData(ByRef toData As Npttbl) Implements Declare_UTILITY.IDeclareInterface(Of Npttbl).ToManagedData
             For i As Integer = 0 To toData.pnm.GetLength(0) - 1
