@@ -413,7 +413,7 @@ Public Module UpgradeUtility
     Public Sub XY4_setR(ByVal cx As Double, ByVal cy As Double, ByVal r As Double, _
                     ByVal D As Double, ByRef XYL() As Double, ByRef Ang() As Double)
         XYL(0) = cx : XYL(1) = cy
-        XYL(0) = r - D
+        XYL(2) = r - D
     End Sub
 
     '*********************************************************************************
