@@ -256,6 +256,22 @@ Public Class ViewerSupportTests
         Assert.True(Declare_System.ShellExecute(0, "open", script, Nothing, Nothing, 1) > 32)
     End Sub
 
+    ''' <summary>
+    ''' A form's top offset takes its height outside the client area (title bar and borders), the
+    ''' left offset its width outside it, each with the form margin of 8. XY4_setR keeps the centre
+    ''' and gives the offset radius.
+    ''' </summary>
+    <Fact>
+    Public Sub ClientOffsetsOfAFormAndOffsetCircleOutline()
+        Using form As New Form With {.Size = New Size(300, 200)}
+            Assert.Equal(form.Height - form.ClientSize.Height + 8, DialogUtility.GetTopInForm(form))
+            Assert.Equal(form.Width - form.ClientSize.Width + 8, DialogUtility.GetLeftInForm(form))
+        End Using
+        Dim xyl(2) As Double, ang(1) As Double
+        UpgradeUtility.XY4_setR(10, 20, 5, 1, xyl, ang)
+        Assert.Equal(New Double() {10, 20, 4}, xyl)
+    End Sub
+
     <Fact>
     Public Sub DrawingWindowHasAGraphicsCursor()
         Using form As New HasTfdataGraphics

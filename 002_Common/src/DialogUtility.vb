@@ -22,10 +22,10 @@ Public Module DialogUtility
     End Function
 
     Public Function GetTopInForm(ByRef myForm As Form) As Integer
-        Return myForm.Width - myForm.ClientRectangle.Width + FormMargin
+        Return myForm.Height - myForm.ClientRectangle.Height + FormMargin
     End Function
     Public Function GetLeftInForm(ByRef myForm As Form) As Integer
-        Return myForm.Height - myForm.ClientRectangle.Height + FormMargin
+        Return myForm.Width - myForm.ClientRectangle.Width + FormMargin
     End Function
 
     ''' <summary>
