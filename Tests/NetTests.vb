@@ -134,7 +134,7 @@ Public Class NetTests
     <InlineData(47, "A U3 1|S0001 R1 1|S0097 R1 2|VDD U2 7")>
     <InlineData(48, "SIG001 C3 2|SIG001 R1 2|5V Z2 2")>
     <InlineData(49, "S0001 U1 5|S0001 R203 1|S0001 U2 6|S0002 U3 11")>
-    <InlineData(50, "S0002 U1 2|S0005 C1 1|S0006 C1 2|S0012 U1 1")>
+    <InlineData(50, "S0002 U1 3|S0005 C1 1|S0006 C1 2|S0012 U1 1")>
     <InlineData(51, "S001 U1 1|S001 R1 2|GND C1 2")>
     <InlineData(52, "S001 R2 2|S001 SW1 7|GND CN1_B 14|GND IC12 1|GND IC6 3")>
     <InlineData(53, "GND C56 1|GND C103 1|VCC C103 2")>

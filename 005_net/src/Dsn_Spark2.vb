@@ -107,10 +107,11 @@ SearchObjNo:
         End If
         GetSt = Microsoft.VisualBasic.Right(GetSt, Len(GetSt) - Colon1)
         GetSt = Trim(GetSt)
-        ' Names starting with "unconnected" are skipped without using a pin number. For example,
-        ' "U1 S0012 S0001 unconnected1 unconnected2 S0002 X" gives pins 1, 2 and 3 for S0012,
-        ' S0001 and S0002.
+        ' Names starting with "unconnected" are skipped but still use their pin number. For
+        ' example, "U1 S0012 S0001 unconnected1 unconnected2 S0002 X" gives pins 1, 2 and 5 for
+        ' S0012, S0001 and S0002.
         If Microsoft.VisualBasic.Left(Sig, 11) = "unconnected" Then
+            Errline = Errline + 1
             GoTo SearchObjNo
         End If
         Tanl = Trim(Str(Errline))
