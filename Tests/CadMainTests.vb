@@ -312,4 +312,18 @@ Public Class CadMainTests
         Assert.True(NotRed(p) > 0)
     End Sub
 
+    <Fact>
+    Public Sub BoardListSortsByTheClickedColumn()
+        Main.Show()
+        Dim list = cad_main有償版.My.MyProject.Forms.MOJI
+        list.Show()
+        list.LV1.Items.Clear()
+        For Each row In {"A|Z", "B|X", "C|Y"}
+            list.LV1.Items.Add(New ListViewItem(row.Split("|"c)))
+        Next
+        Raise(list.LV1, "OnColumnClick", New ColumnClickEventArgs(1))
+        Assert.Equal({"B", "C", "A"}, list.LV1.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
+        list.Close()
+    End Sub
+
 End Class

@@ -337,8 +337,7 @@ L0:
         ' twice.
         LV1_Cnt = LV1_Cnt + 1
         If LV1_Cnt Mod 2 = 1 Then
-            ' Both the test and the store use Index - 1, so they must stay in step.
-            If listViewItemSorter.Column = clickedCol.Index - 1 Then
+            If listViewItemSorter.Column = clickedCol.Index Then
                 ' 以前にクリックされた行と同じならば
                 ' 並べ替え順序を反転させる
                 If listViewItemSorter.Order = SortOrder.Ascending Then
@@ -348,7 +347,7 @@ L0:
                 End If
             Else
                 ' クリックされた行を保持する
-                listViewItemSorter.Column = clickedCol.Index - 1
+                listViewItemSorter.Column = clickedCol.Index
             End If
 
             LV1.Sort()
