@@ -1338,6 +1338,9 @@ jj3s:
                                 X = TpGet(DataSetLibrary.FilePackage.BoadFileModule.EP_Save)
                                 PD_Tbl2.Add(1, CInt(X), MenFlg)
                             Else
+                                ' Resetting crctb and idx starts a new group list.
+                                crctb = 0
+                                idx = 0
                                 i1 = RinMake(CSng(X), 1)
                                 If i1 = -1 Then GoTo L1
 
@@ -1349,9 +1352,6 @@ jj3s:
                                     wk_EP = TF_IX(WK_SOU_NO).EP '座標情報をセーブ
                                     wk_CNT = TF_IX(WK_SOU_NO).CNT
                                     j = 0
-                                    ' Resetting crctb and idx starts a new group list.
-                                    crctb = 0
-                                    idx = 0
                                     Do Until RinTbl2(j, 0) < 0
 
                                         TFDT.typ = 9
