@@ -438,7 +438,7 @@ Partial Class GBER_PRC
                     For jj = 0 To ON_QTR * 7 - 1
                         ' pT is a flat array with 7 values per row, and jj Mod 7 and jj \ 7 split
                         ' the flat index into column and row.
-                        RinTbl2(jj Mod 7, jj \ 7) = pT(jj)
+                        RinTbl2(jj \ 7, jj Mod 7) = pT(jj)
                     Next
                     If jj < ON_QTR * 7 Then ON_QTR = jj \ 7 + 1
                     RinMax = (ON_QTR + 1) * 6
@@ -531,7 +531,7 @@ Partial Class GBER_PRC
                     pT = New Integer(7 * ON_QTR - 1) {}
                     iptr = DataSetLibrary.DataSet.Instance().CppFacade.CppComGetPolygonBuf2(CInt(L), pT(0))
                     For jj = 0 To ON_QTR * 7 - 1
-                        RinTbl2(jj Mod 7, jj \ 7) = pT(jj)
+                        RinTbl2(jj \ 7, jj Mod 7) = pT(jj)
                     Next
                     If jj < ON_QTR * 7 Then ON_QTR = jj \ 7 + 1
                     RinMax = (ON_QTR + 1) * 6
