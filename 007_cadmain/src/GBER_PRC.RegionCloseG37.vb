@@ -376,7 +376,7 @@ Next_g2:
                         WW1(0).R(4) = 0
                     Else
                         WW1(0).L(2) = 1
-                        WW1(0).R(4) = RinTbl0(g, 5) / 100000
+                        WW1(0).R(4) = RinTbl2(g, 5) / 100000
                     End If
                     PUTFIELD_TFDT(TFDT, WW1(0))
                     TFDT_set(EP, CNT, 0)
