@@ -427,8 +427,8 @@ Partial Public Class ODBOut
         mxs = 100
         ReDim VThr(2, mxs)
         CmpCnt = 0
-        mxs = 100
-        ReDim CmpPtr(mxs)
+        Dim cmxs As Integer = 100
+        ReDim CmpPtr(cmxs)
         CmpMax = 100
         ReDim CmpData(CmpMax)
         PinNameMax = 100
@@ -548,9 +548,9 @@ Partial Public Class ODBOut
                                 End If
                             Next L
                             If J = 0 Then
-                                If CmpCnt >= mxs Then
-                                    mxs += 100
-                                    ReDim Preserve CmpPtr(mxs)
+                                If CmpCnt >= cmxs Then
+                                    cmxs += 100
+                                    ReDim Preserve CmpPtr(cmxs)
                                 End If
 
                                 CmpPtr(CmpCnt) = CInt(BoadFileModule.TFDT.R(7))
