@@ -323,12 +323,14 @@ Public Class CadInputTests
         Next
     End Sub
 
-    ''' <summary>ODB++ output (Output menu) of the loaded board into a new folder; gives the tree written.</summary>
-    Private Shared Function OdbOutput() As String
+    ''' <summary>ODB++ output (Output menu) of the loaded board into a new folder, after the dialog
+    ''' steps given; gives the tree written.</summary>
+    Private Shared Function OdbOutput(Optional ByVal steps As Action(Of ODBOut) = Nothing) As String
         Dim outDir = Path.Combine(Path.GetTempPath(), "odbout" & Guid.NewGuid().ToString("N"))
         Dim product As String = Nothing
         OnForm("ODBOut") = Sub(f)
                                Dim o = CType(f, ODBOut)
+                               If steps IsNot Nothing Then steps(o)
                                product = o.PdctName.Text
                                o.OutFld.Text = outDir
                                o.ExecBtn.PerformClick()
@@ -392,6 +394,47 @@ Public Class CadInputTests
         Dim outline = File.ReadAllLines(Path.Combine(macro, "features")).Where(Function(l) l.StartsWith("OB ")).ToList()
         Assert.Single(outline)
         Assert.EndsWith(" I", outline(0))
+    End Sub
+
+    ''' <summary>
+    ''' ODB++ output of part R100 (at 20, 30) whose pin 1 is a pad at (1, 0) on the top copper and
+    ''' one at the same offset on a top resist layer, given the signal type in the dialog: under
+    ''' $NONE$ the copper pad's pin lists the resist pad's FID line before its own.
+    ''' </summary>
+    <Fact>
+    Public Sub OdbOutputListsTheSamePlacePadOfAPinOnAnotherLayer()
+        CadInfoTests.OpenBoardWithParts()
+        Dim board = DataSet.ActiveBoardFile()
+        ' the outline's physical layer past the copper ones, and layer 3 as top resist (row 1 of the dialog)
+        board.PLayer.Add(New Common.P_TBL_MODULE.P_TBL With {.PNo = 3, .P_ZOK = 0})
+        board.Pcnv.Add(New Common.PC_TBL With {.PNo = 1, .LNO = 3, .L_ZOK = 4})
+        Dim sp = board.Bfdt.Count()
+        board.Bfdt.ReDimDatas(True, sp + 2)
+        For Each layer As Short In {1S, 3S}
+            Dim pad As New Common.TFDATA_MODULE.TFDATA
+            pad.Initialize()
+            pad.flg = 1 : pad.typ = 2 : pad.L = layer : pad.DCD = 10 : pad.R(0) = 1
+            board.Bfdt.SetAt(sp + layer \ 3, pad)
+        Next
+        Dim bf = board.Bfix.GetAt(1)
+        bf.SP(0) = sp : bf.EP(0) = sp + 2 : bf.TNO = 2
+        board.Bfix.SetAt(1, bf)
+        ' The engine's stand-in leaves the field buffer as it is: every pin reads as number 1 of part 1.
+        DD_Data_MODULE.WW1(0).L(0) = 1 : DD_Data_MODULE.WW1(0).L(1) = 1
+        Dim tree As String
+        Try
+            tree = OdbOutput(Sub(o)
+                                 CadMainTests.Raise(o.Layer_Name_1, "OnDoubleClick", EventArgs.Empty)
+                                 o.LayerAttrCmb.SelectedIndex = 0
+                                 o.LayerOK.PerformClick()
+                             End Sub)
+        Finally
+            DD_Data_MODULE.WW1(0).Initialize()
+        End Try
+        Dim eda = File.ReadAllLines(Directory.GetFiles(tree, "data", SearchOption.AllDirectories).Single(Function(f) f.Contains("eda"))).ToList()
+        ' the pin of part 0, the resist pad's FID (resist layer 1, feature 0), then the copper pad's
+        Dim pin = eda.IndexOf("NET $NONE$") + 1
+        Assert.Equal({"SNT TOP T 0 0", "FID C 1 0", "SNT TRC", "FID C 0 1"}, eda.GetRange(pin, 4))
     End Sub
 
     ''' <summary>In the ODB++ output dialog the first of the board's two layers is deleted and a layer

@@ -865,11 +865,10 @@ PIN_SET:
                                         For ttmp = tmp1 To tmp2
                                             If ttmp <> TFPad Then
                                                 If BTF_DT(ttmp).typ = BTFDT.typ Then
-                                                    ' Candidates are compared with ttmp2/ttmp3, the
-                                                    ' position after RotateAbsPoint, within 0.001 on
-                                                    ' both axes.
-                                                    If Math.Abs(BTF_DT(ttmp).R(0) - (ttmp2)) < 0.001 And _
-                                                       Math.Abs(BTF_DT(ttmp).R(1) - (ttmp3)) < 0.001 Then
+                                                    ' Candidates are compared with this pad's offset
+                                                    ' root2bn/root2bl, within 0.001 on both axes.
+                                                    If Math.Abs(BTF_DT(ttmp).R(0) - (root2bn)) < 0.001 And _
+                                                       Math.Abs(BTF_DT(ttmp).R(1) - (root2bl)) < 0.001 Then
 
                                                         layerid = 0
                                                         For tmp3 = 1 To Pcnv(0).PNo
