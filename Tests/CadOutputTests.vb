@@ -49,14 +49,15 @@ Public Class CadOutputTests
     ''' <summary>
     ''' A drawing named name (TOP unless given) with the first layer, made in the drawing list of
     ''' the open Print_Proc (New by button, left unless given, its question answered OK, then a
-    ''' layer row and Set), and ticked.
+    ''' layer row, the mount choice given and Set), and ticked.
     ''' </summary>
-    Private Shared Sub NewDrawing(Optional ByVal name As String = "TOP", Optional ByVal button As MouseButtons = MouseButtons.Left)
+    Private Shared Sub NewDrawing(Optional ByVal name As String = "TOP", Optional ByVal button As MouseButtons = MouseButtons.Left, Optional ByVal mount As Integer = 0)
         CadMainTests.Raise(Proc.CMD_New, "OnMouseDown", New MouseEventArgs(button, 1, 1, 1, 0))
         Proc.Name_TXT.Text = name
         Proc.CMD_LayAdd.PerformClick()
         Application.DoEvents()
         Proc.LayerCombo.SelectedIndex = 0
+        If mount > 0 Then Proc.PartCombo.SelectedIndex = mount
         Proc.CMD_Set.PerformClick()
         Application.DoEvents()
         Proc.ZumenList.Items.Cast(Of ListViewItem).First(Function(i) i.Text = name).Checked = True
@@ -110,6 +111,33 @@ Public Class CadOutputTests
         NewDrawing("BOT", MouseButtons.Right)
         Assert.Equal({"BOT", "TOP"}, Proc.ZumenList.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
         Proc.Close()
+    End Sub
+
+    ''' <summary>
+    ''' Two drawings with their mount choices (the third, then SMD) saved as the board's print
+    ''' parameters and read again with the mount data on: each drawing gets its own choice back.
+    ''' </summary>
+    <Fact>
+    Public Sub SavedParametersGiveEachDrawingItsMountChoice()
+        CadMainTests.OpenBoard()
+        CadMainTests.Main.PrintMenu_Click(New ToolStripMenuItem("連続印刷"), EventArgs.Empty)
+        Application.DoEvents()
+        NewDrawing("TOP", mount:=2)
+        NewDrawing("BOT", mount:=1)
+        SaveAs = Common.FileUtility.ChangeExtention(FileLyoutModule.B_FILE_NAME, "PPR")
+        Proc._CMD_L_S_1.PerformClick()
+        Application.DoEvents()
+        ' the mount data is read only where bit 64 of PayViewer is set
+        Dim pay = DD_Data_MODULE.PayViewer
+        DD_Data_MODULE.PayViewer = 64
+        Try
+            Proc.ParaRead(SaveAs, 0)
+        Finally
+            DD_Data_MODULE.PayViewer = pay
+        End Try
+        Dim sides = CType(GetType(Print_Proc).GetField("Mount_Men", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Proc), Short())
+        Proc.Close()
+        Assert.Equal({2S, 1S}, {sides(1), sides(2)})
     End Sub
 
     <Fact>

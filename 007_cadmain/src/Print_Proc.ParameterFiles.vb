@@ -550,7 +550,7 @@ ErrorHandler:
             FileName = Common.FileUtility.ChangeExtention(ParaFile, "MTP")
             fff = New Common.FileUtility.ReportOut(FileName, False)
             Mount_Men(0) = ZumenCnt
-            For M_Cnt = 1 To ZumenCnt
+            For M_Cnt = 0 To ZumenCnt
                 outbuf = Trim(Str(Mount_Men(M_Cnt)))
                 fff.WriteLine(outbuf)
             Next M_Cnt
