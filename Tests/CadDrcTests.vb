@@ -168,10 +168,8 @@ Public Class CadDrcTests
             Environment.CurrentDirectory = cwd
         End Try
         Dim text = IO.File.ReadAllText(IO.Path.Combine(dir, "Book1"))
-        ' the overview sheet, renamed and written over by the detail headers
-        Assert.Contains("[詳細]", text)
-        Assert.Contains("チェック項目" & vbTab & "内容", text)
-        Assert.Contains("設計者", text)
+        ' the overview sheet, then the detail sheet after it
+        Assert.Matches("(?s)^\[概要\].*設計者.*実行.*\[詳細\].*チェック項目\t内容", text.Replace(vbCr, ""))
         f.Close()
         WaitFor(Function() Not f.Visible)
         tm.Stop()

@@ -59,6 +59,8 @@ Partial Public Class formDRC2
                 xlssheet.Cells(j, 8).Value = ""
             Next
 
+            ' The detail list goes on a sheet of its own after the overview.
+            xlssheet = xlsbooks.Worksheets.Add(After:=xlssheet)
             xlssheet.Name = "詳細"
 
             'タイトル

@@ -88,6 +88,13 @@ Namespace Microsoft.Office.Interop.Excel
             _list.Add(sheet)
         End Sub
 
+        ''' <summary>A new sheet, after After or else before Before (else first), as in Excel; Count and Type are not kept.</summary>
+        Public Function Add(Optional ByVal Before As Object = Nothing, Optional ByVal After As Object = Nothing, Optional ByVal Count As Object = Nothing, Optional ByVal Type As Object = Nothing) As Object
+            Dim sheet As New Worksheet("Sheet" & (_list.Count + 1).ToString())
+            _list.Insert(If(After IsNot Nothing, _list.IndexOf(CType(After, Worksheet)) + 1, If(Before IsNot Nothing, _list.IndexOf(CType(Before, Worksheet)), 0)), sheet)
+            Return sheet
+        End Function
+
         Public ReadOnly Property Count() As Integer
             Get
                 Return _list.Count
