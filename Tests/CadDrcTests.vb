@@ -287,6 +287,28 @@ Public Class CadDrcTests
     End Sub
 
     <Fact>
+    Public Sub NormalDisplayAfterBlinkingRestoresTheBoardColours()
+        Dim tm = Answering()
+        Dim second = CadMainTests.NewBoard()
+        OpenBoard()
+        Dim first = FileLyoutModule.B_FILE_NAME
+        Dim own = Enumerable.Range(1, 299).Select(Function(i) DataSet.ActiveBoardFile.Tfix.GetAt(i).L_COL).ToArray()
+        OpenPath = second
+        Ribbon("Rbn_Comparison")
+        Dim f = Forms.frmCmp
+        ' two blink ticks, then the normal display (its button is hidden, so its click is raised)
+        Dim tick = f.GetType().GetMethod("Timer1_Tick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        tick.Invoke(f, {f, EventArgs.Empty}) : tick.Invoke(f, {f, EventArgs.Empty})
+        f.chkBlink.Checked = False
+        CadMainTests.Raise(f.selOrd, "OnClick", EventArgs.Empty)
+        Dim board = CType(DataSet.Instance.FileManager.Find(first), BoardFile)
+        Assert.Equal(own, Enumerable.Range(1, 299).Select(Function(i) board.Tfix.GetAt(i).L_COL).ToArray())
+        f.Close()
+        WaitFor(Function() Not f.Visible)
+        tm.Stop()
+    End Sub
+
+    <Fact>
     Public Sub SignalOptionPageSetsTheSignalDisplay()
         Dim tm = Answering()
         OpenBoard()

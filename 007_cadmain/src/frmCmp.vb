@@ -591,11 +591,14 @@ L_UnCompress_ERROR:
 		My.Forms.MIRACLE_1.IsCLDInitializing = True
 
 		' CLDCLR_FLG is the previous mode, or -1 while blinking. -1 also steps through the data
-		' tabs and ends on the dummy tab.
+		' tabs and ends on the dummy tab. While blinking the saved colours are put back first, so
+		' the save below keeps the originals and not the highlight colours.
 		CLDCLR_FLG = oldflg
 
 		If cldflg Then
 			CLDCLR_FLG = -1
+			SetCLDColor(1, ComBrd(0), CL1, CF1, -1)
+			SetCLDColor(1, ComBrd(1), CL2, CF2, -1)
 		End If
 
 		Select Case dspflg
