@@ -295,6 +295,23 @@ Public Class CadSettingsTests
         End Try
     End Sub
 
+    ''' <summary>The pattern input's net display item shows the signal net display.</summary>
+    <Fact>
+    Public Sub PatternNetDisplayItemShowsTheSignalNetDisplay()
+        Dim tm = CadDrcTests.Answering()
+        Try
+            CadMainTests.OpenBoard()
+            PTN_SubCmd = 1 : mdlPTN_Input.crctb = 0 : NET_PBTN = 0
+            mdlPTN_Input.SetItemKessen(998)
+            Assert.Equal(4S, PTN_SubCmd)
+            Assert.True(Forms.frmSig.Visible)
+            Forms.frmSig.Close()
+        Finally
+            PTN_SubCmd = 0
+            tm.Dispose()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub MeasureWindowShowsTheDistanceOfTwoClicks()
         Dim tm = CadDrcTests.Answering()

@@ -423,6 +423,7 @@ SETSIG_20:
                 ' Add 00/05/30 <<<
             Case 998    'ネット表示
                 PTN_SubCmd = 4
+                MS = frmSig
                 ' Add 01/10/13 （弱い一致機能を追加）>>>
             Case 999    '弱い一致
                 PTN_SubCmd = 3
@@ -441,7 +442,7 @@ SETSIG_20:
         '00.02.02
         If (Index = 998) Then
             ' Edit 02/02/07 ---------------------------------------------->>>
-            Call MS.Show(MIRACLE_1)
+            Call GLOBAL_Renamed.WindowShow(MS, MIRACLE_1)
             ' Edit 02/02/07 ----------------------------------------------<<<
         End If
 SETITEM_END:
