@@ -312,6 +312,22 @@ Public Class CadSettingsTests
         End Try
     End Sub
 
+    ''' <summary>A stored conduction keeps its branches when the selection changes after it.</summary>
+    <Fact>
+    Public Sub StoredConductionKeepsItsBranches()
+        Dim live = mdlPTN_Input.BranchInx
+        Try
+            mdlPTN_Input.BranchInx = New List(Of Integer) From {0, 2}
+            mdlPTN_Input.ConCt = 0
+            mdlPTN_Input.StrConduction()
+            mdlPTN_Input.BranchInx.Clear()
+            Assert.Equal({0, 2}, mdlPTN_Input.ConTb(0).BInx)
+        Finally
+            mdlPTN_Input.ClrConduction()
+            mdlPTN_Input.BranchInx = live
+        End Try
+    End Sub
+
     <Fact>
     Public Sub MeasureWindowShowsTheDistanceOfTwoClicks()
         Dim tm = CadDrcTests.Answering()

@@ -505,9 +505,8 @@ L0:
 		mdlPTN_Input.ConTb(CInt(mdlPTN_Input.ConCt)).BCNT = mdlPTN_Input.BranchCnt
 		'UPGRADE_WARNING: 配列の上限を mdlPTN_Input.BranchCnt 1 引くとしてアップグレードしました。
 		ReDim mdlPTN_Input.ConTb(CInt(mdlPTN_Input.ConCt)).BTbl(mdlPTN_Input.BranchCnt - 1)
-		' BInx gets the same List object as BranchInx, not a copy, so later Add, RemoveAt or Clear
-		' on BranchInx also changes this saved entry.
-		mdlPTN_Input.ConTb(CInt(mdlPTN_Input.ConCt)).BInx = mdlPTN_Input.BranchInx
+		' BInx gets a copy of BranchInx, so later picks leave this saved entry as it is.
+		mdlPTN_Input.ConTb(CInt(mdlPTN_Input.ConCt)).BInx = New List(Of Integer)(mdlPTN_Input.BranchInx)
 		For i = 0 To mdlPTN_Input.BranchCnt - 1
 			mdlPTN_Input.ConTb(CInt(mdlPTN_Input.ConCt)).BTbl(i) = mdlPTN_Input.BranchTbl(i)
 		Next i
