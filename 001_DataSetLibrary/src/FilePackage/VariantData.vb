@@ -118,7 +118,7 @@ Public Class CommandData
         fs = New System.IO.FileStream(filename, System.IO.FileMode.Open)
         Try
             Dim serializer As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
-            serializer.Binder = New KeyCommandBinder()
+            serializer.Binder = New Common.SideFileBinder(GetType(KeyData))
             _KeyCommand = CType(serializer.Deserialize(fs), Generic.Dictionary(Of String, KeyData))
             Dim property_info_ As Reflection.PropertyInfo()
             Dim tp As Type = GetType(CommandData)
@@ -135,31 +135,6 @@ Public Class CommandData
             fs.Close()
         End Try
     End Function
-    Private NotInheritable Class KeyCommandBinder
-        Inherits System.Runtime.Serialization.SerializationBinder
-        Public Overrides Function BindToType(ByVal assemblyName As String, ByVal typeName As String) As Type
-            Dim t As Type = Type.GetType(typeName & ", " & assemblyName, False)
-            If t Is Nothing OrElse Not IsAllowed(t) Then
-                Throw New System.Runtime.Serialization.SerializationException("Unexpected type: " & typeName)
-            End If
-            Return t
-        End Function
-        Private Shared Function IsAllowed(ByVal t As Type) As Boolean
-            If t.IsArray Then Return IsAllowed(t.GetElementType())
-            If t Is GetType(String) OrElse t Is GetType(Integer) OrElse t Is GetType(KeyData) OrElse t Is GetType(KeyData.KeySet) Then Return True
-            If t Is Generic.EqualityComparer(Of String).Default.GetType() Then Return True
-            If t.IsGenericType Then
-                Dim def As Type = t.GetGenericTypeDefinition()
-                If def Is GetType(Generic.Dictionary(Of ,)) OrElse def Is GetType(Generic.List(Of )) OrElse def Is GetType(Generic.KeyValuePair(Of ,)) Then
-                    For Each a As Type In t.GetGenericArguments()
-                        If Not IsAllowed(a) Then Return False
-                    Next
-                    Return True
-                End If
-            End If
-            Return False
-        End Function
-    End Class
     Private Function DefaultSet(ByVal Key As String, ByVal ParamArray Keys() As Integer) As KeyData
         If _KeyCommand.ContainsKey(Key) = False Then
             _KeyCommand.Add(Key, New KeyData(Keys))
