@@ -230,20 +230,20 @@ Partial Public Class Parameter1PRFile
 
     Public Function SaveSGrid(ByRef filename As String) As Boolean
         Dim builder As New Parameter1PRFileBuilder
-        builder.A_PARA_PUT(Me, "SGRID", "")
-
+        builder.A_PARA_PUT(Me, "SGRID", filename)
+        Return True
     End Function
 
     Public Function SaveiGrid(ByRef filename As String) As Boolean
         Dim builder As New Parameter1PRFileBuilder
-        builder.A_PARA_PUT(Me, "iGRID", "")
-
+        builder.A_PARA_PUT(Me, "iGRID", filename)
+        Return True
     End Function
 
     Public Function SaveHGrid(ByRef filename As String) As Boolean
         Dim builder As New Parameter1PRFileBuilder
-        builder.A_PARA_PUT(Me, "HGRID", "")
-
+        builder.A_PARA_PUT(Me, "HGRID", filename)
+        Return True
     End Function
 
 End Class
