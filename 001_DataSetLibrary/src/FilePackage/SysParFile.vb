@@ -124,8 +124,7 @@ err100:
         Private _SYS As SYSPARA_MODULE.SYSPARA
 
         ''' <summary>
-        ''' Keeps whatever Clone returns, which is SYS itself, so BackDatas can assign it back to
-        ''' SYS.
+        ''' Keeps the copy of SYS that Clone returns, so BackDatas can assign it back to SYS.
         ''' </summary>
         Public Sub SaveDatas()
             _backup = New SYSPARA_MODULE.SYSPARA()
@@ -133,6 +132,8 @@ err100:
         End Sub
         Public Sub BackDatas()
             SYS = _backup
+            ' The backup takes arrays of its own again, so later edits of SYS do not reach it.
+            _backup = DirectCast(Clone(), SYSPARA_MODULE.SYSPARA)
         End Sub
         Private _backup As SYSPARA_MODULE.SYSPARA
 
@@ -260,13 +261,16 @@ err100:
         End Function
 
         ''' <summary>
-        ''' Returns SYS, not this object. SaveDatas casts the result to SYSPARA, so it depends on
-        ''' this.
+        ''' Returns a copy of SYS with arrays of its own, not this object. SaveDatas casts the
+        ''' result to SYSPARA, so it depends on this.
         ''' </summary>
         Public Overrides Function Clone() As Object
             Dim sysCopy As New SYSPARA_MODULE.SYSPARA()
             sysCopy = SYS
-            Return SYS
+            sysCopy.GRD = DirectCast(SYS.GRD.Clone(), Single(,))
+            sysCopy.COM = DirectCast(SYS.COM.Clone(), String())
+            sysCopy.para = DirectCast(SYS.para.Clone(), Single())
+            Return sysCopy
         End Function
 
         Public Overrides Function CreateBuilder() As FileBuilder
