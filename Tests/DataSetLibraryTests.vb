@@ -142,6 +142,36 @@ Public Class DataSetLibraryTests
     End Sub
 
     <Fact>
+    Public Sub SystemParametersSetAsideComeBackAfterEdits()
+        Dim par As New SysParFile
+        par.SYS.para(1) = 300
+        par.SaveDatas()
+        par.SYS.para(1) = 123
+        par.BackDatas()
+        Assert.Equal(300.0F, par.SYS.para(1))
+        par.SYS.para(1) = 456
+        par.BackDatas()
+        Assert.Equal(300.0F, par.SYS.para(1))
+    End Sub
+
+    <Fact>
+    Public Sub GridTablesSavedOneByOneGoToTheBoardsParameterFile()
+        PathUtility.DirectorySetting()
+        Dim name = NewBoardName()
+        IO.File.WriteAllLines(IO.Path.ChangeExtension(name, "1PR"), {"SGRID,1,2.54,2.54,,,,,,,,"})
+        Dim grid = New BoardFile(name).GridValues
+        grid.GRID(0, 0) = 1 : grid.GRID(0, 1) = 1.27F : grid.GRID(1, 1) = 1.27F
+        grid.iGRID(1, 0) = 1 : grid.iGRID(1, 2) = 5
+        grid.hGRID(1, 0) = 1 : grid.hGRID(1, 2) = 7
+        Assert.True(grid.SaveSGrid(name) And grid.SaveiGrid(name) And grid.SaveHGrid(name))
+        Dim again = New BoardFile(name).GridValues
+        Assert.True(again.LoadGrid(name))
+        Assert.Equal(1.27F, again.GRID(0, 1))
+        Assert.Equal(5.0F, again.iGRID(1, 2))
+        Assert.Equal(7.0F, again.hGRID(1, 2))
+    End Sub
+
+    <Fact>
     Public Sub SystemAttributesAreWrittenWhenMissingAndReadBack()
         PathUtility.DirectorySetting()
         Dim fn = PathUtility.SYS_DIR & "System.atr"
