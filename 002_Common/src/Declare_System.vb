@@ -120,7 +120,7 @@ Public Module Declare_System
     ''' </summary>
     Declare Sub CopyMemory Lib "kernel32" Alias "RtlMoveMemory" (ByRef hpvSource As Structures_MODULE.DEVMODE_TYPE, ByVal hpvDest As Integer, ByVal cbCopy As Integer)
     Declare Sub CopyMemory Lib "kernel32" Alias "RtlMoveMemory" (ByRef hpvSource As Structures_MODULE.DEVNAMES_TYPE, ByVal hpvDest As Integer, ByVal cbCopy As Integer)
-    Declare Sub CopyMemory Lib "kernel32" Alias "RtlMoveMemory" (<System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.AnsiBStr)> ByRef hpvSource As String, ByRef hpvDest As Byte, ByVal cbCopy As Integer)
+    Declare Sub CopyMemory Lib "kernel32" Alias "RtlMoveMemory" (ByRef hpvDest As Byte, <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.AnsiBStr)> ByVal hpvSource As String, ByVal cbCopy As Integer)
     ''' <summary>
     ''' RtlMoveMemory always writes into its first argument and reads from its second, whatever the
     ''' parameter is called. So from here to the NETPAIR overload the record receives the bytes and
