@@ -276,19 +276,22 @@ Public Class NetTests
     ''' <summary>
     ''' The net input/output panel (Cmd2(4), enabled for the models with the converter) opens over
     ''' the grid; its net input (Cmd2(5)) loads the chosen netlist and writes the board's .NDT
-    ''' (date and netlist name) beside the board, in the board path's own case.
+    ''' (date and netlist name) beside the board, in the board path's own case. A signal starting
+    ''' with a power prefix gets the power type.
     ''' </summary>
     <Fact>
     Public Sub NetInputThroughThePanelLoadsTheGridAndWritesTheNdt()
         Dim f = StartEditor()
         Try
             File.Delete(Path.ChangeExtension(Board, "NDT"))
+            NetDef.CSYS.Vcc(0) = "VCC"
             f.Cmd2(4).Enabled = True
             f.Cmd2(4).PerformClick()
             Assert.Equal(0, f.Controls.GetChildIndex(f.FINOUT))
             Answers.Enqueue(DataFile(0))
             f.Cmd2(5).PerformClick()
             Assert.Equal(" 5", f.L0.Text)
+            Assert.Equal({0, 0, 1, 1, 1}, NetDef.ONet.Skip(1).Take(5).Select(Function(n) CInt(n.STYP)).ToArray())
             Assert.Equal(DataFile(0), File.ReadAllLines(Path.ChangeExtension(Board, "NDT"))(1))
         Finally
             f.Dispose()

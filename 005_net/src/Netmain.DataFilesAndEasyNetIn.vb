@@ -659,6 +659,10 @@ KAKU_JUMP:
 
             SigNo = ""
             SigPrev = ""
+            ' Power rows get type 11 when V(0) is positive, else 1; ground rows 41 when G(0) is
+            ' positive, else 2.
+            STYP_Vcc = If(V(0) > 0, 11, 1)
+            STYP_Gnd = If(G(0) > 0, 41, 2)
 
             Dcnt_SV = Dcnt
             '''''''''''''''''''''''''''''''''''''''''''''''''
