@@ -543,6 +543,30 @@ Public Class CadInputTests
         Assert.DoesNotContain(Application.OpenForms.Cast(Of Form), Function(f) f.Visible AndAlso (TypeOf f Is NCIN OrElse TypeOf f Is frmCR))
     End Sub
 
+    <Fact>
+    Public Sub DxfDimensionBlockKeepsItsInsertBesideItsLine()
+        ' The block section of a DXF file read pair by pair, as the file reader hands it on: a
+        ' dimension block ("*D", read when the saved setting keeps them) with base point (5, 5),
+        ' a line from (3, 4) and an insert of block A at (3, 4).
+        Using dxf As New frmDXF
+            Dim flags = BindingFlags.Instance Or BindingFlags.NonPublic
+            Dim t = GetType(frmDXF)
+            t.GetField("PID", flags).SetValue(dxf, 1)
+            t.GetField("SecId", flags).SetValue(dxf, 3)
+            t.GetMethod("BlockInit", flags).Invoke(dxf, Nothing)
+            Dim buff = CType(t.GetField("Buff", flags).GetValue(dxf), String())
+            Dim pairs = "0|BLOCK|2|*D1|70|1|10|5|20|5|0|LINE|8|0|10|3|20|4|11|13|21|4|0|INSERT|2|A|10|3|20|4|0|ENDBLK".Split("|"c)
+            For i = 0 To pairs.Length - 1 Step 2
+                buff(0) = pairs(i) : buff(1) = pairs(i + 1)
+                t.GetMethod("BlockRead", flags).Invoke(dxf, Nothing)
+            Next
+            ' Row 0 is the line and row 1 the insert; both keep the drawing's coordinates.
+            Dim data = CType(t.GetField("SunData", flags).GetValue(dxf), Single(,))
+            Assert.Equal({3.0F, 4.0F}, {data(1, 0), data(2, 0)})
+            Assert.Equal({3.0F, 4.0F}, {data(2, 1), data(3, 1)})
+        End Using
+    End Sub
+
     ''' <summary>The Gerber board saved into a folder of its own outside the board folder; the
     ''' Gerber board is then read again, so another board is open.</summary>
     Private Shared Function BoardElsewhere(ByVal ext As String) As String

@@ -193,8 +193,8 @@ Partial Friend Class frmDXF
                     Next
                 End If
                 ' ’ÿ∏¿≈±÷ŸΩÚﬂ›»∞
-                If strCol = 1 Then SunData(strCol + 1, SunDtCnt) = SunData(strCol + 1, SunDtCnt) - BlkX
-                If strCol = 2 Then SunData(strCol + 1, SunDtCnt) = SunData(strCol + 1, SunDtCnt) - BlkY
+                If strCol = 1 And BlkId = 0 Then SunData(strCol + 1, SunDtCnt) = SunData(strCol + 1, SunDtCnt) - BlkX
+                If strCol = 2 And BlkId = 0 Then SunData(strCol + 1, SunDtCnt) = SunData(strCol + 1, SunDtCnt) - BlkY
             Next
             SunDtCnt = SunDtCnt + 1
         Next
