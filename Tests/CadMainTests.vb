@@ -168,6 +168,25 @@ Public Class CadMainTests
     End Sub
 
     <Fact>
+    Public Sub CodeSwapRunsOnTheActiveLayerWhileItIsShown()
+        OpenBoard()
+        ' The top layer made the active one, as its layer button makes it.
+        FileLyoutModule.ACT_SOU_NO = FileLyoutModule.SOU_NO_TOU(FileLyoutModule.TOP_SOU_NO)
+        FileLyoutModule.MENU_code = 33
+        Using swap As New ONE_P
+            ' The swap takes its from-code (none chosen: 0) into SEL_DCD only on a shown layer.
+            DD_Data_MODULE.SEL_DCD = 99
+            Raise(Main.L_COL(0), "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 2, 2, 0))
+            swap.D_CODE_CHANG()
+            Assert.Equal(99S, DD_Data_MODULE.SEL_DCD)
+            Raise(Main.L_COL(0), "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 2, 2, 0))
+            swap.D_CODE_CHANG()
+            Assert.Equal(0S, DD_Data_MODULE.SEL_DCD)
+        End Using
+        FileLyoutModule.MENU_code = 999
+    End Sub
+
+    <Fact>
     Public Sub LayerBarScrollsAfterItsRangeCollapsed()
         OpenBoard()
         ' The layer buttons' panel, as the layer-button mode shows it (an earlier layer-list

@@ -149,7 +149,6 @@ ER1:
 		
 	End Sub
 	Sub D_CODE_CHANG()
-		Dim Sno As Short
 		Dim tmpd As Short
 		Dim tmps As Short
 		
@@ -171,10 +170,10 @@ ER1:
 		System.Windows.Forms.Application.DoEvents()
 		System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 		
-		Wtfd = FileLyoutModule.SOU_NO_TOU(Sno)
+		Wtfd = FileLyoutModule.ACT_SOU_NO
 		KG1 = BoadFileModule.TF_IX(Wtfd)
-		' The swap runs only on a layer whose flg is 1 and whose KASI is 0. Otherwise the sub just
-		' restores the saved values.
+		' The swap runs on the active layer, only if its flg is 1 and its KASI is 0. Otherwise the
+		' sub just restores the saved values.
 		If ((KG1.flg = 1) And (BoadFileModule.TF_IX(Wtfd).KASI = 0)) Then
 			Call DISP_SEL_INIT()
 			FileLyoutModule.ACT_SOU_NO = Wtfd
