@@ -555,7 +555,8 @@ Public Class CadInputTests
             t.GetField("SecId", flags).SetValue(dxf, 3)
             t.GetMethod("BlockInit", flags).Invoke(dxf, Nothing)
             Dim buff = CType(t.GetField("Buff", flags).GetValue(dxf), String())
-            Dim pairs = "0|BLOCK|2|*D1|70|1|10|5|20|5|0|LINE|8|0|10|3|20|4|11|13|21|4|0|INSERT|2|A|10|3|20|4|0|ENDBLK".Split("|"c)
+            ' Then a plain block B with the same base point and a text at (8, 9).
+            Dim pairs = "0|BLOCK|2|*D1|70|1|10|5|20|5|0|LINE|8|0|10|3|20|4|11|13|21|4|0|INSERT|2|A|10|3|20|4|0|ENDBLK|0|BLOCK|2|B|70|0|10|5|20|5|0|TEXT|8|0|10|8|20|9|40|2|1|AB|0|ENDBLK".Split("|"c)
             For i = 0 To pairs.Length - 1 Step 2
                 buff(0) = pairs(i) : buff(1) = pairs(i + 1)
                 t.GetMethod("BlockRead", flags).Invoke(dxf, Nothing)
@@ -564,6 +565,8 @@ Public Class CadInputTests
             Dim data = CType(t.GetField("SunData", flags).GetValue(dxf), Single(,))
             Assert.Equal({3.0F, 4.0F}, {data(1, 0), data(2, 0)})
             Assert.Equal({3.0F, 4.0F}, {data(2, 1), data(3, 1)})
+            ' Row 2 is B's text, placed from B's base point like the rest of B.
+            Assert.Equal({3.0F, 4.0F}, {data(1, 2), data(2, 2)})
         End Using
     End Sub
 

@@ -151,6 +151,10 @@ Partial Friend Class frmDXF
             SunData(0, SunDtCnt) = 4
             SunData(1, SunDtCnt) = BlkTxtPos(0, idx)
             SunData(2, SunDtCnt) = BlkTxtPos(1, idx)
+            If BlkId = 0 Then
+                SunData(1, SunDtCnt) = SunData(1, SunDtCnt) - BlkX
+                SunData(2, SunDtCnt) = SunData(2, SunDtCnt) - BlkY
+            End If
             SunData(3, SunDtCnt) = BlkTxtPos(2, idx)
 
             ' §∆≥∞¿÷™Ÿ
@@ -283,6 +287,10 @@ SkipArc:
                                 End If
                                 SunData(1, SunDtCnt) = PolyLineSet(0, pn)
                                 SunData(2, SunDtCnt) = PolyLineSet(1, pn)
+                                If BlkId = 0 Then
+                                    SunData(1, SunDtCnt) = SunData(1, SunDtCnt) - BlkX
+                                    SunData(2, SunDtCnt) = SunData(2, SunDtCnt) - BlkY
+                                End If
                                 SunDtCnt = SunDtCnt + 1
                                 ' A non-zero bulge adds extra rows for the curved segment. The
                                 ' last vertex only gets one when the polyline is closed, because
@@ -304,6 +312,10 @@ SkipArc:
                                         SunData(4, SunDtCnt) = 1
                                         SunData(1, SunDtCnt) = ary1(0)
                                         SunData(2, SunDtCnt) = ary2(0)
+                                        If BlkId = 0 Then
+                                            SunData(1, SunDtCnt) = SunData(1, SunDtCnt) - BlkX
+                                            SunData(2, SunDtCnt) = SunData(2, SunDtCnt) - BlkY
+                                        End If
                                         SunData(3, SunDtCnt) = BlkTr
                                         SunDtCnt = SunDtCnt + 1
                                     ElseIf LWnum > 0 Then
@@ -312,6 +324,10 @@ SkipArc:
                                             SunData(4, SunDtCnt) = 1
                                             SunData(1, SunDtCnt) = ary1(A)
                                             SunData(2, SunDtCnt) = ary2(A)
+                                            If BlkId = 0 Then
+                                                SunData(1, SunDtCnt) = SunData(1, SunDtCnt) - BlkX
+                                                SunData(2, SunDtCnt) = SunData(2, SunDtCnt) - BlkY
+                                            End If
                                             SunData(3, SunDtCnt) = BlkTr
                                             SunDtCnt = SunDtCnt + 1
                                             If A = 0 Then BlockDtChk()
@@ -329,6 +345,10 @@ SkipArc:
                                 SunData(0, SunDtCnt) = 6
                                 SunData(1, SunDtCnt) = PolyLineSet(0, strCol)
                                 SunData(2, SunDtCnt) = PolyLineSet(1, strCol)
+                                If BlkId = 0 Then
+                                    SunData(1, SunDtCnt) = SunData(1, SunDtCnt) - BlkX
+                                    SunData(2, SunDtCnt) = SunData(2, SunDtCnt) - BlkY
+                                End If
                                 SunData(3, SunDtCnt) = 0
                                 SunData(4, SunDtCnt) = 2
                                 SunDtCnt = SunDtCnt + 1
