@@ -288,4 +288,35 @@ Public Class CadPatternTests
             f.Close()
         End Try
     End Sub
+
+    ''' <summary>
+    ''' The Gerber input's outline of a flash (GBER_PRC.RinMake) with a polygon tool, on the loaded
+    ''' board: its first corner lies at the tool's rotation.
+    ''' </summary>
+    <Fact>
+    Public Sub PolygonFlashOutlineStartsAtTheToolsRotation()
+        OnBoard(Sub()
+                    ' a square tool 1 across turned 45 degrees, flashed at (50, 40)
+                    Dim board = DataSet.ActiveBoardFile
+                    board.Apt.Add(20S, CType(8, ShapeType), New Single() {1, 4, 45, 0, 0})
+                    Assert.Equal(2, board.Apt.DataCount)
+                    Dim sp = CInt(BoadFileModule.TF_IX(1).SP)
+                    Dim rec As New TFDATA_MODULE.TFDATA
+                    rec.Initialize()
+                    rec.flg = 1 : rec.IID = 2 : rec.typ = 2 : rec.RID = 1 : rec.L = 1 : rec.DCD = 20
+                    rec.R(0) = 50 : rec.R(1) = 40
+                    board.Tfdt.SetAt(sp, rec)
+                    ' a start angle left by earlier work
+                    DD_Data_MODULE.a = 0
+                    Using f As New GBER_PRC
+                        Dim flags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+                        Assert.Equal(4S, GetType(GBER_PRC).GetMethod("RinMake", flags).Invoke(f, New Object() {CSng(sp), 2S}))
+                        ' rows of 7 values; the first corner on the diagonal, 0.5 from the centre
+                        Dim rows = CType(GetType(GBER_PRC).GetField("_RinTbl0", flags).GetValue(f), Integer())
+                        Dim d = 0.5 * Math.Cos(Math.PI / 4) * 100000
+                        Assert.InRange(rows(1), 5000000 + d - 1, 5000000 + d + 1)
+                        Assert.InRange(rows(2), 4000000 + d - 1, 4000000 + d + 1)
+                    End Using
+                End Sub)
+    End Sub
 End Class

@@ -311,9 +311,11 @@ Partial Friend Class GBER_PRC
 							Case 8
 								fx = BoadFileModule.TF_DT(p).R(0) * 100000
 								fy = BoadFileModule.TF_DT(p).R(1) * 100000
-								' The vertices lie on a circle whose diameter is rr. Each step
-								' adds 360/m degrees, so m=6 gives 60°.
+								' The vertices lie on a circle whose diameter is rr. The first is at
+								' the tool's rotation r in degrees; each step adds 360/m degrees,
+								' so m=6 gives 60°.
 								nx = rr / 2 * 100000
+								a = r
 								For i = 0 To m - 1
 									RinTbl0(i, 0) = 0
 									If i = 0 Then
