@@ -319,4 +319,41 @@ Public Class CadPatternTests
                     End Using
                 End Sub)
     End Sub
+
+    ''' <summary>
+    ''' The aperture list read of the Gerber window sets its options as APTEXT.PRM holds them: the
+    ''' unit (mil) and the first line skipped, each in its own group.
+    ''' </summary>
+    <Fact>
+    Public Sub ApertureListReadTakesTheSavedUnitAndFirstLineOptions()
+        OnBoard(Sub()
+                    Dim prm = PathUtility.SYS_DIR & "APTEXT.PRM"
+                    Dim kept = If(IO.File.Exists(prm), IO.File.ReadAllBytes(prm), Nothing)
+                    Dim para As New ASCII_PARA
+                    para.Initialize()
+                    For i = 0 To 6
+                        para.knm(i) = ""
+                    Next
+                    para.Poji(5) = 2
+                    para.Poji(6) = 1
+                    FileUtility.BinaryPutOriginal(prm, para)
+                    Dim list = IO.Path.Combine(IO.Path.GetTempPath(), "apt" & Guid.NewGuid().ToString("N") & ".txt")
+                    IO.File.WriteAllText(list, "D10 C 0.254" & vbCrLf & "D11 C 0.5" & vbCrLf)
+                    Dim f = Forms.GBER_PRC
+                    Try
+                        ' the window asks for the Gerber files first
+                        CadDrcTests.OpenPath = CadInputTests.DataFile("gerber/TOP.GTL")
+                        f.Show()
+                        CadDrcTests.OpenPath = list
+                        CadMainTests.Raise(f.DCode_READ, "OnClick", EventArgs.Empty)
+                        Assert.True(f._Opt2_2.Checked)
+                        Assert.True(f._Opt3_1.Checked)
+                    Finally
+                        CadDrcTests.OpenPath = ""
+                        f.Close()
+                        IO.File.Delete(list)
+                        If kept Is Nothing Then IO.File.Delete(prm) Else IO.File.WriteAllBytes(prm, kept)
+                    End Try
+                End Sub)
+    End Sub
 End Class

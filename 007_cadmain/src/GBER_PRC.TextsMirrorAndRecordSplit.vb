@@ -198,10 +198,9 @@ Partial Friend Class GBER_PRC
             If (j < 0) Or j > 2 Then j = 0
             Opt2(j).Checked = True
             j = ext.Poji(6)
-            ' This value is limited to 0 or 1 and selects from the same Opt2 array as the value
-            ' above.
+            ' This value is limited to 0 or 1 and selects the first-line option in Opt3.
             If j <> 0 And j <> 1 Then j = 0
-            Opt2(j).Checked = True
+            Opt3(j).Checked = True
             ' Any nonzero value selects Opt4(0).
             If ext.Poji(7) <> 0 Then
                 Opt4(0).Checked = True
