@@ -1078,7 +1078,7 @@ jj3s:
                                 sv_RID = TF_DT(CInt(X)).RID
                                 DirectCast(DirectCast(DataSetLibrary.DataSet.ActiveBoardFile(), DataSetLibrary.FilePackage.BaseFile).Tfdt, DataSetLibrary.FilePackage.TfdtCollection).SetRID(CInt(X), 1)
                                 i1 = RinMake(CSng(X), 2)
-                                If i1 = -1 Then GoTo L1
+                                If i1 = -1 Then DirectCast(DirectCast(DataSetLibrary.DataSet.ActiveBoardFile(), DataSetLibrary.FilePackage.BaseFile).Tfdt, DataSetLibrary.FilePackage.TfdtCollection).SetRID(CInt(X), CByte(sv_RID)) : GoTo L1
 
                                 i5 = (i1 + 1) * 6
                                 ReDimRinTbl2(False, i5, 6)
