@@ -623,10 +623,10 @@ Partial Class GBER_PRC
 
                     For kk = 1 To CInt(recTbl(0, 0))                            '## 'B'06.06.12
                         '----　図形のチェック　　----------------------------------------
-                        pt1 = recTbl(0, ii)
+                        pt1 = recTbl(0, kk)
                         np1 = 0
                         RinMax = 100
-                        ReDim_UTILITY.DoReDim(vecTbl, CInt(recTbl(1, ii) + 1), False)
+                        ReDim_UTILITY.DoReDim(vecTbl, CInt(recTbl(1, kk) + 1), False)
 
                         Do
                             TFDT = TF_DT(CInt(pt1))
@@ -643,7 +643,7 @@ Partial Class GBER_PRC
                                 vecTbl(np1).endxy(0) = WW1(0).R(2)
                                 vecTbl(np1).endxy(1) = WW1(0).R(3)
                                 If WW1(0).L(2) = 1 Then
-                                    vecTbl(RinN).R = CSng(WW1(0).R(4))
+                                    vecTbl(np1).R = CSng(WW1(0).R(4))
                                 End If
                                 np1 += 1
                                 If TFDT.RID = 4 Then
@@ -660,7 +660,7 @@ Partial Class GBER_PRC
                         ' contained, and only then is it added to rctb for polygon generation.
                         iptr = Declare_Nclstd.COM_CheckImply3(_RinTbl1, _RinTbl2)
                         If iptr = 1 Then
-                            rctb(cnt).bsr = recTbl(0, ii)
+                            rctb(cnt).bsr = recTbl(0, kk)
                             rctb(cnt).ber = -1
                             cnt += 1
                         End If
