@@ -196,6 +196,42 @@ Public Class CadOutputTests
         Assert.Equal("PU;SP0;", plot.Last())
     End Sub
 
+    ''' <summary>
+    ''' The mark list of a layer pair whose one hole row uses the ordinary mark "A" leaves the "@"
+    ''' mark of the shape table as it is. With no plot file open the HPGL list stops at its pen.
+    ''' </summary>
+    <Fact>
+    Public Sub MarkListLeavesTheUnusedAtMarksAsTheyAre()
+        CadMainTests.OpenBoard()
+        CadMainTests.Main.PrintMenu_Click(New ToolStripMenuItem("連続印刷"), EventArgs.Empty)
+        Application.DoEvents()
+        Proc.chkHPGL.Checked = True
+        Dim holes = HoleSetTbl, marks = DCD_to_BP
+        Try
+            ' shape 1 the "@" mark with one record, shape 2 the mark "A"
+            Dim ix(2) As Common.BFIndex_MODULE.BFIndex, dt(2) As Common.TFDATA_MODULE.TFDATA
+            ix(0).SP(0) = 3
+            ix(1).flg = 1 : ix(1).B_NM_String = "@1" : ix(1).SP(0) = 1 : ix(1).EP(0) = 2 : ix(1).x2(0) = 2 : ix(1).y2(0) = 2
+            ix(2).flg = 1 : ix(2).B_NM_String = "A" : ix(2).x2(0) = 2 : ix(2).y2(0) = 2
+            dt(1).flg = 1 : dt(1).typ = 2 : dt(1).R0 = 1 : dt(1).R1 = 1
+            BoadFileModule.S_BF_IX = ix
+            BoadFileModule.S_BTF_DT = dt
+            ReDim HoleSetTbl(1)
+            HoleSetTbl(1).Initialize()
+            HoleSetTbl(0).DCD = 1
+            HoleSetTbl(1).DCD = 10 : HoleSetTbl(1).flg = 1 : HoleSetTbl(1).CNT = 4 : HoleSetTbl(1).Size(0) = 0.8
+            DCD_to_BP = {0, 3}
+            Dim pair = CType(GetType(Print_Proc).GetField("FR_TO", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Proc), Short())
+            pair(0) = 0 : pair(1) = 0
+            Proc.MarkList(0, 1)
+            Assert.Equal({1.0, 1.0}, {BoadFileModule.S_BTF_DT(1).R0, BoadFileModule.S_BTF_DT(1).R1})
+        Finally
+            HoleSetTbl = holes
+            DCD_to_BP = marks
+            Proc.Close()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub MiniWindowMovesTheViewWhereItIsClicked()
         CadMainTests.OpenBoard()

@@ -66,7 +66,8 @@ Partial Class Print_Proc
 
 
         ' Kind 0 scales all "@" marks by one ratio. It first finds the largest width or height
-        ' among the marks used by rows of the current layer pair in FR_TO.
+        ' among the marks used by rows of the current layer pair in FR_TO. When those rows use no
+        ' "@" mark, MaxR stays 0 and the "@" marks are left unscaled.
         If Kind = 0 Then
             MaxR = 0
             For i1 = 1 To HoleSetTbl(0).DCD
@@ -89,7 +90,7 @@ Partial Class Print_Proc
             If S_BF_IX(i1).flg > 0 Then
 
                 If Kind = 0 Then
-                    If Chr(S_BF_IX(i1).B_NM(0)) <> "@" Then Continue For
+                    If Chr(S_BF_IX(i1).B_NM(0)) <> "@" Or MaxR = 0 Then Continue For
                 Else
                     Dim LH As Single
                     Dim LWD As Single
