@@ -286,6 +286,31 @@ Public Class CadDrcTests
         tm.Stop()
     End Sub
 
+    ''' <summary>
+    ''' Gerber pairing of data 1 a, b with data 2 a, c (numbered 4 and 5 in their own set) lists c
+    ''' below the separator. Pairing data-1 a with c there puts the displaced a in its place,
+    ''' unpaired, with the number c had.
+    ''' </summary>
+    <Fact>
+    Public Sub GerberPairingLeavesTheDisplacedFileUnpaired()
+        Dim f As New frmCmp With {.Owner = Forms.MIRACLE_1}
+        Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Dim g = CType(GetType(frmCmp).GetField("GbrFil", flags).GetValue(f), GBER_PRC.SouData(,))
+        g(0, 0).NO = 2 : g(0, 1).FIL = "a.gbr" : g(0, 1).NO = 1 : g(0, 2).FIL = "b.gbr" : g(0, 2).NO = 2
+        g(1, 0).NO = 2 : g(1, 1).FIL = "a.gbr" : g(1, 1).NO = 4 : g(1, 2).FIL = "c.gbr" : g(1, 2).NO = 5
+        ' a number left past data 1's files by an earlier, longer set
+        g(0, 4).NO = 7
+        GetType(frmCmp).GetMethod("AssociateGbr", flags).Invoke(f, Nothing)
+        f.lstGbr1.SelectedIndex = 0
+        CadMainTests.Raise(f.lstGbr1, "OnClick", EventArgs.Empty)
+        f.lstGbr2.SelectedIndex = 3
+        CadMainTests.Raise(f.lstGbr2, "OnClick", EventArgs.Empty)
+        Assert.Equal({"c.gbr", "", New String("-"c, 40), "a.gbr"}, f.lstGbr2.Items.Cast(Of Object).Select(Function(i) i.ToString()))
+        ' c pairs with data-1 a and takes its number; a, unpaired, takes c's
+        Assert.Equal({1S, 1S, 0S, 5S, 0S}, {g(1, 2).ZOK, g(1, 2).NO, g(1, 1).ZOK, g(1, 1).NO, g(0, 4).ZOK})
+        f.Dispose()
+    End Sub
+
     <Fact>
     Public Sub NormalDisplayAfterBlinkingRestoresTheBoardColours()
         Dim tm = Answering()

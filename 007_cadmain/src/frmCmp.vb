@@ -1271,6 +1271,7 @@ L_UnCompress_ERROR:
     Dim jx As Integer ' データ１(g2)内のg2選択削除i位置
     Dim kx As Integer ' データ1,2未接続域内のER不明の場所
     Dim g2pa As Integer ' リストＢｏｘ2にg2選択位置
+    Dim kno As Short ' kx's NO before it is paired
     Dim it As String
 
     ' g2pa is the row selected in lstGbr1; ix is the row clicked in lstGbr2. Blank rows compare
@@ -1321,12 +1322,15 @@ L_UnCompress_ERROR:
 
     ' The paired data-2 entry takes data 1's NO. frmCmp_ExeGbr feeds these entries to the import,
     ' so paired files carry the same NO in both sets.
+    kno = GbrFil(1, kx).NO
     GbrFil(1, kx).NO = GbrFil(0, g2pa + 1).NO
 
-    GbrFil(0, ix + 1).ZOK = CShort(jx)
+    ' The displaced file jx takes row ix and kx's old NO. Below the separator there is no data-1
+    ' entry, so there it is left unpaired.
+    If ix < GbrFil(0, 0).NO Then GbrFil(0, ix + 1).ZOK = CShort(jx)
     If jx > 0 Then
-      GbrFil(1, jx).ZOK = CShort(ix + 1)
-      GbrFil(1, jx).NO = GbrFil(0, ix + 1).NO
+      GbrFil(1, jx).ZOK = CShort(IIf(ix < GbrFil(0, 0).NO, ix + 1, 0))
+      GbrFil(1, jx).NO = kno
     End If
 
     ' Swapping the two list items keeps lstGbr2 row-aligned with lstGbr1.
