@@ -167,6 +167,7 @@ Public Class CadDrcTests
         Finally
             Environment.CurrentDirectory = cwd
         End Try
+        ' saved in the current folder under the book's own name
         Dim text = IO.File.ReadAllText(IO.Path.Combine(dir, "Book1"))
         ' the overview sheet, then the detail sheet after it
         Assert.Matches("(?s)^\[概要\].*設計者.*実行.*\[詳細\].*チェック項目\t内容", text.Replace(vbCr, ""))

@@ -84,7 +84,8 @@ Partial Public Class formDRC2
                 xlssheet.Cells(j, 8).Value = ""
             Next
 
-            xlsbooks.SaveAs("")
+            ' With no file name Excel saves the book in its current folder under the book's own name.
+            xlsbooks.SaveAs()
 
         Finally
             ' Quit comes before the releases, and the sheet and book are released before the

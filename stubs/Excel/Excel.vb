@@ -1,6 +1,6 @@
 ' Stand-in for Excel's interop assembly: Excel is a host program and is not rebuilt here. This plain stand-in keeps
 ' the workbooks and cell values that the report code sets in memory; SaveAs writes each sheet's cells as
-' tab-separated text (the workbook's name when no file name is given).
+' tab-separated text (the workbook's name when no file name is given; an empty name throws, as in Excel).
 Imports System.IO
 Imports System.Runtime.InteropServices
 
@@ -72,7 +72,8 @@ Namespace Microsoft.Office.Interop.Excel
         End Property
 
         Public Sub SaveAs(Optional ByVal Filename As Object = Nothing)
-            Dim path As String = If(Filename Is Nothing OrElse CStr(Filename) = "", Name, CStr(Filename))
+            If Filename IsNot Nothing AndAlso CStr(Filename) = "" Then Throw New COMException("Microsoft Excel cannot access the file ''.", &H800A03EC)
+            Dim path As String = If(Filename Is Nothing, Name, CStr(Filename))
             Using w As New StreamWriter(path)
                 For i As Integer = 1 To _sheets.Count
                     _sheets(i).Write(w)
