@@ -527,6 +527,24 @@ Public Class CadInputTests
     End Sub
 
     ''' <summary>
+    ''' The conversion input copies an LF-only data file with CR LF ends whole: its last part past
+    ''' the last 4096 characters read and its unended last line, and a file shorter than the 256
+    ''' characters it first looks at.
+    ''' </summary>
+    <Theory>
+    <InlineData(5000)>
+    <InlineData(100)>
+    Public Sub ConversionCopiesAnLfDataFileWhole(ByVal size As Integer)
+        Dim data = Path.Combine(Path.GetTempPath(), "cr" & Guid.NewGuid().ToString("N") & ".bsf")
+        Dim text = String.Join(vbLf, Enumerable.Range(1, size \ 10).Select(Function(i) "row " & i.ToString("00000")))
+        File.WriteAllText(data, text)
+        Using f As New frmCR()
+            Assert.Equal(text.Replace(vbLf, vbCrLf), File.ReadAllText(f.CheckTerminator(data)))
+        End Using
+        File.Delete(data)
+    End Sub
+
+    ''' <summary>
     ''' Without the protect key the paid inputs stay out of the viewer: their menu items are hidden
     ''' (NC, design file, mount, DXF) and their commands stop at the key check (NC, design file).
     ''' </summary>

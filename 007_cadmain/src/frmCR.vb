@@ -1688,7 +1688,9 @@ Err_Renamed:
             FNo = FreeFile
 100: 
             FileOpen(FNo, fn, OpenMode.Input)
-            str1 = InputString(FNo, 256)
+            Do Until EOF(FNo) Or Len(str1) = 256
+                str1 = str1 & InputString(FNo, 1)
+            Loop
             FileClose(FNo)
 			
 			J = InStr(1, str1, vbCrLf)
@@ -1706,8 +1708,8 @@ Err_Renamed:
 			Do
 200: 
 				' Reading past the end raises an error under label 200 and resumes at 300, which
-				' ends the loop.
-				x = InputString(FNo, 4096)
+				' ends the loop; one character is read at a time, so none is lost.
+				x = InputString(FNo, 1)
 				
 				str1 = str1 & x
 				Do While True
@@ -1722,6 +1724,7 @@ Err_Renamed:
 			Loop
 			
 300: 
+			FilePut(FNo2, str1)
 			FileClose(FNo)
 			FileClose(FNo2)
 			CheckTerminator = str2
