@@ -295,6 +295,28 @@ Public Class CadSettingsTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The pattern file is written beside the board named, and one that cannot be written is reported.
+    ''' </summary>
+    <Fact>
+    Public Sub PatternFileThatCannotBeWrittenIsReported()
+        Dim shown = 0
+        Dim tm = CadDrcTests.Answering(Sub(f) shown += 1)
+        Dim dir = IO.Path.Combine(IO.Path.GetTempPath(), "ptn" & Guid.NewGuid().ToString("N"))
+        Try
+            CadMainTests.OpenBoard()
+            mdlPTN_Input.GetPtnFile("", True)
+            IO.Directory.CreateDirectory(dir)
+            mdlPTN_Input.PutPtnFile(1, IO.Path.Combine(dir, "B.PCB"))
+            Assert.Equal(0, shown)
+            Assert.Contains("PadMinimumWidth = ", IO.File.ReadAllText(IO.Path.Combine(dir, "B.PTN")))
+            mdlPTN_Input.PutPtnFile(1, IO.Path.Combine(dir, "none", "B.PCB"))
+            Assert.Equal(1, shown)
+        Finally
+            tm.Dispose()
+        End Try
+    End Sub
+
     ''' <summary>The pattern input's net display item shows the signal net display.</summary>
     <Fact>
     Public Sub PatternNetDisplayItemShowsTheSignalNetDisplay()

@@ -148,6 +148,7 @@ Partial Module mdlPTN_Input
         Exit Sub
 ERR_:
         If ro IsNot Nothing Then ro.Close()
+        MsgBox("mdlPTN_Input!PutPtnFile Error (" & ErrorToString() & ")")
 
     End Sub
 #End Region
