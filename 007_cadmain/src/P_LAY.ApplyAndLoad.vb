@@ -258,12 +258,11 @@ OK_EXIT:
 		End Select
 Exit Sub
 Err_P_SOU: 
-		' Error 32755 leaves the handler; every other error skips the failing statement and
-		' carries on.
+		' Error 32755 leaves the handler; any other error is shown and the apply stops there.
 		If Err.Number = 32755 Then
 			Exit Sub
 		End If
-		Resume Next
+		MsgBox(ResourcesGetString(5133) & Err.Number & ": " & ErrorToString(), MsgBoxStyle.OkOnly, ResourcesGetString(1562))
 	End Sub
 	
 	Private Sub P_LAY_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated
