@@ -138,6 +138,17 @@ Public Class RecordFileTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' A table in the stored layout that cannot be written (its folder is missing) is not
+    ''' reported as saved.
+    ''' </summary>
+    <Fact>
+    Public Sub StoredLayoutTableInAMissingFolderIsNotSaved()
+        Dim users(0) As USER_MODULE.USER
+        users(0).Initialize()
+        Assert.ThrowsAny(Of Exception)(Sub() FileUtility.BinaryPutIO(Of USER_MODULE.USER, USER_MODULE.USER_IO)(IO.Path.Combine(TempFile("dir"), "ONE.USR"), users))
+    End Sub
+
     <Fact>
     Public Sub SignalRecordKeepsItsPartListThroughSaveAndLoad()
         Dim path = TempFile("SIG")
