@@ -321,6 +321,51 @@ Public Class CadPatternTests
     End Sub
 
     ''' <summary>
+    ''' The clear-area step of the Gerber input (GBER_PRC._PD_Proc) on the loaded board: a flash
+    ''' inside a clear circle is written into the circle's outline row by row, and a straight row
+    ''' that follows an arc row is written as a straight segment.
+    ''' </summary>
+    <Fact>
+    Public Sub ClearAreaWritesAStraightRowAfterAnArcAsStraight()
+        OnBoard(Sub()
+                    ' a clear circle of radius 5 at (50, 40) on layer 1 and a D10 flash at its centre
+                    Dim board = DataSet.ActiveBoardFile
+                    Dim sp = CInt(BoadFileModule.TF_IX(1).SP)
+                    Dim rec As New TFDATA_MODULE.TFDATA
+                    rec.Initialize()
+                    rec.flg = 1 : rec.typ = 10 : rec.R(0) = 50 : rec.R(1) = 40 : rec.R(2) = 5
+                    board.Tfdt.SetAt(sp + 1, rec)
+                    rec.typ = 2 : rec.R(2) = 0
+                    board.Tfdt.SetAt(sp + 2, rec)
+                    board.Tfix.SetEP(1, sp + 3)
+                    Dim act = FileLyoutModule.ACT_SOU_NO
+                    FileLyoutModule.ACT_SOU_NO = 1
+                    Using f As New GBER_PRC
+                        Dim flags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+                        Dim pd = CType(GetType(GBER_PRC).GetField("PD_Tbl", flags).GetValue(f), GBER_PRC.LP_PD)
+                        pd.Add(1, sp + 1, 0)
+                        pd.Add(2, sp + 2, 0)
+                        ' the flash's outline rows as the engine converts them, here a half circle closed by
+                        ' its straight chord, then the end mark
+                        GetType(GBER_PRC).GetField("_RinTbl2", flags).SetValue(f, New Integer() {
+                            0, 4990000, 4000000, 5010000, 4000000, 10000, 0,
+                            0, 5010000, 4000000, 4990000, 4000000, 0, 0,
+                            -1, 0, 0, 0, 0, 0, 0, 0})
+                        Try
+                            Assert.Equal(0, GetType(GBER_PRC).GetMethod("_PD_Proc", flags).Invoke(f, Nothing))
+                        Finally
+                            FileLyoutModule.ACT_SOU_NO = act
+                        End Try
+                        ' the circle's new head and the two rows
+                        Assert.Equal(CSng(sp + 6), BoadFileModule.TF_IX(1).EP)
+                        ' the stand-in engine keeps no fields, so the chord's are read where PUTFIELD_TFDT took them
+                        Assert.Equal(0, DD_Data_MODULE.WW1(0).L(2))
+                        Assert.Equal(0.0, DD_Data_MODULE.WW1(0).R(4))
+                    End Using
+                End Sub)
+    End Sub
+
+    ''' <summary>
     ''' The aperture list read of the Gerber window sets its options as APTEXT.PRM holds them: the
     ''' unit (mil) and the first line skipped, each in its own group.
     ''' </summary>

@@ -353,6 +353,8 @@ Partial Class GBER_PRC
                                             WW1(0).R(1) = RinTbl2(ptr, 2) / 100000
                                             WW1(0).R(2) = RinTbl2(ptr, 3) / 100000
                                             WW1(0).R(3) = RinTbl2(ptr, 4) / 100000
+                                            WW1(0).L(2) = 0
+                                            WW1(0).R(4) = 0
                                             If RinTbl2(ptr, 5) > 0 Then
                                                 WW1(0).L(2) = 1
                                                 WW1(0).R(4) = RinTbl2(ptr, 5) / 100000
