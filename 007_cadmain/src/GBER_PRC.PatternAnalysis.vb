@@ -93,6 +93,7 @@ Partial Class GBER_PRC
                         L = 0
                         If TF_DT(CInt(PD_Tbl(1, ii))).typ = 9 Then
                             RinN = 0
+                            DCD = 0
                             RinMax = 100
                             ReDim_UTILITY.DoReDim(vecTbl, CInt(RinMax), False)
                             pt1 = PD_Tbl(1, ii)
