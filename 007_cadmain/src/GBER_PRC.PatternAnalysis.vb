@@ -687,7 +687,7 @@ Partial Class GBER_PRC
             End If
             ' Candidates still in state 2 lie in no area. Each one is killed, whole chains
             ' included, and marked 3.
-            For ii = 0 To CLng(PD_Tbl(0, 0))
+            For ii = 1 To CLng(PD_Tbl(0, 0))
                 If PD_Tbl(0, ii) = 2 Then
                     If TF_DT(CInt(PD_Tbl(1, ii))).RID = 2 Then
                         pt1 = PD_Tbl(1, ii)
