@@ -670,7 +670,7 @@ Partial Class GBER_PRC
                     Next
                     '----　生成　　----------------------------------------
                     L = DataSetLibrary.DataSet.Instance().CppFacade.CppComCalPolygon(3, 0, rctb, cnt)
-                    If iptr < 0 Then
+                    If L < 0 Then
                         'エラーだった場合(0822)
                         MsgBox(UpgradeUtility.ResourcesGetString(3591) & "(" & UpgradeUtility.ResourcesGetString(8705) & " " & L & ")", MsgBoxStyle.Exclamation, UpgradeUtility.ResourcesGetString(8215)) 'B'07.01.16
                     Else
