@@ -457,7 +457,7 @@ Partial Class GBER_PRC
                         ' The first polygon opens a new chain with RID 2, and its start index and
                         ' row count are recorded in polyTbl. Later rows continue it with RID 3,
                         ' and the final row of the last polygon closes it with RID 4.
-                        If L = 0 Then
+                        If L = 0 And jj = 0 Then
                             TFDT.RID = 2
                             polyTbl(0, 0) = polyTbl(0, 0) + 1
                             polyTbl(0, CInt(polyTbl(0, 0))) = PNT_CNT
@@ -548,7 +548,7 @@ Partial Class GBER_PRC
                     'set pattern
 
                     For jj = 0 To (ON_QTR - 1)
-                        If (L = 0) Then
+                        If (L = 0) And (jj = 0) Then
                             TFDT.RID = 2
                             recTbl(0, 0) = recTbl(0, 0) + 1
                             recTbl(0, CInt(recTbl(0, 0))) = PNT_CNT
