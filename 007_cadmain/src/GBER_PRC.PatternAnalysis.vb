@@ -589,7 +589,7 @@ Partial Class GBER_PRC
                     cnt = 1
                     pt1 = polyTbl(0, ii)
                     RinN = 0
-                    RinMax = 100
+                    RinMax = polyTbl(1, ii) + 1
                     ReDim_UTILITY.DoReDim(vecTbl, CInt(polyTbl(1, ii) + 1), False)
 
                     Do
@@ -628,7 +628,7 @@ Partial Class GBER_PRC
                         '----　図形のチェック　　----------------------------------------
                         pt1 = recTbl(0, kk)
                         np1 = 0
-                        RinMax = 100
+                        RinMax = recTbl(1, kk) + 1
                         ReDim_UTILITY.DoReDim(vecTbl, CInt(recTbl(1, kk) + 1), False)
 
                         Do
