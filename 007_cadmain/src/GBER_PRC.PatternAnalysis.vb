@@ -586,7 +586,7 @@ Partial Class GBER_PRC
                 For ii = 1 To CLng(polyTbl(0, 0))
                     rctb(0).bsr = polyTbl(0, ii)
                     rctb(0).ber = -1
-                    cnt = 1
+                    ptr = 1
                     pt1 = polyTbl(0, ii)
                     RinN = 0
                     RinMax = polyTbl(1, ii) + 1
@@ -663,13 +663,13 @@ Partial Class GBER_PRC
                         ' contained, and only then is it added to rctb for polygon generation.
                         iptr = Declare_Nclstd.COM_CheckImply3(_RinTbl1, _RinTbl2)
                         If iptr = 1 Then
-                            rctb(cnt).bsr = recTbl(0, kk)
-                            rctb(cnt).ber = -1
-                            cnt += 1
+                            rctb(ptr).bsr = recTbl(0, kk)
+                            rctb(ptr).ber = -1
+                            ptr += 1
                         End If
                     Next
                     '----　生成　　----------------------------------------
-                    L = DataSetLibrary.DataSet.Instance().CppFacade.CppComCalPolygon(3, 0, rctb, cnt)
+                    L = DataSetLibrary.DataSet.Instance().CppFacade.CppComCalPolygon(3, 0, rctb, ptr)
                     If L < 0 Then
                         'エラーだった場合(0822)
                         MsgBox(UpgradeUtility.ResourcesGetString(3591) & "(" & UpgradeUtility.ResourcesGetString(8705) & " " & L & ")", MsgBoxStyle.Exclamation, UpgradeUtility.ResourcesGetString(8215)) 'B'07.01.16
@@ -678,10 +678,10 @@ Partial Class GBER_PRC
                         Declare_Nclstd.COM_GetPolygon(TFDT3)
 
                         'データの作成
-                        cnt = 0
+                        ptr = 0
 
                         TFDT_GenBeta(2, -1, 1.0F, TFDT3, L, CInt(ACT_SOU_NO), 0, rctb)
-                        TFDT_GenBeta(2, 0, 1.0F, TFDT3, L, CInt(ACT_SOU_NO), cnt, rctb) 'B'07.01.16
+                        TFDT_GenBeta(2, 0, 1.0F, TFDT3, L, CInt(ACT_SOU_NO), ptr, rctb) 'B'07.01.16
                     End If
                 Next
             End If
