@@ -661,7 +661,7 @@ Partial Class GBER_PRC
 
                         ' A result of 1 from COM_CheckImply3 means the checked outline is
                         ' contained, and only then is it added to rctb for polygon generation.
-                        iptr = Declare_Nclstd.COM_CheckImply3(_RinTbl1, _RinTbl2)
+                        iptr = Declare_Nclstd.COM_CheckImply3(_RinTbl0, _RinTbl2)
                         If iptr = 1 Then
                             rctb(ptr).bsr = recTbl(0, kk)
                             rctb(ptr).ber = -1
