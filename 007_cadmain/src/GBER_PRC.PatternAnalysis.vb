@@ -475,6 +475,8 @@ Partial Class GBER_PRC
                         WW1(0).R(1) = RinTbl0(jj, 2) / 100000
                         WW1(0).R(2) = RinTbl0(jj, 3) / 100000
                         WW1(0).R(3) = RinTbl0(jj, 4) / 100000
+                        WW1(0).L(2) = 0
+                        WW1(0).R(4) = 0
                         If RinTbl0(jj, 5) > 0 Then
                             WW1(0).L(2) = 1
                             WW1(0).R(4) = RinTbl0(jj, 5) / 100000
@@ -568,6 +570,8 @@ Partial Class GBER_PRC
                         WW1(0).R(1) = RinTbl0(jj, 2) / 100000
                         WW1(0).R(2) = RinTbl0(jj, 3) / 100000
                         WW1(0).R(3) = RinTbl0(jj, 4) / 100000
+                        WW1(0).L(2) = 0
+                        WW1(0).R(4) = 0
 
                         If RinTbl0(jj, 5) > 0 Then
                             WW1(0).L(2) = 1
