@@ -648,4 +648,16 @@ Public Class CadInputTests
         f.Close()
         Pump(Function() Not f.Visible)
     End Sub
+
+    ''' <summary>ODB++ input of the rectangle symbol flashed at 30 degrees, first as it is (code 8) and
+    ''' then mirrored (code 9): the mirrored pad gets a mirrored macro of its own.</summary>
+    <Fact>
+    Public Sub OdbInputGivesAMirroredPadItsOwnMacro()
+        Dim tree = Path.Combine(Path.GetTempPath(), "odb" & Guid.NewGuid().ToString("N"), "testbrd")
+        CopyOdbTree(tree)
+        File.AppendAllText(Path.Combine(tree, "steps", "1", "layers", "top", "features"), "P 5 5 1 P 0 8 30" & vbLf & "P 6 6 1 P 0 9 30" & vbLf)
+        OdbInput(tree)
+        Dim names = Enumerable.Range(0, DD_Data_MODULE.CAPMSetCnt).Select(Function(i) DD_Data_MODULE.CAPMSet(0, i)).ToList()
+        Assert.Equal({"Rect1.5X1A330", "Rect1.5X1MA330"}, names.Where(Function(n) n.StartsWith("Rect")))
+    End Sub
 End Class

@@ -32,10 +32,9 @@ Partial Public Class ODBIn
 
         With ActiveBoardFile().Apt.GetAt(cnt)
             For i = 0 To PadCnt - 1
-                ' Results are cached in PadData by original code and angle, within 0.01 degrees.
-                ' mr is not part of the key, so a mirrored and an unmirrored pad with the same
-                ' code and angle get the same cached result.
-                If PadData(i).OCD = cd And Math.Abs(PadData(i).Ang - ang) < 0.01 Then
+                ' Results are cached in PadData by original code, mirror flag and angle, within
+                ' 0.01 degrees.
+                If PadData(i).OCD = cd And PadData(i).MR = mr And Math.Abs(PadData(i).Ang - ang) < 0.01 Then
                     RotateApt = PadData(i).CD
                     Exit Function
                 End If
@@ -99,11 +98,11 @@ Partial Public Class ODBIn
                         CapReg(.R(4), 0) : CapReg(0, 0) : CapReg(0, 0)
                         If mr <> 0 Then
                             ' For a mirrored pad the rotation written is 360 - ang and the name
-                            ' carries "M". ang itself is replaced here, and that replaced value is
-                            ' what RegisterPad stores.
-                            ang = 360 - ang
+                            ' carries "M".
+                            CapReg(360 - ang, 0)
+                        Else
+                            CapReg(ang, 0)
                         End If
-                        CapReg(ang, 0)
                         CapReg(0, 1) : CapReg(-1, -1)
                     End If
                 Case 1, 3, 4
@@ -598,6 +597,7 @@ RegisterPad:
             PadData(PadCnt).OCD = cd
             PadData(PadCnt).CD = RotateApt
             PadData(PadCnt).Ang = ang
+            PadData(PadCnt).MR = mr
             PadCnt = PadCnt + 1
         End With
     End Function

@@ -203,10 +203,12 @@ Partial Public Class ODBIn
         Dim CD As Short
         Dim OCD As Short
         Dim Ang As Double
+        Dim MR As Short
         Public Sub init()
             CD = 0
             OCD = 0
             Ang = 0.0
+            MR = 0
         End Sub
 
     End Structure
