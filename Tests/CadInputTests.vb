@@ -660,4 +660,23 @@ Public Class CadInputTests
         Dim names = Enumerable.Range(0, DD_Data_MODULE.CAPMSetCnt).Select(Function(i) DD_Data_MODULE.CAPMSet(0, i)).ToList()
         Assert.Equal({"Rect1.5X1A330", "Rect1.5X1MA330"}, names.Where(Function(n) n.StartsWith("Rect")))
     End Sub
+
+    ''' <summary>The ODB++ output dialog opened on a board whose top layer has five rows (two silk
+    ''' entries beside signal, resist and paste) lists them paste, silk, silk, resist, signal.</summary>
+    <Fact>
+    Public Sub OdbOutputOrdersFiveTopLayerRows()
+        CadMainTests.OpenBoard()
+        Dim board = DataSet.ActiveBoardFile()
+        For Each kind As Short In {3S, 4S, 5S, 3S}
+            board.Pcnv.Add(New Common.PC_TBL With {.PNo = 1, .LNO = 1, .L_ZOK = kind})
+        Next
+        Dim names As String() = Nothing
+        OnForm("ODBOut") = Sub(f)
+                               Dim o = CType(f, ODBOut)
+                               names = {o.Layer_Name_0.Text, o.Layer_Name_1.Text, o.Layer_Name_2.Text, o.Layer_Name_3.Text, o.Layer_Name_4.Text}
+                               o.Close()
+                           End Sub
+        Main.OutputMenu_Click(New ToolStripMenuItem("ODB++"), EventArgs.Empty)
+        Assert.Equal({"paste_top", "silk_screen_top", "silk_screen_top", "resist_top", "pattern_top"}, names)
+    End Sub
 End Class

@@ -15,7 +15,7 @@ Partial Public Class ODBOut
         Dim tbl_ptr(,) As Short
         Dim hn As Short
 
-        Dim LVs(3) As LayerSet
+        Dim LVs(UBound(LayerData)) As LayerSet
         ODBInit = 0
 
         ODBRec.Initialize()
@@ -257,9 +257,9 @@ Partial Public Class ODBOut
             ' J = -1 means no top-side layer has been seen yet. 0 means some are held in tbl_ptr
             ' waiting to be reordered.
             S = 0
-            ' tbl_ptr(0, n) holds the rank and tbl_ptr(1, n) the LayerData index. There are four
-            ' slots, one per layer kind of a side.
-            ReDim tbl_ptr(1, 3)
+            ' tbl_ptr(0, n) holds the rank and tbl_ptr(1, n) the LayerData index. There is a slot
+            ' for every row, as a side can hold more than one row of a kind (two silk entries).
+            ReDim tbl_ptr(1, UBound(LayerData))
             For L = 1 To LayerData(0).Flg
                 If LayerData(L).Pno = 1 Then '部品面の時
 
@@ -282,10 +282,10 @@ Partial Public Class ODBOut
                     End If
 
                 Else '半田面の時
-                    ' A full group of four top-side layers is reordered as soon as the first layer
-                    ' of another side appears. LVs gathers all of them by rank before any row is
-                    ' written back, so no row is overwritten before it has been read.
-                    If S = 4 Then
+                    ' A full group of four or more top-side layers is reordered as soon as the
+                    ' first layer of another side appears. LVs gathers all of them by rank before
+                    ' any row is written back, so no row is overwritten before it has been read.
+                    If S >= 4 Then
                         hn = 0
                         For M = 0 To 3
                             ' Takes the layers rank by rank (0 to 3); hn counts those taken, so a
@@ -319,7 +319,7 @@ Partial Public Class ODBOut
                             J += 1
                         Loop
                         S = 0
-                        ReDim tbl_ptr(1, 3)
+                        ReDim tbl_ptr(1, UBound(LayerData))
                     End If
                     ' The bottom side is recognised as PL_TBL(0).PNo - 1, not as the last PL_TBL
                     ' entry.
@@ -330,7 +330,7 @@ Partial Public Class ODBOut
                         ' back and the table is already empty.
                         If J = 0 Then
                             S = 0
-                            ReDim tbl_ptr(1, 3)
+                            ReDim tbl_ptr(1, UBound(LayerData))
                             J = 1
                         End If
                         ' Bottom-side rank mirrors the top: signal 0, resist 1, silk 2, paste 3.
@@ -376,7 +376,7 @@ Partial Public Class ODBOut
                                 J += 1
                             Loop
                             S = 0
-                            ReDim tbl_ptr(1, 3)
+                            ReDim tbl_ptr(1, UBound(LayerData))
                         End If
                     End If
                 End If
@@ -409,7 +409,7 @@ Partial Public Class ODBOut
                     J += 1
                 Loop
                 S = 0
-                ReDim tbl_ptr(1, 3)
+                ReDim tbl_ptr(1, UBound(LayerData))
             End If
 
 
