@@ -679,4 +679,30 @@ Public Class CadInputTests
         Main.OutputMenu_Click(New ToolStripMenuItem("ODB++"), EventArgs.Empty)
         Assert.Equal({"paste_top", "silk_screen_top", "silk_screen_top", "resist_top", "pattern_top"}, names)
     End Sub
+
+    ''' <summary>The conversion's Error button opens the error file that CheckLog found in the temp folder.</summary>
+    <Fact>
+    Public Sub ConversionErrorButtonOpensTheErrorFileOfTheTempFolder()
+        Dim name = "CR" & Guid.NewGuid().ToString("N").Substring(0, 6)
+        Dim err = Common.PathUtility.TEMP_DIR & name & ".err"
+        File.WriteAllText(err, "E1")
+        Dim since = Date.Now, flags = BindingFlags.Instance Or BindingFlags.NonPublic
+        Using f As New frmCR()
+            GetType(frmCR).GetMethod("CutCRPath", flags).Invoke(f, {"D\" & name & ".bsf"})
+            Assert.True(f.cmdErr.Enabled)
+            GetType(frmCR).GetMethod("cmdErr_Click", flags).Invoke(f, New Object() {f.cmdErr, EventArgs.Empty})
+        End Using
+        Dim opened = Function() Process.GetProcesses().Any(Function(p)
+                                                               Try
+                                                                   Return File.ReadAllText("/proc/" & p.Id & "/cmdline").Contains(err)
+                                                               Catch ex As IOException
+                                                                   Return False
+                                                               End Try
+                                                           End Function)
+        Pump(opened, 10)
+        Dim found = opened()
+        CadPatternTests.CloseViewer(err, since)
+        File.Delete(err)
+        Assert.True(found)
+    End Sub
 End Class

@@ -363,7 +363,7 @@ Err_Renamed:
 		Private Sub cmdErr_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdErr.Click
 			Dim STR1 As String
 
-			STR1 = PathUtility.PUT_DIR & CR_NAME & ".err"
+			STR1 = PathUtility.TEMP_DIR & CR_NAME & ".err"
 			ShellUtility.Wpad(STR1)
 			
 		End Sub
