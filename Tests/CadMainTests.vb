@@ -345,4 +345,20 @@ Public Class CadMainTests
         list.Close()
     End Sub
 
+    ''' <summary>A design file input whose converter cannot be started (none is here) says so and
+    ''' leaves no board named, as none was read.</summary>
+    <Fact>
+    Public Sub DesignFileInputThatFailsSaysSoAndNamesNoBoard()
+        OpenBoard()
+        Dim said = 0
+        Dim tm = CadDrcTests.Answering(Sub(f) said += 1)
+        Try
+            Main.DSN_IN(1)
+        Finally
+            tm.Dispose()
+        End Try
+        Assert.Equal("", FileLyoutModule.B_FILE_NAME)
+        Assert.Equal(1, said)
+    End Sub
+
 End Class

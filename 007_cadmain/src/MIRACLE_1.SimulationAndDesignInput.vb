@@ -333,7 +333,8 @@ ErrorHandler:
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
         Exit Sub
 ErrorHandler:
-        Resume Next
+        System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+        MsgBox(ResourcesGetString(2190) & CStr(Err.Number) & ": " & ErrorToString(), MsgBoxStyle.OkOnly, ResourcesGetString(1562))
     End Sub
 #End Region
 
