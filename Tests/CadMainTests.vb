@@ -359,6 +359,8 @@ Public Class CadMainTests
         End Try
         Assert.Equal("", FileLyoutModule.B_FILE_NAME)
         Assert.Equal(1, said)
+        ' the board files the converter fills were set out under its names
+        Assert.True(IO.File.Exists(PathUtility.POST_DIR & "DesignFile.PCB"))
     End Sub
 
 End Class

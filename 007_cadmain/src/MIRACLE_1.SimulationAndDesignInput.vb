@@ -253,7 +253,7 @@ ErrorHandler:
 
         DirectoryClear(dspath, "*.*")
         For Each finfo As IO.FileInfo In InnerFiles(alllayr, "*.*")
-            S_PATH = destfile & GetFileExists(finfo.Name)
+            S_PATH = destfile & GetFileExtention(finfo.Name)
             finfo.CopyTo(dspath & S_PATH, True)
         Next
         dsnfilen = dspath & destfile & "pcb"
